@@ -1,0 +1,4 @@
+Partial Class frmCalibration
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,5 @@
+Imports WRDB.Controls
+Partial Class frmCalibration
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmGraph
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuToolsBuildSingle As ToolStripMenuItem
+    Friend WithEvents sep11 As ToolStripSeparator
+    Friend WithEvents tbNewGroup As ToolStripButton
+    Friend WithEvents tbAnimMovie As ToolStripButton
+    Friend WithEvents mnuGraphIntervals As ToolStripMenuItem
+    Friend WithEvents tbIntervals As ToolStripButton
+    Friend WithEvents mnuViewProperties As ToolStripMenuItem
+    Friend WithEvents Axes As TabPage
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents cboAxis As ComboBox
+    Friend WithEvents cboAxisIndex As ComboBox
+    Friend WithEvents pgAxes As PropertyGrid
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents btnRemove As Button
+    Friend WithEvents btnManage As Button
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents mnuCustomize As ToolStripMenuItem
+    Friend WithEvents tbSaveAs As ToolStripButton
+    Friend WithEvents tbReplace As ToolStripButton
+    Friend WithEvents tbImage As ToolStripButton
+    Friend WithEvents tbMovie As ToolStripButton
+    Friend WithEvents tbArchive As ToolStripButton
+    Friend WithEvents tbPageSetup As ToolStripButton
+    Friend WithEvents tbGridlines As ToolStripButton
+    Friend WithEvents tbLegend As ToolStripButton
+    Friend WithEvents mnuHelpUpdates As ToolStripMenuItem
+    Friend WithEvents mnuToolsAnnotate As ToolStripMenuItem
+    Friend WithEvents mnuToolsAnnotateTitles As ToolStripMenuItem
+    Friend WithEvents mnuToolsAnnotateStats As ToolStripMenuItem
+    Friend WithEvents mnuToolsAnnotateLimits As ToolStripMenuItem
+    Friend WithEvents mnuViewRefresh As ToolStripMenuItem
+    Friend WithEvents mnuFileData As ToolStripMenuItem
+    Friend WithEvents mnuFileOpen As ToolStripMenuItem
+    Friend WithEvents mnuFileOpenTable As ToolStripMenuItem
+    Friend WithEvents mnuFileClose As ToolStripMenuItem
+    Friend WithEvents mnuFileReplace As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents mnuFileOpenExternal As ToolStripMenuItem
+    Friend WithEvents mnuFileCalibration As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents tbCalib As ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
+    Friend WithEvents mnuToolsBuildCalib As ToolStripMenuItem
+    Friend WithEvents tbTabs As ToolStripDropDownButton
+    Friend WithEvents sepToolsGIS As ToolStripSeparator
+    Friend WithEvents mnuToolsGIS As ToolStripMenuItem
+    Friend WithEvents tbGIS As ToolStripButton
+    Friend WithEvents tbExtData As ToolStripButton
+    Friend WithEvents tbBuild As ToolStripDropDownButton
+End Class

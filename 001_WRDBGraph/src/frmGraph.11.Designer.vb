@@ -1,0 +1,53 @@
+Partial Class frmGraph
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tbBuildSingle As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Friend WithEvents tbBuildMultiSP As ToolStripMenuItem
+    Friend WithEvents tbBuildMultiP As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As ToolStripSeparator
+    Friend WithEvents tbBuildCalib As ToolStripMenuItem
+    Friend WithEvents mnuViewRefreshSave As ToolStripMenuItem
+    Friend WithEvents tbRefresh As ToolStripSplitButton
+    Friend WithEvents tbRefreshAll As ToolStripMenuItem
+    Friend WithEvents tbRefreshSave As ToolStripMenuItem
+    Friend WithEvents mnuToolsPaste As ToolStripMenuItem
+    Friend WithEvents tbPaste As ToolStripButton
+    Friend WithEvents mnuAnimateTurbo As ToolStripMenuItem
+    Friend WithEvents mnuAnimateTurbox2 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem54 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem53 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As ToolStripSeparator
+    Friend WithEvents mnuToolsBMDUtil As ToolStripMenuItem
+    Friend WithEvents mnuGraphTWBMD As ToolStripMenuItem
+    Friend WithEvents tbTimeWindowBMD As ToolStripMenuItem
+    Friend WithEvents tblAnim As TableLayoutPanel
+    Friend WithEvents mnuDrawWidth As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As ToolStripSeparator
+    Friend WithEvents tbDrawColor As ToolStripMenuItem
+    Friend WithEvents tbDrawWidth As ToolStripMenuItem
+    Friend WithEvents mnuGraphPlotDist As ToolStripMenuItem
+    Friend WithEvents tbPlotVsDist As ToolStripMenuItem
+    Friend WithEvents TabGraph As WRDB.Controls.TabControlEx
+    Friend WithEvents mnuToolbarTabs As ToolStripMenuItem
+    Friend WithEvents mnuTbTabs As ToolStripMenuItem
+    Friend WithEvents mnuGraphAggregationPeriod As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPNone As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPHour As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPDay As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPWeek As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPMonth As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPYear As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod As ToolStripDropDownButton
+    Friend WithEvents tbAggregationPeriodNone As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod1Hr As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod1Dy As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod1Wk As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod1Mo As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod1Yr As ToolStripMenuItem
+    Friend WithEvents mnuGraphAPMinute As ToolStripMenuItem
+    Friend WithEvents tbAggregationPeriod1Mn As ToolStripMenuItem
+    Friend WithEvents mnuFileLoadData As ToolStripMenuItem
+    Friend WithEvents mnuFileSaveData As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As ToolStripSeparator
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmGraph
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuMain As WRDB.Controls.MenuStripEx
+    Friend WithEvents mnuFile As ToolStripMenuItem
+    Friend WithEvents Sep1 As ToolStripSeparator
+    Friend WithEvents mnuFileSaveGroup As ToolStripMenuItem
+    Friend WithEvents mnuFileOpenGroup As ToolStripMenuItem
+    Friend WithEvents Sep2 As ToolStripSeparator
+    Friend WithEvents mnuFilePrint As ToolStripMenuItem
+    Friend WithEvents Sep3 As ToolStripSeparator
+    Friend WithEvents mnuFileExit As ToolStripMenuItem
+    Friend WithEvents mnuView As ToolStripMenuItem
+    Friend WithEvents mnuViewCopy As ToolStripMenuItem
+    Friend WithEvents mnuViewZoomPrev As ToolStripMenuItem
+    Friend WithEvents Sep6 As ToolStripSeparator
+    Friend WithEvents mnuViewLegend As ToolStripMenuItem
+    Friend WithEvents mnuTools As ToolStripMenuItem
+    Friend WithEvents mnuToolsManage As ToolStripMenuItem
+    Friend WithEvents mnuToolsOptions As ToolStripMenuItem
+    Friend WithEvents mnuHelp As ToolStripMenuItem
+    Friend WithEvents mnuHelpContents As ToolStripMenuItem
+    Friend WithEvents mnuHelpWhatsThis As ToolStripMenuItem
+    Friend WithEvents Sep9 As ToolStripSeparator
+    Friend WithEvents mnuHelpAbout As ToolStripMenuItem
+    Friend WithEvents tbMain As WRDB.Controls.ToolStripEx
+    Friend WithEvents tbOpen As ToolStripButton
+    Friend WithEvents tbSave As ToolStripButton
+    Friend WithEvents tbPrint As ToolStripButton
+    Friend WithEvents toolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents tbCopy As ToolStripButton
+    Friend WithEvents toolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents tbHelp As ToolStripButton
+    Friend WithEvents Sep4 As ToolStripSeparator
+    Friend WithEvents mnuViewZoomAll As ToolStripMenuItem
+    Friend WithEvents Sep5 As ToolStripSeparator
+    Friend WithEvents mnuViewAnimate As ToolStripMenuItem
+    Friend WithEvents mnuViewAnimateSpeed As ToolStripMenuItem
+    Friend WithEvents mnuAnimateSlowest As ToolStripMenuItem
+    Friend WithEvents mnuAnimateSlow As ToolStripMenuItem
+    Friend WithEvents mnuAnimateMedium As ToolStripMenuItem
+    Friend WithEvents mnuAnimateFast As ToolStripMenuItem
+    Friend WithEvents mnuAnimateFastest As ToolStripMenuItem
+    Friend WithEvents mnuViewData As ToolStripMenuItem
+    Friend WithEvents mnuViewStats As ToolStripMenuItem
+    Friend WithEvents mnuGraph As ToolStripMenuItem
+    Friend WithEvents mnuGraphType As ToolStripMenuItem
+    Friend WithEvents mnuGraphTimeSeries As ToolStripMenuItem
+    Friend WithEvents mnuGraphLongitudinal As ToolStripMenuItem
+    Friend WithEvents mnuGraphDepth As ToolStripMenuItem
+    Friend WithEvents mnuGraphTimeRange As ToolStripMenuItem
+    Friend WithEvents mnuGraphTR4Hr As ToolStripMenuItem
+    Friend WithEvents mnuGraphTR12Hr As ToolStripMenuItem
+    Friend WithEvents mnuGraphTR1Dy As ToolStripMenuItem
+    Friend WithEvents mnuGraphTR3Dy As ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmGraph
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuHelpEMail As ToolStripMenuItem
+    Public WithEvents mnuHelpSep2 As ToolStripSeparator
+    Friend WithEvents HelpProvider1 As HelpProvider
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents mnuTabGraphRename As ToolStripMenuItem
+    Friend WithEvents mnuTabGraphMove As ToolStripMenuItem
+    Friend WithEvents mnuTabGraphMoveBeg As ToolStripMenuItem
+    Friend WithEvents mnuTabGraphMoveLeft As ToolStripMenuItem
+    Friend WithEvents mnuTabGraphMoveRight As ToolStripMenuItem
+    Friend WithEvents mnuTabGraphMoveEnd As ToolStripMenuItem
+    Friend WithEvents mnuTabGraphDuplicate As ToolStripMenuItem
+    Friend WithEvents mnuFileImage As ToolStripMenuItem
+    Friend WithEvents mnuViewTabs As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents mnuTabGraphApplyAll As ToolStripMenuItem
+    Friend WithEvents mnuTabAdd As ToolStripMenuItem
+    Friend WithEvents mnuTabCopy As ToolStripMenuItem
+    Friend WithEvents mnuTabRemove As ToolStripMenuItem
+    Friend WithEvents mnuTabRemoveAllButThis As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents mnuTabRename As ToolStripMenuItem
+    Friend WithEvents mnuTabMove As ToolStripMenuItem
+    Friend WithEvents mnuTabMoveBeg As ToolStripMenuItem
+    Friend WithEvents mnuTabMoveLeft As ToolStripMenuItem
+    Friend WithEvents mnuTabMoveRight As ToolStripMenuItem
+    Friend WithEvents mnuTabMoveEnd As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents mnuTabApplyAll As ToolStripMenuItem
+    Friend WithEvents mnuDraw As ToolStripMenuItem
+    Friend WithEvents mnuDrawArrow As ToolStripMenuItem
+    Friend WithEvents mnuDrawLine As ToolStripMenuItem
+    Friend WithEvents mnuDrawBox As ToolStripMenuItem
+    Friend WithEvents mnuDrawEllipse As ToolStripMenuItem
+    Friend WithEvents mnuDrawTextbox As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents mnuDrawDeleteAll As ToolStripMenuItem
+    Friend WithEvents mnuDrawHideAll As ToolStripMenuItem
+    Friend WithEvents mnuDrawShowAll As ToolStripMenuItem
+    Friend WithEvents mnuToolbars As ContextMenuStrip
+    Friend WithEvents mnuTbMain As ToolStripMenuItem
+    Friend WithEvents mnuTbText As ToolStripMenuItem
+    Friend WithEvents mnuTbStatus As ToolStripMenuItem
+    Friend WithEvents mnuTbAnim As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents tbDraw As ToolStripDropDownButton
+End Class

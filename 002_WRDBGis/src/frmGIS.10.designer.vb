@@ -1,0 +1,49 @@
+Partial Class frmGIS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuToolsProjectionWGS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLayerDownload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GISAppManager As DotSpatial.Controls.AppManager
+    Friend WithEvents mnuToolsWCS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLayerProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents GISLegend As DotSpatial.Controls.Legend
+    Public WithEvents GISMap As DotSpatial.Controls.Map
+    Public WithEvents mnuLayerBasemap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLayerBasemapOpacity As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLayerBasemapSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbRemoveAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbGraphTS As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuDataOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataOpenTable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataSepOpen As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLegend As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuLegendOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbGraphDepth As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TurboToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnimateTurbo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Turbox2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsBMDUtil As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tblData As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblAnim As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblSelect As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblLayer As System.Windows.Forms.Label
+    Friend WithEvents cboLayer As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAggregation As System.Windows.Forms.Label
+    Friend WithEvents cboAggregation As System.Windows.Forms.ComboBox
+    Friend WithEvents lblStatistic As System.Windows.Forms.Label
+    Friend WithEvents lblVariable As System.Windows.Forms.Label
+    Friend WithEvents cboVariable As System.Windows.Forms.ComboBox
+    Friend WithEvents mnuDataLayer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboStationType As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents mnuAggregateDay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectObjects As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectByAttribute As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmGIS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tbClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLocate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbAnim As WRDB.Controls.ToolStripEx
+    Friend WithEvents tbAnimClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbAnimSpeed As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents SlowestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SlowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MediumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FastToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FastestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbAnimEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbAnimNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbAnimPlay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbAnimPause As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbAnimPrev As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbAnimBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents trkAnim As System.Windows.Forms.TrackBar
+    Friend WithEvents mnuData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataStatistic As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataVariable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataAggregation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAggregateNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAggregateAnnual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAggregateGrowing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDataDateTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAggregatePOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAggregateMonth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnimTimer As System.Windows.Forms.Timer
+    Friend WithEvents mnuViewSepAnimate As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewAnimate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewAnimateSpeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnimateSlowest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnimateSlow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnimateMedium As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnimateFast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnimateFastest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents mnuViewAttributes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpContents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Sep9 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuHelpWeb As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelpEMail As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelpSep2 As System.Windows.Forms.ToolStripSeparator
+End Class

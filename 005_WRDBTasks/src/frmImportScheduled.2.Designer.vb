@@ -1,0 +1,55 @@
+Partial Class frmImportScheduled
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tblMain As TableLayoutPanel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents lblFolder As Label
+    Friend WithEvents txtFolder As TextBox
+    Friend WithEvents txtTime As TextBox
+    Friend WithEvents btnFolder As Button
+    Friend WithEvents chkActivate As CheckBox
+    Friend WithEvents lblProjectDest As Label
+    Friend WithEvents cboProjectDest As ComboBox
+    Friend WithEvents lblTableDest As Label
+    Friend WithEvents cboTableDest As ComboBox
+    Friend WithEvents lblHeader As Label
+    Friend WithEvents txtHeader As TextBox
+    Friend WithEvents btnHeader As Button
+    Friend WithEvents btnRun As Button
+    Friend WithEvents Label2 As Label
+    Friend WithEvents cboConnectionName As ComboBox
+    Friend WithEvents tblSCADA As TableLayoutPanel
+    Friend WithEvents btnMappingSCADA As Button
+    Friend WithEvents txtServerSCADA As TextBox
+    Friend WithEvents txtMappingSCADA As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents tblFile As TableLayoutPanel
+    Friend WithEvents lblServerSCADA As Label
+    Friend WithEvents lblDatabaseName As Label
+    Friend WithEvents txtDatabaseName As TextBox
+    Friend WithEvents chkWindowsSecurity As CheckBox
+    Friend WithEvents lblUserNameSCADA As Label
+    Friend WithEvents txtUserNameSCADA As TextBox
+    Friend WithEvents txtPswdSCADA As TextBox
+    Friend WithEvents tblAquarius As TableLayoutPanel
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txtServerAquarius As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txtUserNameAquarius As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txtPswdAquarius As TextBox
+    Friend WithEvents txtMappingAquarius As TextBox
+    Friend WithEvents btnMappingAquarius As Button
+    Friend WithEvents cboTableSCADA As ComboBox
+    Friend WithEvents btnTestSCADA As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents HelpProvider1 As HelpProvider
+    Friend WithEvents lblDatabaseType As Label
+    Friend WithEvents cboDatabaseType As ComboBox
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+End Class

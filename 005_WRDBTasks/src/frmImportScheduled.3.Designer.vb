@@ -1,0 +1,49 @@
+Partial Class frmImportScheduled
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblMinMaxDays As Label
+    Friend WithEvents txtMinDays As TextBox
+    Friend WithEvents txtMaxDays As TextBox
+    Friend WithEvents btnBuildAquarius As Button
+    Friend WithEvents btnBuildSCADA As Button
+    Friend WithEvents lblProgress As Label
+    Friend WithEvents cboAPI As ComboBox
+    Friend WithEvents tblHydrolynx As TableLayoutPanel
+    Friend WithEvents btnBuildHydrolynx As Button
+    Friend WithEvents btnFolderHydrolynx As Button
+    Friend WithEvents lblFolderHydrolynx As Label
+    Friend WithEvents btnMappingHydrolynx As Button
+    Friend WithEvents txtFolderHydrolynx As TextBox
+    Friend WithEvents txtMappingHydrolynx As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label15 As Label
+    Friend WithEvents btnBuild As Button
+    Friend WithEvents chkActiveConnection As CheckBox
+    Friend WithEvents txtResampleAquarius As TextBox
+    Friend WithEvents chkResampleAquarius As CheckBox
+    Friend WithEvents lblResampleAquarius As Label
+    Friend WithEvents chkDateRange As CheckBox
+    Friend WithEvents dtFirstDate As DateTimePicker
+    Friend WithEvents dtLastDate As DateTimePicker
+    Friend WithEvents btnDelete As Button
+    Friend WithEvents btnNew As Button
+    Friend WithEvents btnCancel As Button
+    Friend WithEvents btnOK As Button
+    Friend WithEvents chkIgnoreZeros As CheckBox
+    Public WithEvents btnSave As Button
+    Public WithEvents btnLoad As Button
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents btnRunSelected As Button
+    Friend WithEvents cboTimeOption As ComboBox
+    Public WithEvents btnHelp As Button
+    Friend WithEvents btnTestAquarius As Button
+    Friend WithEvents lblPswdSCADA As Label
+    Friend WithEvents lblPswdHydrolynx As Label
+    Friend WithEvents lblUserNameHydrolynx As Label
+    Friend WithEvents txtUserNameHydrolynx As TextBox
+    Friend WithEvents txtPswdHydrolynx As TextBox
+    Friend WithEvents lblImportFrom As Label
+    Friend WithEvents cboImportFrom As ComboBox
+    Friend WithEvents chkResampleHydrolynx As CheckBox
+    Friend WithEvents cboResampleHydrolynx As ComboBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmDBExplorer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents lstSchemaCollection As System.Windows.Forms.ListBox
+    Friend WithEvents dgSchemaTable As System.Windows.Forms.DataGridView
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents lstTables As System.Windows.Forms.ListBox
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnCompact As System.Windows.Forms.Button
+    Friend WithEvents btnChange As System.Windows.Forms.Button
+    Friend WithEvents btnCopy As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnRename As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btnView As System.Windows.Forms.Button
+    Friend WithEvents cboTableType As System.Windows.Forms.ComboBox
+    Friend WithEvents btnDeleteRecords As System.Windows.Forms.Button
+    Friend WithEvents btnExport As System.Windows.Forms.Button
+    Friend WithEvents btnImport As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteDups As System.Windows.Forms.Button
+    Friend WithEvents btnCompare As System.Windows.Forms.Button
+    Friend WithEvents btnCopyFrom As System.Windows.Forms.Button
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents btnExecute As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents dgResults As System.Windows.Forms.DataGridView
+    Friend WithEvents txtSQL As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRename As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteRecords As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteDups As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCompare As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCompact As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCopyFrom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents lnkProgress As System.Windows.Forms.LinkLabel
+End Class

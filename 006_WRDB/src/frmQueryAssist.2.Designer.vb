@@ -1,0 +1,53 @@
+Partial Class frmQueryAssist
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents pnlValues As System.Windows.Forms.Panel
+    Friend WithEvents optNotRange As System.Windows.Forms.RadioButton
+    Friend WithEvents optRange As System.Windows.Forms.RadioButton
+    Friend WithEvents optGreater As System.Windows.Forms.RadioButton
+    Friend WithEvents optLess As System.Windows.Forms.RadioButton
+    Friend WithEvents optEqual As System.Windows.Forms.RadioButton
+    Friend WithEvents optDTRange As System.Windows.Forms.RadioButton
+    Friend WithEvents optYear As System.Windows.Forms.RadioButton
+    Friend WithEvents optMonth As System.Windows.Forms.RadioButton
+    Friend WithEvents optMonthYear As System.Windows.Forms.RadioButton
+    Friend WithEvents optTime As System.Windows.Forms.RadioButton
+    Friend WithEvents optDate As System.Windows.Forms.RadioButton
+    Friend WithEvents optDateTime As System.Windows.Forms.RadioButton
+    Friend WithEvents optList As System.Windows.Forms.RadioButton
+    Friend WithEvents btnDisplayList As System.Windows.Forms.Button
+    Friend WithEvents pnlSupport As System.Windows.Forms.Panel
+    Friend WithEvents btnFilter As System.Windows.Forms.Button
+    Friend WithEvents btnFind As System.Windows.Forms.Button
+    Friend WithEvents chkAvail As System.Windows.Forms.CheckBox
+    Friend WithEvents btnSelectAll As System.Windows.Forms.Button
+    Friend WithEvents btnSelectFromGroups As System.Windows.Forms.Button
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents btnClearSelected As System.Windows.Forms.Button
+    Friend WithEvents lstSelected As System.Windows.Forms.ListBox
+    Friend WithEvents lblSelectedValues As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblAvailableValues As System.Windows.Forms.Label
+    Friend WithEvents dgSupport As System.Windows.Forms.DataGridView
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents btnGIS As System.Windows.Forms.Button
+    Friend WithEvents lblSelected As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents optNull As System.Windows.Forms.RadioButton
+    Friend WithEvents optNullValue As System.Windows.Forms.RadioButton
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents optListStr As RadioButton
+    Friend WithEvents optWildcardStr As RadioButton
+    Friend WithEvents optEqualStr As RadioButton
+    Friend WithEvents optNullStr As RadioButton
+    Friend WithEvents lblStandBy As Label
+    Friend WithEvents pnlStandBy As Panel
+    Friend WithEvents tblDates As TableLayoutPanel
+End Class

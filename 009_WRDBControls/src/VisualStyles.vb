@@ -7,4 +7,6 @@ Public Enum VisualStyles
     Win9x
     DoubleDots
     Lines
+    Explorer
+    [Default] = Mozilla
 End Enum

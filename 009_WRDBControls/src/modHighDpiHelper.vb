@@ -1,5 +1,8 @@
 Imports System.Drawing.Drawing2D
-Module modHighDpiHelper
+' In namespace WRDB, which every part's files sit in, so that callers in all parts see it without an import.
+Namespace Global.WRDB
+
+Public Module modHighDpiHelper
 
     ''' <summary>
     ''' Images are replaced by scaled copies in place, so running this twice on the same container
@@ -181,3 +184,5 @@ Module modHighDpiHelper
     End Function
 
 End Module
+
+End Namespace

@@ -1,5 +1,8 @@
 Imports System.Runtime.CompilerServices
 
+' In namespace WRDB, which every part's files sit in, so that callers in all parts see it without an import.
+Namespace Global.WRDB
+
 ''' <summary>
 ''' Enabling sets every control to True, including controls that were disabled before the matching
 ''' disable call, because earlier states are not saved.
@@ -67,3 +70,5 @@ Public Module Extensions_Form
     End Sub
 
 End Module
+
+End Namespace

@@ -15,6 +15,14 @@ Public Class DGVEditor
         Button
         ColorPicker
         DateTime
+        ' Other names that callers give the same column types
+        Text = None
+        TextBox = None
+        ComboBoxEditable = ComboBoxEdit
+        Color = ColorPicker
+        FilteredDropdown = ComboBox
+        EnumList = ComboBox
+        PickList = ComboBox
     End Enum
 
     Public Enum enumUndoAction
@@ -30,6 +38,10 @@ Public Class DGVEditor
         Stretched
         Multiline
         ScaledFonts
+        ' Other names that callers give the same scalings
+        NA = None
+        FitPage = ScaledFonts
+        AllColumnsOnOnePage = ScaledFonts
     End Enum
 
     Private ReadOnly tooltip As New ToolTip()

@@ -9,6 +9,15 @@ Public Class frmSelectOption
 		Button4
 		Button5
 		Cancel
+		' Other names that callers give the same results
+		Option0 = Button1
+		Option1 = Button1
+		Option2 = Button2
+		Opt1 = Button1
+		Opt2 = Button2
+		Opt3 = Button3
+		Skip = Cancel
+		Canceled = Cancel
 	End Enum
 
 	''' <summary>
@@ -89,6 +98,15 @@ Public Class frmSelectOption
             DoThisFromNowOn.Add(FormCaption, oForm.Result)
         End If
         Return oForm.Result
+    End Function
+
+    ''' <summary>
+    ''' The same, for calls that leave IgnoreText out (SelectOption(Me, caption, header, , "A", "B")).
+    ''' </summary>
+    Public Shared Function SelectOption(ParentForm As Form, FormCaption As String, HeaderText As String, Optional IgnoreText As String = "",
+                                       Optional Button1Text As String = Nothing, Optional Button2Text As String = Nothing, Optional Button3Text As String = Nothing,
+                                       Optional Button4Text As String = Nothing, Optional Button5Text As String = Nothing) As enumResult
+        Return SelectOption(ParentForm, FormCaption, HeaderText, IgnoreText, New String() {Button1Text, Button2Text, Button3Text, Button4Text, Button5Text})
     End Function
 
     Private Sub txtHeader_Enter(sender As Object, e As EventArgs) Handles txtHeader.Enter

@@ -1,4 +1,4 @@
-Module Extensions_Dataset
+Public Module Extensions_Dataset
     <Runtime.CompilerServices.Extension()>
     Public Sub RemoveTable(ByVal ds As DataSet, TableName As String)
         With ds

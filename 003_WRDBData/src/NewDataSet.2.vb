@@ -379,7 +379,7 @@ Partial Public Class NewDataSet
         <System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "18.0.0.0"),  _
          System.Obsolete("This API supports obsolete formatter-based serialization. It should not be called o"& _ 
-            "r extended by application code.", DiagnosticId:="SYSLIB0051")>  _
+            "r extended by application code.")>  _
         Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
             ' The base constructor restores the columns from the serialized data. InitVars then
             ' rebinds the private fields to them.

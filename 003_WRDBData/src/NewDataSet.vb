@@ -130,7 +130,7 @@ Partial Public Class NewDataSet
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "18.0.0.0"),  _
      Global.System.ObsoleteAttribute("This API supports obsolete formatter-based serialization. It should not be called or e"& _ 
-        "xtended by application code.", DiagnosticId := "SYSLIB0051")>  _
+        "xtended by application code.")>  _
     Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
         ' Passing false stops the base constructor from rebuilding the schema and data for the XML
         ' format, so this constructor does that work itself. For the binary format the base has

@@ -575,7 +575,7 @@ Public Class clsAIAssistant
         sys.AppendLine("- Use unquoted field and table names to avoid problems with case sensitivity.")
 
         Project.CreateTableTemplates()
-        Dim ds = Project.Schema(clsProject.enumSchemaVersion.Unknown).Copy
+        Dim ds = Project.dsWRDB(clsProject.enumSchemaVersion.Unknown).Copy
         ds.RemoveTable(clsProject.enumTableTypes.Master.ToString)
 
         Select Case AIType

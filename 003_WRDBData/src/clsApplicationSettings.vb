@@ -313,7 +313,7 @@ Public Class clsApplicationSettings
     ''' DeleteSetting raises an error when the key or section does not exist. Swallowing it lets
     ''' ClearSettings run on keys that were never saved.
     ''' </summary>
-    Sub DeleteKey(Key As enumKey)
+    Shared Sub DeleteKey(Key As enumKey)
         Try
             DeleteSetting("WRDB6", "Settings", Key.ToString)
         Catch ex As Exception
@@ -327,15 +327,15 @@ Public Class clsApplicationSettings
     ''' Settings\WRDB6\&lt;Section&gt; key. The value name is the enumKey member name, so renaming a
     ''' member orphans its stored value.
     ''' </summary>
-    Function GetKey(Key As enumKey, DefaultKeyText As String) As String
+    Shared Function GetKey(Key As enumKey, DefaultKeyText As String) As String
         Return GetSetting("WRDB6", "Settings", Key.ToString, DefaultKeyText)
     End Function
 
-    Function GetKey(Section As String, Key As enumKey, DefaultKeyText As String) As String
+    Shared Function GetKey(Section As String, Key As enumKey, DefaultKeyText As String) As String
         Return GetSetting("WRDB6", Section, Key.ToString, DefaultKeyText)
     End Function
 
-    Function GetKey(Section As String, Key As String, DefaultKeyText As String) As String
+    Shared Function GetKey(Section As String, Key As String, DefaultKeyText As String) As String
         Return GetSetting("WRDB6", Section, Key, DefaultKeyText)
     End Function
 
@@ -448,15 +448,15 @@ Public Class clsApplicationSettings
         clsApplicationSettings.SetKey(modSettings.enumKey.Rpt_Language, CStr(Me.ReportLanguage))
     End Sub
 
-    Sub SetKey(Key As enumKey, KeyText As String)
+    Shared Sub SetKey(Key As enumKey, KeyText As String)
         Call SaveSetting("WRDB6", "Settings", Key.ToString, KeyText)
     End Sub
 
-    Sub SetKey(Section As String, Key As enumKey, KeyText As String)
+    Shared Sub SetKey(Section As String, Key As enumKey, KeyText As String)
         Call SaveSetting("WRDB6", Section, Key.ToString, KeyText)
     End Sub
 
-    Sub SetKey(Section As String, Key As String, KeyText As String)
+    Shared Sub SetKey(Section As String, Key As String, KeyText As String)
         Call SaveSetting("WRDB6", Section, Key, KeyText)
     End Sub
 
@@ -528,7 +528,7 @@ Public Class clsApplicationSettings
         Me.ExpertMode = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.ExpertMode, "False"))
         Me.SingleScreen = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.SingleScreen, "False"))
         ' A missing key defaults to OpenAI_ChatGPT, but unparseable text gives None.
-        If Not [Enum].TryParse(GetType(clsAIAssistant.enumProvider), clsApplicationSettings.GetKey(modSettings.enumKey.AIProvider, clsAIAssistant.enumProvider.OpenAI_ChatGPT.ToString), Me.AIProvider) Then
+        If Not [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.AIProvider, clsAIAssistant.enumProvider.OpenAI_ChatGPT.ToString), Me.AIProvider) Then
             Me.AIProvider = clsAIAssistant.enumProvider.None
         End If
         Me.AIModelName = clsApplicationSettings.GetKey(modSettings.enumKey.AIModelName, "")
@@ -552,7 +552,7 @@ Public Class clsApplicationSettings
         ' SaveSettings is not read back.
         Me.AdvancedMenusVisible = True
         ' A missing key defaults to Validate_Transfer, but unparseable text gives Never.
-        If Not [Enum].TryParse(GetType(clsApplicationSettings.enumJournalPrompt), clsApplicationSettings.GetKey(modSettings.enumKey.PromptJournal, clsApplicationSettings.enumJournalPrompt.Validate_Transfer.ToString), Me.PromptJournal) Then
+        If Not [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.PromptJournal, clsApplicationSettings.enumJournalPrompt.Validate_Transfer.ToString), Me.PromptJournal) Then
             Me.PromptJournal = clsApplicationSettings.enumJournalPrompt.Never
         End If
         ' Margins are in hundredths of an inch, so the default 100 is one inch. They live on the
@@ -582,8 +582,8 @@ Public Class clsApplicationSettings
         ' CDbl throw on malformed text, and every property after the failing line keeps its
         ' earlier value.
         Me.GisOutputOption = CInt(System.Enum.Parse(GetType(enumGisOutputOption), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_OutputOption, enumGisOutputOption.Pnts.ToString)))
-        [Enum].TryParse(GetType(enumGISPointColor), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointColor, enumGISPointColor.Red.ToString), Me.GisPointColor)
-        [Enum].TryParse(GetType(enumGISPointSize), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointSize, enumGISPointSize.Medium.ToString), Me.GisPointSize)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointColor, enumGISPointColor.Red.ToString), Me.GisPointColor)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointSize, enumGISPointSize.Medium.ToString), Me.GisPointSize)
         Me.GisClippingLayerFilename = clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ClippingLayerName, "")
         Me.GisOutputGridSize = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_GridSize, "100"))
         Me.GisPointOpacity = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointOpacity, "100"))
@@ -595,13 +595,13 @@ Public Class clsApplicationSettings
         Me.GisComputeContours = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ComputeContours, "False"))
         Me.GisContourInterval = CDbl(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourInterval, "1"))
         Me.GisContourSmoothing = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourSmoothing, "False"))
-        If Not [Enum].TryParse(GetType(enumGISContourColor), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourColor, enumGISContourColor.Blue.ToString), Me.GisContourColor) Then
+        If Not [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourColor, enumGISContourColor.Blue.ToString), Me.GisContourColor) Then
             Me.GisContourColor = clsApplicationSettings.enumGISContourColor.Blue
         End If
         Me.GisContourWidth = CDbl(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourWidth, "2"))
-        [Enum].TryParse(GetType(enumGISContourColor), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelColor, enumGISContourColor.Blue.ToString), Me.GisContourLabelColor)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelColor, enumGISContourColor.Blue.ToString), Me.GisContourLabelColor)
         Me.GisContourLabelSize = CDbl(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelSize, "9"))
-        [Enum].TryParse(GetType(FontStyle), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelStyle, FontStyle.Italic.ToString), Me.GisContourLabelStyle)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelStyle, FontStyle.Italic.ToString), Me.GisContourLabelStyle)
         Me.GisContourLabelHalo = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelHalo, "True"))
         Me.GisContourLabelBorder = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelBorder, "False"))
         Me.GisContourLabelBackground = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_ContourLabelBackground, "False"))
@@ -613,10 +613,10 @@ Public Class clsApplicationSettings
         ' settings (colour, style, orientation) likewise differ between the constructor and this
         ' method.
         Me.GisPointLabelShow = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelShow, CStr(True)))
-        [Enum].TryParse(GetType(enumGISPointLabelField), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelField, enumGISPointLabelField.Station_ID.ToString), Me.GisPointLabelField)
-        [Enum].TryParse(GetType(enumGISPointColor), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelColor, enumGISPointColor.Blue.ToString), Me.GisPointLabelColor)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelField, enumGISPointLabelField.Station_ID.ToString), Me.GisPointLabelField)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelColor, enumGISPointColor.Blue.ToString), Me.GisPointLabelColor)
         Me.GisPointLabelSize = CDbl(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelSize, "8"))
-        [Enum].TryParse(GetType(FontStyle), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelStyle, FontStyle.Italic.ToString), Me.GisPointLabelStyle)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelStyle, FontStyle.Italic.ToString), Me.GisPointLabelStyle)
         Me.GisPointLabelHalo = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelHalo, "True"))
         Me.GisPointLabelBorder = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelBorder, "False"))
         Me.GisPointLabelBackground = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelBackground, "False"))
@@ -628,7 +628,7 @@ Public Class clsApplicationSettings
         Me.GisPointLabelOpacity = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelOpacity, "100"))
         Me.GisPointLabelDigits = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelDigits, "2"))
         Me.GisPointLabelAngle = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelAngle, "0"))
-        [Enum].TryParse(GetType(ContentAlignment), clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelOrientation, ContentAlignment.MiddleCenter.ToString), Me.GisPointLabelOrientation)
+        [Enum].TryParse(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelOrientation, ContentAlignment.MiddleCenter.ToString), Me.GisPointLabelOrientation)
         Me.GisPointLabelXOffset = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelXOffset, "0"))
         Me.GisPointLabelYOffset = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.Gis_PointLabelYOffset, "8"))
 

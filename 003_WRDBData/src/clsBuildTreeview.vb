@@ -32,9 +32,9 @@ Public Class clsBuildTreeview
                     nd.tooltipText = "All Master tables in the project"
                 Case 4
                     nd.tooltipText = "All Support tables in the project"
-                    ' Takes every enum value from Stations through Geometry, by name, so new
+                    ' Takes every enum value from Stations through Validation, by name, so new
                     ' support types must sit in that range.
-                    For tableCtr = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Geometry
+                    For tableCtr = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Validation
                         tableList.Add(tableCtr.ToString)
                     Next
             End Select
@@ -42,7 +42,7 @@ Public Class clsBuildTreeview
             tableList.Sort()
             For Each tableName In tableList
                 Dim ndTableName = nd.Nodes.Add(tableName)
-                Dim dt = Project.TemplateDataTables.Tables(Project.GetTableType(tableName))
+                Dim dt = Project.dsWRDB.Tables(Project.GetTableType(tableName))
                 ndTableName.ToolTipText = dt.GetDescription()
                 For Each fld As DataColumn In dt.Columns 'add field names
                     Dim ndField = ndTableName.Nodes.Add(fld.ColumnName)

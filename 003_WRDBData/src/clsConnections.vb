@@ -155,7 +155,7 @@ Public Class clsConnections
 
 					aProject.TitlebarText = aWrapper.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.TitleBarText, "")
 					aProject.DesktopGraphicFile = aWrapper.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DesktopGraphic, "")
-					System.Enum.TryParse(GetType(System.Windows.Forms.ImageLayout), aWrapper.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DesktopGraphicLayout, "Center"), aProject.DesktopGraphicLayout)
+					System.Enum.TryParse(aWrapper.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DesktopGraphicLayout, "Center"), aProject.DesktopGraphicLayout)
 					' Color.FromName does not throw on an unrecognised name; it returns a
 					' color that is not a known color.
 					aProject.DesktopColor = System.Drawing.Color.FromName(aWrapper.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DesktopColor, System.Drawing.SystemColors.AppWorkspace.Name))

@@ -270,7 +270,7 @@ Public Class clsCriteria
             dictRCodes = New Dictionary(Of String, structRCode)
             ' Without an RCodes table every RCode falls back to the Initialize defaults.
             If Await Project.DB.TableExistsAsync("RCodes") Then
-                Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT RCodes.RCode, RCodes.Calc_Stats, RCodes.NonDetect_PCode, RCodes.NonDetect_Result, RCodes.Detect_Mult FROM {0} RCodes", Project.FullTableName(enumTableTypes.RCodes)), cn)
+                Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT RCodes.RCode, RCodes.Calc_Stats, RCodes.NonDetect_PCode, RCodes.NonDetect_Result, RCodes.Detect_Mult FROM {0} RCodes", Project.FullTableName(clsProject.enumTableTypes.RCodes)), cn)
                     While rdr IsNot Nothing AndAlso Await rdr.ReadAsync(ct)
                         ct.ThrowIfCancellationRequested()
                         Dim RCodeDef As New structRCode
@@ -296,7 +296,7 @@ Public Class clsCriteria
             dictPCodes = New Dictionary(Of String, Double)
             ' Without a PCodes table every TryGetCriteria call takes the "PCode Missing" path.
             If Await Project.DB.TableExistsAsync("PCodes") Then
-                Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT PCodes.PCode, PCodes.Det_Limit FROM {0} PCodes", Project.FullTableName(enumTableTypes.PCodes)), cn)
+                Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT PCodes.PCode, PCodes.Det_Limit FROM {0} PCodes", Project.FullTableName(clsProject.enumTableTypes.PCodes)), cn)
                     While rdr IsNot Nothing AndAlso Await rdr.ReadAsync(ct)
                         ct.ThrowIfCancellationRequested()
                         Dim RCode As String = TestNull(rdr.GetValue(0), "")
@@ -343,7 +343,7 @@ Public Class clsCriteria
         Using cn = Project.DB.CreateConnection
             Await cn.OpenAsync()
             '--Add the default criteria for all PCodes
-            Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT PCodes.PCode, PCodes.Min_Criteria, PCodes.Max_Criteria FROM {0} PCodes", Project.FullTableName(enumTableTypes.PCodes)), cn)
+            Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT PCodes.PCode, PCodes.Min_Criteria, PCodes.Max_Criteria FROM {0} PCodes", Project.FullTableName(clsProject.enumTableTypes.PCodes)), cn)
                 While rdr IsNot Nothing AndAlso Await rdr.ReadAsync(ct)
                     ct.ThrowIfCancellationRequested()
                     Dim RCode As String = "", PCode As String = TestNull(rdr.GetValue(0), ""), Location As String = ""
@@ -360,7 +360,7 @@ Public Class clsCriteria
 
             '--Next, add the station and PCode combinations found in the data table
             Using rdr = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT DISTINCT Dta.Station_ID, Dta.PCode, PCodes.Min_Criteria, PCodes.Max_Criteria FROM {0} Dta 
-LEFT OUTER JOIN {1} PCodes ON Dta.PCode=PCodes.PCode", Project.FullTableName(TableName), Project.FullTableName(enumTableTypes.PCodes)), cn)
+LEFT OUTER JOIN {1} PCodes ON Dta.PCode=PCodes.PCode", Project.FullTableName(TableName), Project.FullTableName(clsProject.enumTableTypes.PCodes)), cn)
                 ct.ThrowIfCancellationRequested()
                 While rdr IsNot Nothing AndAlso Await rdr.ReadAsync(ct)
                     ct.ThrowIfCancellationRequested()
@@ -399,7 +399,7 @@ WHERE
     Dta.PCode=Crit.PCode 
     AND Stations.{3}=Crit.{4} 
     AND Dta.Station_ID=Stations.Station_ID 
-    AND (Crit.RegGroup='{5}' OR Crit.RegGroup IS NULL)", Project.FullTableName(TableName), Project.FullTableName(enumTableTypes.Criteria), Project.FullTableName(enumTableTypes.Stations), region, region, RegGroup.Replace("'", "''")), cn)
+    AND (Crit.RegGroup='{5}' OR Crit.RegGroup IS NULL)", Project.FullTableName(TableName), Project.FullTableName(clsProject.enumTableTypes.Criteria), Project.FullTableName(clsProject.enumTableTypes.Stations), region, region, RegGroup.Replace("'", "''")), cn)
 
                     '--Add the criteria to the object
                     While rdr IsNot Nothing AndAlso rdr.Read

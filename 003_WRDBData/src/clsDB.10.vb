@@ -21,7 +21,7 @@ Partial Public MustInherit Class clsDB
         If Await DropViewAsync(TableName) Then
             If Await TableExistsAsync(TableName) Then
                 ResetSchema()
-                Await ExecuteNonQueryAsync($"DROP TABLE {FullTableName(TableName)}", Nothing)
+                Await ExecuteNonQueryAsync($"DROP TABLE {FullTableName(TableName)}")
             End If
         End If
         ' True whether or not anything existed to drop.
@@ -37,7 +37,7 @@ Partial Public MustInherit Class clsDB
         Try
             ResetSchema()
             If Await ViewExistsAsync(ViewName) Then
-                Await ExecuteNonQueryAsync($"DROP VIEW {ViewName}", Nothing)
+                Await ExecuteNonQueryAsync($"DROP VIEW {ViewName}")
             End If
         Catch
             ' Any exception from the existence check or the drop is turned into False here.

@@ -51,7 +51,7 @@ Partial Public MustInherit Class clsDB
 					Await CN.OpenAsync
 
 
-					Schema_Columns = Await CN.GetSchemaAsync("Columns", {Nothing, Nothing, TableName})
+					Schema_Columns = CN.GetSchema("Columns", {Nothing, Nothing, TableName})
 					' Later lookups on this table ignore case.
 					Schema_Columns.CaseSensitive = False
 
@@ -139,7 +139,7 @@ ORDER BY
 
 				Using CN = CreateConnection()
 					CN.Open()
-					Me.Schema_Columns = Await CN.GetSchemaAsync("Columns")
+					Me.Schema_Columns = CN.GetSchema("Columns")
 					If Schema_Columns.Columns.Contains("Column_Size") Then
 						Me.Schema_Columns.Columns("Column_Size").ColumnName = "Character_Maximum_Length"
 					End If
@@ -279,7 +279,7 @@ ORDER BY
 					If Schema_Columns Is Nothing Then
 						' Restricts the schema to the current database by passing its name as the
 						' first restriction.
-						Schema_Columns = Await CN.GetSchemaAsync("Columns", {dbDatabaseName})
+						Schema_Columns = CN.GetSchema("Columns", {dbDatabaseName})
 
 					End If
 

@@ -17,7 +17,7 @@ Partial Public MustInherit Class clsDB
                     Dim dbConn As DbConnection = CreateConnection()
                     Using dbConn
                         Await dbConn.OpenAsync()
-                        Schema_Columns = Await dbConn.GetSchemaAsync("Columns", {Nothing, Nothing, TableName})
+                        Schema_Columns = dbConn.GetSchema("Columns", {Nothing, Nothing, TableName})
                     End Using
                     ' Lets the Table_Name filter below match without regard to case.
                     Schema_Columns.CaseSensitive = False
@@ -100,7 +100,7 @@ ORDER BY
                     Dim dbConn As DbConnection = CreateConnection()
                     Using dbConn
                         dbConn.Open()
-                        Schema_Columns = Await dbConn.GetSchemaAsync("Columns")
+                        Schema_Columns = dbConn.GetSchema("Columns")
                     End Using
                     If Schema_Columns.Columns.Contains("Column_Size") Then
                         ' The shared lookup below reads widths only from Character_Maximum_Length.
@@ -162,7 +162,7 @@ ORDER BY
                 Using dbConn
                     Await dbConn.OpenAsync
                     If Schema_Columns Is Nothing Then
-                        Schema_Columns = Await dbConn.GetSchemaAsync("Columns", {dbDatabaseName})
+                        Schema_Columns = dbConn.GetSchema("Columns", {dbDatabaseName})
                     End If
                 End Using
             End If
@@ -184,7 +184,7 @@ ORDER BY
         Using dbConn As DbConnection = CreateConnection()
             Await dbConn.OpenAsync
             ' The rows of the DATABASES collection must have a Database_Name column.
-            schemaTable = Await dbConn.GetSchemaAsync("DATABASES")
+            schemaTable = dbConn.GetSchema("DATABASES")
             For Each schemaRow As DataRow In schemaTable.Rows
                 dbList.Add(schemaRow("Database_Name").ToString)
             Next

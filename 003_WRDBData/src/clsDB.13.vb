@@ -8,14 +8,14 @@ Partial Public MustInherit Class clsDB
         Dim lstIndexes As New List(Of String)
 
         Select Case dbType
-            Case enumDBType.MSSQLServer, enumDBType.Oracle, enumDBType.PostgreSQL, enumDBType.SQLite
+            Case enumDBType.SQL_Server, enumDBType.Oracle, enumDBType.PostgreSQL, enumDBType.SQLite
                 'Cross-provider method (uses the IndexColumns schema collection)
                 'http://stackoverflow.com/questions/765867/list-all-index-on-ms-sql-server-tables
 
                 If Schema_IndexColumns Is Nothing Then
                     Using cmdConnection As DbConnection = CreateConnection()
                         cmdConnection.Open()
-                        Schema_IndexColumns = Await cmdConnection.GetSchemaAsync("IndexColumns")
+                        Schema_IndexColumns = cmdConnection.GetSchema("IndexColumns")
                     End Using
                 End If
 
@@ -35,13 +35,13 @@ Partial Public MustInherit Class clsDB
 
             If dbDatabaseName <> "" Then
                 Dim restrictions() As String = {dbDatabaseName}
-                If Schema_Indexes Is Nothing Then Schema_Indexes = Await cmdConnection.GetSchemaAsync("Indexes", restrictions)
+                If Schema_Indexes Is Nothing Then Schema_Indexes = cmdConnection.GetSchema("Indexes", restrictions)
             Else
                 If dbType = enumDBType.ODBC Then
                     Dim restrictions() As String = {Nothing, Nothing, TableName}
-                    If Schema_Indexes Is Nothing Then Schema_Indexes = Await cmdConnection.GetSchemaAsync("Indexes", restrictions)
+                    If Schema_Indexes Is Nothing Then Schema_Indexes = cmdConnection.GetSchema("Indexes", restrictions)
                 Else
-                    If Schema_Indexes Is Nothing Then Schema_Indexes = Await cmdConnection.GetSchemaAsync("Indexes")
+                    If Schema_Indexes Is Nothing Then Schema_Indexes = cmdConnection.GetSchema("Indexes")
                 End If
             End If
 
@@ -103,7 +103,7 @@ Partial Public MustInherit Class clsDB
 
         Using cmd As DbCommand = CreateCommand(strCmd, conn)
             Using rdr As DbDataReader = Await cmd.ExecuteReaderAsync(CommandBehavior.SchemaOnly)
-                Return Await rdr.GetSchemaTableAsync()
+                Return rdr.GetSchemaTable()
             End Using
         End Using
     End Function

@@ -18,7 +18,7 @@ Partial Public MustInherit Class clsDB
             If Schema_Tables Is Nothing Then
                 Using cn As Common.DbConnection = CreateConnection()
                     cn.Open()
-                    Schema_Tables = Await cn.GetSchemaAsync("Tables")
+                    Schema_Tables = cn.GetSchema("Tables")
                 End Using
             End If
         ElseIf Me.dbType = enumDBType.Oracle _
@@ -29,7 +29,7 @@ Partial Public MustInherit Class clsDB
                     ' Oracle stores unquoted owner names in upper case, so the user name is
                     ' upper-cased before it is used as the owner restriction.
                     Dim restrictionValues() As String = {UserName.ToUpper}
-                    Schema_Tables = Await cn.GetSchemaAsync("Tables", restrictionValues)
+                    Schema_Tables = cn.GetSchema("Tables", restrictionValues)
                 End Using
             End If
         ElseIf dbDatabaseName = "" Or dbType = enumDBType.PostgreSQL _
@@ -37,14 +37,14 @@ Partial Public MustInherit Class clsDB
             If Schema_Tables Is Nothing Then
                 Using cn As Common.DbConnection = CreateConnection()
                     Await cn.OpenAsync()
-                    Schema_Tables = Await cn.GetSchemaAsync("Tables")
+                    Schema_Tables = cn.GetSchema("Tables")
                 End Using
             End If
         Else
             If Schema_Tables Is Nothing Then
                 Using cn As Common.DbConnection = CreateConnection()
                     Await cn.OpenAsync()
-                    Schema_Tables = Await cn.GetSchemaAsync("Tables", {dbDatabaseName, TempDBName})
+                    Schema_Tables = cn.GetSchema("Tables", {dbDatabaseName, TempDBName})
                 End Using
             End If
         End If

@@ -11,7 +11,7 @@ Partial Public MustInherit Class clsDB
             If Schema_Views Is Nothing Then
                 Using objConn As System.Data.Common.DbConnection = CreateConnection()
                     objConn.Open()
-                    Schema_Views = Await objConn.GetSchemaAsync("Views")
+                    Schema_Views = objConn.GetSchema("Views")
                 End Using
             End If
 
@@ -23,7 +23,7 @@ Partial Public MustInherit Class clsDB
                     objConn.Open()
                     ' Oracle views are limited to the current user's schema, with the name
                     ' upper-cased because Oracle stores unquoted names that way.
-                    Schema_Views = Await objConn.GetSchemaAsync("Views", {UserName.ToUpper})
+                    Schema_Views = objConn.GetSchema("Views", {UserName.ToUpper})
                 End Using
             End If
         Else
@@ -31,14 +31,14 @@ Partial Public MustInherit Class clsDB
                 If Schema_Views Is Nothing Then
                     Using objConn As System.Data.Common.DbConnection = CreateConnection()
                         objConn.Open()
-                        Schema_Views = Await objConn.GetSchemaAsync("Views", {dbDatabaseName})
+                        Schema_Views = objConn.GetSchema("Views", {dbDatabaseName})
                     End Using
                 End If
             Else
                 If Schema_Views Is Nothing Then
                     Using objConn As System.Data.Common.DbConnection = CreateConnection()
                         objConn.Open()
-                        Schema_Views = Await objConn.GetSchemaAsync("Views")
+                        Schema_Views = objConn.GetSchema("Views")
                     End Using
                 End If
             End If

@@ -13,8 +13,8 @@ Partial Public MustInherit Class clsDB
         Dim target As String
 
         Select Case dbType
-            Case enumDBType.eOleDB, enumDBType.eODBC,
-                 enumDBType.eSQLite, enumDBType.eOracle
+            Case enumDBType.Access, enumDBType.ODBC,
+                 enumDBType.SQLite, enumDBType.Oracle
                 'Use existing tables for testing view permissions.
                 If Await ViewExistsAsync(viewName) Then
                     ' A view left from an earlier run would make CREATE fail on the name, so it is

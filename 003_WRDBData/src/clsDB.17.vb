@@ -93,7 +93,7 @@ Partial Public MustInherit Class clsDB
     End Function
 
     Public Overridable Async Function RepairDatabaseAsync(prog As IProgress(Of clsProgress), ct As CancellationToken, Optional Interactive As Boolean = False) As Task(Of Boolean)
-        Return Await Task.Run(Function()
+        Return Await Task.Run(Function() As Boolean
                                   Throw New DbSqlException("This data provider does not include a means to perform database compaction or repair. This function is provided by the database administrator using separate tools.")
                               End Function)
     End Function

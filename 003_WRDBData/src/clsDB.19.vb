@@ -131,7 +131,7 @@ Partial Public MustInherit Class clsDB
 		Using tmp As New clsTempPath
 			Dim FilePath As String = IO.Path.Combine(tmp.Path, TableName & ".txt")
 			' The export must succeed before the table is dropped.
-			If Not Await ExportTableAsync(TableName, FilePath, prog:=prog, ct:=ct) Then Return False
+			If Not Await ExportTableAsync(TableName, FilePath, "", prog:=prog, ct:=ct) Then Return False
 			Await DropTableAsync(TableName)
 			If Not Await CreateTableAsync(TableName, dtTemplate) Then Return False
 			' The schema cache is cleared so the import sees the new columns.

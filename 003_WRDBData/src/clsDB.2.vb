@@ -43,7 +43,7 @@ Partial Public MustInherit Class clsDB
          LastException = Nothing
          Dim Ary As New List(Of String)
          For Each dcColumn As DataColumn In dtTemplate.Columns
-            Dim sqlColumn As String = clsDB.AddBrackets(clsDB.GetValidObjectName(dcColumn.ColumnName)) & " "
+            Dim sqlColumn As String = AddBrackets(GetValidObjectName(dcColumn.ColumnName)) & " "
             If dcColumn.DataType Is GetType(String) Then
                Select Case dbType
                   Case enumDBType.SQL_Server
@@ -170,7 +170,7 @@ Partial Public MustInherit Class clsDB
       ' Names starting with TempDBName, in any case, are returned untouched, skipping validation
       ' and quote stripping.
       If TableName.StartsWith(TempDBName, StringComparison.OrdinalIgnoreCase) Then Return TableName
-      Return clsDB.GetValidObjectName(TableName).Replace("'", "")
+      Return GetValidObjectName(TableName).Replace("'", "")
    End Function
 
    ''' <summary>
@@ -607,7 +607,7 @@ Partial Public MustInherit Class clsDB
 
    Public Shared Function EnumDataProviders() As List(Of enumDBType)
       Dim lstProviders As New List(Of enumDBType)
-      lstProviders.AddRange({enumDBType.Access, enumDBType.CSV, enumDBType.DBase, enumDBType.Excel, enumDBType.Oracle, enumDBType.SQL_Server, enumDBType.SQLite, enumDBType.Text, enumDBType.PostgreSQL, enumDBType.ODBC})
+      lstProviders.AddRange({enumDBType.Access, enumDBType.CSV, enumDBType.DBase, enumDBType.Excel, enumDBType.Oracle, enumDBType.SQL_Server, enumDBType.SQLite, enumDBType.Text, enumDBType.PostgreSQL, enumDBType.ODBC, enumDBType.MySQL})
       Return lstProviders
    End Function
 
@@ -629,6 +629,7 @@ Partial Public MustInherit Class clsDB
          Case enumDBType.SQLite : db = New clsDBSQLite
          Case enumDBType.PostgreSQL : db = New clsDBPostgreSQL
          Case enumDBType.ODBC : db = New clsDBOdbc
+         Case enumDBType.MySQL : db = New clsDBMySQL
       End Select
       ' Timeout defaults to 30 and becomes the CommandTimeout used when callers pass -1.
       db.DatabaseType = DatabaseType

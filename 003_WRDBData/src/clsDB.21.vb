@@ -35,25 +35,6 @@ Partial Public MustInherit Class clsDB
 
 #End Region ' Scalar
 
-    Public Enum enumDBType6 As Integer
-        Paradox
-        Access
-        SQL_Server
-        SQL_Server_CE
-        Oracle
-        Firebird
-        Firebird_Embedded
-        MySQL
-        PostgreSQL
-        DuckDB
-        SQLite
-        DBase
-        Excel
-        Text
-        CSV
-        Unknown
-    End Enum
-
     ''' <summary>
     ''' Values count up from 0 in declaration order, so reordering changes their integer values.
     ''' </summary>
@@ -69,6 +50,17 @@ Partial Public MustInherit Class clsDB
         Text
         CSV
         Unknown
+        MySQL
+        Firebird
+        Firebird_Embedded
+        Paradox
+    End Enum
+
+    ''' <summary>Results of ExecuteNonQuery that mark a failed statement: every failure returns -2 (LastException holds the cause).</summary>
+    Public Enum enumExecuteErrors As Integer
+        CantCreateTable = -2
+        CantDropTable = -2
+        CantAlterTable = -2
     End Enum
 
     Public Enum enumColType As Integer

@@ -153,11 +153,11 @@ Public Class clsDBOdbc
 
 End Class
 
-Public Class clsDBOleDB
+Public MustInherit Class clsDBOleDB
     Inherits clsDB
 
     Public Overrides Function Clone() As clsDB
-        Dim newVersion As clsDB = New clsDBOleDB
+        Dim newVersion As clsDB = CType(Activator.CreateInstance(Me.GetType), clsDB)
         CloneSelf(newVersion)
         Return newVersion
     End Function

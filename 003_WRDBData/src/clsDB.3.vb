@@ -199,7 +199,7 @@ Partial Public MustInherit Class clsDB
     Public Function CheckImportSchema(FileName As String, dtTemplate As DataTable, Optional ByRef ErrorMsg As String = "") As Boolean
         Using lrdr As New StreamReader(FileName)
             Dim config As New CsvConfiguration(CultureInfo.InvariantCulture) With {.Delimiter = ControlChars.Tab}
-            Using csv As New CsvReader(lrdr, config, False)
+            Using csv As New CsvHelper.CsvReader(lrdr, config, False)
                 Dim fldnum As Integer = 0
                 Dim fields As New Dictionary(Of String, Integer)
 

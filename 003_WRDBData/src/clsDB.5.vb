@@ -328,7 +328,7 @@ Partial Public MustInherit Class clsDB
             config.Comment = "#"c
             config.TrimOptions = TrimOptions.Trim
 
-            Using csv As New CsvReader(sr, config, False)   ' References CsvHelper; can parse tab-delimited files
+            Using csv As New CsvHelper.CsvReader(sr, config, False)   ' References CsvHelper; can parse tab-delimited files
 
                 ' Read the first line of the text file
                 csv.Read()

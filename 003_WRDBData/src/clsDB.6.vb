@@ -130,7 +130,7 @@ Partial Public MustInherit Class clsDB
     ''' <summary>
     ''' Every name must exist; an empty array returns True. The table list is fetched once.
     ''' </summary>
-    Public Function TableExists(TableNames() As String) As Boolean
+    Public Function TableExists(ParamArray TableNames() As String) As Boolean
         Dim existingTables As List(Of String)
         existingTables = GetTableList()
         For Each tbl In TableNames

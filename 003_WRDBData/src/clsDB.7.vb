@@ -168,8 +168,38 @@ Partial Public MustInherit Class clsDB
         Dim CountString As String = $"SELECT COUNT(*) FROM ({Me.SQLAddLimitOffset(SqlString)}) dta"
         Dim nr As Object = Await Me.ExecuteScalarAsync(CountString)
         ' The synchronous fill runs on the thread pool so the caller is not blocked.
-        Await Task.Run(Function() InternalCreateDataTable(CountString, Me.SQLAddLimitOffset(SqlString)))
+        Await Task.Run(Function() InternalCreateDataTable(dt, Me.SQLAddLimitOffset(SqlString)))
         ' Success is judged only by LastException, since the fill itself returns nothing here.
         Return LastException Is Nothing
     End Function
+
+    ''' <summary>Adds the query's rows to dt (whose columns are already set, in the query's order); LastException is set on failure.</summary>
+    Private Function InternalCreateDataTable(dt As DataTable, SqlString As String) As Boolean
+        LastException = Nothing
+        Try
+            Using conn As DbConnection = CreateConnection()
+                conn.Open()
+                Using rdr = ExecuteReader(SqlString, conn)
+                    While rdr IsNot Nothing AndAlso rdr.Read
+                        Dim values(dt.Columns.Count - 1) As Object
+                        rdr.GetValues(values)
+                        dt.Rows.Add(values)
+                    End While
+                End Using
+            End Using
+            Return True
+        Catch ex As Exception
+            LastException = ex
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>Value text for an export line: line breaks and tabs become spaces, so each record stays on one line.</summary>
+    Private Function FixColumnForExport(rd As DbDataReader, Value As String) As String
+        Return Value.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ")
+    End Function
+
+    ''' <summary>Date_Time and line number of the last record exported (ExportTableAsync).</summary>
+    Private ls_date_time As String
+    Private ls_line_nr As Long
 End Class

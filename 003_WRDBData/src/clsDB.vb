@@ -18,15 +18,11 @@ Partial Public MustInherit Class clsDB
 
    Private dbDatabaseName As String
 #Region " Class-level Private fields "
-   Private dbType As enumDBType
-   Private db_da As Common.DbDataAdapter
 #End Region
-   Private disposedValue As Boolean
    ' To detect redundant calls
 
    Private WithEvents dt As DataTable
 
-   Private Shared _DLLPath As String = ""
 
    Public Sub Dispose() Implements IDisposable.Dispose
       ' Do not change this code.  Put cleanup code in Dispose(ByVal disposing As Boolean).
@@ -34,23 +30,14 @@ Partial Public MustInherit Class clsDB
       GC.SuppressFinalize(Me)
    End Sub
 
-   Public LastException As Exception
 #Region "Class-level Declarations"
    Private ReadOnly QuerySQL As String
 #End Region
 #Region "Class-level Declarations "
-   Protected Schema_Columns As DataTable
-   Protected Schema_IndexColumns As DataTable
-   Protected Schema_Indexes As DataTable
-   Protected Schema_ReservedWords As DataTable
-   Protected Schema_Tables As DataTable
-   Protected Schema_Views As DataTable
 
-   Protected TempDBName As String
 
 #End Region
 #Region "Class-level Properties"
-   Private TryAsyncApproach As Object
 #End Region
 #Region " Connection Properties "
 

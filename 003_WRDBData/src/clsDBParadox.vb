@@ -251,7 +251,7 @@ Public Class clsDBParadox
         End Try
 
     End Function
-    Public Overrides Function GetColumnList(TableName As String, Optional trans As DbTransaction = Nothing) As List(Of String)
+    Public Overrides Function GetColumnList(TableName As String) As List(Of String)
         Dim Header As New PDoxHeader
         Dim Header2 As New PDoxHeader2
         Dim PDOX As String = DataSource & "\" & RemoveBrackets(TableName) & ".db"
@@ -312,7 +312,7 @@ Public Class clsDBParadox
         Return ret
 
     End Function
-    Public Overrides Async Function RenameTableAsync(OldName As String, NewName As String, Optional dtTemplate As DataTable = Nothing) As Task(Of Boolean)
+    Public Overrides Async Function RenameTableAsync(OldName As String, NewName As String) As Task(Of Boolean)
         Dim ret As Boolean = Await Task.Run(Async Function() As Task(Of Boolean)
             ' Fails rather than overwrite when the new name is already taken or the old table is
             ' missing.

@@ -52,8 +52,8 @@ Partial Public MustInherit Class clsDB
       'Use StreamReader for tracking file progress
       Using TFS As New StreamReader(ImportFileName)
          ' Tab-delimited; lines starting with # are skipped and fields are trimmed.
-         Using CSV As CsvReader = _
-             New CsvReader(TFS, _
+         Using CSV As CsvHelper.CsvReader = _
+             New CsvHelper.CsvReader(TFS, _
                  New CsvConfiguration(System.Globalization.CultureInfo.InvariantCulture) With {.Delimiter = vbTab, _
                                                                                                .Comment = "#"c, _
                                                                                                .TrimOptions = TrimOptions.Trim})
@@ -111,7 +111,7 @@ Partial Public MustInherit Class clsDB
                      'Empty contents
                      If prog IsNot Nothing Then prog.Report(New clsProgress($"Clearing data from {TableName}..."))
 
-                     Await ExecuteNonQueryAsync($"DELETE FROM {FullTableName(TableName)}", Nothing)
+                     Await ExecuteNonQueryAsync($"DELETE FROM {FullTableName(TableName)}")
                   End If
                Else
                   If Not TableExists(TableName) Then

@@ -74,7 +74,7 @@ Partial Public Class clsProject
         If SchemaVersion = enumSchemaVersion.Unknown Then
             For Each TableName As String In Await GetTableListAllAsync()
                 Dim TableType As enumTableTypes = GetTableType(TableName)
-                If TableType >= enumTableTypes.Master And TableType <= enumTableTypes.Data _
+                If TableType >= enumTableTypes.Master And TableType <= enumTableTypes.Validation _
                     Then
                     Dim SV As enumSchemaVersion = GetSchemaVersion(TableName, TableType)
                     If SV <> enumSchemaVersion.Unknown Then
@@ -91,7 +91,7 @@ Partial Public Class clsProject
         Dim AllSVMatch As Boolean = True
         For Each TableName As String In TableList
             Dim TableType As enumTableTypes = GetTableType(TableName)
-            If TableType >= enumTableTypes.Master And TableType <= enumTableTypes.Data Then
+            If TableType >= enumTableTypes.Master And TableType <= enumTableTypes.Validation Then
                 ' Othr_ makes the table type be taken from the table name.
                 Dim SV As enumSchemaVersion = GetSchemaVersion(TableName, enumTableTypes.Othr_)
                 If SV <> SchemaVersion Then
@@ -115,8 +115,8 @@ Partial Public Class clsProject
         Dim SchemaVersion As enumSchemaVersion
 
         Dim TableType_UnderTest As enumTableTypes
-        ' Tables whose type ranks after Data are never matched to a schema.
-        If GetTableType(TableName) > enumTableTypes.Data Then Return enumSchemaVersion.Unknown
+        ' Tables whose type ranks after Validation are never matched to a schema.
+        If GetTableType(TableName) > enumTableTypes.Validation Then Return enumSchemaVersion.Unknown
 
 
         SchemaVersion = enumSchemaVersion.Unknown
@@ -137,7 +137,7 @@ Partial Public Class clsProject
             Else
                 TableType_UnderTest = TableType
             End If
-            If TableType_UnderTest >= enumTableTypes.Master And TableType_UnderTest <= enumTableTypes.Data Then
+            If TableType_UnderTest >= enumTableTypes.Master And TableType_UnderTest <= enumTableTypes.Validation Then
                 Dim ErrorMsg As String = ""
                 If Await TableExistsAsync(TableType_UnderTest, TableName) Then
                     If DB.CheckTableSchema(TableName, GetTableTemplate(TableType_UnderTest, SchemaVersion_UnderTest), ErrorMsg) Then
@@ -166,7 +166,7 @@ Partial Public Class clsProject
         Next
 
 
-        For TableType As enumTableTypes = enumTableTypes.Master To enumTableTypes.Data
+        For TableType As enumTableTypes = enumTableTypes.Master To enumTableTypes.Validation
 
             For Each TableName As String In Await DB.GetTableViewListAsync()
                 If GetTableType(TableName) = TableType And Not TableNames.Contains(TableName) Then TableNames.Add(TableName)

@@ -22,7 +22,7 @@ Partial Public Class clsProject
                 prog.Report(New clsProgress("Updating tracking table; please stand by..."))
 
                 'UPDATE TRACKING TABLE
-                UpdateTrackingRecord(TableName, Await DB.GetRecordCountAsync(TableName, Nothing), True, Integer.MinValue)
+                UpdateTrackingRecord(TableName, Await DB.GetRecordCountAsync(TableName), True, Integer.MinValue)
 
                 'UPDATE THE IMPORTING USER FOR THIS TABLE
                 Await UpdateOwnerFieldAsync(TableName)
@@ -48,7 +48,7 @@ Partial Public Class clsProject
 
         'Source
         For Each col As String In lst1
-            If lst2.Contains(col) AndAlso Not (col = "RECID" And verD >= 3) Then sCols.Add(RemoveBrackets(col))
+            If lst2.Contains(col) AndAlso Not (col = "RECID" And verD >= 3) Then sCols.Add(DB.RemoveBrackets(col))
         Next
         ' For data tables copied into a WRDB 6 or WRDB 6 Extended schema, RECID is put first in
         ' the column list, and the null filter below is skipped.
@@ -156,11 +156,11 @@ Partial Public Class clsProject
         If TableNames.Trim = "" Then Return
 
         Dim tmpList() As String = TableNames.Split(",")
-        For Each TableName In tmpList
+        For Each TableName As String In tmpList
             ' Names already in the list, compared without regard to case, skip the existence
             ' check. Only tables or views that exist are added.
             Dim exists = If(Not MasterTableList.Contains(TableName.Trim, StringComparer.OrdinalIgnoreCase), Await DB.TableViewExistsAsync(TableName.Trim), False)
-            If exists Then MasterTableList.Add(Proper(TableName.Trim))
+            If exists Then MasterTableList.Add(DB.Proper(TableName.Trim))
         Next
 
     End Sub

@@ -18,6 +18,11 @@ Partial Public Class clsProject
         Cross_Tab
     End Enum
 
+    ''' <summary>Result of ExecuteNonQuery(Async) when the statement failed (-2; the DB's LastException holds the cause).</summary>
+    Public Enum enumNonQueryExceptions As Integer
+        SQLCommandException = -2
+    End Enum
+
     Public Enum enumReportLanguage
         English
         Spanish
@@ -166,7 +171,7 @@ Partial Public Class clsProject
             ' Only rows whose OWNER is null are stamped, so existing owners are kept. Single
             ' quotes are doubled for the SQL literal, so ab'c becomes 'ab''c'; a null user name
             ' stamps an empty string.
-            Await DB.ExecuteNonQueryAsync($"UPDATE {DB.FullTableName(TableName)} Set OWNER='{If(ApplicationSettings.UserName, "").Replace("'", "''")}' WHERE OWNER IS NULL", Nothing)
+            Await DB.ExecuteNonQueryAsync($"UPDATE {DB.FullTableName(TableName)} Set OWNER='{If(ApplicationSettings.UserName, "").Replace("'", "''")}' WHERE OWNER IS NULL")
         End If
 
         Return True

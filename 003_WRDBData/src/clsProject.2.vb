@@ -456,35 +456,6 @@ Partial Public Class clsProject
 
 #Region "Instance Declarations"
 
-    Public Enum enumDataCheckOption As Integer
-        ''' <summary>
-        ''' IntegrityQuality (3) equals Integrity (1) Or Quality (2).
-        ''' </summary>
-        Integrity = 1
-        ' Include only data quality checks
-        Quality = 2
-        ' Include integrity and quality checks
-        IntegrityQuality = 3
-    End Enum
-
-    Public Enum enumDataFrameFormat As Integer
-        ''' <summary>Method analysis are reported as separate records</summary>
-        WRDB_Records
-        ''' <summary>Method analyses are reported as separate columns (Lab and Field) </summary>
-        Columns
-        ''' <summary>Method analyses are reported as combined columns</summary>
-        ''' <remarks>Has the same effect as WRDB_Reccords, with the exception that each 
-        ''' sample date, station, and PCode will only have one record; multiple lab methods 
-        ''' will be combined into a single (pipe delimited) column value
-        ''' </remarks>
-        CombinedColumns
-    End Enum
-
-    Public Enum enumUnitSource As Integer
-        PCode
-        CCode
-        Units
-    End Enum
 
 
 #End Region

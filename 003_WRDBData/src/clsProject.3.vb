@@ -44,7 +44,7 @@ Partial Public Class clsProject : Implements IDisposable
         DataSet = Nothing
 
         ' Schema datasets are disposed only when the Unknown-version entry exists.
-        If Me(enumSchemaVersion.Unknown) IsNot Nothing Then
+        If dsWRDB(enumSchemaVersion.Unknown) IsNot Nothing Then
           For Each SchemaDataSet As DataSet In lstSchema
             SchemaDataSet.Dispose()
           Next
@@ -171,7 +171,7 @@ Partial Public Class clsProject : Implements IDisposable
       ' The project schema comes from the first Working, Stations or Master table with a
       ' recognised version. A version already set is kept.
       If SchemaVersion = enumSchemaVersion.Unknown Then
-        For Each TableName In GetTableListAll()
+        For Each TableName As String In GetTableListAll()
           Dim TableType = GetTableType(TableName)
           Select Case TableType
             Case enumTableTypes.Working, enumTableTypes.Stations, enumTableTypes.Master
@@ -189,11 +189,11 @@ Partial Public Class clsProject : Implements IDisposable
       lstSchemaErrors.Add($"Project schema: {SchemaVersion.ToFmt}")
       lstSchemaErrors.Add("Non-matching tables:")
       Dim Success As Boolean = True
-      For Each TableName In allWRDBTables
+      For Each TableName As String In allWRDBTables
         Dim TableType = GetTableType(TableName)
         Select Case TableType
-          ' Only types up to Validation_Props are compared with the project schema.
-          Case Is <= enumTableTypes.Validation_Props
+          ' Only types up to Validation are compared with the project schema.
+          Case Is <= enumTableTypes.Validation
             ' Passing Othr_ makes the callee work out the type from the name.
             Dim TableSchema As enumSchemaVersion = GetSchemaVersion(TableName, enumTableTypes.Othr_)
             If TableSchema <> SchemaVersion Then
@@ -207,8 +207,8 @@ Partial Public Class clsProject : Implements IDisposable
     Return True
   End Function
   Public Function GetSchemaVersion(TableName As String, Optional TableType As clsProject.enumTableTypes = clsProject.enumTableTypes.Othr_) As clsProject.enumSchemaVersion
-    ' Types ordered after Validation_Props never have a schema version.
-    If GetTableType(TableName) > enumTableTypes.Validation_Props Then Return enumSchemaVersion.Unknown
+    ' Types ordered after Validation never have a schema version.
+    If GetTableType(TableName) > enumTableTypes.Validation Then Return enumSchemaVersion.Unknown
     Dim ReturnVersion As enumSchemaVersion = enumSchemaVersion.Unknown
     ' Support and settings tables are first checked against the already known project schema. A
     ' match there returns at once and skips the per-version scan.
@@ -219,11 +219,11 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
     Dim TT As enumTableTypes = TableType
     If TT = enumTableTypes.Othr_ Then TT = GetTableType(TableName)
     ' Templates are tried from WRDB_8 downward, so when a table matches several versions the
-    ' newest one is reported. Only Selected through Validation_Props types are tested; any other
+    ' newest one is reported. Only Selected through Validation types are tested; any other
     ' type leaves the result Unknown.
     For Schema As enumSchemaVersion = enumSchemaVersion.WRDB_8 To 0 Step -1
       Select Case TT
-        Case enumTableTypes.Selected To enumTableTypes.Validation_Props
+        Case enumTableTypes.Selected To enumTableTypes.Validation
           If TableExists(TT, TableName) AndAlso DB.CheckTableSchema(TableName, GetTableTemplate(TT, Schema), "") Then ReturnVersion = Schema : Exit For
       End Select
     Next
@@ -242,9 +242,9 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
     For Each FileName In FileNames
       Dim TableName As String = Path.GetFileNameWithoutExtension(FileName)
       Dim TableType = GetTableType(TableName)
-      If TableType >= enumTableTypes.Selected AndAlso TableType <= enumTableTypes.Station_Params Then
+      If TableType >= enumTableTypes.Selected AndAlso TableType <= enumTableTypes.Validation Then
         ' The archive reports the highest version found among its files. Files whose names do
-        ' not map to Selected through Station_Params are ignored.
+        ' not map to Selected through Validation are ignored.
         TempReturnVersion = CType(Math.Max(TempReturnVersion, GetSchemaVersionImport(FileName)), enumSchemaVersion)
       End If
     Next
@@ -262,7 +262,7 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
     ' than WRDB_6 is tried.
     For Schema As enumSchemaVersion = enumSchemaVersion.WRDB_6 To enumSchemaVersion.WRDB_8
       Select Case TableType
-        Case enumTableTypes.Selected To enumTableTypes.Validation_Props
+        Case enumTableTypes.Selected To enumTableTypes.Validation
           Dim _ErrorMessage As String = ""
           If DB.CheckImportSchema(FileName, GetTableTemplate(TableType, Schema), _ErrorMessage) Then Return Schema
           lstErrorMessage.Add($"Schema {Schema.ToFmt}: {_ErrorMessage}")
@@ -301,8 +301,8 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
       If GetTableType(TableName) = enumTableTypes.Working Then GetTableListAll.Add(TableName)
     Next
     ' Working tables come first, then the others grouped in type order from Master to
-    ' Validation_Props.
-    For t As enumTableTypes = enumTableTypes.Master To enumTableTypes.Validation_Props
+    ' Validation.
+    For t As enumTableTypes = enumTableTypes.Master To enumTableTypes.Validation
       For Each TableName As String In DB.GetTableViewList
         If GetTableType(TableName) = t And Not GetTableListAll.Contains(TableName) Then GetTableListAll.Add(TableName)
       Next
@@ -334,14 +334,14 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
     Dim ActSchemaVer As enumSchemaVersion = GetSchemaVersion(TableName, enumTableTypes.Othr_)
     ' The template is taken from the schema version detected for this particular table, not the
     ' project's version.
-    Return Me.Item(ActSchemaVer).Tables(GetTableType(TableName))
+    Return dsWRDB(ActSchemaVer).Tables(GetTableType(TableName))
   End Function
   Public Function GetTableTemplate(TableName As String, SchemaVersion As enumSchemaVersion) As DataTable
     ' lstSchema is indexed by the numeric value of the schema version.
     Return lstSchema(CInt(SchemaVersion)).Tables(GetTableType(TableName))
   End Function
   Public Function GetTableTemplate(TableType As clsProject.enumTableTypes) As DataTable
-    Return Me.Item(enumSchemaVersion.Unknown).Tables(TableType)
+    Return dsWRDB(enumSchemaVersion.Unknown).Tables(TableType)
   End Function
   Public Function GetTableTemplate(TableType As clsProject.enumTableTypes, SchemaVersion As enumSchemaVersion) As DataTable
     Return lstSchema(CInt(SchemaVersion)).Tables(TableType)
@@ -365,7 +365,7 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
       If _TableName.StartsWith(DataPrefix, StringComparison.OrdinalIgnoreCase) Then Return enumTableTypes.HiddenData
       If _TableName.Equals(TableName(enumTableTypes.Settings), StringComparison.OrdinalIgnoreCase) Then Return enumTableTypes.Settings
     End If
-    For t As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Station_Params
+    For t As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Validation
       If _TableName.Equals(TableName(t), StringComparison.OrdinalIgnoreCase) Then Return t
       If _TableName.Equals(clsProject.TempPrefix & TableName(t), StringComparison.OrdinalIgnoreCase) Then Return t
     Next
@@ -412,8 +412,8 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
 
   Public Function IsDataTable(_TableName As String) As Boolean
     Dim TableType As enumTableTypes = GetTableType(_TableName)
-    ' Data tables are the types from Selected through Project inclusive.
-    Return Not (TableType < clsProject.enumTableTypes.Selected OrElse TableType > clsProject.enumTableTypes.Project)
+    ' Data tables are the types from Selected through Master inclusive.
+    Return Not (TableType < clsProject.enumTableTypes.Selected OrElse TableType > clsProject.enumTableTypes.Master)
   End Function
   Public Function IsOtherTable(_TableName As String) As Boolean
     Dim TableType As enumTableTypes = GetTableType(_TableName)
@@ -473,7 +473,7 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
   End Function
   Public Function IsSupportTable(_TableName As String) As Boolean
     Dim TableType As enumTableTypes = GetTableType(_TableName)
-    Return (TableType >= clsProject.enumTableTypes.Stations AndAlso TableType <= clsProject.enumTableTypes.Station_Params)
+    Return (TableType >= clsProject.enumTableTypes.Stations AndAlso TableType <= clsProject.enumTableTypes.Validation)
   End Function
 
   Public Function LoadPreferences() As Boolean

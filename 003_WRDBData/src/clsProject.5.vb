@@ -107,7 +107,7 @@ Partial Public Class clsProject
                 ' create the new table with the new schema, using the template to guide the creation
                 Await CreateTableAsync(GetTableType(TableName), TempTableName, NewSchemaVersion, "")
                 ' clear the new table
-                Await DB.ExecuteNonQueryAsync($"DELETE FROM {TempTableName}", Nothing)
+                Await DB.ExecuteNonQueryAsync($"DELETE FROM {TempTableName}")
 
                 ' insert into the new table from the old table (the columns should automatically align where the names match)
                 If Await InsertIntoAsync(TableName, TempTableName, ct) Then
@@ -122,12 +122,8 @@ Partial Public Class clsProject
                 End If
             End If
 
-            ' if the conversion path is for a table created on GeoPackage quick setup to one that is not.. then use brute force
-            Dim oldSchema = GetSchemaVersion(TableName, enumTableTypes.Othr_)
-            ' AndAlso binds tighter than OrElse, so this is true when the change crosses the
-            ' GeoPkg_Quick/GeoPkg_Standard boundary in either direction.
-            Dim useBruteForce = oldSchema <= enumSchemaVersion.GeoPkg_Quick AndAlso NewSchemaVersion >= enumSchemaVersion.GeoPkg_Standard OrElse
-                oldSchema >= enumSchemaVersion.GeoPkg_Standard AndAlso NewSchemaVersion <= enumSchemaVersion.GeoPkg_Quick
+            ' Brute force was for conversions across GeoPackage schemas, which enumSchemaVersion doesn't have.
+            Dim useBruteForce = False
             If useBruteForce Then
                 If Not Await DB.ChangeTableSchemaBruteForceAsync(TableName, GetTableTemplate(TableName, NewSchemaVersion), prog, ct) Then Return False
             Else

@@ -84,7 +84,7 @@ Partial Public Class clsProject
                 Await DB.ImportTableAsync(TableName, My.Application.Info.DirectoryPath & "\Validation.txt", GetTableTemplate(TableType, SchemaVersion), False, False, Nothing, Nothing)
             End If
             Select Case TableType
-                Case enumTableTypes.Standard, enumTableTypes.Working
+                Case enumTableTypes.Working
                     ' Each index is dropped before it is created, so the step also works when an
                     ' index of that name already exists. This uses the template for the default
                     ' schema version, not the SchemaVersion argument.
@@ -123,7 +123,7 @@ Partial Public Class clsProject
         If Await DB.TableExistsAsync(TableName) = False Then Return True
         ' Single quotes in the user name are doubled so the name stays inside the SQL string
         ' literal.
-        Await DB.ExecuteNonQueryAsync(String.Format("DELETE FROM {0} WHERE OWNER = '{1}'", DB.FullTableName(TableName), Replace(ApplicationSettings.UserName, "'", "''")), Nothing)
+        Await DB.ExecuteNonQueryAsync(String.Format("DELETE FROM {0} WHERE OWNER = '{1}'", DB.FullTableName(TableName), Replace(ApplicationSettings.UserName, "'", "''")))
         Return True
     End Function
 

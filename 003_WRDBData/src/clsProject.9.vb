@@ -41,7 +41,7 @@ Partial Public Class clsProject
         End If
 
         For Each Record In Await DB.GetRecordListAsync(DescriptionSQL)
-            AllDescriptions.TryAdd(CStr(Record(0)), CStr(TestNull(Record(1), "")))
+            If Not AllDescriptions.ContainsKey(CStr(Record(0))) Then AllDescriptions.Add(CStr(Record(0)), CStr(TestNull(Record(1), "")))
             If AllDescriptions.Count > 2000 Then
                 AllDescriptions.Add("Too many items...", "")
                 Exit For

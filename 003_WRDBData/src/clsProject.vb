@@ -65,7 +65,7 @@ Partial Public Class clsProject : Implements IDisposable
     Private Shared _TempPath As String = ""
     Private Shared _TempPrefix As String = ""
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overloads Sub Dispose() Implements IDisposable.Dispose
         ' Do not change this code. Put cleanup code in Dispose(disposing As Boolean).
         Dispose(True)
         ' Cleanup has already run, so the finalizer does not need to.

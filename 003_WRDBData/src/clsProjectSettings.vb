@@ -129,7 +129,7 @@ Public Class clsProjectSettings
 
     With _Project
       REM -- crash recover attempt
-      [Enum].TryParse(GetType(clsProject.enumSchemaVersion), GetKey(modSettings.enumKey.SchemaVersion, "Unknown"), .SchemaVersion)
+      [Enum].TryParse(GetKey(modSettings.enumKey.SchemaVersion, "Unknown"), .SchemaVersion)
 
       REM -- titlebartext and the 3 project-defined System reports that use the LogoImage field need their own TitleBarText
       .TitlebarText = GetKey(modSettings.enumKey.TitleBarText, "")
@@ -138,7 +138,7 @@ Public Class clsProjectSettings
       .DesktopGraphicFile = clsProject.ReplaceMyDocs(GetKey(modSettings.enumKey.DesktopGraphic, ""))
 
       ' Same copy-back rule as above: an unrecognised layout name ends as ImageLayout.None.
-      [Enum].TryParse(GetType(ImageLayout), GetKey(modSettings.enumKey.DesktopGraphicLayout, "Center"), .DesktopGraphicLayout)
+      [Enum].TryParse(GetKey(modSettings.enumKey.DesktopGraphicLayout, "Center"), .DesktopGraphicLayout)
 
       REM -- Background color 
       .DesktopColor = System.Drawing.Color.FromName(Me.GetKey(modSettings.enumKey.DesktopColor, System.Drawing.SystemColors.AppWorkspace.Name))
@@ -146,7 +146,7 @@ Public Class clsProjectSettings
       REM -- supervisor username is used to distinguish between admin users that can change preferences/tables and regular admin users that can't
       .SupervisorUserName = GetKey(modSettings.enumKey.SupervisorUserName, "")
       ' Keeps only the text before the first "@", e.g. "abc@xyz" -> "abc".
-      If .SupervisorUserName.Contains("@") Then .SupervisorUserName = .SupervisorUserName.Split("@", StringSplitOptions.None)(0)
+      If .SupervisorUserName.Contains("@") Then .SupervisorUserName = .SupervisorUserName.Split({"@"}, StringSplitOptions.None)(0)
 
       REM -- Working Directory
       .WorkingDir = clsProject.ReplaceMyDocs(GetKey(modSettings.enumKey.Path_Working, ""))
@@ -200,7 +200,7 @@ Public Class clsProjectSettings
       [Enum].TryParse(Me.GetKey(modSettings.enumKey.UserRoleDefault, clsProject.enumRoles.ReadOnly.ToString), .UserRoleDefault)
 
       REM -- default checklist options
-      .DataCheckOption = CType(CInt(GetKey(modSettings.enumKey.DataCheckOption, 1)), clsProject.enumDataCheckOption)
+      .DataCheckOption = CType(CInt(GetKey(modSettings.enumKey.DataCheckOption, "1")), clsProject.enumDataCheckOption)
 
       REM -- WQX specifies use of ANSI standards for units, MPSL standards for sample types.  Default = on
       REM -- WRDB 8: New ANSI units in WRDB are optional until it is switched.  Default is Off
@@ -249,7 +249,7 @@ Public Class clsProjectSettings
 
       REM -- automatically add/delete BDL from F-Code
       .AutoBDL = CBool(GetKey(modSettings.enumKey.AutoBDL, "False"))
-      [Enum].TryParse(GetType(clsProject.enumUnitSource), GetKey(modSettings.enumKey.UnitSource, clsProject.enumUnitSource.PCode.ToString), .UnitSource)
+      [Enum].TryParse(GetKey(modSettings.enumKey.UnitSource, clsProject.enumUnitSource.PCode.ToString), .UnitSource)
     End With
   End Sub
 

@@ -641,7 +641,7 @@ Public Class clsWRDBTable
     End Function
 
     Public Async Function BeginTransactionAsync() As Task(Of Boolean)
-        ActiveTran = Await conn.BeginTransactionAsync()
+        ActiveTran = Await Task.Run(Function() conn.BeginTransaction())
         Return True
     End Function
 
@@ -655,9 +655,9 @@ Public Class clsWRDBTable
         Else
             Select Case EndTran
                 Case enumEndTransaction.Commit
-                    Await ActiveTran.CommitAsync(ct)
+                    Await Task.Run(Sub() ActiveTran.Commit(), ct)
                 Case enumEndTransaction.Rollback
-                    Await ActiveTran.RollbackAsync(ct)
+                    Await Task.Run(Sub() ActiveTran.Rollback(), ct)
             End Select
             ct.ThrowIfCancellationRequested()
             ActiveTran.Dispose()

@@ -150,7 +150,7 @@ Public Class clsSQLParser
           Me.GroupBy = Me.ParsePhrase(lstSQLTokens(UnionClause), tokenNum, Nothing, {"HAVING", "ORDER", "UNION"})
 
         Case "HAVING"
-          Me.Having = Me.ParsePhrase(lstSQLTokens(UnionClause), tokenNum, Nothing, {"UNION"})
+          Me.Having = Me.ParsePhrase(lstSQLTokens(UnionClause), tokenNum, Nothing, {"ORDER", "UNION"})
 
         Case "ORDER"
           tokenNum += 1 '--Skip "BY" clause

@@ -1,0 +1,122 @@
+Imports System.IO
+Imports Xunit
+Imports WRDB.Data
+
+Public Class DataTests
+
+    Private Shared Function TempFile(Extension As String) As String
+        Return Path.Combine(Path.GetTempPath, $"wrdbtest_{Guid.NewGuid:N}{Extension}")
+    End Function
+
+    <Fact>
+    Public Sub SQLiteProject_WorkingTableRoundTripsARecord()
+        Dim fn As String = TempFile(".sdb")
+        Try
+            Using Project As New clsProject
+                Assert.True(Project.CreateTempProject(clsDB.enumDBType.SQLite, fn))
+                Project.SchemaVersion = clsProject.enumSchemaVersion.WRDB_8
+                Assert.True(Project.DB.CreateDatabase(""))
+                Assert.True(Project.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                Assert.True(Project.DB.TableExists("Data1"))
+
+                Dim tbl As New clsWRDBTable(Project, "Data1")
+                Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", New Date(2020, 1, 2, 10, 30, 0), "DO", 5.5F)))
+                tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+                Dim recs As List(Of clsDataRecord) = tbl.SelectRecords("Dta.Station_ID='ST1'")
+                tbl.Close()
+
+                Assert.Single(recs)
+                Assert.Equal("DO", CStr(recs(0).PCode))
+                Assert.Equal(5.5, CDbl(recs(0).Result), 3)
+                Assert.Equal(New Date(2020, 1, 2, 10, 30, 0), CDate(recs(0).DateTime))
+            End Using
+        Finally
+            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExecuteNonQuery_ReturnsMinus2AndKeepsTheExceptionOnBadSql()
+        Dim fn As String = TempFile(".sdb")
+        Try
+            Dim db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, fn)
+            Assert.Equal(CInt(clsDB.enumExecuteErrors.CantCreateTable), db.ExecuteNonQuery("CREATE TABLEX Broken (A INT)"))
+            Assert.NotNull(db.LastException)
+        Finally
+            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IniFile_WritesAndReadsBackSectionsAndKeys()
+        Dim fn As String = TempFile(".ini")
+        Try
+            Dim ini As New clsIniFile(fn, True)
+            ini.SetKeyText("Project B", "DataSource", "c:\data\b.sdb", "alwayscreate")
+            ini.SetKeyText("Project A", "Description", "First = one", "alwayscreate")
+            ini.SetKeyText("project a", "description", "Changed = two", "alwayscreate")
+            ini.Sort()
+            ini.Save("")
+
+            Dim ini2 As New clsIniFile(fn)
+            Assert.Equal({"Project A", "Project B"}, ini2.GetSectionNames.Cast(Of String).ToArray)
+            Assert.Equal("Changed = two", ini2.GetKeyText("PROJECT A", "Description"))
+            Assert.Equal("none", ini2.GetKeyText("Project A", "Missing", "none"))
+            Assert.True(ini2.RenameSection("Project B", "Project C"))
+            Assert.False(ini2.RenameSection("Project C", "Project A"))
+            Assert.True(ini2.DeleteKey("Project C", "DataSource"))
+            Assert.False(ini2.DeleteKey("Project C", "DataSource"))
+            Assert.True(ini2.DeleteSection("Project A"))
+            Assert.Equal({"Project C"}, ini2.GetSectionNames.Cast(Of String).ToArray)
+        Finally
+            File.Delete(fn)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SQLParser_SplitsASelectIntoItsClauses()
+        Dim p As New clsSQLParser("SELECT Station_ID, AVG(Result) FROM Data1 WHERE PCode = 'DO' GROUP BY Station_ID HAVING COUNT(*) > 2 ORDER BY Station_ID")
+        Assert.True(p.ParseSelect())
+        Assert.Equal("Station_ID, AVG(Result)", p.Fields)
+        Assert.Equal("Data1", p.From)
+        Assert.Equal("PCode = 'DO'", CStr(p.Where))
+        Assert.Equal("Station_ID", p.GroupBy)
+        Assert.Equal("COUNT(*) > 2", p.Having)
+        Assert.Equal("Station_ID", p.OrderBy)
+        Assert.Equal(clsSQLParser.enumQueryType.Select, p.QueryType)
+    End Sub
+
+    <Fact>
+    Public Sub Instantiate_ReadsATabDelimitedDataFile()
+        Dim fn As String = TempFile(".txt")
+        Try
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result",
+                                    "ST1" & vbTab & "2020-01-01 10:00" & vbTab & "DO" & vbTab & "5",
+                                    "ST2" & vbTab & "2020-01-02 10:00" & vbTab & "DO" & vbTab & "7",
+                                    "ST1" & vbTab & "2020-01-03 10:00" & vbTab & "TEMP" & vbTab & "20"})
+            Using ds As clsData = clsData.Instantiate(fn)
+                Assert.IsType(Of clsDataText)(ds)
+                Assert.Equal(clsData.enumDataType.Text, ds.DataType)
+                Assert.Equal(New List(Of String) From {"ST1", "ST2"}, ds.StationIDs)
+                Assert.Equal(New List(Of String) From {"DO", "TEMP"}, ds.PCodes)
+                Assert.True(ds.Read())
+                Assert.Equal("ST1", ds.Items("Station_ID"))
+                Assert.Equal("5", ds.Items(ds.FieldIndex("RESULT")))
+                Dim res = ds.GetResults(New List(Of String) From {"ST1", "ST2", "ST9"}, clsData.enumLinkageType.StationID, "DO",
+                                        New Date(2020, 1, 1), New Date(2020, 12, 31), clsData.enumAggregateFunction.Max, Nothing)
+                Assert.Equal(5.0F, res("ST1"))
+                Assert.Equal(7.0F, res("ST2"))
+                Assert.Equal(-1.0F, res("ST9"))
+            End Using
+        Finally
+            File.Delete(fn)
+        End Try
+    End Sub
+
+End Class

@@ -61,10 +61,10 @@ Partial Public MustInherit Class clsDB
    ''' <value>String</value>
    Public Property DatabaseName() As String
       Get
-         ' The stored name is returned only for ODBC, SQL Server and Oracle. Other types get ""
-         ' even after a value is set.
+         ' The stored name is returned only for the server databases (and ODBC). File databases get
+         ' "" even after a value is set.
          Select Case dbType
-             Case enumDBType.ODBC, enumDBType.SQL_Server, enumDBType.Oracle
+             Case enumDBType.ODBC, enumDBType.SQL_Server, enumDBType.Oracle, enumDBType.PostgreSQL, enumDBType.MySQL
                 Return dbDatabaseName
             Case Else
                 Return ""

@@ -1,0 +1,49 @@
+Imports System.IO
+Imports Xunit
+Imports WRDB.Data
+
+''' <summary>
+''' Runs against the PostgreSQL server that .ci/run starts on this machine; WRDB_TEST_PGHOST ("host:port") and WRDB_TEST_PGUSER
+''' name it (default 127.0.0.1:54329, user wrdb, no password).
+''' </summary>
+Public Class PostgreSQLTests
+
+    Private Shared Function Provider(DatabaseName As String) As clsDB
+        Dim host As String = If(Environment.GetEnvironmentVariable("WRDB_TEST_PGHOST"), "127.0.0.1:54329")
+        Dim user As String = If(Environment.GetEnvironmentVariable("WRDB_TEST_PGUSER"), "wrdb")
+        Return clsDB.GetDataProvider(clsDB.enumDBType.PostgreSQL, host, DatabaseName, user, "")
+    End Function
+
+    <Fact>
+    Public Sub ImportTable_CopiesATextFileIntoANewTable()
+        Dim dbName As String = $"wrdbtest_{Guid.NewGuid:N}"
+        Dim fn As String = Path.Combine(Path.GetTempPath, dbName & ".txt")
+        Dim server As clsDB = Provider("postgres")
+        Assert.True(server.CreateDatabase(dbName))
+        Try
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Date_Time" & vbTab & "Result",
+                                    "ST1" & vbTab & "2020-01-02 10:30:00" & vbTab & "5.5",
+                                    "ST\2" & vbTab & "2020-01-03 11:00:00" & vbTab & ""})
+            Dim dtTemplate As New DataTable("Import1")
+            dtTemplate.Columns.Add("Station_ID", GetType(String))
+            dtTemplate.Columns.Add("Date_Time", GetType(Date))
+            dtTemplate.Columns.Add("Result", GetType(Double))
+
+            Dim db As clsDB = Provider(dbName)
+            Assert.IsType(Of clsDBPostgreSQL)(db)
+            Assert.True(db.ImportTableAsync("Import1", fn, dtTemplate).Result)
+
+            Dim rows = db.GetRecordList("SELECT Station_ID, Date_Time, Result FROM Import1 ORDER BY Station_ID")
+            Assert.Equal(2, rows.Count)
+            Assert.Equal("ST1", CStr(rows(0)(0)))
+            Assert.Equal(New Date(2020, 1, 2, 10, 30, 0), CDate(rows(0)(1)))
+            Assert.Equal(5.5, CDbl(rows(0)(2)))
+            Assert.Equal("ST\2", CStr(rows(1)(0)))
+            Assert.True(IsDBNull(rows(1)(2)))
+        Finally
+            File.Delete(fn)
+            server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")
+        End Try
+    End Sub
+
+End Class

@@ -43,7 +43,6 @@ Partial Public Class frmGIS
 
 #Region "Properties"
 
-    Private WithEvents ActiveFeatureLayer As FeatureLayer
 
 #End Region 'Properties
 

@@ -12,7 +12,6 @@ Partial Public Class frmGIS
 
 #Region "Properties"
 
-    Private Property ActiveFeatureLayer As FeatureLayer
 
 #End Region
 

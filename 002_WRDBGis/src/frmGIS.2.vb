@@ -13,12 +13,9 @@ Partial Public Class frmGIS
     Private AOIDrawingHandle As Integer = -1
     Friend ReadOnly Cancellation As New clsCancellation
     Private dtResults As New DataTable
-    Private GISFileName As Object = ""
     Private IsLoading As Boolean = False
     Private IsModified As Boolean = False
     Private IsSelectingByFile As Boolean = False
-    Private LastStatus As Object = ""
-    Public LoadFile As Object = ""
     Public LoadLast As Boolean = False
     Private ReadOnly lst3DCells As New List(Of Tuple(Of Integer, Integer, Integer))
     Private ReadOnly lstCoords As New List(Of NetTopologySuite.Geometries.Point)

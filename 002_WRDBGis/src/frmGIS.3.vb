@@ -18,17 +18,38 @@ Partial Public Class frmGIS
         Normal = 1
         SelectData = 2
         Browse = 3
+        Animate
+        OutputData
+        SelectStations
+        StationsList
+        SelectPolygons
+        DisplayStations
+        AreaOfInterest
+        DataAssessmentMode
+        GroupedAssessmentMode
+        Display
+        DatasetAndStations
+        Selection
+        View
+        ViewOnly
+        DefaultMode
+        KRIGFIT
+        Empty
     End Enum
     Public Mode As enumMode
 
+    ''' <summary>
+    ''' Values follow the order of cboAggregation's items (None, Period of Record, Hour, Day, Month,
+    ''' Growing Season, Annual).
+    ''' </summary>
     Public Enum enumAggregate As Integer
-        None = 1
-        Hourly = 2
-        Daily = 3
-        Weekly = 4
-        Monthly = 5
-        Yearly = 6
-        POR = 7
+        None = 0
+        POR = 1
+        Hour = 2
+        Day = 3
+        Month = 4
+        Growing = 5
+        Annual = 6
     End Enum
     Public AnimationInfo As structAnimate
     Public DrawColor As Color = Color.Black
@@ -40,12 +61,7 @@ Partial Public Class frmGIS
     Private GISFileName As String = "" 'contains any valid file name
     Private IsCancelled As Boolean = False
     Private LastStatus As String = ""
-    Private LoadFile As String = ""
-    ''' <summary>
-    ''' Progress(Of T) calls back on the context it was created on, here the form's UI thread, so
-    ''' WriteProgress can touch controls.
-    ''' </summary>
-    Private prog As New Progress(Of WRDB.Data.clsProgress)(Sub(p) WriteProgress(p))
+    Public LoadFile As String = ""
     Private WRDBGrid As clsGrid = Nothing
 #End Region
 #Region " New "
@@ -179,10 +195,9 @@ Partial Public Class frmGIS
                                 cboStatistic.SelectedIndex = 3
                                 cboStatistic.Enabled = True
                         End Select
-                        ' The enum value is used directly as the menu index, so Daily (3) checks
-                        ' the item at index 3. The menu order must match the enum, including its
-                        ' start at 1.
-                        CheckDropDownItem(mnuDataAggregation, CInt(Aggregate))
+                        ' The menu lists Period of Record before None, so the item is picked by
+                        ' the enum value rather than used as the menu index.
+                        CheckDropDownItem(mnuDataAggregation, CType(Choose(CInt(Aggregate) + 1, mnuAggregateNone, mnuAggregatePOR, mnuAggregateHour, mnuAggregateDay, mnuAggregateMonth, mnuAggregateGrowing, mnuAggregateAnnual), ToolStripMenuItem))
 
                     ElseIf sender Is cboLayer Then
                         .StationList.Clear()

@@ -10,7 +10,6 @@ Imports NetTopologySuite.Geometries
 Partial Public Class frmGIS
     Inherits System.Windows.Forms.Form
 
-    Private Property MapMode As enumMapMode
 
 #Region "View Menu Events"
 

@@ -178,23 +178,36 @@ Public Class clsRaster
         For i = 0 To ContourLevels.Count - 1
             ContourLevels(i) = CInt(raster_.Minimum + 1) + i
         Next
-        Dim Boundary(1, 1) As Integer '_Boundary(0,i)=0 Non boundary, 1 boundary, _Boundary(1,i)=0 Non has flag, 1 has flag
-        Dim BorderList As List(Of wContour.Border) = wContour.Contour.TracingBorders(MyData, XLocation, YLocation, Boundary, raster_.NoDataValue)
-        Dim ContourLineList As List(Of wContour.PolyLine) = wContour.Contour.TracingContourLines(MyData, XLocation, YLocation, ContourLevels.Count, ContourLevels, raster_.NoDataValue, BorderList, Boundary)
+        ' Conrec traces segments over MyData(row, col), with YLocation for the rows and XLocation
+        ' for the columns; the segments of each level are joined into lines.
+        Dim Segments As New Dictionary(Of Double, List(Of Geometry))
+        Conrec.Contour(MyData, YLocation, XLocation, ContourLevels,
+                       Sub(y1, x1, y2, x2, z)
+                           If Not Segments.ContainsKey(z) Then Segments(z) = New List(Of Geometry)
+                           Segments(z).Add(New LineString({New Coordinate(x1, y1), New Coordinate(x2, y2)}))
+                       End Sub)
+        Dim ContourLineList As New List(Of Tuple(Of Double, Coordinate()))
+        For Each kv In Segments
+            Dim merger As New NetTopologySuite.Operation.Linemerge.LineMerger
+            merger.Add(kv.Value)
+            For Each ln As Geometry In merger.GetMergedLineStrings
+                ContourLineList.Add(Tuple.Create(kv.Key, ln.Coordinates))
+            Next
+        Next
         Dim fsOut As New FeatureSet(FeatureType.Line)
         fsOut.DataTable.Columns.Add("Value", GetType(Double))
         Dim Ymax = raster_.Yllcenter + raster_.NumRows * raster_.CellHeight / 2
-        For Each po As wContour.PolyLine In ContourLineList
+        For Each po In ContourLineList
             Dim coords As New List(Of Coordinate)
-            For Each pt In po.PointList
-                ' Flips each Y about Ymax because wContour received rows top-down in MyData while
+            For Each pt In po.Item2
+                ' Flips each Y about Ymax because Conrec received rows top-down in MyData while
                 ' YLocation ascends from MinY.
                 coords.Add(New Coordinate(pt.X, 2 * Ymax - pt.Y))
             Next
             Dim ln As New LineString(coords.ToArray)
             fsOut.AddFeature(ln)
             ' The last row belongs to the feature just added.
-            fsOut.DataTable.Rows(fsOut.DataTable.Rows.Count - 1)("Value") = po.Value
+            fsOut.DataTable.Rows(fsOut.DataTable.Rows.Count - 1)("Value") = po.Item1
         Next
         fsOut.InvalidateEnvelope()
         fsOut.InitializeVertices()

@@ -64,14 +64,14 @@ Partial Public Class frmGIS
     End Enum
 
     ''' <summary>Items of frmGISOptions.cboScalingOption.</summary>
-    Friend Enum enumScalingOption
+    Public Enum enumScalingOption
         DataRange = 0
         DataLog
         StatRange
         Threshold
     End Enum
 
-    Friend Enum enumTimeUnits
+    Public Enum enumTimeUnits
         None
         Minute
         Hour
@@ -81,7 +81,7 @@ Partial Public Class frmGIS
     End Enum
 
     ''' <summary>Index of the animation speed drop-downs.</summary>
-    Friend Enum enumSpeed
+    Public Enum enumSpeed
         Slowest = 0
         Slow
         Medium

@@ -819,14 +819,15 @@ Namespace DotSpatial.Symbology
         End Function
     End Class
 
-    Public MustInherit Class PointLayer
+    ''' <summary>A feature layer whose scheme and symbolizer have the kinds of its features.</summary>
+    Public MustInherit Class FeatureLayer(Of TScheme As {IFeatureScheme, New}, TSymbolizer As IFeatureSymbolizer)
         Inherits FeatureLayer
 
-        Private _scheme As New PointScheme
+        Private _scheme As New TScheme
 
-        Protected Sub New(fs As IFeatureSet)
+        Protected Sub New(fs As IFeatureSet, defaultCategory As IFeatureCategory)
             MyBase.New(fs)
-            _scheme.Categories.Add(New PointCategory(Color.Red, PointShape.Ellipse, 6))
+            _scheme.AddCategory(defaultCategory)
         End Sub
 
         Public Overrides Property Symbology As IFeatureScheme
@@ -834,76 +835,39 @@ Namespace DotSpatial.Symbology
                 Return _scheme
             End Get
             Set(value As IFeatureScheme)
-                _scheme = CType(value, PointScheme)
+                _scheme = CType(value, TScheme)
             End Set
         End Property
 
-        Public Shadows Property Symbolizer As PointSymbolizer
+        Public Shadows Property Symbolizer As TSymbolizer
             Get
-                Return CType(MyBase.Symbolizer, PointSymbolizer)
+                Return CType(MyBase.Symbolizer, TSymbolizer)
             End Get
-            Set(value As PointSymbolizer)
+            Set(value As TSymbolizer)
                 MyBase.Symbolizer = value
             End Set
         End Property
+    End Class
+
+    Public MustInherit Class PointLayer
+        Inherits FeatureLayer(Of PointScheme, PointSymbolizer)
+        Protected Sub New(fs As IFeatureSet)
+            MyBase.New(fs, New PointCategory(Color.Red, PointShape.Ellipse, 6))
+        End Sub
     End Class
 
     Public MustInherit Class LineLayer
-        Inherits FeatureLayer
-
-        Private _scheme As New LineScheme
-
+        Inherits FeatureLayer(Of LineScheme, LineSymbolizer)
         Protected Sub New(fs As IFeatureSet)
-            MyBase.New(fs)
-            _scheme.Categories.Add(New LineCategory(New LineSymbolizer(Color.Blue, 1)))
+            MyBase.New(fs, New LineCategory(New LineSymbolizer(Color.Blue, 1)))
         End Sub
-
-        Public Overrides Property Symbology As IFeatureScheme
-            Get
-                Return _scheme
-            End Get
-            Set(value As IFeatureScheme)
-                _scheme = CType(value, LineScheme)
-            End Set
-        End Property
-
-        Public Shadows Property Symbolizer As LineSymbolizer
-            Get
-                Return CType(MyBase.Symbolizer, LineSymbolizer)
-            End Get
-            Set(value As LineSymbolizer)
-                MyBase.Symbolizer = value
-            End Set
-        End Property
     End Class
 
     Public MustInherit Class PolygonLayer
-        Inherits FeatureLayer
-
-        Private _scheme As New PolygonScheme
-
+        Inherits FeatureLayer(Of PolygonScheme, PolygonSymbolizer)
         Protected Sub New(fs As IFeatureSet)
-            MyBase.New(fs)
-            _scheme.Categories.Add(New PolygonCategory(Color.LightGreen, Color.DarkGreen, 1))
+            MyBase.New(fs, New PolygonCategory(Color.LightGreen, Color.DarkGreen, 1))
         End Sub
-
-        Public Overrides Property Symbology As IFeatureScheme
-            Get
-                Return _scheme
-            End Get
-            Set(value As IFeatureScheme)
-                _scheme = CType(value, PolygonScheme)
-            End Set
-        End Property
-
-        Public Shadows Property Symbolizer As PolygonSymbolizer
-            Get
-                Return CType(MyBase.Symbolizer, PolygonSymbolizer)
-            End Get
-            Set(value As PolygonSymbolizer)
-                MyBase.Symbolizer = value
-            End Set
-        End Property
     End Class
 
     ' ---------------------------------------------------------------- labels

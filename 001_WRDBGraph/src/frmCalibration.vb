@@ -3,8 +3,6 @@ Imports WRDB.Data
 Partial Public Class frmCalibration
     Inherits System.Windows.Forms.Form
 
-    Friend Property Calibration As clsCalibration
-
     Private Sub btnAddSeries_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddSeries.Click
         Calibration.SeriesFormats.Add(New clsSeriesFormat)
 

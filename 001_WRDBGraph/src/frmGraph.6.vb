@@ -330,7 +330,7 @@ Partial Public Class frmGraph
     End Sub
 
     Private Sub mnuToolsGIS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsGIS.Click
-        Dim fileName As String = String.Format("{0}\WRDBGisLib.dll", My.Application.Info.DirectoryPath)
+        Dim fileName As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "WRDBGis.exe")
         If My.Computer.FileSystem.FileExists(fileName) = False Then
             WarningMsg("The WRDB GIS libraries were not found in the application folder. You need to use the WRDB application version of Graph to display GIS maps.", "", Nothing, False, "WRDB Warning")
         Else

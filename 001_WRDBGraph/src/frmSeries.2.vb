@@ -5,8 +5,6 @@ Imports ZedGraph
 Partial Public Class frmSeries
     Inherits System.Windows.Forms.Form
 
-    Private Property dgvSeries As DGVEditor
-
 #Region "Events"
 
     Private Sub mnuBuildCalibrate_Click(sender As System.Object, e As System.EventArgs) Handles mnuToolsBuildCalibrate.Click

@@ -440,7 +440,7 @@ Public Class clsGraphTab
             End If
         Next
         For Each o As GraphObj In Tab.Zed.GraphPane.GraphObjList
-            If o.Tag Is Nothing Then z.GraphPane.GraphObjList.Add(o.Clone)
+            If o.Tag Is Nothing Then z.GraphPane.GraphObjList.Add(CType(CType(o, ICloneable).Clone, GraphObj))
         Next
         t.ZoomExtents(Nothing, Nothing)
         Return t

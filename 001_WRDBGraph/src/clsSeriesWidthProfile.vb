@@ -267,7 +267,7 @@ Friend Class clsSeriesWidthProfile
                                 'Don't want duplicate points (sorted list cannot handle this),
                                 'so we will "tweak" the LEW_Pct a little bit such that they end up being separate
                                 'points on the plot.
-                                LEW_Pct = MathF.BitIncrement(CSng(LEW_Pct))
+                                LEW_Pct = BitConverter.ToSingle(BitConverter.GetBytes(BitConverter.ToInt32(BitConverter.GetBytes(CSng(LEW_Pct)), 0) + 1), 0)
                             Loop
                             LSPoints.Add(CSng(LEW_Pct), CSng(Result))
 

@@ -2,6 +2,7 @@ Imports System.Windows.Forms
 
 Public Module ExtensionMethods
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub DoubleBuffered(ByVal tbl As TableLayoutPanel, ByVal setting As Boolean)
         Try
             ' DoubleBuffered is protected on Control, so only reflection with NonPublic can set

@@ -579,7 +579,7 @@ Public Class clsImportAquarius
 			Await wc.DownloadFileTaskAsync(urlobj, DestinationFile)
 			Dim ds As New DataSet()
 			If RemoveNamespaces Then
-				Dim xmlText As String = Await File.ReadAllTextAsync(DestinationFile)
+				Dim xmlText As String = File.ReadAllText(DestinationFile)
 				Dim pattern As String = "(</?)(\w+:)"
 				Dim xmlThatDataSetLikes As String = Regex.Replace(xmlText, pattern, "$1")
 				Dim xmlReader As New StringReader(xmlThatDataSetLikes)
@@ -706,7 +706,7 @@ Public Class clsImportAquarius
 								Dim dsV2 As DataSet = Await DownloadXMLAsync(wc, url)
 								If dsV2.Tables.Contains("TimeSeriesPoint") Then
 									Dim dtV2 As DataTable = dsV2.Tables("TimeSeriesPoint")
-									tran = Await db.BeginTransactionAsync
+									tran = db.BeginTransaction
 									For Each drv2 As DataRow In dtV2.Rows
 										ct.ThrowIfCancellationRequested()
 										Dim d As Double = TestNull(Double.Parse(drv2("Value"), CultureInfo.InvariantCulture), Double.NaN)
@@ -735,12 +735,12 @@ Public Class clsImportAquarius
 											If ProgressForm?.IsCancelled Or ct.IsCancellationRequested Then
 												AppendLog($"Import cancelled by user while importing {key} to {WRDBTable}. Although some records may have been imported, the transaction for this operation will be rolled back.")
 												ErrorsOccurred = True
-												Await tran.RollbackAsync
+												tran.Rollback()
 												Return False
 											End If
 										End If
 									Next
-									Await tran.CommitAsync
+									tran.Commit()
 									dtV2 = Nothing
 								End If
 								dsV2.Dispose()
@@ -786,7 +786,7 @@ Public Class clsImportAquarius
 										Dim xds = Await DownloadXMLAsync(wc, url)
 										If xds.Tables.Contains("TimeSeriesPoint") Then
 											Dim xdt = xds.Tables("TimeSeriesPoint")
-											tran = Await db.BeginTransactionAsync
+											tran = db.BeginTransaction
 											Dim TotalSamples2 As Integer = 0
 											For Each xdr2 As DataRow In xdt.Rows
 												Dim dt As Date = TestNull(Date.Parse(xdr2.GetChildRows("TimeSeriesPoint_Timestamp")(0).GetChildRows("Timestamp_DateTimeOffset")(0)("DateTime"), CultureInfo.InvariantCulture), Date.MinValue)
@@ -849,13 +849,13 @@ Public Class clsImportAquarius
 													If ProgressForm?.IsCancelled Or ct.IsCancellationRequested Then
 														AppendLog($"Import cancelled by user while importing {key} to {WRDBTable}. Although some records may have been imported, the transaction for this operation will be rolled back.")
 														ErrorsOccurred = True
-														Await tran.RollbackAsync
+														tran.Rollback()
 														Return False
 													End If
 												End If
 											Next
 											progDetail.Report(New clsProgress("Committing Aquarius transaction...", True))
-											Await tran.CommitAsync
+											tran.Commit()
 											xdt = Nothing
 										End If
 										xds.Dispose()
@@ -882,7 +882,7 @@ Public Class clsImportAquarius
 						ct.ThrowIfCancellationRequested()
 
 						progDetail.Report(New clsProgress("Updating support tables...", True))
-						tran = Await db.BeginTransactionAsync
+						tran = db.BeginTransaction
 						' Update Stations table..
 						Dim loc As clsAquariusLocation = dictLocations(AquariusLID)
 						sql = $"IF EXISTS (SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Stations)} Stations WHERE Station_ID={Project.DB.SQLTextString(WRDB_Station_ID, 25)}) {vbCrLf}" &
@@ -939,7 +939,7 @@ Public Class clsImportAquarius
 						End Try
 						param = Nothing
 
-						Await tran.CommitAsync
+						tran.Commit()
 					Next
 
 					If Not DeleteBeforeDate = Nothing Then
@@ -957,7 +957,7 @@ Public Class clsImportAquarius
 						Case enumAPIVer.V2, enumAPIVer.V2021_1
 							dictGrades = Grades(wc)
 					End Select
-					tran = Await db.BeginTransactionAsync
+					tran = db.BeginTransaction
 					'Grades...
 					For Each item In dictGrades
 						ct.ThrowIfCancellationRequested()
@@ -989,8 +989,8 @@ Public Class clsImportAquarius
 									$"{Project.DB.SQLTextString(item.Value.Description, 30)})"
 						Await Project.DB.ExecuteNonQueryAsync(sql, tran)
 					Next
-					Await tran.CommitAsync
-					Await tran.DisposeAsync
+					tran.Commit()
+					tran.Dispose()
 
 					Project.UpdateTrackingRecord(WRDBTable, Project.GetRecordCount(WRDBTable), True)
 					AppendLog($"Imported {CurrentImportRecord} new records to {WRDBProjectName}/{WRDBTable}.")

@@ -110,7 +110,7 @@ Public Class frmCalcMissing
     Private Sub frmCalcMissing_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         ' These values are read back by GetControlValues on the next load.
-        SetControlValues("WRDBTasks", Me)
+        SaveControlValues("WRDBTasks", Me)
 
     End Sub
 
@@ -189,13 +189,13 @@ Public Class frmCalcMissing
 
                     Select Case frmSelectOption.SelectOption(Me, "Calculate Missing Records", $"WARNING! {NumToDelete:N0} records were found in the Working table ({ActiveTableName}) that have the specified QCode ({QCode.Trim}). Before computing all values and adding them to the Working table, what do you want to do?", "Use this option for remainder of session", {"DELETE the existing records and REPLACE them with the new ones", "RETAIN the existing records and APPEND the new ones"})
 
-                        Case frmSelectOption.enumResult.Option2
+                        Case frmSelectOption.enumResult.Button2
 
-                        Case frmSelectOption.enumResult.Option1
+                        Case frmSelectOption.enumResult.Button1
 
                             DeleteFirst = True
 
-                        Case frmSelectOption.enumResult.Skip
+                        Case frmSelectOption.enumResult.Cancel
 
                             Exit Sub
 

@@ -443,7 +443,7 @@ Partial Public Class frmImportScheduled
             ' shown.
             Try
                 Dim proj As New clsProject(Me.cboProjectDest.Text, False)
-                For Each table In proj.GetTableList(clsProject.enumTableTypes.Data_Table, clsProject.enumTableTypes.Link_Table)
+                For Each table In proj.GetTableList(clsProject.enumTableTypes.Working, clsProject.enumTableTypes.Master)
                     Me.cboTableDest.Items.Add(table)
                 Next
                 ' The saved table is restored if the project still has it. Otherwise the first
@@ -458,10 +458,7 @@ Partial Public Class frmImportScheduled
         End If
     End Sub
 
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only if it is attached with AddHandler.
-    ''' </summary>
-    Private Sub cboResampleHydrolynx_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboResampleHydrolynx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboResampleHydrolynx.SelectedIndexChanged
         ' Val reads the leading number, so "15 min" stores 15. Text with no leading digits stores
         ' 0.
         CType(dictImports(Me.cboConnectionName.Text), clsImportHydrolynx).ResampleInterval = CInt(Val(Me.cboResampleHydrolynx.Text))
@@ -522,12 +519,37 @@ Partial Public Class frmImportScheduled
         Me.lblResampleAquarius.Enabled = Me.chkResampleAquarius.Checked
         Me.txtResampleAquarius.Enabled = Me.chkResampleAquarius.Checked
     End Sub
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only if it is attached with AddHandler.
-    ''' </summary>
-    Private Sub chkResampleHydrolynx_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkResampleHydrolynx_CheckedChanged(sender As Object, e As EventArgs) Handles chkResampleHydrolynx.CheckedChanged
         CType(dictImports(Me.cboConnectionName.Text), clsImportHydrolynx).Resample = Me.chkResampleHydrolynx.Checked
         Me.cboResampleHydrolynx.Enabled = Me.chkResampleHydrolynx.Checked
+    End Sub
+    ''' <summary>
+    ''' Opens the missing-data calculation for the destination table with its scheduled settings
+    ''' shown; the settings are kept for the Hydrolynx connection, which calculates missing data
+    ''' after each import when activated.
+    ''' </summary>
+    Private Sub chkMissingHydrolynx_Click(sender As Object, e As EventArgs) Handles chkMissingHydrolynx.Click
+        Dim imp As clsImportHydrolynx = CType(dictImports(Me.cboConnectionName.Text), clsImportHydrolynx)
+        If imp.WRDBProjectName = "" OrElse imp.WRDBTable = "" Then
+            WarningMsg("Select the destination project and table first.", "", Nothing, False, "WRDB Warning")
+            Exit Sub
+        End If
+        Dim prj As New clsProject(imp.WRDBProjectName)
+        Using frm As New frmCalcMissing(prj, imp.WRDBTable, New Progress(Of clsProgress))
+            frm.chkActivate.Visible = True
+            frm.lblScanDays.Visible = True
+            frm.txtScanDays.Visible = True
+            frm.ShowDialog(Me)
+            imp.MissingActivated = frm.chkActivate.Checked
+            imp.MissingMethod = frm.cboMethod.SelectedIndex
+            imp.MissingThreshold = Val(frm.txtThreshold.Text)
+            imp.MissingTimestep = Val(frm.txtTimestep.Text)
+            imp.ExtrapBasis = Val(frm.txtExtrapBasis.Text)
+            imp.ScanDays = Val(frm.txtScanDays.Text)
+            imp.MissingQCode = prj.GetPickList(frm.cboQCodeOut)
+            imp.CheckValues = frm.chkDelete.Checked
+        End Using
+        chkMissingHydrolynx.Checked = imp.MissingActivated
     End Sub
     Private Sub chkWindowsSecurity_CheckedChanged(sender As Object, e As EventArgs) Handles chkWindowsSecurity.CheckedChanged
         ' The credential fields are enabled only while Windows security is unchecked.

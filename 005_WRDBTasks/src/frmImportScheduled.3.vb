@@ -154,7 +154,7 @@ Partial Public Class frmImportScheduled
             ' Only SQL Server and Oracle are offered, because TestConnection handles only those
             ' two types.
             For Each eum As clsDB.enumDBType In [Enum].GetValues(GetType(clsDB.enumDBType))
-                If eum = clsDB.enumDBType.SQLServer OrElse eum = clsDB.enumDBType.ORACLE Then
+                If eum = clsDB.enumDBType.SQL_Server OrElse eum = clsDB.enumDBType.ORACLE Then
                     Dim strDB As String = eum.ToFmt()
                     .Items.Add(strDB)
                 End If
@@ -267,7 +267,7 @@ Partial Public Class frmImportScheduled
             Dim Port As Integer = 0
             Dim PortMsg As String = ""
             Select Case edType
-                Case clsDB.enumDBType.SQLServer
+                Case clsDB.enumDBType.SQL_Server
                     Port = 1433
                 Case clsDB.enumDBType.ORACLE
                     Port = 1521
@@ -276,7 +276,7 @@ Partial Public Class frmImportScheduled
             ' conn is created from the first provider, before objDB is replaced below.
             Using conn As Common.DbConnection = objDB.CreateConnection
                 Select Case objDB.DatabaseType
-                    Case clsDB.enumDBType.SQLServer
+                    Case clsDB.enumDBType.SQL_Server
                         objDB = clsDB.GetDataProvider(edType, strServer, "master", txtUserNameSCADA.Text, txtPswdSCADA.Text, 10)
                         If objDB Is Nothing Then Return False
                         Try

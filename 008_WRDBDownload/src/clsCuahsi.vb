@@ -285,10 +285,6 @@ Public Class clsCuahsi
                 If ds Is Nothing Then Throw New Exception("Error returned from hydroportal; CUAHSI service may be unavailable.", Me.LastException)
                 If ds.Tables.Count = 0 Then Continue For
 
-                'This is a hack for GHCN (needs to be set manually after looking at the XML output)
-                Dim sXml As String = ""
-                ds.ReadXml(New IO.MemoryStream(New ASCIIEncoding().GetBytes(sXml)))
-
                 'Make sure we got some tables
                 If Not Me.ColumnExists(ds, "sitecode", "sitecode_Text") OrElse Not Me.ColumnExists(ds, "variablecode", "variablecode_Text") Then
 

@@ -272,9 +272,10 @@ Public Class clsNwisDv
 
             'If it doesn't exist, download it and save it.
             If dtParameters.Rows.Count = 0 Then
-                dtParameters = Await DownloadDataTable("https://help.waterdata.usgs.gov/code/parameter_cd_query?fmt=" &
+                dtParameters = Await DownloadDataTableRDB("https://help.waterdata.usgs.gov/code/parameter_cd_query?fmt=" &
                 "rdb&group_cd=%")
                 If dtParameters Is Nothing Then Return False
+                dtParameters.TableName = "Parameters"
                 ' The schema is written with the data because ReadXml needs it to rebuild the
                 ' columns on the next run.
                 dtParameters.WriteXml(ParamsExistPath, XmlWriteMode.WriteSchema)

@@ -361,10 +361,12 @@ Public Class clsWQP
                     ' Only the word is removed, so "Fulton County" becomes "Fulton ".
                     County = County.Replace("County", "")
                     HUC10 = ""
-                    ' Coordinate rows are matched to a station by geometry_Id equal to its
-                    ' properties_Id. Fewer than two matching rows makes the index below throw,
-                    ' and this method has no Try, so the exception reaches the caller.
-                    Dim vertSysRows As System.Data.DataRow() = dsStation.Tables("coordinates").Select($"geometry_Id={row.Item("properties_Id")}")
+                    ' Coordinate rows are matched to a station through its feature: the geometry
+                    ' row with the same features_Id, then the coordinates of that geometry. Fewer
+                    ' than two matching rows makes the index below throw, and this method has no
+                    ' Try, so the exception reaches the caller.
+                    Dim GeometryRow As System.Data.DataRow = dsStation.Tables("geometry").Select($"features_Id={row.Item("features_Id")}")(0)
+                    Dim vertSysRows As System.Data.DataRow() = dsStation.Tables("coordinates").Select($"geometry_Id={GeometryRow.Item("geometry_Id")}")
 
                     For cCnt = 0 To 1
                         If cCnt = 0 Then

@@ -782,6 +782,12 @@ Public MustInherit Class clsWebProvider
         If Not URL.ToUpper Like "HTTP?://*" Then
             FullURL = "https://" & FullURL
         End If
+        ' The setting WRDB_WEBSERVICES_URL (environment) sends every request to another base address,
+        ' keeping the host as the first path segment: https://host/path?q becomes {base}host/path?q.
+        Dim BaseURL As String = Environment.GetEnvironmentVariable("WRDB_WEBSERVICES_URL")
+        If Not String.IsNullOrEmpty(BaseURL) Then
+            FullURL = BaseURL.TrimEnd("/"c) & "/" & FullURL.Substring(FullURL.IndexOf("://") + 3)
+        End If
         Try
             ' Timeout is in seconds, so the default of 60 gives one minute. HttpClient rejects a
             ' zero or negative timeout with ArgumentOutOfRangeException.

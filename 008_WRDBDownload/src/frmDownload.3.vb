@@ -22,7 +22,7 @@ Partial Public Class frmDownload
     ''' Downloads are cancelled before settings are saved. The WRDB project and table are saved only
     ''' for a WRDB provider, and they are restored when that source is selected again.
     ''' </summary>
-    Private Sub frmDownload_FormClosing(sender As Object, e As CancelEventArgs)
+    Private Sub frmDownload_FormClosing(sender As Object, e As CancelEventArgs) Handles Me.FormClosing
 
         WebProvider.Cancel()
 

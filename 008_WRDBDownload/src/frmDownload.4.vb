@@ -23,7 +23,7 @@ Partial Public Class frmDownload
     Dim p As New clsProject(lstWRDBProjects.Text, False)
     lstWRDBTables.Items.Clear()
 
-    For Each s As String In Await p.GetTableListAsync(clsProject.enumTableTypes.Master, clsProject.enumTableTypes.Hybrid)
+    For Each s As String In Await p.GetTableListAsync(clsProject.enumTableTypes.Master, clsProject.enumTableTypes.Working)
       lstWRDBTables.Items.Add(s)
     Next
 

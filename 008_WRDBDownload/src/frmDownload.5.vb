@@ -160,7 +160,7 @@ Partial Public Class frmDownload
                 ' Group entries read "key: value", so splitting on ":" passes just the key. For
                 ' example, "00010: Temp" gives "00010", and "(Show All Parameters)" has no colon
                 ' and is passed whole.
-                bSuccess = Await .GetParametersAsync(cboParmGroup.Text.Split(":")(0), txtFilterParmName.Text)
+                bSuccess = Await .GetParametersAsync(cboParmGroup.Text.Split(":"c)(0), txtFilterParmName.Text)
 
                 If bSuccess = False Then
                     If .LastException IsNot Nothing Then

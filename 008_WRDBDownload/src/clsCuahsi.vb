@@ -29,6 +29,7 @@ Public Class clsCuahsi
             '--------------------------------------------------
 
             'Loop through selected series
+            Me.DataCount = 0
             For Each SR As clsSeriesRecord In Me.SelectedSeries
                 ' This is a quick estimate from the catalog's ValueCount, made without downloading
                 ' any values.

@@ -779,7 +779,7 @@ Public MustInherit Class clsWebProvider
     ''' </summary>
     Protected Async Function DownloadWebPage(ByVal URL As String, ByVal FileName As String) As Task(Of Boolean)
         Dim FullURL As String = URL
-        If Not URL.ToUpper Like "HTTP?://*" Then
+        If Not URL.ToUpper Like "HTTP*://*" Then
             FullURL = "https://" & FullURL
         End If
         ' The setting WRDB_WEBSERVICES_URL (environment) sends every request to another base address,

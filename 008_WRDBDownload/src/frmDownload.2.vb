@@ -294,19 +294,19 @@ Partial Public Class frmDownload
 
             spwrData = New StreamWriter(System.IO.Path.Combine(_TempPath, "Data.txt"), False)
             ' Column order here must match the fields written for each data row below.
-            spwrData.WriteLine(ToFmt("Station_ID\tDate_Time\tPCode\tDepth_M\tCCode\tSCode\tLCode\tRCode\tResult"))
+            spwrData.WriteLine(Extensions_String.ToFmt("Station_ID\tDate_Time\tPCode\tDepth_M\tCCode\tSCode\tLCode\tRCode\tResult"))
 
             spwrStations = New StreamWriter(System.IO.Path.Combine(_TempPath, "Stations.txt"), False)
-            spwrStations.WriteLine(ToFmt("Station_ID\tStation_Name\tStation_Type\tCounty_Name\tState\tFIPS_Code\tAgency\tAgency_Name\tLatitude\tLongitude\tElevation\tRemarks\tOther\tEcoRegion\tBasin_Name\tHUC\tReach_ID\tBranch_ID\tDr_Area"))
+            spwrStations.WriteLine(Extensions_String.ToFmt("Station_ID\tStation_Name\tStation_Type\tCounty_Name\tState\tFIPS_Code\tAgency\tAgency_Name\tLatitude\tLongitude\tElevation\tRemarks\tOther\tEcoRegion\tBasin_Name\tHUC\tReach_ID\tBranch_ID\tDr_Area"))
 
             spwrAgencies = New StreamWriter(System.IO.Path.Combine(_TempPath, "Agencies.txt"), False)
-            spwrAgencies.WriteLine(ToFmt("Agency\tAgency_Name"))
+            spwrAgencies.WriteLine(Extensions_String.ToFmt("Agency\tAgency_Name"))
 
             spwrPCodes = New StreamWriter(System.IO.Path.Combine(_TempPath, "PCodes.txt"), False)
-            spwrPCodes.WriteLine(ToFmt("PCode\tAnal_Name\tUnits\tWQX_CharacteristicName\tWQX_ResultSampFraction\tWQX_ResultMeasureUnit"))
+            spwrPCodes.WriteLine(Extensions_String.ToFmt("PCode\tAnal_Name\tUnits\tWQX_CharacteristicName\tWQX_ResultSampFraction\tWQX_ResultMeasureUnit"))
 
             spwrValidation = New StreamWriter(System.IO.Path.Combine(_TempPath, "Validation.txt"), False)
-            spwrValidation.WriteLine(ToFmt("Field_Name\tValid_Value"))
+            spwrValidation.WriteLine(Extensions_String.ToFmt("Field_Name\tValid_Value"))
 
             Dim StationIDs As New List(Of String)
             Dim sPCodes As New List(Of String)
@@ -353,7 +353,7 @@ Partial Public Class frmDownload
                         ' Rows left with an empty station or PCode are not written, but they are
                         ' still counted in _DataCount.
                         If Not (String.IsNullOrEmpty(dr.StationID) Or String.IsNullOrEmpty(dr.PCode)) Then
-                            spwrData.WriteLine(ToFmt($"{dr.StationID}\t{dr.DateTime}\t{dr.PCode}\t{TestNull(dr.DepthM, DBNull.Value)}\t{dr.CCode}\t{dr.SCode}\t{dr.LCode}\t{dr.RCode}\t{TestNull(dr.Result, "")}"))
+                            spwrData.WriteLine(Extensions_String.ToFmt($"{dr.StationID}\t{dr.DateTime}\t{dr.PCode}\t{TestNull(dr.DepthM, DBNull.Value)}\t{dr.CCode}\t{dr.SCode}\t{dr.LCode}\t{dr.RCode}\t{TestNull(dr.Result, "")}"))
                         End If
 
                         _DataCount += 1
@@ -378,7 +378,7 @@ Partial Public Class frmDownload
                 Dim sr As clsWebProvider.clsStation = WebProvider.dictStations(station_id)
                 ' The Station_ID column holds the mapped ID, keyed by the downloaded ID, so
                 ' station rows use the same IDs as data rows.
-                spwrStations.WriteLine(ToFmt($"{UserStationsDict(sr.StationID)}\t{sr.StationName}\t{sr.StationType}\t{sr.CountyName}\t{sr.State}\t{sr.FIPSCode}\t{sr.AgencyCode}\t{sr.AgencyName}\t{sr.Latitude}\t{sr.Longitude}\t{sr.Elevation}\t{sr.Remarks}\t{sr.Other}\t{sr.EcoRegion}\t{sr.BasinName}\t{sr.HUC}\t{sr.ReachID}\t{sr.BranchID}\t{sr.DrArea}"))
+                spwrStations.WriteLine(Extensions_String.ToFmt($"{UserStationsDict(sr.StationID)}\t{sr.StationName}\t{sr.StationType}\t{sr.CountyName}\t{sr.State}\t{sr.FIPSCode}\t{sr.AgencyCode}\t{sr.AgencyName}\t{sr.Latitude}\t{sr.Longitude}\t{sr.Elevation}\t{sr.Remarks}\t{sr.Other}\t{sr.EcoRegion}\t{sr.BasinName}\t{sr.HUC}\t{sr.ReachID}\t{sr.BranchID}\t{sr.DrArea}"))
 
                 ' Agencies come only from stations that have data written, and each code must be a
                 ' key in dictAgencies.
@@ -400,7 +400,7 @@ Partial Public Class frmDownload
 
             For Each a As String In Agencies
                 Dim sr As clsWebProvider.clsAgency = WebProvider.dictAgencies(a)
-                spwrAgencies.WriteLine(ToFmt($"{sr.AgencyCode}\t{sr.AgencyName}"))
+                spwrAgencies.WriteLine(Extensions_String.ToFmt($"{sr.AgencyCode}\t{sr.AgencyName}"))
                 WriteProgress(Me, "Saving data...")
             Next a
 
@@ -413,7 +413,7 @@ Partial Public Class frmDownload
             For Each p As String In sPCodes
                 Dim pr As clsWebProvider.clsParameter = WebProvider.dictParameters(p)
                 ' The PCode column holds the upper-cased mapped code, matching the data rows.
-                spwrPCodes.WriteLine(ToFmt($"{UserParametersDict(pr.ParmID)(0).ToUpper}\t{pr.ParmName}\t{pr.Units}\t{pr.WQX_CharacteristicName}\t{pr.WQX_ResultSampFraction}\t{pr.WQX_ResultMeasureUnit}"))
+                spwrPCodes.WriteLine(Extensions_String.ToFmt($"{UserParametersDict(pr.ParmID)(0).ToUpper}\t{pr.ParmName}\t{pr.Units}\t{pr.WQX_CharacteristicName}\t{pr.WQX_ResultSampFraction}\t{pr.WQX_ResultMeasureUnit}"))
                 WriteProgress(Me, "Saving data...")
             Next p
 
@@ -424,7 +424,7 @@ Partial Public Class frmDownload
 
             ' Every collected validation entry is written, not only those for the selected data.
             For Each v As clsWebProvider.clsValidate In WebProvider.dictValidates.Values
-                spwrValidation.WriteLine(ToFmt($"{v.FieldName}\t{v.ValidValue}"))
+                spwrValidation.WriteLine(Extensions_String.ToFmt($"{v.FieldName}\t{v.ValidValue}"))
                 WriteProgress(Me, "Saving data...")
             Next v
 

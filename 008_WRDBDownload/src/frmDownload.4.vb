@@ -7,7 +7,7 @@ Imports GMap.NET.WindowsForms.ToolTips
 Imports Microsoft.Win32
 
 Imports WRDB.Data
-Imports WRDB.Data.clsWebProvider
+Imports WRDB.Download.clsWebProvider
 Imports WRDB.Controls
 Imports WRDB.Controls.MyListView
 Imports WRDB.Controls.ucBusy

@@ -51,7 +51,7 @@ Partial Public Class frmDownload
                 Select Case WebProvider.ProviderType
                     Case enumProviderType.Cuahsi
 
-                        For Each lstData In WebProvider.dictNetworks.Values
+                        For Each lstData As clsWebProvider.clsServiceInfo In WebProvider.dictNetworks.Values
                             lvNetworks.AddRow(lstData.NetworkName, lstData.Title)
                             lstData = Nothing 'just to clear the variable, otherwise it gives a warning
                         Next
@@ -292,7 +292,7 @@ Partial Public Class frmDownload
 
             End With
 
-            For Each lstData In WebProvider.dictStations.Values
+            For Each lstData As clsWebProvider.clsStation In WebProvider.dictStations.Values
                 Dim Stn As clsWebProvider.clsStation = DirectCast(lstData, clsWebProvider.clsStation)
                 If WebProvider.ProviderType = enumProviderType.Ncdc Then
                     If lstData.StationID.Trim <> "" Then

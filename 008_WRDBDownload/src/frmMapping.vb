@@ -190,7 +190,7 @@ Public Class frmMapping
             UpdateLabels(dg)
 
         Catch ex As Exception
-            ErrorMsg("", ex, Nothing)
+            frmError.ErrorMsg("", ex, Nothing)
         End Try
     End Sub
 
@@ -210,7 +210,7 @@ Public Class frmMapping
             dt = Nothing
             UpdateLabels(CType(CType(sender, ContextMenuStrip).SourceControl, DataGridView))
         Catch ex As Exception
-            ErrorMsg("", ex, Nothing)
+            frmError.ErrorMsg("", ex, Nothing)
         End Try
     End Sub
 
@@ -275,7 +275,7 @@ Public Class frmMapping
                 End If
             End With
         Catch ex As Exception
-            ErrorMsg("", ex, Nothing)
+            frmError.ErrorMsg("", ex, Nothing)
         End Try
     End Sub
 
@@ -302,7 +302,7 @@ Public Class frmMapping
         Try
             SaveWindowPos(REGAPP, Me)
         Catch ex As Exception
-            ErrorMsg("", ex, Nothing)
+            frmError.ErrorMsg("", ex, Nothing)
         End Try
     End Sub
 
@@ -440,7 +440,7 @@ Public Class frmMapping
                         ' Station records are "code" + tab + "name", and parameter records add a
                         ' tab and the units. A record with too few fields throws, and
                         ' InitializeAsync returns False.
-                        Dim aRecord() As String = rec.Split(vbTab, StringSplitOptions.None)
+                        Dim aRecord() As String = rec.Split({vbTab}, StringSplitOptions.None)
                         If Index = 1 Then
                             .Rows.Add(True, aRecord(0), Strings.Left(aRecord(1), 60))
                         Else
@@ -515,7 +515,7 @@ Public Class frmMapping
             Return True
 
         Catch ex As Exception
-            ErrorMsg("", ex, Nothing)
+            frmError.ErrorMsg("", ex, Nothing)
             Return False
         End Try
 

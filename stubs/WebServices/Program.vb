@@ -124,11 +124,11 @@ Public Class Server
         Return Nothing
     End Function
 
-    ''' <summary>Every value of a query key, whether repeated or comma-separated.</summary>
-    Private Shared Function Values(q As Specialized.NameValueCollection, key As String) As List(Of String)
+    ''' <summary>Every value of a query key, repeated or (when Separated) comma-separated.</summary>
+    Private Shared Function Values(q As Specialized.NameValueCollection, key As String, Optional Separated As Boolean = True) As List(Of String)
         Dim lst As New List(Of String)
         For Each v In If(q.GetValues(key), {})
-            lst.AddRange(v.Split(","c).Select(Function(s) s.Trim).Where(Function(s) s <> ""))
+            lst.AddRange(If(Separated, v.Split(","c), {v}).Select(Function(s) s.Trim).Where(Function(s) s <> ""))
         Next
         Return lst
     End Function
@@ -202,7 +202,7 @@ Public Class Server
             Case "/data/summary/monitoringlocation/search"
                 type = "application/json"
                 Dim box = ParseBox(q("bBox"), True)
-                Dim provs = Values(q, "providers")
+                Dim provs = Values(q, "providers", False)
                 Dim feats As New JArray
                 For Each st In Src(Stations, "WQP").Where(Function(s) (box Is Nothing OrElse box.Contains(s)) AndAlso (provs.Count = 0 OrElse provs.Contains(s("Network"))))
                     feats.Add(New JObject(New JProperty("type", "Feature"),
@@ -215,12 +215,12 @@ Public Class Server
                 Next
                 Return New JObject(New JProperty("type", "FeatureCollection"), New JProperty("features", feats)).ToString
             Case "/data/result/search"
-                Dim codes = Values(q, "characteristicName")
-                For Each grp In Values(q, "characteristicType")
+                Dim codes = Values(q, "characteristicName", False)
+                For Each grp In Values(q, "characteristicType", False)
                     codes.AddRange(Src(Parameters, "WQP").Where(Function(r) r("Group") = grp).Select(Function(r) r("Code")))
                 Next
                 If q("characteristicType") IsNot Nothing AndAlso codes.Count = 0 Then codes.Add(vbNullChar)
-                Return WQX(Filter("WQP", Values(q, "siteid"), codes, ParseDate(q("startDateLo"), "MM-dd-yyyy"), ParseDate(q("startDateHi"), "MM-dd-yyyy")))
+                Return WQX(Filter("WQP", Values(q, "siteid", False), codes, ParseDate(q("startDateLo"), "MM-dd-yyyy"), ParseDate(q("startDateHi"), "MM-dd-yyyy")))
         End Select
         Return Nothing
     End Function
@@ -282,7 +282,7 @@ Public Class Server
             Case "/result/search"
                 Dim codes = Src(Parameters, "WQP").Where(Function(r) q("characteristicType") Is Nothing OrElse r("Group") = q("characteristicType")).Select(Function(r) r("Code")).ToList
                 If codes.Count = 0 Then codes.Add(vbNullChar)
-                Return WQX(Filter("WQP", Values(q, "siteid"), codes, ParseDate(q("startDateLo"), "MM-dd-yyyy"), ParseDate(q("startDateHi"), "MM-dd-yyyy")))
+                Return WQX(Filter("WQP", Values(q, "siteid", False), codes, ParseDate(q("startDateLo"), "MM-dd-yyyy"), ParseDate(q("startDateHi"), "MM-dd-yyyy")))
         End Select
         Return Nothing
     End Function

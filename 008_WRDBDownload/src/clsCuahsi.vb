@@ -29,6 +29,7 @@ Public Class clsCuahsi
             '--------------------------------------------------
 
             'Loop through selected series
+            Me.DataCount = 0
             For Each SR As clsSeriesRecord In Me.SelectedSeries
                 ' This is a quick estimate from the catalog's ValueCount, made without downloading
                 ' any values.
@@ -284,10 +285,6 @@ Public Class clsCuahsi
                 ' wrapper.
                 If ds Is Nothing Then Throw New Exception("Error returned from hydroportal; CUAHSI service may be unavailable.", Me.LastException)
                 If ds.Tables.Count = 0 Then Continue For
-
-                'This is a hack for GHCN (needs to be set manually after looking at the XML output)
-                Dim sXml As String = ""
-                ds.ReadXml(New IO.MemoryStream(New ASCIIEncoding().GetBytes(sXml)))
 
                 'Make sure we got some tables
                 If Not Me.ColumnExists(ds, "sitecode", "sitecode_Text") OrElse Not Me.ColumnExists(ds, "variablecode", "variablecode_Text") Then

@@ -106,7 +106,7 @@ Public Class clsWRDB
 			End If
 		End With
 
-		RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf DomainExceptionHandler
+		RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf UnhandledExceptionHandler
 	End Sub
 
 #Region "Updates"

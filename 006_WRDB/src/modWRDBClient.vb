@@ -14,8 +14,8 @@ Module modWRDBClient
 
         ' These settings must be applied before any window is created.
         ' SetCompatibleTextRenderingDefault throws if one already exists.
+        ' .NET Framework has no Application.SetHighDpiMode, so the DPI mode is left to the system.
         Application.EnableVisualStyles()
-        Application.SetHighDpiMode(HighDpiMode.SystemAware)
         Application.SetCompatibleTextRenderingDefault(False)
 
         MainWRDB = New clsWRDB

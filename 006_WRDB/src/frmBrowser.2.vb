@@ -319,7 +319,7 @@ Partial Public Class frmBrowser
     End Sub
 
 
-    Private Async Sub dgvBrowser_AfterContextMenu(sender As Object, e As ContextMenuEventArgs)
+    Private Async Sub dgvBrowser_AfterContextMenu(sender As Object, e As ContextMenuEventArgs) Handles dgvBrowser.AfterContextMenu
         With dgBrowser
             Select Case e.ContextMenuType
                 Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteSelectedRows

@@ -22,7 +22,7 @@ Partial Public Class frmMain
         mruMenuGIS.LoadFromRegistry()
 
         frmToolbar.GetToolbarSettings(tbMain)
-        Dim LastGIS As String = GetSetting("WRDB6", "General", "tbGIS", "")
+        Dim LastGIS As String = GetSetting("WRDB6", "General", tbGIS.Name, "")
         If LastGIS <> "" Then tbGIS_LastClicked = tbGIS.DropDownItems(LastGIS)
 
         tmrMessages.Interval = MessageTimerMinutes * 60000
@@ -71,7 +71,6 @@ Partial Public Class frmMain
         If Project IsNot Nothing Then mruMenuTable?.SaveToRegistry(MRUREGISTRY & "\" & Project.Name)
         mruMenuGraph?.SaveToRegistry()
         mruMenuGIS?.SaveToRegistry()
-        If tbGIS_LastClicked IsNot Nothing Then SaveSetting("WRDB6", "General", "tbGIS", tbGIS_LastClicked.Name)
         SaveWindowPos("WRDB6", Me)
         ScriptDirWatcher?.Dispose()
         MainWRDB.RaiseFormClosed()

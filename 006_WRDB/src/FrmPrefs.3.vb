@@ -542,7 +542,7 @@ Partial Public Class frmPrefs
                 End Try
         End Select
     End Sub
-    Private Sub txtProjectPassword_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtProjectPassword_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtProjectPassword.Validating
 
         txtProjectPassword.Text = txtProjectPassword.Text.Trim
 

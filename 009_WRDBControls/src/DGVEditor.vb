@@ -1387,7 +1387,7 @@ Public Class DGVEditor
                     Dim miCount As Integer
                     Dim mdMin, mdMax As Double
                     modProbability.CalcStats(NumberArr.ToArray, mdSum, mdAvg, mdSdev, miCount, mdMin, mdMax)
-                    System.Windows.Forms.MessageBox.Show(ToFmt(String.Format("Count:\t{0:N0}\nSum:\t{1:N3}\nMean:\t{2:N3}\nStd Dev:\t{3:N3}\nMin:\t{4:N3}\nMax:\t{5:N3}", miCount, mdSum, mdAvg, mdSdev, mdMin, mdMax)), "Statistics", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    System.Windows.Forms.MessageBox.Show((String.Format("Count:\t{0:N0}\nSum:\t{1:N3}\nMean:\t{2:N3}\nStd Dev:\t{3:N3}\nMin:\t{4:N3}\nMax:\t{5:N3}", miCount, mdSum, mdAvg, mdSdev, mdMin, mdMax)).ToFmt, "Statistics", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 RaiseEvent AfterContextMenu(Me, cea)
             Catch ex As Exception

@@ -149,7 +149,7 @@ Public Class clsExternalData : Implements IDisposable
                 Else
                     SQLType = enumSQLType.Import
                     Select Case clsConnections.ConnectionInfo(ConnectionName).DatabaseType()
-                        Case clsDB.enumDBType.SQLSERVER
+                        Case clsDB.enumDBType.SQL_Server
                             If ActiveProject.DB.DatabaseType() = clsConnections.ConnectionInfo(ConnectionName).DatabaseType() Then
                                 If ActiveProject.HasTablePermissions Then SQLType = enumSQLType.ViewMapped 'SQL Server allows DB links between databases
                             End If
@@ -162,7 +162,7 @@ Public Class clsExternalData : Implements IDisposable
             If ActiveProject IsNot Nothing Then 'When Project is specified
                 SQLType = enumSQLType.ImportBypass 'Assume import for all except specific databases
                 Select Case clsConnections.ConnectionInfo(ConnectionName).DatabaseType()
-                    Case clsDB.enumDBType.SQLSERVER 'SQL Server allows data linking
+                    Case clsDB.enumDBType.SQL_Server 'SQL Server allows data linking
                         If ActiveProject.DB.DatabaseType() = clsConnections.ConnectionInfo(ConnectionName).DatabaseType() Then
                             SQLType = enumSQLType.ViewBypass
                         End If
@@ -203,12 +203,12 @@ Public Class clsExternalData : Implements IDisposable
         ' built.
         For i As Integer = 0 To astrWRDBFields.Length - 1
             If i <= TableMapInfo.alFieldNames.Count - 1 AndAlso TableMapInfo.alFieldNames(i) <> "(None)" Then
-                Dim CastAs As clsDB.enumCastType = enumCastType.None
+                Dim CastAs As clsDB.enumCastType? = Nothing
                 Select Case astrWRDBFields(i)
                     Case "Date_Time", "Create_Update" : CastAs = enumCastType.DateTime
-                    Case "Result", "LEW_Pct", "Depth_M" : CastAs = enumCastType.Numeric
+                    Case "Result", "LEW_Pct", "Depth_M" : CastAs = enumCastType.Number
                     Case "Track_ID" : CastAs = enumCastType.Number
-                    Case "Validated" : CastAs = enumCastType.Bit
+                    Case "Validated" : CastAs = enumCastType.Boolean_
                     Case "Date" : strDateField = CStr(TableMapInfo.alFieldNames(i)) : Continue For
                     Case "Year_Month (YYYYMM)" : strTimeFieldNumber = CStr(TableMapInfo.alFieldNames(i)) : Continue For
                     Case "Day of Month" : strTimeField = CStr(TableMapInfo.alFieldNames(i)) : Continue For
@@ -241,7 +241,7 @@ Public Class clsExternalData : Implements IDisposable
                         dctFieldSelect.Add(astrWRDBFields(2), TableMapInfo.alFieldNames(i)) 'Flag that date has been selected
                         Continue For
                 End Select
-                strFieldSelection &= String.Format("{0}{1} AS {2}", IIf(strFieldSelection = "", "", ", "), DB.SQLCastAs(CStr(TableMapInfo.alFieldNames(i)), CastAs), astrWRDBFields(i))
+                strFieldSelection &= String.Format("{0}{1} AS {2}", IIf(strFieldSelection = "", "", ", "), If(CastAs.HasValue, DB.SQLCastAs(CStr(TableMapInfo.alFieldNames(i)), CastAs.Value), CStr(TableMapInfo.alFieldNames(i))), astrWRDBFields(i))
                 dctFieldSelect.Add(astrWRDBFields(i), TableMapInfo.alFieldNames(i)) 'Flag that field has been selected
             Else
                 'User didn't select a field to map, so add value for that field
@@ -544,7 +544,7 @@ Public Class clsExternalData : Implements IDisposable
                                                 ' "Distance" are skipped.
                                                 Case enumDataType.Arc, enumDataType.Generic, enumDataType.GWDB, enumDataType.IonData
                                                     Dim StationIDName As String = GetItem(Me.ActiveDataSource, dctFields, "Station_ID")
-                                                    For Each ParameterName In Me.ActiveDataSource.PCodes
+                                                    For Each ParameterName As String In Me.ActiveDataSource.PCodes
                                                         If Me.ActiveDataSource.IsWRDBField(ParameterName) Or ParameterName.StartsWith("Distance", StringComparison.OrdinalIgnoreCase) Then
                                                             Continue For
                                                         End If
@@ -677,7 +677,7 @@ Public Class clsExternalData : Implements IDisposable
                                                 RaiseEvent Progress(ActiveDB, -1, 100, $"Reading data ({idx:N0} records so far)...", True)
                                             End If
                                             If Me.IsCancelled Then
-                                                TX.Close(clsWRDBTable.enumEndTransaction.RollbackTransaction, False) 'We have to complete the transaction since it is tied to the rsData variable
+                                                TX.Close(clsWRDBTable.enumEndTransaction.Rollback, False) 'We have to complete the transaction since it is tied to the rsData variable
                                                 Return (Nothing, Nothing)
                                             End If
                                         Loop
@@ -691,7 +691,7 @@ Public Class clsExternalData : Implements IDisposable
                             End Try
                         End If
                         ' The second argument passes CreatePermanent along with the commit.
-                        TX.Close(clsWRDBTable.enumEndTransaction.CommitTransaction, Me.CreatePermanent)
+                        TX.Close(clsWRDBTable.enumEndTransaction.Commit, Me.CreatePermanent)
                     End Using
                 Case enumSQLType.ViewMapped 'SQL Server; create view in current project 
                     ' The view name is prefix, connection name, "_" and table connection name.
@@ -839,7 +839,7 @@ Public Class clsExternalData : Implements IDisposable
                                             Select Case Me.ActiveDataSource.DataType
                                                 Case enumDataType.Arc, enumDataType.Generic, enumDataType.GWDB, enumDataType.IonData
                                                     Dim StationIDName As String = GetItem(Me.ActiveDataSource, dctFields, "Station_ID")
-                                                    For Each ParameterName In Me.ActiveDataSource.PCodes
+                                                    For Each ParameterName As String In Me.ActiveDataSource.PCodes
                                                         If Me.ActiveDataSource.IsWRDBField(ParameterName) Or ParameterName.StartsWith("Distance", StringComparison.OrdinalIgnoreCase) Then
                                                             Continue For
                                                         End If
@@ -944,7 +944,7 @@ Public Class clsExternalData : Implements IDisposable
                                                 RaiseEvent Progress(ActiveDB, -1, 100, $"Reading data ({idx:N0} records so far)...", True)
                                             End If
                                             If Me.IsCancelled Then
-                                                TX.Close(clsWRDBTable.enumEndTransaction.RollbackTransaction, False) 'We have to complete the transaction since it is tied to the rsData variable
+                                                TX.Close(clsWRDBTable.enumEndTransaction.Rollback, False) 'We have to complete the transaction since it is tied to the rsData variable
                                                 Return (Nothing, Nothing)
                                             End If
                                         Loop
@@ -956,7 +956,7 @@ Public Class clsExternalData : Implements IDisposable
                                 Return (Nothing, Nothing)
                             End Try
                         End If
-                        TX.Close(clsWRDBTable.enumEndTransaction.CommitTransaction, Me.CreatePermanent)
+                        TX.Close(clsWRDBTable.enumEndTransaction.Commit, Me.CreatePermanent)
                     End Using
                 Case enumSQLType.ViewMapped 'SQL Server; create view in current project 
                     ' Project stays Nothing in this branch; only the view name is returned.

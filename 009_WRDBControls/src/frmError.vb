@@ -216,7 +216,7 @@ Public Class frmError
         Extensions_Form.DisableFormInteraction(Me)
         Me.UseWaitCursor = True
 
-        Dim aiAssist As New clsAIAssistant(clsAIAssistant.enumAIType.PythonError, Nothing, "", "")
+        Dim aiAssist As New clsAIAssistant(clsAIAssistant.enumAIType.Errors, Nothing, "", "")
 
         Dim ErrorLine As String = "Python error in: "
         Dim FileDetail As String = ""

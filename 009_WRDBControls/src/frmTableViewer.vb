@@ -79,9 +79,9 @@ Public Class frmTableViewer
 
             Dim blobType As Data.clsBlob.enumBlobType = Data.clsBlob.BlobType(sBlobType)
             Select Case blobType
-                ' This depends on the enum order. Every type from BLOB_WRDB through BLOB_TSF gets
-                ' the "tsf" extension.
-                Case Data.clsBlob.enumBlobType.BLOB_WRDB To Data.clsBlob.enumBlobType.BLOB_TSF
+                ' This depends on the enum order. Every series type, TimeSeriesOffset through
+                ' ValueSeries, gets the "tsf" extension.
+                Case Data.clsBlob.enumBlobType.TimeSeriesOffset To Data.clsBlob.enumBlobType.ValueSeries
                     sBlobType = "tsf"
             End Select
 
@@ -159,7 +159,6 @@ Public Class frmTableViewer
                 Dim fbd As New FolderBrowserDialog
                 With fbd
                     .Description = "Select the folder containing all the files to be imported"
-                    .UseDescriptionForTitle = True
                     .ShowNewFolderButton = False
                 End With
                 If fbd.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
@@ -175,8 +174,8 @@ Public Class frmTableViewer
                         If My.Computer.FileSystem.FileExists(sFilenameFull) Then
                             Dim d2 As Double = Double.NaN
                             ' Every import goes into the selected cell's column and is always
-                            ' loaded as JPG, whatever type was resolved above.
-                            .Item(.SelectedCells.Item(0).ColumnIndex, i).Value = Data.clsBlob.LoadBlob(Data.clsBlob.enumBlobType.BLOB_JPG, sFilenameFull, #12:00:00 PM#, 0, d2)
+                            ' loaded as a plain file, whatever type was resolved above.
+                            .Item(.SelectedCells.Item(0).ColumnIndex, i).Value = Data.clsBlob.LoadBlob(Data.clsBlob.enumBlobType.File, sFilenameFull, #12:00:00 PM#, 0, d2)
                         End If
                     End If
                 Next

@@ -1,0 +1,110 @@
+Imports System.Threading
+Imports Xunit
+Imports WRDB.Controls
+
+''' <summary>
+''' Dialogs of WRDB.Controls under Xvfb: each runs on an STA thread, and a timer acts as the user inside the modal loop.
+''' </summary>
+Public Class FormTests
+
+    Private Shared Sub RunSta(action As Action)
+        Dim err As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    action()
+                                Catch ex As Exception
+                                    err = ex
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If err IsNot Nothing Then Throw New Exception(err.Message, err)
+    End Sub
+
+    ''' <summary>
+    ''' Calls act with the first open form of type T (once), from a timer running in the dialog's modal loop.
+    ''' </summary>
+    Private Shared Function ActOn(Of T As Form)(act As Action(Of T)) As System.Windows.Forms.Timer
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                 If f Is Nothing OrElse Not f.Visible Then Exit Sub
+                                 tmr.Stop()
+                                 act(f)
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    Private Shared Function Find(Of T As Control)(f As Form, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub SelectOption_ReturnsTheClickedButton_AndRemembersItWhenAsked()
+        RunSta(Sub()
+                   Dim caption As String = "Pick " & Guid.NewGuid.ToString("N")
+                   ActOn(Of frmSelectOption)(Sub(f) Find(Of Button)(f, "btn2").PerformClick())
+                   Assert.Equal(frmSelectOption.enumResult.Button2, frmSelectOption.SelectOption(Nothing, caption, "Which one?", "", "First", "Second", "Third"))
+
+                   ActOn(Of frmSelectOption)(Sub(f)
+                                                 Find(Of CheckBox)(f, "chkIgnore").Checked = True
+                                                 Find(Of Button)(f, "btn1").PerformClick()
+                                             End Sub)
+                   Assert.Equal(frmSelectOption.enumResult.Option1, frmSelectOption.SelectOption(Nothing, caption, "Which one?", "Always", "First", "Second"))
+                   ' Remembered for this caption: no dialog this time.
+                   Assert.Equal(frmSelectOption.enumResult.Button1, frmSelectOption.SelectOption(Nothing, caption, "Which one?", "Always", "First", "Second"))
+
+                   ActOn(Of frmSelectOption)(Sub(f) Find(Of Button)(f, "btnCancel").PerformClick())
+                   Assert.Equal(frmSelectOption.enumResult.Cancel, frmSelectOption.SelectOption(Nothing, "Other " & caption, "Which one?", , "First"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ErrorMsg_ShowsTheExceptionAndLogsIt()
+        RunSta(Sub()
+                   Dim shown As String = Nothing
+                   ActOn(Of frmError)(Sub(f)
+                                          shown = Find(Of TextBox)(f, "txtErrorMsg").Text
+                                          Find(Of Button)(f, "btnClose").PerformClick()
+                                      End Sub)
+                   Dim marker As String = "boom " & Guid.NewGuid.ToString("N")
+                   frmError.ErrorMsg("While testing", New InvalidOperationException(marker), Nothing)
+                   Assert.Contains("While testing", shown)
+                   Assert.Contains(marker, shown)
+                   Dim log As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData, "Error.log")
+                   Assert.Contains(marker, IO.File.ReadAllText(log))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DGVEditor_ColoursValuesOutsideTheLimitsAndRanges()
+        RunSta(Sub()
+                   Using f As New Form With {.Width = 400, .Height = 300}
+                       Dim dgv As New DataGridView With {.Dock = DockStyle.Fill}
+                       f.Controls.Add(dgv)
+                       dgv.Columns.Add("Value", "Value")
+                       dgv.Columns.Add("Count", "Count")
+                       dgv.Rows.Add(5)
+                       f.Show()
+                       Dim ed As New DGVEditor(dgv)
+                       ed.SetColumnValidation(0, GetType(Double), False, 0.0, 100.0, 10.0, 50.0)
+                       ed.SetColumnValidation(1, GetType(Integer), True)
+                       Dim check = Function(c As Integer, r As Integer, v As Object) As String
+                                       dgv(c, r).Value = v
+                                       Dim fv As Object = dgv(c, r).FormattedValue
+                                       Return dgv(c, r).ToolTipText
+                                   End Function
+                       Assert.Equal("", check(0, 0, 20.0))
+                       Assert.Equal("You must enter a valid number.", check(0, 1, "abc"))
+                       Assert.StartsWith("This is outside the allowable range of values: 0 to 100", check(0, 2, 150.0))
+                       Assert.StartsWith("This is outside the recommended range of values: 10 to 50", check(0, 3, 60.0))
+                       Assert.Equal("You must enter a valid integer.", check(1, 0, "2.5"))
+                       Assert.Equal("", check(1, 1, "7"))
+                       f.Close()
+                   End Using
+               End Sub)
+    End Sub
+
+End Class

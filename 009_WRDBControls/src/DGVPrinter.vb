@@ -93,7 +93,13 @@ Public Class DGVPrinter
         Next
         Dim fileName As String = System.IO.Path.Combine(System.IO.Path.GetTempPath, name & ".pdf")
         Dim paper As New Size(850, 1100)
-        If ForceLandscape OrElse printDoc.DefaultPageSettings.Landscape Then paper = New Size(1100, 850)
+        Dim landscape As Boolean = ForceLandscape
+        Try
+            landscape = landscape OrElse printDoc.DefaultPageSettings.Landscape
+        Catch ex As InvalidPrinterException
+            ' No printer is installed: the PDF keeps portrait unless ForceLandscape.
+        End Try
+        If landscape Then paper = New Size(1100, 850)
         Dim bounds As New Rectangle(50, 50, paper.Width - 100, paper.Height - 100)
 
         BeginPrint()

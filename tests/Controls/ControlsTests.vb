@@ -72,3 +72,27 @@ Public Class HTMLBuilderTests
     End Sub
 
 End Class
+
+Public Class DGVPrinterTests
+
+    <Fact>
+    Public Sub PrintToPDF_PutsTheRowsOnAsManyPagesAsTheyNeed()
+        Dim pages = Function(rows As Integer) As Integer
+                        Using dgv As New DataGridView
+                            dgv.Columns.Add("A", "Station")
+                            dgv.Columns.Add("B", "Value")
+                            For i As Integer = 1 To rows
+                                dgv.Rows.Add("S" & i, i * 1.5)
+                            Next
+                            Dim p As New DGVPrinter(dgv, Nothing) With {.Title = "Stations", .EndNote = "End of report"}
+                            Dim fn As String = p.PrintDataGridViewToPDF(False, "DGVPrinterTest" & rows)
+                            Dim pdf As String = Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(fn))
+                            IO.File.Delete(fn)
+                            Return Text.RegularExpressions.Regex.Matches(pdf, "/Type\s*/Page\b").Count
+                        End Using
+                    End Function
+        Assert.Equal(1, pages(10))
+        Assert.Equal(3, pages(120))
+    End Sub
+
+End Class

@@ -412,7 +412,7 @@ Partial Public Class frmGraph
                       .IsY2Axis = seriesCal.ZedCurve.IsY2Axis
                       .YAxisIndex = seriesCal.ZedCurve.YAxisIndex
                     End With
-                    frmSeries.ComputeScatterFit(enumCurveFit.YEqualsXFit, seriesCal.ZedCurve, newLineItem, myStr)
+                    frmSeries.ComputeScatterFit(enumCurveFit.OneToOne, seriesCal.ZedCurve, newLineItem, myStr)
                     newLineItem.Label.Text &= " - 1:1 Line"
                     .AddSeries(seriesCal, newLineItem, myStr, False)
                     newLineItem.Line.Color = Color.Blue
@@ -426,7 +426,7 @@ Partial Public Class frmGraph
                       .IsY2Axis = seriesCal.ZedCurve.IsY2Axis
                       .YAxisIndex = seriesCal.ZedCurve.YAxisIndex
                     End With
-                    frmSeries.ComputeScatterFit(enumCurveFit.LinearRegression, seriesCal.ZedCurve, newLineItem, myStr)
+                    frmSeries.ComputeScatterFit(enumCurveFit.Linear, seriesCal.ZedCurve, newLineItem, myStr)
                     newLineItem.Label.Text &= " - Linear Fit"
                     .AddSeries(seriesCal, newLineItem, myStr, False)
                     ' The linear fit takes the scatter symbols' fill color so the two can be

@@ -51,7 +51,7 @@ Partial Public Class frmDownload
                 Select Case WebProvider.ProviderType
                     Case enumProviderType.Cuahsi
 
-                        For Each lstData In WebProvider.dictNetworks.Values
+                        For Each lstData As clsWebProvider.clsServiceInfo In WebProvider.dictNetworks.Values
                             lvNetworks.AddRow(lstData.NetworkName, lstData.Title)
                             lstData = Nothing 'just to clear the variable, otherwise it gives a warning
                         Next
@@ -160,7 +160,7 @@ Partial Public Class frmDownload
                 ' Group entries read "key: value", so splitting on ":" passes just the key. For
                 ' example, "00010: Temp" gives "00010", and "(Show All Parameters)" has no colon
                 ' and is passed whole.
-                bSuccess = Await .GetParametersAsync(cboParmGroup.Text.Split(":")(0), txtFilterParmName.Text)
+                bSuccess = Await .GetParametersAsync(cboParmGroup.Text.Split(":"c)(0), txtFilterParmName.Text)
 
                 If bSuccess = False Then
                     If .LastException IsNot Nothing Then
@@ -292,7 +292,7 @@ Partial Public Class frmDownload
 
             End With
 
-            For Each lstData In WebProvider.dictStations.Values
+            For Each lstData As clsWebProvider.clsStation In WebProvider.dictStations.Values
                 Dim Stn As clsWebProvider.clsStation = DirectCast(lstData, clsWebProvider.clsStation)
                 If WebProvider.ProviderType = enumProviderType.Ncdc Then
                     If lstData.StationID.Trim <> "" Then

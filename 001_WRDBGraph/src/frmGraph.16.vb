@@ -375,19 +375,17 @@ Partial Public Class frmGraph
         If Not CBool(ini.GetKeyText(Section, "AutoScaleMax", "True")) AndAlso Double.TryParse(ini.GetKeyText(Section, "Max", ""), NumberStyles.Any, cul, v) Then a.Max = v
     End Sub
 
-    Private Sub SaveFont(f As Font, ini As clsIniFile, Section As String, Prefix As String)
-        ini.SetKeyText(Section, Prefix & "FontName", f.FontFamily.Name, "")
-        ini.SetKeyText(Section, Prefix & "FontSize", f.SizeInPoints.ToString(CultureInfo.InvariantCulture), "")
-        ini.SetKeyText(Section, Prefix & "FontStyle", CInt(f.Style).ToString, "")
-    End Sub
-
     ''' <summary>Reads a font written by SaveFont; the font is left as it is when the keys are missing.</summary>
     Friend Sub LoadFont(ByRef f As Font, ini As clsIniFile, Section As String, Prefix As String, IsInvariant As Boolean)
-        Dim name As String = ini.GetKeyText(Section, Prefix & "FontName", "")
+        Dim name As String = ini.GetKeyText(Section, Prefix & "FontFamily", "")
         If name = "" Then Return
         Dim size As Single
-        If Not Single.TryParse(ini.GetKeyText(Section, Prefix & "FontSize", ""), NumberStyles.Any, If(IsInvariant, CultureInfo.InvariantCulture, CultureInfo.CurrentCulture), size) Then size = f.SizeInPoints
-        f = New Font(name, size, CType(CInt(Val(ini.GetKeyText(Section, Prefix & "FontStyle", "0"))), FontStyle))
+        If Not Single.TryParse(ini.GetKeyText(Section, Prefix & "FontSize", ""), NumberStyles.Any, If(IsInvariant, CultureInfo.InvariantCulture, CultureInfo.CurrentCulture), size) Then size = f.Size
+        Dim style As FontStyle = FontStyle.Regular
+        If CBool(ini.GetKeyText(Section, Prefix & "FontIsBold", "False")) Then style = style Or FontStyle.Bold
+        If CBool(ini.GetKeyText(Section, Prefix & "FontIsItalic", "False")) Then style = style Or FontStyle.Italic
+        If CBool(ini.GetKeyText(Section, Prefix & "FontIsUnderline", "False")) Then style = style Or FontStyle.Underline
+        f = New Font(name, size, style)
     End Sub
 
 #End Region

@@ -269,6 +269,15 @@ Public MustInherit Class clsImport
     End Function
 
     ''' <summary>
+    ''' Adds a parameter holding the value (its type from the value) to the command.
+    ''' </summary>
+    Friend Shared Sub AddParameter(db As clsDB, cmd As DbCommand, Name As String, Value As Object)
+        Dim p As DbParameter = db.Parameter(cmd, Name, If(Value Is Nothing, GetType(String), Value.GetType))
+        p.Value = If(Value, DBNull.Value)
+        cmd.Parameters.Add(p)
+    End Sub
+
+    ''' <summary>
     ''' Replaces the records of each station and PCode in the range the new records cover, inserts
     ''' the new ones, deletes those before DeleteBeforeDate, then updates the tracking record and the
     ''' journal. Returns the number of records added.
@@ -280,16 +289,16 @@ Public MustInherit Class clsImport
             Await conn.OpenAsync(ct)
             For Each grp In Recs.GroupBy(Function(r) (CStr(r.StationID), CStr(r.PCode)))
                 Using cmd As DbCommand = db.CreateCommand($"DELETE FROM {TableName} WHERE Station_ID={db.ParameterName("Station_ID")} AND PCode={db.ParameterName("PCode")} AND Date_Time BETWEEN {db.ParameterName("First")} AND {db.ParameterName("Last")}", conn)
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("Station_ID"), GetType(String))).Value = grp.Key.Item1
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("PCode"), GetType(String))).Value = grp.Key.Item2
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("First"), GetType(Date))).Value = grp.Min(Function(r) CDate(r.DateTime))
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("Last"), GetType(Date))).Value = grp.Max(Function(r) CDate(r.DateTime))
+                    AddParameter(db, cmd, db.ParameterName("Station_ID"), grp.Key.Item1)
+                    AddParameter(db, cmd, db.ParameterName("PCode"), grp.Key.Item2)
+                    AddParameter(db, cmd, db.ParameterName("First"), grp.Min(Function(r) CDate(r.DateTime)))
+                    AddParameter(db, cmd, db.ParameterName("Last"), grp.Max(Function(r) CDate(r.DateTime)))
                     Await cmd.ExecuteNonQueryAsync(ct)
                 End Using
             Next
             If DeleteBeforeDate <> Nothing Then
                 Using cmd As DbCommand = db.CreateCommand($"DELETE FROM {TableName} WHERE Date_Time<{db.ParameterName("Before")}", conn)
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("Before"), GetType(Date))).Value = DeleteBeforeDate
+                    AddParameter(db, cmd, db.ParameterName("Before"), DeleteBeforeDate)
                     Dim n As Integer = Await cmd.ExecuteNonQueryAsync(ct)
                     If n > 0 Then AppendLog($"Deleted {n} records from {WRDBTable} before {DeleteBeforeDate:d}.")
                 End Using

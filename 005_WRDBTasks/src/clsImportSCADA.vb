@@ -89,8 +89,8 @@ Public Class clsImportSCADA
                 Await conn.OpenAsync(ct)
                 Dim Cols() As String = SourceColumns(db, conn)
                 Using cmd As DbCommand = db.CreateCommand($"SELECT {Cols(0)}, {Cols(1)}, {Cols(2)} FROM {SourceTable} WHERE {Cols(1)} BETWEEN {db.ParameterName("First")} AND {db.ParameterName("Last")}", conn)
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("First"), GetType(Date))).Value = FirstImportDate
-                    cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName("Last"), GetType(Date))).Value = LastImportDate
+                    AddParameter(db, cmd, db.ParameterName("First"), FirstImportDate)
+                    AddParameter(db, cmd, db.ParameterName("Last"), LastImportDate)
                     Using rdr = Await cmd.ExecuteReaderAsync(ct)
                         While Await rdr.ReadAsync(ct)
                             If rdr.IsDBNull(1) OrElse rdr.IsDBNull(2) Then Continue While

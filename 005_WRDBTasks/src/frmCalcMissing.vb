@@ -763,7 +763,7 @@ Public Class frmCalcMissing
 
                 Else
 
-                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {ThisProject.FullTableName(clsProject.enumTableTypes.PCodes)} (PCode) VALUES ('{NewPCode.Replace("'", "''")}')", Nothing)
+                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {ThisProject.FullTableName(clsProject.enumTableTypes.PCodes)} (PCode) VALUES ('{NewPCode.Replace("'", "''")}')")
                     Await ThisProject.DB.UpdateRecordTimeStampAsync("PCodes", $"WHERE PCode='{NewPCode.Replace("'", "''")}'")
                     Await ThisProject.FillPickListAsync(cbo, "", "PCodes", "PCode", "Anal_Name", "(Create New)", NewPCode, "", False)
 
@@ -804,7 +804,7 @@ Public Class frmCalcMissing
 
                 Else
 
-                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {clsProject.enumTableTypes.QCodes} (QCode) VALUES ('{NewQCode.Replace("'", "''")}')", Nothing)
+                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {clsProject.enumTableTypes.QCodes} (QCode) VALUES ('{NewQCode.Replace("'", "''")}')")
                     Await ThisProject.FillPickListAsync(cbo, "", "QCodes", "QCode", "QCode_Name", "(Create New)", NewQCode, "", False)
 
                 End If

@@ -90,7 +90,7 @@ Partial Public Class frmImportScheduled
                     For Each file In lst
                         ' Name listings may hold full paths, so only the last path segment is
                         ' shown and appended.
-                        Dim fileName As String = file.Split("/", StringSplitOptions.RemoveEmptyEntries).Last
+                        Dim fileName As String = file.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries).Last
                         .Items.Add(fileName)
                     Next
                 End With

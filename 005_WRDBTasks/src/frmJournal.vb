@@ -64,7 +64,7 @@ Public Class frmJournal
                 conn.Open()
                 Using cmd As DbCommand = db.CreateCommand($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Journal)} ({String.Join(",", Values.Keys)}) VALUES ({String.Join(",", Values.Keys.Select(Function(k) db.ParameterName(k)))})", conn)
                     For Each kvp In Values
-                        cmd.Parameters.Add(db.Parameter(cmd, db.ParameterName(kvp.Key), kvp.Value.GetType)).Value = kvp.Value
+                        clsImport.AddParameter(db, cmd, db.ParameterName(kvp.Key), kvp.Value)
                     Next
                     cmd.ExecuteNonQuery()
                 End Using

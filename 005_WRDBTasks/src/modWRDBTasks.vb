@@ -467,7 +467,7 @@ Module modWRDBTasks
     ''' <param name="Key">Key name of entry to set</param>
     ''' <param name="KeyText">Text of entry</param>
     ''' <param name="IniFile"></param>
-    Friend Sub SetKey(Key As enumTaskKey, KeyText As String, Optional ByVal IniFile As clsIniFile = Nothing)
+    Friend Sub SetKey(Key As enumTaskKey, KeyText As Object, Optional ByVal IniFile As clsIniFile = Nothing)
 
         If IniFile Is Nothing Then
             SaveSetting(REGAPP, "Settings", Key.ToString, KeyText)
@@ -483,7 +483,7 @@ Module modWRDBTasks
     ''' <param name="Key">Key name corresponding to one in the Config database table</param>
     ''' <param name="IniFile"></param>
     ''' <returns></returns> 
-    Friend Function GetKey(Key As enumTaskKey, DefaultKeyText As String, Optional ByVal IniFile As clsIniFile = Nothing) As String
+    Friend Function GetKey(Key As enumTaskKey, DefaultKeyText As Object, Optional ByVal IniFile As clsIniFile = Nothing) As String
 
         If IniFile Is Nothing Then
             Return GetSetting(REGAPP, "Settings", Key.ToString, DefaultKeyText)

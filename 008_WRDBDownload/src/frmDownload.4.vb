@@ -68,6 +68,10 @@ Partial Public Class frmDownload
         lvNetworks.SelectedItems.Clear()
         lvNetworks.Items(e.Index).Selected = True
 
+        ' ItemCheck comes before the check is applied; applying it now (the flag keeps the nested event
+        ' quiet) lets the Initialize in FillStationList read this network from the checked items.
+        lvNetworks.Items(e.Index).Checked = True
+
         ' set provider selected network
         WebProvider.SelectedNetworks.Clear()
         WebProvider.SelectedNetworks.Add(lvNetworks.Items(e.Index).Text)

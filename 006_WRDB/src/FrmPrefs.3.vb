@@ -212,7 +212,7 @@ Partial Public Class frmPrefs
 
         ' Only a working table needs confirmation. MasterTableAdd also drops the prior master
         ' table.
-        If p.GetTableType(cboMasterTable.SelectedItem.ToString) = clsProject.enumTableTypes.WorkingTable Then
+        If p.GetTableType(cboMasterTable.SelectedItem.ToString) = clsProject.enumTableTypes.Working Then
 
             If WarningMsg(String.Format(My.Resources.frmPrefs_cboMasterTable_SelectionChangeCommitted_AreYouSureYouWantToChange0FromAWorkingToAMasterTableNNNoteYouCanAlsoUseTheDatabaseExplorerToChangeDataTablesFromWorkingToMasterAndBack, cboMasterTable.SelectedItem), "", Nothing, False, "WRDB Warning") = DialogResult.OK Then
                 'Add the new master table and remove the prior master table (if there was one).
@@ -391,7 +391,7 @@ Partial Public Class frmPrefs
 
             'Setup the schema version combo
             cboSchemaVersion.Items.Clear()
-            For v As clsProject.enumSchemaVersion = clsProject.enumSchemaVersion.Unknown To clsProject.enumSchemaVersion.WRDB8
+            For v As clsProject.enumSchemaVersion = clsProject.enumSchemaVersion.Unknown To clsProject.enumSchemaVersion.WRDB_8
                 cboSchemaVersion.Items.Add(v.ToFmt)
             Next
 
@@ -478,7 +478,7 @@ Partial Public Class frmPrefs
                 Next
                 cboDefaultRole.Text = Project.UserRoleDefault.ToString
 
-                .SetColumnFormat(DGVEditor.enumColumnTypes.EnumList, 1, UserRoleNames)
+                .SetColumnFormat(DGVEditor.enumColumnTypes.ComboBox, 1, UserRoleNames)
 
                 With .DataGridView
                     .AllowUserToAddRows = True

@@ -26,7 +26,7 @@ Public Class clsWRDB
 		' name and ending in _WRDBView, so other users' views stay.
 		If Project IsNot Nothing Then
 			With Project
-				Project.SaveUserInfo(Data.clsUserInfo.enumStatus.InActive)
+				Project.SaveUserInfo(Data.clsUserInfo.enumStatus.Closed)
 				If .DB IsNot Nothing Then
 					For Each ViewName As String In .DB.GetViewList()
 						If ViewName.ToUpper Like String.Format("{0}{1}*_WRDBView", clsProject.TempPrefix, ApplicationSettings.UserName.ToUpper).ToUpper Then

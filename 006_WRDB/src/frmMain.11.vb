@@ -3,7 +3,7 @@ Imports WRDB.Data.clsDBO
 Imports WRDB.Data.clsProject
 Imports ICSharpCode.SharpZipLib.Core
 Imports ICSharpCode.SharpZipLib.Zip
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports System.IO
 Imports WRDB.Data
 Imports WRDB.Gis

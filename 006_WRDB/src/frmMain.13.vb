@@ -8,7 +8,7 @@ Imports WRDB.Controls.modControls
 Imports WRDB.Data
 Imports WRDB.Data.clsProject
 Imports WRDB.Data.modSettings
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Gis.modMapping
 Imports WRDB.Graph.clsZedGraph
 Imports WRDB.Reports

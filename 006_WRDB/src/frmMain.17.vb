@@ -26,7 +26,7 @@ Partial Public Class frmMain
 			Using tmp As New clsTempPath
 				Dim frmDownload As New Download.frmDownload(Project, tmp.Path)
 				If frmDownload.ShowDialogEx(Me) = System.Windows.Forms.DialogResult.OK Then
-					If (WRDB.Download.modCommon.WarningMsg(String.Format("Do you want to import and append the {0} stations, {1} parameter codes, and {2:N0} data observations just downloaded?", frmDownload.StationCount, frmDownload.PCodeCount, frmDownload.DataCount))) = Windows.Forms.DialogResult.OK Then
+					If (WRDB.Data.modCommon.WarningMsg(String.Format("Do you want to import and append the {0} stations, {1} parameter codes, and {2:N0} data observations just downloaded?", frmDownload.StationCount, frmDownload.PCodeCount, frmDownload.DataCount))) = Windows.Forms.DialogResult.OK Then
 						'Do the import
 						Await Project.ImportTableAsync("Stations", IO.Path.Combine(tmp.Path, "Stations.txt"), True, True, Me.prog, Cancellation.Token)
 						Await Project.ImportTableAsync("PCodes", IO.Path.Combine(tmp.Path, "PCodes.txt"), True, True, Me.prog, Cancellation.Token)
@@ -88,7 +88,7 @@ Partial Public Class frmMain
 					Return True
 				End Using
 			Catch ex As WRDB.Data.DbSqlException
-				WRDB.Download.modCommon.WarningMsg($"The following error occurred:\n\n{ex.Message}\n\nThe detailed message was:\n\n{ex.InnerException.Message}")
+				WRDB.Data.modCommon.WarningMsg($"The following error occurred:\n\n{ex.Message}\n\nThe detailed message was:\n\n{ex.InnerException.Message}")
 				Return False
 			Catch ex As Exception
 				frmError.ErrorMsg("", ex, Project)

@@ -1,7 +1,7 @@
 Imports WRDB.Controls
 Imports WRDB.Data
 Imports WRDB.Data.clsProject
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 
 Partial Public Class frmMain
     Inherits Form

@@ -7,7 +7,7 @@ Imports DotSpatial.Data
 Imports DotSpatial.Topology
 Imports BMD2Net
 Imports WRDB.Data
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Download.CertificateExtensions
 Imports WRDB.Download.HttpClientExtensions
 Imports WRDB.Controls.frmMainComponents

@@ -8,7 +8,7 @@ Imports WRDB.Controls.modControls
 Imports WRDB.Controls.clsFileSystemWatcherEx
 Imports WRDB.Controls.ToolStripComboBoxEx
 Imports WRDB.Download
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Download.modExtensions
 
 

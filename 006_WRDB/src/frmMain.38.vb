@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.IO
 Imports WRDB.Data
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Controls
 Imports WRDB.Gis
 

@@ -75,7 +75,7 @@ Partial Public Class frmMain
         Friend Function Compile() As Boolean
             For Each dr As DataRow In StatsTable.Rows
 
-                Dim sid As String = Download.modCommon.TestNull(dr("SumFld"), "")
+                Dim sid As String = Data.modCommon.TestNull(dr("SumFld"), "")
 
 
                 If ShowProgBars Then Progress.Report(New clsProgress(String.Format("Compiling data for {0};", sid), Iteration, StatsTable.Rows.Count - 1 <> 0))
@@ -157,13 +157,13 @@ ORDER BY
                     ' through TryGetCriteria without nulls.
                     Dim iStaID As String = r("Station_ID")
                     Dim sPCode As String = r("PCode")
-                    Dim smeth As String = Download.modCommon.TestNull(r("RCode"), "")
-                    Dim slev As String = Download.modCommon.TestNull(r("LCode"), "")
-                    Dim dLEW As Double = Download.modCommon.TestNull(r("LEW_Pct"), Double.MinValue)
-                    Dim dDepth As Double = Download.modCommon.TestNull(r("Depth_M"), Double.MinValue)
-                    Dim dtDate As Date = Download.modCommon.TestNull(r("Date_Time"), Date.MinValue)
-                    Dim dResult As Double = Download.modCommon.TestNull(r("Result"), Double.MinValue)
-                    Dim dDetLimit As Double = Download.modCommon.TestNull(r("Det_Limit"), Double.MinValue)
+                    Dim smeth As String = Data.modCommon.TestNull(r("RCode"), "")
+                    Dim slev As String = Data.modCommon.TestNull(r("LCode"), "")
+                    Dim dLEW As Double = Data.modCommon.TestNull(r("LEW_Pct"), Double.MinValue)
+                    Dim dDepth As Double = Data.modCommon.TestNull(r("Depth_M"), Double.MinValue)
+                    Dim dtDate As Date = Data.modCommon.TestNull(r("Date_Time"), Date.MinValue)
+                    Dim dResult As Double = Data.modCommon.TestNull(r("Result"), Double.MinValue)
+                    Dim dDetLimit As Double = Data.modCommon.TestNull(r("Det_Limit"), Double.MinValue)
                     Dim sRCode As String = ""
                     Dim bHasCriteria As Boolean = False
                     Dim dCritMin As Double
@@ -237,7 +237,7 @@ ORDER BY
 
                         'Vars to hold data when loading from datareader
                         Dim iStaID As String = dr_s("Station_ID")
-                        Dim sStaName As String = Download.modCommon.TestNull(dr_s("Station_Name"), "")
+                        Dim sStaName As String = Data.modCommon.TestNull(dr_s("Station_Name"), "")
                         Dim iNs As Integer = 0
                         Dim iNes As Integer = 0
                         Dim dMeans As Double = 0
@@ -257,8 +257,8 @@ ORDER BY
                             For Each dr_e As DataRow In ResultsTable.Select(String.Format("IsExceedance = 1 AND Station_ID='{0}' AND PCode='{1}'", iStaID, sPCode))
 
                                 Token.ThrowIfCancellationRequested()
-                                Dim sRC As String = Download.modCommon.TestNull(dr_e("RCode"), "")
-                                Dim sFig As String = Download.modCommon.TestNull(dr_e("Sig_Figs"), "")
+                                Dim sRC As String = Data.modCommon.TestNull(dr_e("RCode"), "")
+                                Dim sFig As String = Data.modCommon.TestNull(dr_e("Sig_Figs"), "")
                                 ' Sig_Figs sets the display format. The default is N3. A negative
                                 ' value gives scientific notation, for example -2 gives "E2", so
                                 ' 1234.5 shows as "1.23E+003". A positive value gives fixed

@@ -7,7 +7,7 @@ Imports WRDB.Controls
 Imports WRDB.Controls.modControls
 Imports WRDB.Data
 Imports WRDB.Data.clsProject.enumTableTypes
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Reports
 Imports WRDB.Webmap
 Imports Microsoft.Win32

@@ -6,7 +6,7 @@ Imports WRDB.Controls.modControls
 Imports WRDB.Data
 Imports WRDB.Data.modSettings
 Imports WRDB.Download
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Gis
 Imports WRDB.Reports
 

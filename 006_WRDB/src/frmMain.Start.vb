@@ -90,7 +90,7 @@ Partial Public Class frmMain
         Logger?.Write("HandleException", ex?.ToString)
         ProgressComplete()
         EnableMenus(True)
-        Controls.frmError.ErrorMsg("", ex, Nothing)
+        frmError.ErrorMsg("", ex, Nothing)
     End Sub
 
 #End Region

@@ -80,7 +80,7 @@ Partial Public Class frmPrefs
         ' Both Access branches read txtDataSource whichever browse button was clicked. Other
         ' database types leave Project.DB unchanged.
         Select Case SelectedDatabaseType()
-            Case clsDB.enumDBType.Access_Latin1, clsDB.enumDBType.Access_Unicode
+            Case clsDB.enumDBType.Access
                 ' Project is Shared across all instances of this form, so this is skipped while no
                 ' project or database is open.
                 If Project?.DB IsNot Nothing Then
@@ -92,7 +92,7 @@ Partial Public Class frmPrefs
                     End Try
                 End If
 
-            Case clsDB.enumDBType.InstantClient
+            Case clsDB.enumDBType.Oracle
                 If Project?.DB IsNot Nothing Then
                     ' Instant Client takes the text exactly as typed, with no path resolution.
                     Project.DB.DataSource = Me.txtDataSource.Text

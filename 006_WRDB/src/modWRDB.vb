@@ -67,7 +67,7 @@ Module modWRDB
     End Function
 
     Friend Function ActiveTableType() As enumTableTypes
-        Return If(ActiveBrowser Is Nothing, enumTableTypes.NotSet, ActiveBrowser.TableType)
+        Return If(ActiveBrowser Is Nothing, CType(-1, enumTableTypes), ActiveBrowser.TableType)
     End Function
 
     Friend Function ActiveTotalRecords() As Integer
@@ -120,7 +120,7 @@ Module modWRDB
         If HasPerms = True Then Return True
 
         Dim Perms As New List(Of String)
-        If Project.DB.DatabaseType = clsDB.enumDBType.MSSQL Then
+        If Project.DB.DatabaseType = clsDB.enumDBType.SQL_Server Then
             ' Show permissions
             Using Conn = Project.DB.CreateConnection()
                 Conn.Open()
@@ -188,13 +188,13 @@ Module modWRDB
             ' An empty Name means the project could not be loaded.
             If Project.Name = "" Then Return False
 
-            If Project.SchemaVersion = clsProject.enumSchemaVersion.Invalid Then
+            If Project.SchemaVersion = clsProject.enumSchemaVersion.Unknown Then
                 WarningMsg($"The database schema is not recognized:\n\n{Project.lstSchemaErrors.ToCSV(", ", "<NULL>").Replace(", ", vbNewLine)}\n\nUse the Database Explorer to change the WRDB schema and all required tables will be created and/or upgraded.", "", Nothing, False, "WRDB Warning")
             End If
 
             ' ReSharper disable once InvertIf
-            If Project.SchemaVersion < clsProject.enumSchemaVersion.Schema3 Then
-                Controls.frmInfoMsg.ShowInfoMsg("New WRDB Schema Available", $"This Project uses an older schema version ({Project.SchemaVersion.ToFmt}). Consider upgrading to schema version {enumSchemaVersion.Schema3.ToFmt} to take advantage of the latest features available in WRDB.\n\nIf you wish to continue to use the older schema version (for backwards compatibility with older versions of WRDB) you can suppress this warning message.")
+            If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_8 Then
+                Controls.frmInfoMsg.ShowInfoMsg("New WRDB Schema Available", $"This Project uses an older schema version ({Project.SchemaVersion.ToFmt}). Consider upgrading to schema version {enumSchemaVersion.WRDB_8.ToFmt} to take advantage of the latest features available in WRDB.\n\nIf you wish to continue to use the older schema version (for backwards compatibility with older versions of WRDB) you can suppress this warning message.")
             End If
         Catch ex As Exception
             Controls.frmError.ErrorMsg(ex.Message, ex, Nothing)
@@ -202,7 +202,7 @@ Module modWRDB
         End Try
 
         With Project
-            If .SchemaVersion = enumSchemaVersion.Invalid Then Controls.frmInfoMsg.ShowInfoMsg("Invalid Schema Detected", $"WARNING! Invalid or inconsistent table schema detected in Project: {.Name}.\n\nThis project should be recreated with the desired schema or manually corrected using the Database Explorer. Alternatively, you can use the Database Explorer to change the WRDB schema and all required tables will be created and/or upgraded.")
+            If .SchemaVersion = enumSchemaVersion.Unknown Then Controls.frmInfoMsg.ShowInfoMsg("Invalid Schema Detected", $"WARNING! Invalid or inconsistent table schema detected in Project: {.Name}.\n\nThis project should be recreated with the desired schema or manually corrected using the Database Explorer. Alternatively, you can use the Database Explorer to change the WRDB schema and all required tables will be created and/or upgraded.")
 
             Dim DatabaseIsValid As Boolean = False
             Try
@@ -241,7 +241,7 @@ Module modWRDB
             MainForm.EnableBrowserMenus()
 
             ' The default project is saved only after the database connection has succeeded.
-            ApplicationSettings.SetKey(modSettings.enumKey.DefaultProject, ProjectName)
+            ApplicationSettings.SetKey(modSettings.enumKey.LastProjectName, ProjectName)
 
             SelectedTable = $"{TempPrefix}WRDBData"
             SelectedView = $"{TempPrefix}{ApplicationSettings.UserName}_WRDBView"
@@ -264,7 +264,7 @@ Module modWRDB
                 MainForm.AddMruProject()
                 ' Users with the plain User role on a password-protected project are offered a
                 ' role request instead of the new-project handling.
-                If .UserRole = enumRoles.User And Not .Password = "" Then
+                If .UserRole = enumRoles.Restricted And Not .Password = "" Then
                     If WarningMsg("You have not been assigned a user role that allows" & " you to use this Project. Do you want to send a message to the" & " Project Supervisor requesting access?", "", Nothing, False, "WRDB Warning") = DialogResult.OK Then
                         MainForm.RequestRole()
                     End If
@@ -275,7 +275,7 @@ Module modWRDB
 
             SelectedData = SelectedView
             ' The user is marked available only when the project opened successfully.
-            .SaveUserInfo(clsUserInfo.enumStatus.Available)
+            .SaveUserInfo(clsUserInfo.enumStatus.Active)
             Return True
         End With
     End Function
@@ -298,14 +298,14 @@ Module modWRDB
                 Dim brw = DirectCast(kvp.Value, frmBrowser)
                 ' Only persistent tables get their record counts recounted, but every browser is
                 ' refilled.
-                If brw.TableType = enumTableTypes.Persistent Then Await brw.ResetMyRecordCounts(prog)
+                If brw.TableType = enumTableTypes.Working Then Await brw.ResetMyRecordCounts(prog)
                 ' Refresh data on each Persistent Browser.
                 Await brw.FillGridAsync()
                 brw = Nothing
 
             ElseIf TypeOf kvp.Value Is frmSupport Then
                 ' Recreate subordinate table GSV's in case source TSV's were renewed.
-                DirectCast(kvp.Value, frmSupport).LoadTables(enumTableTypes.All)
+                DirectCast(kvp.Value, frmSupport).LoadTables(CType(-1, enumTableTypes))
             End If
 
         Next kvp
@@ -340,7 +340,7 @@ Module modWRDB
                         Dim b = DirectCast(frm.Value, frmBrowser)
                         ' Only persistent browsers are reloaded, now showing records of all
                         ' owners.
-                        If b.TableType <> enumTableTypes.Persistent Then Continue For
+                        If b.TableType <> enumTableTypes.Working Then Continue For
                         b.ShowAllOwnerRecords = True
                         ' ReSharper disable once MethodSupportsCancellation
                         b.CloseSelectedRecordsBrowser()

@@ -7,7 +7,7 @@ Imports GMap.NET.WindowsForms.ToolTips
 Imports Microsoft.Win32
 
 Imports WRDB.Data
-Imports WRDB.Data.clsWebProvider
+Imports WRDB.Download.clsWebProvider
 Imports WRDB.Controls
 Imports WRDB.Controls.MyListView
 Imports WRDB.Controls.ucBusy
@@ -23,7 +23,7 @@ Partial Public Class frmDownload
     Dim p As New clsProject(lstWRDBProjects.Text, False)
     lstWRDBTables.Items.Clear()
 
-    For Each s As String In Await p.GetTableListAsync(clsProject.enumTableTypes.Master, clsProject.enumTableTypes.Hybrid)
+    For Each s As String In Await p.GetTableListAsync(clsProject.enumTableTypes.Master, clsProject.enumTableTypes.Working)
       lstWRDBTables.Items.Add(s)
     Next
 

@@ -63,7 +63,7 @@ Partial Public Class frmMain
 				ShowEx(New frmGIS(frmGIS.enumMode.Animate, Nothing, ""), Me)
 
 			Case mnuFileGraph.Name, tbFileGraph.Name
-				ShowGraph()
+				Await ShowGraph("")
 
 			Case mnuFileLogin.Name, tbFileLogin.Name
 				Await FileLogin()

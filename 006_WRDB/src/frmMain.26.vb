@@ -7,7 +7,7 @@ Partial Public Class frmMain
   ''' handlers must be Subs, so an exception from an awaited call is raised on the UI context
   ''' instead of reaching the code that raised the event.
   ''' </summary>
-  Private Async Sub mnuRpt_Clicked(sender As Object, e As EventArgs) Handles tbRptSP.Click, tbRptS.Click, tbRptP.Click, tbRptStats.Click, tbSortSta.Click, tbSortPCode.Click,
+  Private Async Sub mnuRpt_Clicked(sender As Object, e As EventArgs) Handles mnuRptACPProgress.Click, tbRptSP.Click, tbRptS.Click, tbRptP.Click, tbRptStats.Click, tbSortSta.Click, tbSortPCode.Click,
     tbSortCCode.Click, tbSortDate.Click, tbRptPS.Click, tbRptCPS.Click, tbRptCR.Click,
     mnuRptStaPCode.Click, mnuRptPCodeSta.Click, mnuRptCCodePCodeSta.Click, mnuRptDepth.Click, mnuRptSta.Click, mnuRptPCode.Click, mnuRptCCode.Click,
     mnuRptCCodeRCode.Click, mnuRptCCodePCode.Click, mnuRptStats.Click, mnuRptExcursions.Click, mnuRptCompStats.Click, mnuRptSortSta.Click, mnuRptSortPCode.Click,

@@ -64,8 +64,8 @@ Partial Public Class frmMain
 
 		' The same handler serves three menu items, told apart only by their Name.
 		Select Case CType(sender, ToolStripItem).Name
-			Case mnuGISPnts.Name : Await ShowGIS(clsApplicationSettings.enumGisOutputOption.DataPointsOnly)
-			Case mnuGISGrid.Name : Await ShowGIS(clsApplicationSettings.enumGisOutputOption.InterpolatedGridOnly)
+			Case mnuGISPnts.Name : Await ShowGIS(clsApplicationSettings.enumGisOutputOption.Pnts)
+			Case mnuGISGrid.Name : Await ShowGIS(clsApplicationSettings.enumGisOutputOption.Grid)
 			Case mnuGISBoth.Name : Await ShowGIS(clsApplicationSettings.enumGisOutputOption.Both)
 		End Select
 
@@ -95,8 +95,8 @@ Partial Public Class frmMain
            ' Items are matched by Name, so each drop-down item needs a distinct name; an
            ' unmatched item shows nothing but is still remembered below.
            Select Case (e.ClickedItem.Name)
-               Case tbGISPnts.Name : Await Me.ShowGIS(clsApplicationSettings.enumGisOutputOption.DataPointsOnly)
-               Case tbGISGrid.Name : Await Me.ShowGIS(clsApplicationSettings.enumGisOutputOption.InterpolatedGridOnly)
+               Case tbGISPnts.Name : Await Me.ShowGIS(clsApplicationSettings.enumGisOutputOption.Pnts)
+               Case tbGISGrid.Name : Await Me.ShowGIS(clsApplicationSettings.enumGisOutputOption.Grid)
                Case tbGISBoth.Name : Await Me.ShowGIS(clsApplicationSettings.enumGisOutputOption.Both)
            End Select
 

@@ -72,7 +72,7 @@ Partial Public Class frmMain
 		Return True
 	End Function
 
-	Private Async Sub tbOpen_DropDownItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tbFileOpenWorking.DropDownItemClicked, tbFileOpenMaster.DropDownItemClicked
+	Private Async Sub tbOpen_DropDownItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tbFileOpenWorking.DropDownItemClicked, tbFileOpenMaster.DropDownItemClicked, mnuFileRecentTables.DropDownItemClicked
 		'will attempt to open a "working" data table, with passed form option
 		If Await OpenDataTableAsync(e.ClickedItem.Text, prog, Nothing, "") Then AddMruTable()
 	End Sub

@@ -88,7 +88,7 @@ Partial Public Class frmQuery
     End Sub
 
     ' ----------------------------------------------------------------------------
-    Private Sub SelectAll()
+    Private Sub SelectAll() Handles btnSelectAll.Click
         Dim txt As TextBox
         For X As Integer = 1 To 23
             ' Choose is 1-based and takes exactly 23 boxes to match the loop bounds, so adding a
@@ -227,18 +227,18 @@ Partial Public Class frmQuery
     End Sub
 
     ' ----------------------------------------------------------------------------
-    Private Sub txtRowLimit_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtRowLimit_TextChanged(sender As Object, e As EventArgs) Handles txtRowLimit.TextChanged
         ' Blank, non-numeric, zero or negative entries reset to 1000.
         If Val(txtRowLimit.Text) <= 0 Then txtRowLimit.Text = "1000"
     End Sub
 
     ' ----------------------------------------------------------------------------
-    Private Sub chkRowLimit_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkRowLimit_CheckedChanged(sender As Object, e As EventArgs) Handles chkRowLimit.CheckedChanged
         txtRowLimit.Enabled = chkRowLimit.Checked
     End Sub
 
     ' ----------------------------------------------------------------------------
-    Private Sub chkMore_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkMore_CheckedChanged(sender As Object, e As EventArgs) Handles chkMore.CheckedChanged
         tblMore.Visible = chkMore.Checked
     End Sub
 

@@ -32,12 +32,12 @@ Partial Public Class frmTimeSeriesEditor
 		RefreshGraph()
 	End Sub
 
-	Private Sub frmTimeSeriesEditor_FormClosing(sender As Object, e As CancelEventArgs)
+	Private Sub frmTimeSeriesEditor_FormClosing(sender As Object, e As CancelEventArgs) Handles Me.FormClosing
 		SaveWindowPos("WRDB6", Me)
 		SetControlValue("WRDB6", cboAction)
 	End Sub
 
-	Private Sub frmTimeSeriesEditor_KeyDown(sender As Object, e As KeyEventArgs)
+	Private Sub frmTimeSeriesEditor_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 		'handle ESC as a hotkey because we need to override the standard cancel behavior (IsInputKey doesn't catch it)
 		If e.KeyCode = Keys.Escape Then
 			' This cancels any half-drawn box and returns to box selection with the mouse
@@ -71,7 +71,7 @@ Partial Public Class frmTimeSeriesEditor
 		End If
 	End Sub
 
-	Private Sub frmTimeSeriesEditor_Load(sender As Object, e As EventArgs)
+	Private Sub frmTimeSeriesEditor_Load(sender As Object, e As EventArgs) Handles Me.Load
 		GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)
 		' KeyPreview routes keys to the form before the focused control, so the shortcuts below
 		' work from any control.

@@ -21,7 +21,7 @@ Partial Public Class frmTimeSeriesEditor
 
 #Region " Private Methods - Initialization "
 
-    Private Async Sub frmTimeSeriesEditor_Shown(sender As Object, e As EventArgs)
+    Private Async Sub frmTimeSeriesEditor_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             lblRefreshing.Text = "Initializing form..."
             lblRefreshing.Visible = True

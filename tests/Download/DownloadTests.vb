@@ -32,53 +32,55 @@ Public Class DownloadTests
         wp.Initialize(d1, d2, New List(Of String)(If(Networks, {})), Stations.ToList, Parameters.ToList, New List(Of clsWebProvider.clsSeriesRecord))
     End Sub
 
+    ''' <summary>Lists the area's stations for the dates (and networks) and gives their IDs.</summary>
+    Private Shared Function StationIDs(wp As clsWebProvider, d1 As Date, d2 As Date, Optional Networks As String() = Nothing) As String()
+        Select_(wp, d1, d2, {}, {}, Networks)
+        Assert.True(Run(wp.GetStationsAsync()), wp.LastException?.ToString)
+        Return wp.dictStations.Keys.ToArray
+    End Function
+
+    ''' <summary>Downloads the selection and gives the records as text.</summary>
+    Private Shared Function Download(wp As clsWebProvider, d1 As Date, d2 As Date, Stations As String(), Parameters As String()) As String()
+        Select_(wp, d1, d2, Stations, Parameters)
+        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
+        Return Records(wp).ToArray
+    End Function
+
     <Fact>
     Public Sub WQP_ListsNetworkStationsAndDownloadsResults()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.WQP)
         Assert.True(Run(wp.SetAreaOfInterest(Atlanta)))
         Assert.Equal({"NWIS", "STORET"}, wp.lstProviders.ToArray)
-        Select_(wp, #1/1/2020#, #12/31/2020#, {}, {}, {"STORET"})
-        Assert.True(Run(wp.GetStationsAsync()), wp.LastException?.ToString)
-        Assert.Equal({"21GAEPD-1001", "21GAEPD-1002"}, wp.dictStations.Keys.ToArray)
+        Assert.Equal({"21GAEPD-1001", "21GAEPD-1002"}, StationIDs(wp, #1/1/2020#, #12/31/2020#, {"STORET"}))
         Assert.Equal("33.859", wp.dictStations("21GAEPD-1001").Latitude)
         Assert.Equal("-84.454", wp.dictStations("21GAEPD-1001").Longitude)
         Assert.Equal("GA", wp.dictStations("21GAEPD-1001").State)
 
-        Select_(wp, #1/1/2020#, #12/31/2020#, {"21GAEPD-1001"}, {"Phosphorus", "Temperature, water"})
-        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
         ' The 2019 sample is outside the dates; the non-detect keeps no value and a "<".
         Assert.Equal({"21GAEPD-1001|2020-03-04 10:30|Temperature, water; deg C|14.2|",
                       "21GAEPD-1001|2020-03-04 10:30|Phosphorus; Total; mg/l|0.12|",
-                      "21GAEPD-1001|2020-06-10 09:15|Phosphorus; Total||<"}, Records(wp).ToArray)
+                      "21GAEPD-1001|2020-06-10 09:15|Phosphorus; Total||<"}, Download(wp, #1/1/2020#, #12/31/2020#, {"21GAEPD-1001"}, {"Phosphorus", "Temperature, water"}))
     End Sub
 
     <Fact>
     Public Sub Storet_ListsOnlyStoretStations()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.Storet)
         Run(wp.SetAreaOfInterest(Atlanta))
-        Select_(wp, #1/1/2020#, #12/31/2020#, {}, {})
-        Assert.True(Run(wp.GetStationsAsync()), wp.LastException?.ToString)
-        Assert.Equal({"21GAEPD-1001", "21GAEPD-1002"}, wp.dictStations.Keys.ToArray)
-        Select_(wp, #1/1/2020#, #12/31/2020#, {"21GAEPD-1002"}, {"Dissolved oxygen (DO)"})
-        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
-        Assert.Equal({"21GAEPD-1002|2020-05-05 11:00|Dissolved oxygen (DO); Dissolved; mg/l|7.9|"}, Records(wp).ToArray)
+        Assert.Equal({"21GAEPD-1001", "21GAEPD-1002"}, StationIDs(wp, #1/1/2020#, #12/31/2020#))
+        Assert.Equal({"21GAEPD-1002|2020-05-05 11:00|Dissolved oxygen (DO); Dissolved; mg/l|7.9|"}, Download(wp, #1/1/2020#, #12/31/2020#, {"21GAEPD-1002"}, {"Dissolved oxygen (DO)"}))
     End Sub
 
     <Fact>
     Public Sub NwisDaily_ListsStationsParametersAndDownloadsDailyValues()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.NwisDV)
         Run(wp.SetAreaOfInterest(Atlanta))
-        Select_(wp, #1/1/2020#, #1/31/2020#, {}, {})
-        Assert.True(Run(wp.GetStationsAsync()), wp.LastException?.ToString)
         ' The site service is asked for sites with instantaneous data.
-        Assert.Equal({"02336000"}, wp.dictStations.Keys.ToArray)
+        Assert.Equal({"02336000"}, StationIDs(wp, #1/1/2020#, #1/31/2020#))
         Assert.True(Run(wp.GetParametersAsync()), wp.LastException?.ToString)
         Assert.Equal({"00010", "00060"}, wp.dictParameters.Keys.ToArray)
         Assert.Equal("ft3/s", wp.dictParameters("00060").Units)
 
-        Select_(wp, #1/1/2020#, #1/31/2020#, {"02336000", "02336300"}, {"00060"})
-        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
-        Assert.Equal({"02336000|2020-01-01 00:00|00060|2450|", "02336000|2020-01-02 00:00|00060|2380|e", "02336300|2020-01-01 00:00|00060|310|"}, Records(wp).ToArray)
+        Assert.Equal({"02336000|2020-01-01 00:00|00060|2450|", "02336000|2020-01-02 00:00|00060|2380|e", "02336300|2020-01-01 00:00|00060|310|"}, Download(wp, #1/1/2020#, #1/31/2020#, {"02336000", "02336300"}, {"00060"}))
         Assert.All(wp.lstData, Sub(r) Assert.Equal("00003", r.SCode))
     End Sub
 
@@ -106,9 +108,7 @@ Public Class DownloadTests
         Assert.Equal({"21GAEPD-1001", "21GAEPD-1002", "USGS-02336000"}, wp.dictStations.Keys.ToArray)
 
         ' Not every type is selected: one request a station and type.
-        Select_(wp, #1/1/2020#, #12/31/2020#, {"21GAEPD-1001"}, {"Nutrient"})
-        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
-        Assert.Equal({"21GAEPD-1001|2020-03-04 00:00|Phosphorus;Total;mg/l|0.12|", "21GAEPD-1001|2020-06-10 00:00|Phosphorus;Total;||<"}, Records(wp).ToArray)
+        Assert.Equal({"21GAEPD-1001|2020-03-04 00:00|Phosphorus;Total;mg/l|0.12|", "21GAEPD-1001|2020-06-10 00:00|Phosphorus;Total;||<"}, Download(wp, #1/1/2020#, #12/31/2020#, {"21GAEPD-1001"}, {"Nutrient"}))
     End Sub
 
     <Fact>
@@ -116,9 +116,7 @@ Public Class DownloadTests
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.Cuahsi)
         Assert.True(Run(wp.SetAreaOfInterest(Atlanta)))
         Assert.Equal({"GHCN"}, wp.dictNetworks.Keys.ToArray)
-        Select_(wp, #1/1/2020#, #12/31/2020#, {}, {}, {CStr(wp.dictNetworks("GHCN").ServiceID)})
-        Assert.True(Run(wp.GetStationsAsync()), wp.LastException?.ToString)
-        Assert.Equal({"GHCN:USC00090451", "GHCN:USC00092485"}, wp.dictStations.Keys.ToArray)
+        Assert.Equal({"GHCN:USC00090451", "GHCN:USC00092485"}, StationIDs(wp, #1/1/2020#, #12/31/2020#, {CStr(wp.dictNetworks("GHCN").ServiceID)}))
         Assert.Equal(3, wp.dictSeries.Count)
 
         Dim series = wp.dictSeries.Values.Where(Function(s) s.Location = "GHCN:USC00090451" AndAlso s.VarCode = "GHCN:PRCP").ToList
@@ -136,18 +134,14 @@ Public Class DownloadTests
     Public Sub EpaSources_ListFacilitiesAndDownloadDmrValues(Source As clsWebProvider.enumProviderType)
         Dim wp = clsWebProvider.GetWebProvider(Source)
         Run(wp.SetAreaOfInterest(Atlanta))
-        Select_(wp, #1/1/2020#, #12/31/2020#, {}, {})
-        Assert.True(Run(wp.GetStationsAsync()), wp.LastException?.ToString)
-        Assert.Equal({"GA0020575", "GA0038644"}, wp.dictStations.Keys.ToArray)
+        Assert.Equal({"GA0020575", "GA0038644"}, StationIDs(wp, #1/1/2020#, #12/31/2020#))
         Assert.Equal(33.83, CDbl(wp.dictStations("GA0020575").Latitude), 3)
         Assert.Equal(-84.45, CDbl(wp.dictStations("GA0020575").Longitude), 3)
         Assert.True(Run(wp.GetParametersAsync("(Show All Parameters)")), wp.LastException?.ToString)
         Assert.Contains("00310", wp.dictParameters.Keys)
 
-        Select_(wp, #1/1/2020#, #1/31/2020#, {"GA0020575"}, {"00310"})
-        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
         ' February's value is after the end date and flow (50050) is not selected.
-        Assert.Equal({"GA0020575|2020-01-31 00:00|00310|12|<"}, Records(wp).ToArray)
+        Assert.Equal({"GA0020575|2020-01-31 00:00|00310|12|<"}, Download(wp, #1/1/2020#, #1/31/2020#, {"GA0020575"}, {"00310"}))
         Assert.Equal("MO AVG", wp.lstData(0).SCode)
         Assert.Contains("SCode ~ MO AVG", wp.dictValidates.Keys)
     End Sub
@@ -168,9 +162,7 @@ Public Class DownloadTests
         Select_(wp, #1/1/2020#, #12/31/2020#, {"USW00013874"}, {})
         Assert.True(Run(wp.GetParametersAsync("Air Temperature")), wp.LastException?.ToString)
         Assert.Equal({"TMAX", "TMIN"}, wp.dictParameters.Keys.ToArray)
-        Select_(wp, #1/1/2020#, #12/31/2020#, {"USW00013874"}, {"TMAX", "PRCP"})
-        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
-        Assert.Equal({"USW00013874|2020-01-01 00:00|TMAX|17.2|", "USW00013874|2020-01-01 00:00|PRCP|3.3|", "USW00013874|2020-01-02 00:00|TMAX|12.8|"}, Records(wp).ToArray)
+        Assert.Equal({"USW00013874|2020-01-01 00:00|TMAX|17.2|", "USW00013874|2020-01-01 00:00|PRCP|3.3|", "USW00013874|2020-01-02 00:00|TMAX|12.8|"}, Download(wp, #1/1/2020#, #12/31/2020#, {"USW00013874"}, {"TMAX", "PRCP"}))
     End Sub
 
     ''' <summary>The data-source list is filled in this order, and its index is handed to GetWebProvider.</summary>

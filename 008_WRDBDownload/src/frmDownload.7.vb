@@ -81,9 +81,10 @@ Partial Public Class frmDownload
                 .Visible = False
                 .Clear()
                 .AddColumns("Station", "Variable", "Medium", "Count", "Begin", "End")
-                For Each sr As clsWebProvider.clsSeriesRecord In WebProvider.dictSeries.Values
+                For Each pair As KeyValuePair(Of String, clsWebProvider.clsSeriesRecord) In WebProvider.dictSeries
+                    Dim sr As clsWebProvider.clsSeriesRecord = pair.Value
                     If Stations.Contains(sr.Location) AndAlso Parameters.Contains(sr.VarCode) Then
-                        .AddRow(sr, sr.SiteName, sr.VarName, sr.SampleMedium, sr.ValueCount, sr.BeginDate, sr.EndDate)
+                        .AddRow(pair.Key, sr.SiteName, sr.VarName, sr.SampleMedium, sr.ValueCount, sr.BeginDate, sr.EndDate).Tag = sr
                     End If
                 Next
                 .CheckAll()

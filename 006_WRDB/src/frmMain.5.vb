@@ -7,7 +7,7 @@ Imports WRDB.Controls
 Imports WRDB.Controls.modControls
 Imports WRDB.Data
 Imports WRDB.Data.clsProject.enumTableTypes
-Imports WRDB.Download.modCommon
+Imports WRDB.Data.modCommon
 Imports WRDB.Reports
 Imports WRDB.Webmap
 Imports Microsoft.Win32
@@ -72,7 +72,7 @@ Partial Public Class frmMain
 		Return True
 	End Function
 
-	Private Async Sub tbOpen_DropDownItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tbFileOpenWorking.DropDownItemClicked, tbFileOpenMaster.DropDownItemClicked
+	Private Async Sub tbOpen_DropDownItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tbFileOpenWorking.DropDownItemClicked, tbFileOpenMaster.DropDownItemClicked, mnuFileRecentTables.DropDownItemClicked
 		'will attempt to open a "working" data table, with passed form option
 		If Await OpenDataTableAsync(e.ClickedItem.Text, prog, Nothing, "") Then AddMruTable()
 	End Sub

@@ -110,7 +110,7 @@ Public Class frmCalcMissing
     Private Sub frmCalcMissing_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         ' These values are read back by GetControlValues on the next load.
-        SetControlValues("WRDBTasks", Me)
+        SaveControlValues("WRDBTasks", Me)
 
     End Sub
 
@@ -189,13 +189,13 @@ Public Class frmCalcMissing
 
                     Select Case frmSelectOption.SelectOption(Me, "Calculate Missing Records", $"WARNING! {NumToDelete:N0} records were found in the Working table ({ActiveTableName}) that have the specified QCode ({QCode.Trim}). Before computing all values and adding them to the Working table, what do you want to do?", "Use this option for remainder of session", {"DELETE the existing records and REPLACE them with the new ones", "RETAIN the existing records and APPEND the new ones"})
 
-                        Case frmSelectOption.enumResult.Option2
+                        Case frmSelectOption.enumResult.Button2
 
-                        Case frmSelectOption.enumResult.Option1
+                        Case frmSelectOption.enumResult.Button1
 
                             DeleteFirst = True
 
-                        Case frmSelectOption.enumResult.Skip
+                        Case frmSelectOption.enumResult.Cancel
 
                             Exit Sub
 
@@ -763,7 +763,7 @@ Public Class frmCalcMissing
 
                 Else
 
-                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {ThisProject.FullTableName(clsProject.enumTableTypes.PCodes)} (PCode) VALUES ('{NewPCode.Replace("'", "''")}')", Nothing)
+                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {ThisProject.FullTableName(clsProject.enumTableTypes.PCodes)} (PCode) VALUES ('{NewPCode.Replace("'", "''")}')")
                     Await ThisProject.DB.UpdateRecordTimeStampAsync("PCodes", $"WHERE PCode='{NewPCode.Replace("'", "''")}'")
                     Await ThisProject.FillPickListAsync(cbo, "", "PCodes", "PCode", "Anal_Name", "(Create New)", NewPCode, "", False)
 
@@ -804,7 +804,7 @@ Public Class frmCalcMissing
 
                 Else
 
-                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {clsProject.enumTableTypes.QCodes} (QCode) VALUES ('{NewQCode.Replace("'", "''")}')", Nothing)
+                    Await ThisProject.DB.ExecuteNonQueryAsync($"INSERT INTO {clsProject.enumTableTypes.QCodes} (QCode) VALUES ('{NewQCode.Replace("'", "''")}')")
                     Await ThisProject.FillPickListAsync(cbo, "", "QCodes", "QCode", "QCode_Name", "(Create New)", NewQCode, "", False)
 
                 End If

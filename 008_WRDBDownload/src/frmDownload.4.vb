@@ -7,7 +7,7 @@ Imports GMap.NET.WindowsForms.ToolTips
 Imports Microsoft.Win32
 
 Imports WRDB.Data
-Imports WRDB.Data.clsWebProvider
+Imports WRDB.Download.clsWebProvider
 Imports WRDB.Controls
 Imports WRDB.Controls.MyListView
 Imports WRDB.Controls.ucBusy
@@ -23,7 +23,7 @@ Partial Public Class frmDownload
     Dim p As New clsProject(lstWRDBProjects.Text, False)
     lstWRDBTables.Items.Clear()
 
-    For Each s As String In Await p.GetTableListAsync(clsProject.enumTableTypes.Master, clsProject.enumTableTypes.Hybrid)
+    For Each s As String In Await p.GetTableListAsync(clsProject.enumTableTypes.Master, clsProject.enumTableTypes.Working)
       lstWRDBTables.Items.Add(s)
     Next
 
@@ -67,6 +67,10 @@ Partial Public Class frmDownload
         ' lock view to selected network
         lvNetworks.SelectedItems.Clear()
         lvNetworks.Items(e.Index).Selected = True
+
+        ' ItemCheck comes before the check is applied; applying it now (the flag keeps the nested event
+        ' quiet) lets the Initialize in FillStationList read this network from the checked items.
+        lvNetworks.Items(e.Index).Checked = True
 
         ' set provider selected network
         WebProvider.SelectedNetworks.Clear()

@@ -234,7 +234,7 @@ Partial Friend Class frmPreviewData
                     Loop While CurLine.StartsWith("#")
 
                     ' Processes the column definitions
-                    Dim FileCols() As String = CurLine.Split(vbTab, StringSplitOptions.None)
+                    Dim FileCols() As String = CurLine.Split({vbTab}, StringSplitOptions.None)
                     w.NumCols = FileCols.Length
                     ' A single field means the column line was not tab-delimited, so the file
                     ' cannot be mapped.

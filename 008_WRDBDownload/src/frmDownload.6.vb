@@ -190,7 +190,7 @@ Partial Public Class frmDownload
                 End With
             Next
 
-            lvNetworks.AutoResizeColumns(True)
+            lvNetworks.AutoResizeColumns()
 
         Catch ex As Exception
             frmError.ErrorMsg("", ex, Nothing)

@@ -10,7 +10,6 @@ Imports Xunit
 ''' </summary>
 <Collection("WebServices")>
 Public Class DownloadTests
-    Implements IClassFixture(Of WebServicesFixture)
 
     ' An area around Atlanta holding the sample stations; the Savannah ones are outside it.
     Private Shared ReadOnly Atlanta As New RectangleF(-84.6F, 33.6F, 0.4F, 0.3F)
@@ -179,6 +178,11 @@ End Class
 ''' Starts the web-services stand-in on a free port with the sample data (plus instantaneous values two days old)
 ''' and points the providers at it through the WRDB_WEBSERVICES_URL setting.
 ''' </summary>
+<CollectionDefinition("WebServices")>
+Public Class WebServicesCollection
+    Implements ICollectionFixture(Of WebServicesFixture)
+End Class
+
 Public Class WebServicesFixture
     Implements IDisposable
 

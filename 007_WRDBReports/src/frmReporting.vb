@@ -505,7 +505,7 @@ Public Class frmReporting
 
     End Sub
 
-    Private Sub ReportViewer1_ReportError(sender As Object, e As Microsoft.Reporting.WinForms.ReportErrorEventArgs)
+    Private Sub ReportViewer1_ReportError(sender As Object, e As Microsoft.Reporting.WinForms.ReportErrorEventArgs) Handles ReportViewer1.ReportError
 
         e.Handled = True
 

@@ -1,13 +1,12 @@
 Imports System.Drawing.Imaging
 Imports System.IO
-Imports System.Reflection
+Imports DotSpatial.Controls
+Imports DotSpatial.Projections
 Imports NetTopologySuite.Geometries
 
 ''' <summary>
-''' Web basemap of a map control: fetches the tiles of the selected service provider that cover the
-''' map's view and shows them, assembled, under the map's layers (as the control's background).
-''' The map is read late-bound: ViewExtents (MinX, MinY, MaxX, MaxY, in Web Mercator metres unless
-''' Projection.IsLatLon) and the ViewExtentsChanged event.
+''' Web basemap of a map: fetches the tiles of the selected service provider that cover the map's
+''' view and shows them, assembled, in an "Online Basemap" layer at the bottom of the map's layers.
 ''' </summary>
 Public Class clsWebMap
 
@@ -19,7 +18,8 @@ Public Class clsWebMap
     Private Const MaxZoom As Integer = 18
     Private Const TileSize As Integer = 256
 
-    Private ReadOnly Map As Control
+    Private ReadOnly Map As Map
+    Private Layer As MapTiledImageLayer
     Private Provider As ServiceProvider
     Private _ServiceProviderName As String = "None"
     Private RefreshCount As Integer
@@ -28,12 +28,10 @@ Public Class clsWebMap
     Public Property Opacity As Short = 100
 
     ''' <param name="map">Map control to draw under, or Nothing to use only the provider list.</param>
-    Public Sub New(map As Control)
+    Public Sub New(map As Map)
         Me.Map = map
         If map Is Nothing Then Exit Sub
-        Dim handler = GetType(clsWebMap).GetMethod(NameOf(Map_ViewChanged), BindingFlags.Instance Or BindingFlags.NonPublic)
-        Dim evt = map.GetType().GetEvent("ViewExtentsChanged")
-        If evt IsNot Nothing Then evt.AddEventHandler(map, [Delegate].CreateDelegate(evt.EventHandlerType, Me, handler))
+        AddHandler map.ViewExtentsChanged, AddressOf Map_ViewChanged
         AddHandler map.Resize, AddressOf Map_ViewChanged
     End Sub
 
@@ -44,7 +42,10 @@ Public Class clsWebMap
         Return names
     End Function
 
-    ''' <summary>Selects the basemap by name and loads it; "None" (or an unknown name) removes it.</summary>
+    ''' <summary>
+    ''' Selects the basemap by name and loads it; "None" (or an unknown name) removes it. A basemap
+    ''' puts the map in Web Mercator, the projection of the tiles.
+    ''' </summary>
     Public Property ServiceProviderName As String
         Get
             Return _ServiceProviderName
@@ -52,6 +53,8 @@ Public Class clsWebMap
         Set(value As String)
             _ServiceProviderName = value
             Provider = ServiceProvider.GetDefaultServiceProviders().FirstOrDefault(Function(p) p.Name = value)
+            Dim webMercator = KnownCoordinateSystems.Projected.World.WebMercator
+            If Map IsNot Nothing AndAlso Provider?.Url IsNot Nothing AndAlso Not webMercator.Equals(Map.Projection) Then Map.Projection = webMercator
             Dim t = Refresh()
         End Set
     End Property
@@ -65,14 +68,14 @@ Public Class clsWebMap
         If Map Is Nothing Then Return
         Dim thisRefresh = Threading.Interlocked.Increment(RefreshCount)
         Dim url = Provider?.Url
-        If String.IsNullOrEmpty(url) OrElse Map.Width <= 0 OrElse Map.Height <= 0 Then
-            SetBackground(Nothing)
+        Dim ext = Map.ViewExtents
+        If String.IsNullOrEmpty(url) OrElse Map.Width <= 0 OrElse Map.Height <= 0 OrElse ext.IsEmpty Then
+            ShowBasemap(Nothing, Nothing)
             Return
         End If
 
-        Dim ext = CObj(Map).ViewExtents
-        Dim view As New Envelope(CDbl(ext.MinX), CDbl(ext.MaxX), CDbl(ext.MinY), CDbl(ext.MaxY))
-        Dim isLatLon = IsMapLatLon()
+        Dim view As New Envelope(ext.MinX, ext.MaxX, ext.MinY, ext.MaxY)
+        Dim isLatLon = Map.Projection.IsLatLon
         Dim envLatLon = If(isLatLon, view, New Envelope(MercatorToLatLon(view.MinX, view.MinY), MercatorToLatLon(view.MaxX, view.MaxY)))
         Dim tiles = GetTiles(envLatLon, GetZoomLevel(envLatLon, Map.Width))
 
@@ -82,7 +85,7 @@ Public Class clsWebMap
 
         Try
             ' A later refresh (pan, zoom, other provider) supersedes this one.
-            If thisRefresh = RefreshCount Then SetBackground(DrawTiles(tiles, view, Map.Width, Map.Height, isLatLon))
+            If thisRefresh = RefreshCount Then ShowBasemap(DrawTiles(tiles, view, Map.Width, Map.Height, isLatLon), ext)
         Finally
             For Each t In tiles
                 t.Bitmap?.Dispose()
@@ -135,14 +138,6 @@ Public Class clsWebMap
         Return New Coordinate(c.X * Math.PI / 180 * EarthRadius, Math.Log(Math.Tan(Math.PI / 4 + lat / 2)) * EarthRadius)
     End Function
 
-    Private Function IsMapLatLon() As Boolean
-        Try
-            Return CBool(CObj(Map).Projection.IsLatLon)
-        Catch ex As MissingMemberException
-            Return False
-        End Try
-    End Function
-
     ''' <summary>Gets one tile image through the provider's URL template ({zoom}/{x}/{y}, or a Bing {key}); Nothing when it fails.</summary>
     Private Shared Function GetTileBitmap(url As String, tile As Tile) As Bitmap
         Dim key As New Text.StringBuilder
@@ -185,10 +180,20 @@ Public Class clsWebMap
         Return bmp
     End Function
 
-    Private Sub SetBackground(bmp As Bitmap)
-        Dim old = Map.BackgroundImage
-        Map.BackgroundImageLayout = ImageLayout.None
-        Map.BackgroundImage = bmp
+    ''' <summary>Shows the picture over the extent in the basemap layer (added at the bottom); Nothing removes the layer.</summary>
+    Private Sub ShowBasemap(picture As Bitmap, extent As DotSpatial.Data.Extent)
+        Dim old = Layer?.Picture
+        If picture Is Nothing Then
+            If Layer IsNot Nothing Then Map.Layers.Remove(Layer)
+            Layer = Nothing
+        Else
+            If Layer Is Nothing OrElse Not Map.Layers.Contains(Layer) Then
+                Layer = New MapTiledImageLayer With {.LegendText = "Online Basemap"}
+                Map.Layers.Insert(0, Layer)
+            End If
+            Layer.Picture = picture
+            Layer.PictureExtent = extent
+        End If
         old?.Dispose()
         Map.Invalidate()
     End Sub

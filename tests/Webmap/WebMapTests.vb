@@ -3,17 +3,13 @@ Imports System.Configuration
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports DotSpatial.Controls
+Imports DotSpatial.Data
 Imports NetTopologySuite.Geometries
 Imports WRDB.Webmap
 Imports Xunit
 
 Public Class WebMapTests
-
-    ''' <summary>A map control as clsWebMap reads it: a control with ViewExtents (Web Mercator metres).</summary>
-    Public Class TestMap
-        Inherits Control
-        Public Property ViewExtents As Envelope
-    End Class
 
     <Fact>
     Public Sub GetTiles_NumbersTheTilesCoveringALatLongEnvelope()
@@ -45,13 +41,17 @@ Public Class WebMapTests
 
                 ' The view is tiles 1..2 by 1..2 at zoom 2 (the Web Mercator square is 4 tiles across).
                 Dim half = Math.PI * 6378137.0
-                Using map As New TestMap With {.Width = 512, .Height = 512, .ViewExtents = New Envelope(-half / 2, half / 2, -half / 2, half / 2)}
+                Using map As New Map With {.Width = 512, .Height = 512}
                     Dim web As New clsWebMap(map)
                     Dim progress As New List(Of String)
                     AddHandler web.Progress, Sub(text) progress.Add(text)
                     web.ServiceProviderName = "Local Tiles"
+                    Assert.False(map.Projection.IsLatLon)
+                    map.ViewExtents = New Extent(-half / 2, -half / 2, half / 2, half / 2)
                     Pump(web.Refresh())
-                    Dim bmp = CType(map.BackgroundImage, Bitmap)
+                    Dim layer = map.Layers.OfType(Of MapTiledImageLayer).Single()
+                    Assert.Equal("Online Basemap", layer.LegendText)
+                    Dim bmp = CType(layer.Picture, Bitmap)
                     Assert.Equal(New Size(512, 512), bmp.Size)
                     Assert.Equal(TilePixel(port, "2/1/1"), bmp.GetPixel(10, 10))
                     Assert.Equal(TilePixel(port, "2/2/2"), bmp.GetPixel(266, 266))
@@ -59,11 +59,11 @@ Public Class WebMapTests
 
                     web.Opacity = 50
                     Pump(web.Refresh())
-                    Assert.InRange(CType(map.BackgroundImage, Bitmap).GetPixel(10, 10).A, 126, 129)
+                    Assert.InRange(CType(layer.Picture, Bitmap).GetPixel(10, 10).A, 126, 129)
 
                     web.ServiceProviderName = "None"
                     Pump(web.Refresh())
-                    Assert.Null(map.BackgroundImage)
+                    Assert.Empty(map.Layers)
                 End Using
             Finally
                 server.Kill()

@@ -56,10 +56,10 @@ Partial Class frmParameters
                     .Height = .Height * 5
                   End With
                   .AcceptsReturn = True
-                  If ReportParameter.Value IsNot Nothing Then
-                    .Text = ReportParameter.Value
-                  End If
                 End With
+              End If
+              If ReportParameter.Value IsNot Nothing Then
+                value.Text = ReportParameter.Value
               End If
             Else
               Dim valueCombo As New ComboBox

@@ -45,7 +45,7 @@ Public Class ReportsTests
         Assert.Equal("en-US", info.ReportProperties.Language)
         Assert.StartsWith("Results of the chosen stations", info.ReportProperties.Description)
 
-        Assert.Equal({"Station", "StartDate", "PCode"}, info.ReportParameters.Select(Function(p) p.Name))
+        Assert.Equal({"Station", "StartDate", "PCode", "Heading"}, info.ReportParameters.Select(Function(p) p.Name))
         Assert.Equal(0, info.NumVisibleReportParameters)
         With info.ReportParameters(0)
             Assert.Equal("Stations", .Prompt)
@@ -85,6 +85,36 @@ Public Class ReportsTests
                 Dim report As New LocalReport With {.ReportPath = RdlFile}
                 report.SetParameters(New ReportParameter("Station", "ST3"))
                 Assert.Equal({"ST3 4"}, Rows(info.GetData("Results", report.GetParameters(), Project)))
+            End Using
+        Finally
+            DeleteProject(fn)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub frmParameters_OffersTheValidValuesAndKeepsTheChosenKeys()
+        Dim fn = Path.Combine(Path.GetTempPath, $"wrdbtest_{Guid.NewGuid:N}.sdb")
+        Try
+            Using Project = NewProject(fn)
+                Dim info As New RdlViewer.clsReportInfo(RdlFile)
+                info.Initialize()
+                info.ReportParameters(3).Value = "Station results"
+                Using frm As New frmParameters(Project, info)
+                    frm.Show()
+                    Dim station = CType(frm.tblParms.GetControlFromPosition(1, 0), ComboBox)
+                    Dim pcode = CType(frm.tblParms.GetControlFromPosition(1, 2), ComboBox)
+                    ' Station values come from the StationList data set; the fixed list shows labels.
+                    Assert.Equal({"ST1", "ST2", "ST3"}, station.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+                    Assert.Equal({"Dissolved oxygen", "Temperature"}, pcode.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+                    Assert.IsType(Of DateTimePicker)(frm.tblParms.GetControlFromPosition(1, 1))
+                    Assert.Equal("Station results", frm.tblParms.GetControlFromPosition(1, 3).Text)
+                    station.SelectedIndex = 1
+                    pcode.SelectedIndex = 1
+                    frm.btnOK.PerformClick()
+                End Using
+                Assert.Equal("ST2", info.ReportParameters(0).Value)
+                Assert.Equal("TEMP", info.ReportParameters(2).Value)
+                Assert.Equal("Station results", info.ReportParameters(3).Value)
             End Using
         Finally
             DeleteProject(fn)

@@ -33,8 +33,8 @@ Friend Class clsArrowObj : Inherits clsLineObj
             'Point3.y’ = (int)(y2 + r * sin(theta – 180 + 30)
 
             'Draw lines from Point1 to Point 2 through Point 3
-            Dim p1 As Point = gismap.ProjToPixel(pt1)
-            Dim p2 As Point = gismap.ProjToPixel(pt2)
+            Dim p1 As Drawing.Point = gismap.ProjToPixel(pt1)
+            Dim p2 As Drawing.Point = gismap.ProjToPixel(pt2)
             ' The head grows with the pen: width 5 gives 20 pixels, while widths up to 3 keep the
             ' 12-pixel minimum.
             Dim arrowSize As Integer = Math.Max(DrawArrowSize, width * 4)
@@ -42,9 +42,9 @@ Friend Class clsArrowObj : Inherits clsLineObj
             Dim angle As Double = Math.Atan2(p2.Y - p1.Y, p2.X - p1.X)
             ' Each barb points back along the shaft, turned 30 degrees (pi/6) to either side, so
             ' the head opens at 60 degrees.
-            Dim p2a As New Point(p2.X + arrowSize * Math.Cos(angle - Math.PI - Math.PI / 6),
+            Dim p2a As New Drawing.Point(p2.X + arrowSize * Math.Cos(angle - Math.PI - Math.PI / 6),
                                  p2.Y + arrowSize * Math.Sin(angle - Math.PI - Math.PI / 6))
-            Dim p2b As New Point(p2.X + arrowSize * Math.Cos(angle - Math.PI + Math.PI / 6),
+            Dim p2b As New Drawing.Point(p2.X + arrowSize * Math.Cos(angle - Math.PI + Math.PI / 6),
                                  p2.Y + arrowSize * Math.Sin(angle - Math.PI + Math.PI / 6))
 
             'Draw arrow line

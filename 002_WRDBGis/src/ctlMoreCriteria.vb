@@ -137,7 +137,7 @@ Public Class ctlMoreCriteria
         For iCol As Integer = 1 To IIf(ShowStationType, 5, 4)
             Dim cbo As ComboBox = Choose(iCol, cboCCode, cboLCode, cboSCode, cboQCode, cboStaType)
             cbo.Items.Clear()
-            Dim eTableType As clsProject.enumTableTypes = Choose(iCol, clsProject.enumTableTypes.StreamStationTable, clsProject.enumTableTypes.StreamBacterialSummaryTable, clsProject.enumTableTypes.StreamBacterialSummaryTable, clsProject.enumTableTypes.StreamBacterialDataTable, clsProject.enumTableTypes.StreamStationTypesTable)
+            Dim eTableType As clsProject.enumTableTypes = Choose(iCol, clsProject.enumTableTypes.CCodes, clsProject.enumTableTypes.Validation, clsProject.enumTableTypes.Validation, clsProject.enumTableTypes.QCodes, clsProject.enumTableTypes.Stations)
             Dim Field As String = Choose(iCol, "CCode", "LCode", "SCode", "QCode", "Station_Type")
             If WRDBProject IsNot Nothing Then
                 ' Lists are cached per StationID and PCode pair, so a repeated Initialize for the

@@ -89,11 +89,11 @@ Public Class frmColorScheme
     Private Sub frmColorScheme_Load(sender As Object, e As EventArgs) Handles Me.Load
         GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)
 
-        dgvCategories = New DGVEditor(ref:=dgCategories)
+        dgvCategories = New DGVEditor(dgCategories)
 
         With dgvCategories
-            .SetHeadings("Min Value~Assigned Color", True, GISForm.AnimationInfo.CustomScheme.Count,
-                        blnAllowDeleting:=False)
+            .SetHeadings("Min Value~Assigned Color", True, GISForm.AnimationInfo.CustomScheme.Count)
+            .DataGridView.AllowUserToDeleteRows = False
 
             ' ClosestKnownColor and both colour-filling handlers read column 1 as a
             ' DataGridViewColorPickerColumn.

@@ -409,7 +409,7 @@ Partial Public Class frmGIS
             Case clsApplicationSettings.enumGISPointSize.Large : minsize = 9 : maxsize = 36
             ' The ExtraLarge minimum is shared with DrawArrowSize (12).
             Case clsApplicationSettings.enumGISPointSize.ExtraLarge : minsize = DrawArrowSize : maxsize = 48
-            Case clsApplicationSettings.enumGISPointSize.Proportionate : minsize = 4 : maxsize = 48
+            Case clsApplicationSettings.enumGISPointSize.Exaggerated : minsize = 4 : maxsize = 48
         End Select
 
     End Sub

@@ -51,7 +51,7 @@ Partial Public Class frmGIS
 
             'For each feature in the currently selected layer, get the matching feature and get the UpstreamArea and PctUpstream
             For I As Integer = 0 To CType(.DataLayer, FeatureLayer).DataSet.Features.Count - 1
-                Dim pt As Coordinate = CType(.DataLayer, FeatureLayer).DataSet.Features.Item(I).Geometry.Centroid.Coordinates.Item(0)
+                Dim pt As Coordinate = CType(.DataLayer, FeatureLayer).DataSet.Features.Item(I).Geometry.Centroid.Coordinates(0)
                 Dim ID As String = CStr(TestNull(CType(.DataLayer, FeatureLayer).DataSet.DataTable.Rows(I)(AttributeIndex), ""))
                 Dim MagDir As New Tuple(Of Single, Single)(0, 0)
                 If .CurrentVectors.TryGetValue(ID, MagDir) Then
@@ -350,7 +350,7 @@ Partial Public Class frmGIS
                 'If not, give the user an option to reproject the raster layers before loading a basemap
                 For Each lyr As IMapLayer In GISMap.GetAllLayers
                     Select Case LayerType(lyr)
-                        Case enumLayerType.RasterGridLayer, enumLayerType.RasterLayer, enumLayerType.ImageLayer
+                        Case enumLayerType.Raster, enumLayerType.Image
                             ' Rasters are not reprojected here, so each must already use Web
                             ' Mercator.
                             If Not CType(lyr, IReproject).Projection.Equals(KnownCoordinateSystems.Projected.World.WebMercator) Then

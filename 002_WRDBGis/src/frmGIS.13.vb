@@ -161,9 +161,9 @@ Partial Public Class frmGIS
                             AnimationInfo.TimeUnits = enumTimeUnits.Hour
                         Case Is = enumAggregate.Day
                             Select Case proj.DB.DatabaseType
-                                Case clsDB.enumDBType.Access, clsDB.enumDBType.ACCDB, clsDB.enumDBType.dBase, clsDB.enumDBType.MySQL
+                                Case clsDB.enumDBType.Access, clsDB.enumDBType.dBase, clsDB.enumDBType.MySQL
                                     SGroup = ", DATE(Date_Time)"
-                                Case clsDB.enumDBType.MSSQL
+                                Case clsDB.enumDBType.SQL_Server
                                     SGroup = ", CONVERT(DATE,Date_Time)"
                                 Case clsDB.enumDBType.SQLite
                                     SGroup = ", DATE(Date_Time)"
@@ -173,7 +173,7 @@ Partial Public Class frmGIS
                             AnimationInfo.TimeUnits = enumTimeUnits.Day
                         Case Is = enumAggregate.Month
                             Select Case proj.DB.DatabaseType
-                                Case clsDB.enumDBType.Access, clsDB.enumDBType.ACCDB, clsDB.enumDBType.dBase, clsDB.enumDBType.MSSQL, clsDB.enumDBType.MySQL
+                                Case clsDB.enumDBType.Access, clsDB.enumDBType.dBase, clsDB.enumDBType.SQL_Server, clsDB.enumDBType.MySQL
                                     SGroup = ", MONTH(Date_Time), YEAR(Date_Time)"
                                 Case clsDB.enumDBType.SQLite
                                     SGroup = ", STRFTIME('%m',Date_Time), STRFTIME('%Y',Date_Time)"
@@ -183,7 +183,7 @@ Partial Public Class frmGIS
                             AnimationInfo.TimeUnits = enumTimeUnits.Month
                         Case Is = enumAggregate.Growing
                             Select Case proj.DB.DatabaseType
-                                Case clsDB.enumDBType.Access, clsDB.enumDBType.ACCDB, clsDB.enumDBType.dBase, clsDB.enumDBType.MSSQL, clsDB.enumDBType.MySQL
+                                Case clsDB.enumDBType.Access, clsDB.enumDBType.dBase, clsDB.enumDBType.SQL_Server, clsDB.enumDBType.MySQL
                                     SGroup = ", YEAR(Date_Time)"
                                     ' The growing season is encoded as month*100+day, so 315 is
                                     ' March 15 and 1115 is November 15. A July 4 result gives 704
@@ -202,7 +202,7 @@ Partial Public Class frmGIS
                             AnimationInfo.TimeUnits = enumTimeUnits.Year
                         Case enumAggregate.Annual
                             Select Case proj.DB.DatabaseType
-                                Case clsDB.enumDBType.Access, clsDB.enumDBType.ACCDB, clsDB.enumDBType.dBase, clsDB.enumDBType.MSSQL, clsDB.enumDBType.MySQL
+                                Case clsDB.enumDBType.Access, clsDB.enumDBType.dBase, clsDB.enumDBType.SQL_Server, clsDB.enumDBType.MySQL
                                     SGroup = ", YEAR(Date_Time)"
                                 Case clsDB.enumDBType.SQLite
                                     SGroup = ", STRFTIME('%Y',Date_Time)"
@@ -349,9 +349,9 @@ Partial Public Class frmGIS
                             DV.Sort = "MinDate"
                             MinDate = DV(0)("MinDate") : DV.Sort = "MaxDate"
                             MaxDate = DV(DV.Count - 1)("MaxDate")
-                            ' The period-of-record output option always scales to the full data
+                            ' The period-of-record aggregation always scales to the full data
                             ' range, whatever ScalingOption says.
-                            If OutputOption = clsApplicationSettings.enumGisOutputOption.POR Then
+                            If Aggregate = enumAggregate.POR Then
                                 DV.Sort = "MinResult"
                                 MinValue = DV(0)("MinResult") : DV.Sort = "MaxResult"
                                 MaxValue = DV(DV.Count - 1)("MaxResult")
@@ -380,7 +380,7 @@ Partial Public Class frmGIS
                             MaxNum = dtResults.Compute("MAX(NumResult)", "")
                             MinDate = dtResults.Compute("MIN(MinDate)", "")
                             MaxDate = dtResults.Compute("MAX(MaxDate)", "")
-                            If OutputOption = clsApplicationSettings.enumGisOutputOption.POR Then
+                            If Aggregate = enumAggregate.POR Then
                                 MinValue = dtResults.Compute("MIN(MinResult)", "")
                                 MaxValue = dtResults.Compute("MAX(MaxResult)", "")
                             Else

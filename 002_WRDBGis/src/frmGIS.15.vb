@@ -103,7 +103,7 @@ Partial Public Class frmGIS
                 modCommon.WarningMsg(String.Format(
                      "Unable to find layer file at either {0}, {1}, or {2}; layer " &
                      "will be skipped.", ShapeFile, ShapeFileRel, Path.GetFileName(ShapeFileRel)),
-                                     Title:="WRDB Warning")
+                                     Caption:="WRDB Warning")
                 Exit Sub
             End If
 
@@ -410,7 +410,7 @@ Partial Public Class frmGIS
                     modCommon.WarningMsg(
                         String.Format(
                             "Unable to set symbology for layer {0}.", NewLayer.LegendText),
-                        Title:="WRDB Warning")
+                        Caption:="WRDB Warning")
                 End Try
             ElseIf LayerType(NewLayer) = enumLayerType.Raster Then
                 Dim mySymbolizer = New RasterSymbolizer(CType(NewLayer, IRasterLayer))

@@ -255,7 +255,7 @@ Partial Public Class frmGIS
 
                     Await CreateStationsLayer(Nothing, prog, ct)
                     ct.ThrowIfCancellationRequested()
-                    If OutputOption <> clsApplicationSettings.enumGisOutputOption.Stations Then
+                    If OutputOption <> clsApplicationSettings.enumGisOutputOption.Pnts Then
                         ' The clipping layer is added only if it is not already on the map.
                         If ApplicationSettings.GisClippingLayerFilename <> "" AndAlso
                                        GetLayer(ApplicationSettings.GisClippingLayerFilename) Is Nothing Then
@@ -277,7 +277,7 @@ Partial Public Class frmGIS
                         WRDBStationsLayer.IsVisible = False
                         WRDBStationsLayer.LegendItemVisible = False
                     End If
-                    If OutputOption <> clsApplicationSettings.enumGisOutputOption.Stations Then
+                    If OutputOption <> clsApplicationSettings.enumGisOutputOption.Pnts Then
                         tbLegend.PerformClick()
                     End If
 

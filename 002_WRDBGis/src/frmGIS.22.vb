@@ -26,7 +26,7 @@ Partial Public Class frmGIS
         Using boCancel
 
             Dim boResult As DialogResult
-' Jump target when the dialog returns TryAgain. A new dialog is created and loaded from the
+' Jump target when the dialog returns Retry. A new dialog is created and loaded from the
 ' current animation options each time.
 here:
             Dim ofrm As New frmGISOptions
@@ -47,8 +47,8 @@ here:
                 .txtFontSize.Value = AnimationInfo.LegendFontSize
                 boResult = .ShowDialog(Me)
 
-                ' TryAgain applies the options just like OK, and the dialog is then shown again.
-                If boResult = Windows.Forms.DialogResult.OK OrElse boResult = Windows.Forms.DialogResult.TryAgain Then
+                ' Retry applies the options just like OK, and the dialog is then shown again.
+                If boResult = Windows.Forms.DialogResult.OK OrElse boResult = Windows.Forms.DialogResult.Retry Then
 
                     ' Application settings are saved only while a project is open. The animation
                     ' options below are applied either way.
@@ -190,7 +190,7 @@ here:
 
                 ' The dialog is disposed before the jump, because each pass creates a new one.
                 .Dispose()
-                If boResult = Windows.Forms.DialogResult.TryAgain Then
+                If boResult = Windows.Forms.DialogResult.Retry Then
                     GoTo here
                 End If
             End With

@@ -182,7 +182,7 @@ Partial Public Class frmGIS
     End Function
 
 
-    Private Async Function CreateGridLayer(ByVal prog As IProgress(Of clsProgress), ByVal ct As CancellationToken) As Task(Of Boolean)
+    Friend Async Function CreateGridLayer(ByVal prog As IProgress(Of clsProgress), ByVal ct As CancellationToken) As Task(Of Boolean)
 
         ' Without a stations layer there is nothing to interpolate, and the existing grid is left
         ' on the map.

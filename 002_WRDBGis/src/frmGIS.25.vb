@@ -230,7 +230,7 @@ Partial Public Class frmGIS
 
                         ' Saving on a worker thread keeps the form responsive, and the True
                         ' argument overwrites the file.
-                        Await Task.Run(Function() .SaveAs(WRDBStationsFileName, True, Nothing)) ' 202505
+                        Await Task.Run(Sub() .SaveAs(WRDBStationsFileName, True, Nothing)) ' 202505
                         ' Closing releases the file so Reproject and AddLayer can open it.
                         .Close()
 

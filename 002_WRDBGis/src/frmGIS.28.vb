@@ -241,7 +241,7 @@ Partial Public Class frmGIS
 
                     ' The grid is rebuilt for every option except Points. Contours are drawn only
                     ' when the setting asks for them.
-                    If OutputOption <> clsApplicationSettings.enumGisOutputOption.Points Then
+                    If OutputOption <> clsApplicationSettings.enumGisOutputOption.Pnts Then
                         If Await RefreshGridAsync(prog, ct) Then
                             CreateGridScheme(prog, ct)
                         End If

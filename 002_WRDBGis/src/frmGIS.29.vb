@@ -175,7 +175,7 @@ Partial Public Class frmGIS
         End With
         SetAnimationTimeStep()
         Await ResetTrackbar(AnimationInfo.MinDate)
-        If Mode = enumMode.Animate Then Await UpdateAnimationAsync()
+        If Mode = enumMode.Animate Then Await ChangeTrackbarValue()
     End Function
 
     Private Async Function SummarizeStationDataAsync(prog As IProgress(Of clsProgress), ct As CancellationToken) As Task(Of Boolean)
@@ -196,8 +196,7 @@ Partial Public Class frmGIS
     End Function
 
     ''' <summary>Recent-files menu: opens the chosen .gis file.</summary>
-    Private Async Sub RecentFileHandler(sender As Object, e As EventArgs)
-        Dim fileName As String = CType(sender, ToolStripItem).Text
+    Private Async Sub RecentFileHandler(number As Integer, fileName As String)
         If Not File.Exists(fileName) Then
             WarningMsg($"The file {fileName} could not be found.")
             mru.RemoveFile(fileName)
@@ -419,7 +418,7 @@ Partial Public Class frmGIS
                 Case sender Is mnuGraphScatter : type = enumGraphType.Scatter
                 Case sender Is mnuGraphFreq : type = enumGraphType.Bar
                 Case sender Is mnuGraphProb : type = enumGraphType.ProbPlot
-                Case Else : type = enumGraphType.QQPlot
+                Case Else : type = enumGraphType.FlowDuration
             End Select
             Await OutputGraph(type)
         Catch ex As Exception
@@ -469,7 +468,7 @@ Partial Public Class frmGIS
                 Dim frame = 0
                 trkAnim.Value = trkAnim.Minimum
                 Do
-                    Await UpdateAnimationAsync()
+                    Await ChangeTrackbarValue()
                     Await AwaitRendering()
                     Using bmp = Crop(MapSnapshot(False))
                         bmp.Save(Path.Combine(dlg.SelectedPath, $"frame{frame:00000}.png"), Imaging.ImageFormat.Png)

@@ -62,7 +62,7 @@ Partial Public Class frmGIS
     Private IsCancelled As Boolean = False
     Private LastStatus As String = ""
     Public LoadFile As String = ""
-    Private WRDBGrid As clsGrid = Nothing
+    Friend WRDBGrid As clsGrid = Nothing
 #End Region
 #Region " New "
 
@@ -385,14 +385,14 @@ Partial Public Class frmGIS
             drawFormat.LineAlignment = StringAlignment.Near
 
             ' An example caption: "<statistic> of <variable> aggregated by Daily: <date>".
-            ' Thresholds are appended only for a non-Normal output option and when not NaN.
+            ' Thresholds are appended only for the Threshold scaling option and when not NaN.
             Dim DateSpecs As String = String.Format("{0}{1}{2}: {3:" & MyDateTimeFormat & "}{4}", _
                   IIf(cboStatistic.SelectedIndex = -1, "", cboStatistic.Text & " of "), _
-                  cboVariable.Text.Split(DashSeparator, StringSplitOptions.None)(0), _
+                  cboVariable.Text.Split({DashSeparator}, StringSplitOptions.None)(0), _
                 IIf(cboAggregation.Text = "None", "", " aggregated by " & cboAggregation.Text), _
                 AnimationInfo.ThisDate, _
-                IIf(OutputOption = clsApplicationSettings.enumGisOutputOption.Normal OrElse Double.IsNaN(AnimationInfo.MinThresholdValue), "", "; Min color threshold=" & AnimationInfo.MinThresholdValue) & _
-                IIf(OutputOption = clsApplicationSettings.enumGisOutputOption.Normal OrElse Double.IsNaN(AnimationInfo.MaxThresholdValue), "", "; Max color threshold=" & AnimationInfo.MaxThresholdValue))
+                IIf(AnimationInfo.ScalingOption <> enumScalingOption.Threshold OrElse Double.IsNaN(AnimationInfo.MinThresholdValue), "", "; Min color threshold=" & AnimationInfo.MinThresholdValue) & _
+                IIf(AnimationInfo.ScalingOption <> enumScalingOption.Threshold OrElse Double.IsNaN(AnimationInfo.MaxThresholdValue), "", "; Max color threshold=" & AnimationInfo.MaxThresholdValue))
 
             ' Width 0 means the caption is measured on one line with no wrapping.
             Dim stringSize As SizeF = g.MeasureString(DateSpecs, m_font, 0, drawFormat)

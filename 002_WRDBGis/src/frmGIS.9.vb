@@ -36,7 +36,7 @@ Partial Public Class frmGIS
         End If
         ' The default legend name is the file name in proper case; .mwsr or table entries replace
         ' it.
-        Dim LayerName As String = Proper(System.IO.Path.GetFileNameWithoutExtension(lyrFile))
+        Dim LayerName As String = StrConv(System.IO.Path.GetFileNameWithoutExtension(lyrFile), VbStrConv.ProperCase)
         Dim LayerVisible As Boolean = True
         Dim LayerExpanded As Boolean = True
 

@@ -30,8 +30,8 @@ Partial Public Class frmGISOptions
 
     Private Sub btnApply_Click(sender As Object, e As EventArgs) Handles btnApply.Click
         ' Setting any DialogResult other than None ends a modal ShowDialog, so the caller gets
-        ' TryAgain and can tell Apply apart from OK and Cancel.
-        DialogResult = System.Windows.Forms.DialogResult.TryAgain
+        ' Retry and can tell Apply apart from OK and Cancel.
+        DialogResult = System.Windows.Forms.DialogResult.Retry
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As System.EventArgs) Handles btnCancel.Click
@@ -56,14 +56,14 @@ Partial Public Class frmGISOptions
         Me.cboPointSize.Text = clsApplicationSettings.enumGISPointSize.Medium.ToString
         Me.trkPointOpacity.Value = 100
         Me.chkPointLabelShow.Checked = False
-        Me.cboPointLabelField.Text = clsApplicationSettings.enumGISPointLabelField.none.ToString
+        Me.cboPointLabelField.Text = clsApplicationSettings.enumGISPointLabelField.Station_ID.ToString
         Me.cboPointLabelColor.Text = clsApplicationSettings.enumGISPointColor.Black.ToString
         ' Each NumericUpDown value must lie within that control's Minimum and Maximum, or the
         ' assignment throws.
         Me.udPointLabelSize.Value = 8
         Me.udPointLabelDecimals.Value = 2
         Me.udPointLabelAngle.Value = 0
-        Me.cboPointLabelOrientation.Text = WRDB.Controls.ComboBoxExtensions.ItemForString(Me.cboPointLabelOrientation, clsApplicationGisSettings.enumGISPointLabelOrientation.Horizontal)
+        Me.cboPointLabelOrientation.Text = WRDB.Controls.ComboBoxExtensions.ItemForString(Me.cboPointLabelOrientation, ContentAlignment.TopCenter)
         Me.udXOffset.Value = 10
         Me.udYOffset.Visible = False
         Me.cboPointLabelStyle.Text = FontStyle.Regular.ToString

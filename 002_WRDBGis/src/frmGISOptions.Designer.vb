@@ -219,7 +219,7 @@ Partial Class frmGISOptions
         Me.btnApply.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.btnApply.AutoSize = True
         Me.btnApply.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        Me.btnApply.DialogResult = System.Windows.Forms.DialogResult.TryAgain
+        Me.btnApply.DialogResult = System.Windows.Forms.DialogResult.Retry
         Me.HelpProvider1.SetHelpString(Me.btnApply, "Apply these settings and refresh the map without closing the form.")
         Me.btnApply.Location = New System.Drawing.Point(496, 3)
         Me.btnApply.Name = "btnApply"

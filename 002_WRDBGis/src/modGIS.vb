@@ -324,6 +324,22 @@ Public Module modGIS
 
     End Function
 
+    ''' <summary>Rubber-band line drawn while digitizing (GDI+ has no XOR pen: drawn dashed in gray; the map repaint erases it).</summary>
+    <Runtime.CompilerServices.Extension>
+    Friend Sub DrawXORLine(g As Graphics, p1 As Drawing.Point, p2 As Drawing.Point)
+        Using pen As New Pen(Color.Gray) With {.DashStyle = Drawing2D.DashStyle.Dash}
+            g.DrawLine(pen, p1, p2)
+        End Using
+    End Sub
+
+    ''' <summary>Rubber-band rectangle drawn while digitizing (see DrawXORLine).</summary>
+    <Runtime.CompilerServices.Extension>
+    Friend Sub DrawXORRectangle(g As Graphics, rect As Rectangle)
+        Using pen As New Pen(Color.Gray) With {.DashStyle = Drawing2D.DashStyle.Dash}
+            g.DrawRectangle(pen, rect)
+        End Using
+    End Sub
+
     Public Function GetKnownColor(ByVal Color As Color) As Color
         Dim KeyValue As Integer = Color.ToArgb
         If ColorCache.ContainsKey(KeyValue) Then

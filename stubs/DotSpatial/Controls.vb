@@ -1114,6 +1114,15 @@ Namespace DotSpatial.Controls
 
         Public Property ControlRectangle As Rectangle
         Public Property DocumentRectangle As Rectangle
+
+        Public Property Indentation As Integer
+            Get
+                Return Indent
+            End Get
+            Set(value As Integer)
+                Indent = value
+            End Set
+        End Property
         Public Property HorizontalScrollEnabled As Boolean
         Public Property VerticalScrollEnabled As Boolean = True
         Public Property IsInitialized As Boolean

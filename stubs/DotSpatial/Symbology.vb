@@ -447,7 +447,7 @@ Namespace DotSpatial.Symbology
             End Set
         End Property
 
-        Private Property IFeatureCategory_Symbolizer As IFeatureSymbolizer Implements IFeatureCategory.Symbolizer
+        Public Property Symbolizer As IFeatureSymbolizer Implements IFeatureCategory.Symbolizer
             Get
                 Return _symbolizer
             End Get
@@ -477,7 +477,7 @@ Namespace DotSpatial.Symbology
             SelectionSymbolizer = New PointSymbolizer(Color.Cyan, PointShape.Ellipse, symbolizer.GetSize.Width)
         End Sub
 
-        Public Property Symbolizer As PointSymbolizer
+        Public Shadows Property Symbolizer As PointSymbolizer
             Get
                 Return CType(_symbolizer, PointSymbolizer)
             End Get
@@ -499,7 +499,7 @@ Namespace DotSpatial.Symbology
             SelectionSymbolizer = New LineSymbolizer(Color.Cyan, symbolizer.GetWidth)
         End Sub
 
-        Public Property Symbolizer As LineSymbolizer
+        Public Shadows Property Symbolizer As LineSymbolizer
             Get
                 Return CType(_symbolizer, LineSymbolizer)
             End Get
@@ -525,7 +525,7 @@ Namespace DotSpatial.Symbology
             SelectionSymbolizer = New PolygonSymbolizer(Color.Transparent, Color.Cyan, 2)
         End Sub
 
-        Public Property Symbolizer As PolygonSymbolizer
+        Public Shadows Property Symbolizer As PolygonSymbolizer
             Get
                 Return CType(_symbolizer, PolygonSymbolizer)
             End Get
@@ -664,6 +664,7 @@ Namespace DotSpatial.Symbology
 
     Public Interface IFeatureLayer
         Inherits ILayer
+        Shadows ReadOnly Property DataSet As IFeatureSet
     End Interface
 
     ''' <summary>A vector layer: features, categories, selection and labels.</summary>
@@ -681,7 +682,7 @@ Namespace DotSpatial.Symbology
 
         Public Event SelectionChanged As EventHandler
 
-        Public Shadows Property DataSet As IFeatureSet
+        Public Shadows Property DataSet As IFeatureSet Implements IFeatureLayer.DataSet
             Get
                 Return CType(MyBase.DataSet, IFeatureSet)
             End Get
@@ -699,7 +700,16 @@ Namespace DotSpatial.Symbology
         Public Property Selection As IndexSelection
         Public Property ShowLabels As Boolean
         Public Property LabelLayer As ILabelLayer
-        Public MustOverride Property Symbology As IFeatureScheme
+        Public Property Symbology As IFeatureScheme
+            Get
+                Return GetScheme()
+            End Get
+            Set(value As IFeatureScheme)
+                SetScheme(value)
+            End Set
+        End Property
+        Protected MustOverride Function GetScheme() As IFeatureScheme
+        Protected MustOverride Sub SetScheme(value As IFeatureScheme)
 
         Public Property Symbolizer As IFeatureSymbolizer
             Get
@@ -830,14 +840,22 @@ Namespace DotSpatial.Symbology
             _scheme.AddCategory(defaultCategory)
         End Sub
 
-        Public Overrides Property Symbology As IFeatureScheme
+        Public Shadows Property Symbology As TScheme
             Get
                 Return _scheme
             End Get
-            Set(value As IFeatureScheme)
-                _scheme = CType(value, TScheme)
+            Set(value As TScheme)
+                _scheme = value
             End Set
         End Property
+
+        Protected Overrides Function GetScheme() As IFeatureScheme
+            Return _scheme
+        End Function
+
+        Protected Overrides Sub SetScheme(value As IFeatureScheme)
+            _scheme = CType(value, TScheme)
+        End Sub
 
         Public Shadows Property Symbolizer As TSymbolizer
             Get

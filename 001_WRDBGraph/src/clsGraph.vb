@@ -1,3 +1,4 @@
+Imports WRDB.Data
 Imports System.Threading
 Imports ZedGraph
 

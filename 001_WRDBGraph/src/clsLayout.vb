@@ -53,7 +53,7 @@ Public Class clsPaneContents
     ''' Column comes first, then row: columns 0 to 1 and rows 0 to 2, matching MaxCols and MaxRows;
     ''' other indexes throw IndexOutOfRangeException.
     ''' </summary>
-    Default Public Property Index(ColumnIndex As Integer, RowIndex As Integer) As String
+    Default Public Property Item(ColumnIndex As Integer, RowIndex As Integer) As String
         Get
             Return arPaneContents(ColumnIndex, RowIndex)
         End Get

@@ -19,12 +19,13 @@ Public Class clsMoreCriteria
     Public lstLCodes As New List(Of String)
     Public lstQCodes As New List(Of String)
     Public lstSCodes As New List(Of String)
+    Public lstStationTypes As New List(Of String)
 
     Public Sub Clear()
         MinDate = MinDateValue : MaxDate = MaxDateValue
         MinDepth = MinValue : MaxDepth = MaxValue
         MinWidth = MinValue : MaxWidth = MaxValue
-        lstCCodes.Clear() : lstLCodes.Clear() : lstQCodes.Clear() : lstSCodes.Clear()
+        lstCCodes.Clear() : lstLCodes.Clear() : lstQCodes.Clear() : lstSCodes.Clear() : lstStationTypes.Clear()
     End Sub
 
     Public Function Clone() As clsMoreCriteria
@@ -33,10 +34,23 @@ Public Class clsMoreCriteria
         c.lstLCodes = New List(Of String)(lstLCodes)
         c.lstQCodes = New List(Of String)(lstQCodes)
         c.lstSCodes = New List(Of String)(lstSCodes)
+        c.lstStationTypes = New List(Of String)(lstStationTypes)
         Return c
     End Function
 
+    ''' <summary>Number of criteria in force (each range bound and each code list that holds codes).</summary>
+    Public ReadOnly Property Count As Integer
+        Get
+            Return CriteriaText.Count
+        End Get
+    End Property
+
     Public Overrides Function ToString() As String
+        Dim parts As List(Of String) = CriteriaText()
+        Return If(parts.Count = 0, "None", String.Join("; ", parts))
+    End Function
+
+    Private Function CriteriaText() As List(Of String)
         Dim parts As New List(Of String)
         If MinDate <> MinDateValue Then parts.Add($"Date >= {MinDate:g}")
         If MaxDate <> MaxDateValue Then parts.Add($"Date <= {MaxDate:g}")
@@ -44,10 +58,10 @@ Public Class clsMoreCriteria
         If MaxDepth <> MaxValue Then parts.Add($"Depth <= {MaxDepth}")
         If MinWidth <> MinValue Then parts.Add($"Width >= {MinWidth}")
         If MaxWidth <> MaxValue Then parts.Add($"Width <= {MaxWidth}")
-        For Each item In {("CCodes", lstCCodes), ("LCodes", lstLCodes), ("QCodes", lstQCodes), ("SCodes", lstSCodes)}
+        For Each item In {("CCodes", lstCCodes), ("LCodes", lstLCodes), ("QCodes", lstQCodes), ("SCodes", lstSCodes), ("Station types", lstStationTypes)}
             If item.Item2 IsNot Nothing AndAlso item.Item2.Count > 0 Then parts.Add($"{item.Item1} in ({String.Join(",", item.Item2)})")
         Next
-        Return If(parts.Count = 0, "None", String.Join("; ", parts))
+        Return parts
     End Function
 
 End Class

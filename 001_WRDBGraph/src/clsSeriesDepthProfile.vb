@@ -46,7 +46,7 @@ Friend Class clsSeriesDepthProfile
         Next
         Dim n As Integer = ZedCurve.NPts
         StatsText = String.Format("Station: {0}\nPCode: {1}\nDate: {2}\nCount: {3}\nMin Depth: {4:N2}\nMax Depth: {5:N2}\nMin Value: {6:N3}\nMax Value: {7:N3}",
-                                  _StationID, _PCode, _DateTime.ToString(MyDateTimeFormat), n,
+                                  _StationID, _PCode, _DateTime.ToString(WRDB.Data.modCommon.MyDateTimeFormat), n,
                                   If(n = 0, 0, byDepth.Keys.First), If(n = 0, 0, byDepth.Keys.Last),
                                   If(n = 0, 0, byDepth.Values.Min(Function(l) l.Average)), If(n = 0, 0, byDepth.Values.Max(Function(l) l.Average)))
         _NeedsReload = False

@@ -80,12 +80,12 @@ Partial Public Class clsTable
                     ' absent, no temporary project is set up and the DB check below decides.
                     If Not IniFile.GetProjectNames.Contains(_ProjectName) Then Return False
                     IniFile.SetProjectName(_ProjectName)
-                    Dim sDBType As String = IniFile.GetKey(clsWRDB5IniFile.enumSection.Options, clsWRDB5IniFile.enumKey.DatabaseProvider, "")
+                    Dim sDBType As String = IniFile.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DatabaseType, "")
                     ' An empty or unknown provider name makes Enum.Parse throw, and nothing in
                     ' this function catches it.
                     Dim DBType As clsDB.enumDBType = CType([Enum].Parse(GetType(clsDB.enumDBType), sDBType), clsDB.enumDBType)
-                    Dim ServerName As String = clsProject.ReplaceMyDocs(IniFile.GetKey(clsWRDB5IniFile.enumSection.Options, clsWRDB5IniFile.enumKey.ServerName, ""))
-                    Dim DatabaseName As String = IniFile.GetKey(clsWRDB5IniFile.enumSection.Options, clsWRDB5IniFile.enumKey.DatabaseName, "")
+                    Dim ServerName As String = clsProject.ReplaceMyDocs(IniFile.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DataSource, ""))
+                    Dim DatabaseName As String = IniFile.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DatabaseName, "")
                     If Not _WRDBProject.CreateTempProject(DBType, ServerName, DatabaseName) Then Return False
                 End If
                 IniFile = Nothing

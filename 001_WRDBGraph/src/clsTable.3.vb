@@ -118,7 +118,7 @@ Partial Public Class clsTable
             End With
         ElseIf Me._TableType = enumTableType.BMD2 AndAlso Me.BMDFieldIndex(0) <> -1 Then
             With Me._dsBMD2
-                .Open(Me._DataSource)
+                .Open(Me._DataSource, False)
 
                 For I = 0 To .NumSegments - 1
                     Dim Branch = ""

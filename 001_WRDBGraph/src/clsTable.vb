@@ -373,7 +373,7 @@ Partial Public Class clsTable
             Dim DBType As WRDB.Data.clsDB.enumDBType
             Select Case File
                 Case ".DBF"
-                    If NT2K And WRDB.Data.MainModule.Is64BitOperatingSystem Then
+                    If NT2K And Environment.Is64BitOperatingSystem Then
                         ' 64-bit Windows detected; access driver not supported!
                         WRDB.Data.modCommon.WarningMsg("You are running a 64-bit version of Windows and will not be able to open this file type; import the file to your WRDB project first.", "", Nothing, False, "WRDB Warning")
                         Return False
@@ -387,7 +387,7 @@ Partial Public Class clsTable
 
                     ' *** Folder DB
 
-                    DBType = WRDB.Data.clsDB.enumDBType.OdbcDBF
+                    DBType = WRDB.Data.clsDB.enumDBType.DBase
                 Case ".TXT", ".CSV"
                     If Not _DataSource.EndsWith("\") Then _DataSource &= "\"
                     _TableType = enumTableType.Folder
@@ -397,8 +397,8 @@ Partial Public Class clsTable
                     ' *** Folder DB
 
                     Select Case File
-                        Case ".TXT" : DBType = WRDB.Data.clsDB.enumDBType.OdbcTXT
-                        Case ".CSV" : DBType = WRDB.Data.clsDB.enumDBType.OdbcCSV
+                        Case ".TXT" : DBType = WRDB.Data.clsDB.enumDBType.Text
+                        Case ".CSV" : DBType = WRDB.Data.clsDB.enumDBType.CSV
                     End Select
                 Case ".MDB", ".XLSX", ".XLSM", ".SDB", ".FDB", ".SDF"
                     _TableType = enumTableType.DatabaseFile
@@ -407,9 +407,9 @@ Partial Public Class clsTable
                     ' *** Database file DB
 
                     Select Case File
-                        Case ".MDB" : DBType = WRDB.Data.clsDB.enumDBType.AccessMDB
+                        Case ".MDB" : DBType = WRDB.Data.clsDB.enumDBType.Access
                         Case ".XLSX", ".XLSM" : DBType = WRDB.Data.clsDB.enumDBType.Excel
-                        Case ".SDB" : DBType = WRDB.Data.clsDB.enumDBType.ExcelBIFF
+                        Case ".SDB" : DBType = WRDB.Data.clsDB.enumDBType.Excel
                     End Select
             End Select
             _ProjectName = String.Format("OTHER_{0}", _DataSource)

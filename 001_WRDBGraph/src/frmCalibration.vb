@@ -84,7 +84,7 @@ Partial Public Class frmCalibration
                     For Each sName As String In ActiveBranch.dictStations(sKey).dictParameters.Keys
                         ' The group name is the parameter name up to any "(" plus the start of the
                         ' station key. For example, "Temp (C)" becomes "Temp at ...".
-                        Dim sGroup As String = sName.Split("(", StringSplitOptions.None)(0).Trim & " at " & sKey.Substring(0, 9).Trim
+                        Dim sGroup As String = sName.Split({"("}, StringSplitOptions.None)(0).Trim & " at " & sKey.Substring(0, 9).Trim
                         ' Several keys and parameters can produce the same group name. Each name
                         ' is added only once, checked against all existing groups.
                         Dim bFound As Boolean = False
@@ -114,7 +114,7 @@ Partial Public Class frmCalibration
                     ' Duplicates are removed within this station only. No check is made against
                     ' groups that already exist.
                     For Each sName As String In lstDepth
-                        .Add(New clsSeriesGroup(sName.Split("(", StringSplitOptions.None)(0).Trim & " at " & sKey, sKey, "*" & sName & "*"))
+                        .Add(New clsSeriesGroup(sName.Split({"("}, StringSplitOptions.None)(0).Trim & " at " & sKey, sKey, "*" & sName & "*"))
                     Next
                 End If
             Next

@@ -118,7 +118,7 @@ Partial Public Class frmGraph
     ''' Each call prints one page. CurrentPageNum is 1-based and persists between calls, and
     ''' HasMorePages requests the next call.
     ''' </summary>
-    Private Async Sub PrintDoc_PrintPage(sender As Object, e As PrintPageEventArgs)
+    Private Async Sub PrintDoc_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintDoc.PrintPage
         Using cts As New WRDB.Data.CancellationTokenSourceEx(Me.Cancellation)
 
             With PrintDoc.DefaultPageSettings

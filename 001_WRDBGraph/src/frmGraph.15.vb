@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports System.Runtime.InteropServices
-Imports WRDB.Data.clsTable
+Imports WRDB.Graph.clsTable
 Imports WRDB.Data
 Imports ZedGraph
 Imports WRDB.Controls

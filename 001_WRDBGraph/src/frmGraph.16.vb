@@ -20,6 +20,13 @@ Partial Public Class frmGraph
 
     ''' <summary>Opens Manage Series for the selected tab (ShowOpen: start with the open-table dialog).</summary>
     Friend Sub ManageSeries(ShowOpen As Boolean)
+        ' An open Manage Series window is reused: it lists the tables again.
+        Dim open As frmSeries = OwnedForms.OfType(Of frmSeries).FirstOrDefault
+        If open IsNot Nothing Then
+            open.FillFileList()
+            open.BringToFront()
+            Return
+        End If
         Dim f As New frmSeries
         f.ShowOpen = ShowOpen
         f.Show(Me)

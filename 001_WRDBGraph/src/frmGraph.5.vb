@@ -315,7 +315,7 @@ Partial Public Class frmGraph
 
     End Sub
 
-    Private Sub mnuDrawColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDrawColor.Click
+    Private Sub mnuDrawColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDrawColor.Click, tbDrawColor.Click
         'Sets the color for drawing new objects
 
         Dim dlg As New ColorDialog
@@ -327,7 +327,7 @@ Partial Public Class frmGraph
         End If
     End Sub
 
-    Private Sub mnuDrawWidth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDrawWidth.Click
+    Private Sub mnuDrawWidth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDrawWidth.Click, tbDrawWidth.Click
         Dim s As String = InputBox("Enter desired width of lines in points:", "Set Line Width", CStr(ActiveGraphTab.DrawWidth))
         ' A cancelled InputBox returns "", which fails IsNumeric and leaves the width unchanged.
         ' CInt rounds, so "2.6" gives 3 and "2.5" gives 2.

@@ -162,7 +162,7 @@ Partial Public Class frmGraph
                 Case 4
                     StartProcess("mailto:support@hydrostats.example", Nothing)
                 Case 6
-                    UpdatesInstalled(True)
+                    Call New clsUpdates("WRDB Graph", "", prog).UpdatesInstalled(modSettings.ApplicationSettings.GetRepositoryLocation(), True)
                 Case 7
                     Dim frmAbout As frmAbout = New frmAbout
                     frmAbout.ShowDialog(Me)
@@ -512,7 +512,7 @@ Partial Public Class frmGraph
         _IsBuildCancelled = True
     End Sub
 
-    Private Sub StatusCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub StatusCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StatusCancel.Click
         Cancellation.CancelAll()
         ' Updates the progress display after cancelling.
         WriteProgress()

@@ -154,7 +154,7 @@ Partial Public Class frmGraph
                                     Do Until GraphSeriesNum > MaxGraphSeriesNum
                                         strSection = "Graph" & CStr(iGraphNum) & "-Series" & CStr(GraphSeriesNum)
                                         If ini.GetSectionNames.Contains(strSection) Then
-                                            Dim ser As New clsSeriesTimeSeries(.Zed)
+                                            Dim ser As New clsSeriesTimeSeries(Me.ActiveGraphTab(Me.TabGraph.SelectedIndex).Zed)
                                             With ser
                                                 ' Properties are set with fetching suspended, and
                                                 ' data is fetched once after the flag is cleared.
@@ -519,7 +519,7 @@ LoadTables:
                                         NewTable.TableIsValid = False
                                     End If
                                 Case clsTable.enumTableType.Database
-                                    Dim newEnum As clsDB.enumDBType = clsDB.enumDBType.MSSQL
+                                    Dim newEnum As clsDB.enumDBType = clsDB.enumDBType.SQL_Server
                                     ' The database type is stored as an enum name. MSSQL is only
                                     ' the initial value for TryParse, and a failed parse marks the
                                     ' table invalid.

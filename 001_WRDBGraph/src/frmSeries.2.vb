@@ -27,7 +27,7 @@ Partial Public Class frmSeries
         End With
 
     End Sub
-    Private Sub mnuFilesCalibRpt_Click(sender As Object, e As EventArgs)
+    Private Sub mnuFilesCalibRpt_Click(sender As Object, e As EventArgs) Handles mnuFilesCalibRpt.Click
         Dim f As New frmCalibrationMgr
         f.Show(Me)
         f.btnStats.PerformClick()
@@ -40,11 +40,11 @@ Partial Public Class frmSeries
             GraphForm._IsModified = True
         End If
     End Sub
-    Private Sub mnuFilesCalibTabs_Click(sender As Object, e As EventArgs)
+    Private Sub mnuFilesCalibTabs_Click(sender As Object, e As EventArgs) Handles mnuFilesCalibTabs.Click
         mnuToolsBuildCalib.PerformClick()
     End Sub
     Private Sub mnuFilesClose_Click(sender As System.Object, e As System.EventArgs) Handles mnuFilesClose.Click
-        btnClose.PerformClick()
+        btnFileClose.PerformClick()
     End Sub
     Private Sub mnuFilesManageCal_Click(sender As Object, e As EventArgs) Handles mnuFilesCalibManage.Click
         mnuToolsBuildCalibrate.PerformClick()
@@ -114,9 +114,9 @@ Partial Public Class frmSeries
 
         'Rebuild series list
         dgSeries.Rows.Clear()
-        For Each s In ActiveGraphTab.Series
-            AddSeriesToGrid(s)
-        Next s
+        For Each ser As clsSeries In ActiveGraphTab.Series
+            AddSeriesToGrid(ser)
+        Next ser
 
 
     End Sub
@@ -209,7 +209,7 @@ Partial Public Class frmSeries
 
 #End Region
 
-    Private Sub ctlMoreCriteria_CriteriaChanged()
+    Private Sub ctlMoreCriteria_CriteriaChanged() Handles ctlMoreCriteria.CriteriaChanged
         RefreshCriteriaCheckButton()
     End Sub
 
@@ -242,8 +242,8 @@ Partial Public Class frmSeries
                 ' The selection is reapplied by parameter code text rather than by index after
                 ' each branch change, so the same codes are picked whichever branch is current.
                 lstPCodes.SelectedIndices.Clear()
-                For Each spc In DepthPCodes
-                    lstPCodes.SelectedItems.Add(spc)
+                For Each sPCode As String In DepthPCodes
+                    lstPCodes.SelectedItems.Add(sPCode)
                 Next
                 Await AddSeriesToGraph(IsLeftAxis, AutoYAxisIndex, CombineData, prog, ct)
                 prog.Report(New clsProgress("Adding series", bi, cboBranch.Items.Count - 1, False))

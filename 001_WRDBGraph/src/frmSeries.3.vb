@@ -41,7 +41,7 @@ Partial Public Class frmSeries
             If g.GraphType = enumGraphType.Profile Then
 
                 'get min date
-                sbDesc.AppendJoin(";", Await tbl.GetPCodeList("", cts.Token))
+                sbDesc.Append(String.Join(";", Await tbl.GetPCodeList("", cts.Token)))
 
                 Dim tbls As clsTable = tbl
                 ' pname is a semicolon-separated date list with nulls written as "<NULL>"; its
@@ -89,7 +89,7 @@ Partial Public Class frmSeries
                 ' Progress total is stations times parameters, e.g. 3 stations and 2 codes give 6.
                 Dim iTotalCount As Integer = lstStations.SelectedItems.Count * lstPCodes.SelectedItems.Count
 
-                sbMeasID.AppendJoin(";", Await tbl.GetStationList(""))
+                sbMeasID.Append(String.Join(";", Await tbl.GetStationList("")))
 
                 If CombineData Then
 
@@ -132,7 +132,7 @@ Partial Public Class frmSeries
                             sbDesc.Clear()
                             ' The description is rebuilt per station from that station's parameter
                             ' codes.
-                            sbDesc.AppendJoin(";", Await tbl.GetPCodeList(s, cts.Token))
+                            sbDesc.Append(String.Join(";", Await tbl.GetPCodeList(s, cts.Token)))
 
                             ' For other graph types pname is not refreshed, so pname and dStart
                             ' keep their earlier values.

@@ -28,7 +28,7 @@ Partial Public Class frmSeries
                 'Initialize Row
                 Await cs.ReplaceTable(OpenTables(lstFiles.Items.IndexOf(v)))
                 Dim sta As New List(Of String)
-                sta.AddRange(cs.StationList.Split(";", StringSplitOptions.None))
+                sta.AddRange(cs.StationList.Split({";"}, StringSplitOptions.None))
                 If GraphType = enumGraphType.Scatter Then
                     With CType(cs, clsSeriesScatter)
                         dgvSeries.SetCellFormatList(enumCol.StaIX, row, .StationList, "", False)
@@ -101,7 +101,7 @@ Partial Public Class frmSeries
                     .PCodeListX = .GetPCodeList(.StationIDX)
                     dgvSeries.SetCellFormatList(enumCol.PCodX, row, .PCodeListX, "", False)
                     Dim lstPCodeX As New List(Of String)
-                    lstPCodeX.AddRange(.PCodeListX.Split(";", StringSplitOptions.None))
+                    lstPCodeX.AddRange(.PCodeListX.Split({";"}, StringSplitOptions.None))
                     ' If the X parameter is not offered for the new station, it falls back to the
                     ' first entry.
                     If Not lstPCodeX.Contains(.PCodeX) Then
@@ -116,7 +116,7 @@ Partial Public Class frmSeries
                 cs.PCodeList = cs.GetPCodeList(cs.StationID)
                 dgvSeries.SetCellFormatList(enumCol.PCode, row, cs.PCodeList, "", False)
                 Dim lstPCode As New List(Of String)
-                lstPCode.AddRange(cs.PCodeList.Split(";", StringSplitOptions.None))
+                lstPCode.AddRange(cs.PCodeList.Split({";"}, StringSplitOptions.None))
                 ' If the current parameter is not offered for the new station, it falls back to
                 ' the first entry so the series stays loadable.
                 If Not lstPCode.Contains(cs.PCode) Then
@@ -128,7 +128,7 @@ Partial Public Class frmSeries
                     cs.DateList = cs.GetDateList(cs.StationID, cs.PCode)
                     dgvSeries.SetCellFormatList(enumCol.Dates, row, cs.DateList, "", False)
                     Dim lstDates As New List(Of String)
-                    lstDates.AddRange(cs.DateList.Split(";", StringSplitOptions.None))
+                    lstDates.AddRange(cs.DateList.Split({";"}, StringSplitOptions.None))
                     If Not lstDates.Contains(cs.DateTime) Then
                         cs.DateTime = lstDates(0)
                         dgSeries(enumCol.Dates, row).Value = cs.DateTime
@@ -141,7 +141,7 @@ Partial Public Class frmSeries
                     cs.DateList = cs.GetDateList(cs.StationID, cs.PCode)
                     dgvSeries.SetCellFormatList(enumCol.Dates, row, cs.DateList, "", False)
                     Dim lstDates As New List(Of String)
-                    lstDates.AddRange(cs.DateList.Split(";", StringSplitOptions.None))
+                    lstDates.AddRange(cs.DateList.Split({";"}, StringSplitOptions.None))
                     If Not lstDates.Contains(cs.DateTime) Then
                         cs.DateTime = lstDates(0)
                         dgSeries(enumCol.Dates, row).Value = cs.DateTime

@@ -148,6 +148,106 @@ Partial Public Class frmSeries
         Notes = If(IsAdd, "Sum of two series", "Difference of two series")
     End Sub
 
+    ''' <summary>
+    ''' Criteria limits of a WRDB table (clsCriteria) for Station and PCode: on a time series at each
+    ''' point's date, on other graphs at DateTime across the series' X range.
+    ''' </summary>
+    Friend Shared Sub ComputeLimits(GraphType As enumGraphType, Criteria As clsCriteria, StationID As String, PCode As String, DateTime As Date, Src As LineItem, Dst As LineItem, ByRef Notes As String)
+        Dim r As Double = 0, mn As Double, mx As Double
+        If GraphType <> enumGraphType.TimeSeries Then
+            Criteria.TryGetCriteria(StationID, PCode, DateTime, "", r, mn, mx)
+            ComputeLimits(mn, mx, Src, Dst, Notes)
+            Return
+        End If
+        Dst.Clear()
+        Dim mins As New PointPairList, maxs As New PointPairList
+        For Each p As PointPair In Enumerable.Range(0, Src.NPts).Select(Function(i) Src.Points(i)).Where(Function(q) q.X <> Double.MaxValue).OrderBy(Function(q) q.X)
+            r = p.Y
+            Criteria.TryGetCriteria(StationID, PCode, Date.FromOADate(p.X), "", r, mn, mx)
+            If mn <> Double.MinValue Then mins.Add(p.X, mn)
+            If mx <> Double.MaxValue Then maxs.Add(p.X, mx)
+        Next
+        For Each pt As PointPair In mins
+            Dst.AddPoint(pt)
+        Next
+        If mins.Count > 0 AndAlso maxs.Count > 0 Then Dst.AddPoint(Double.MaxValue, Double.MaxValue)
+        For Each pt As PointPair In maxs
+            Dst.AddPoint(pt)
+        Next
+        Notes = $"Criteria limits for {PCode} at {StationID}: {mins.Count} minimum, {maxs.Count} maximum"
+    End Sub
+
+    ''' <summary>A series from the rows of an X/Y table (dates as X on time series); blank rows are skipped.</summary>
+    Friend Shared Sub ComputeVariable(Table As DataTable, Src As LineItem, Dst As LineItem, ByRef Notes As String)
+        Dst.Clear()
+        For Each dr As DataRow In Table.Rows
+            If IsDBNull(dr(0)) OrElse IsDBNull(dr(1)) Then Continue For
+            Dst.AddPoint(If(TypeOf dr(0) Is Date, CDate(dr(0)).ToOADate, CDbl(dr(0))), CDbl(dr(1)))
+        Next
+        Notes = $"Variable: {Dst.NPts} points entered"
+    End Sub
+
+    ''' <summary>Daily average, minimum or maximum of a time series, placed at Time on each day.</summary>
+    Private Shared Sub ComputeDailyAvgMinMax(Src As LineItem, Dst As LineItem, ByRef Notes As String, Calc As enumAvgMinMax, Time As String)
+        Dst.Clear()
+        Dim tod As TimeSpan = CDate(Time).TimeOfDay
+        Dim days = Enumerable.Range(0, Src.NPts).Select(Function(i) Src.Points(i)).Where(Function(p) p.X <> Double.MaxValue AndAlso p.Y <> Double.MaxValue).GroupBy(Function(p) Date.FromOADate(p.X).Date).OrderBy(Function(g) g.Key)
+        For Each d In days
+            Dim v As Double = If(Calc = enumAvgMinMax.Min, d.Min(Function(p) p.Y), If(Calc = enumAvgMinMax.Max, d.Max(Function(p) p.Y), d.Average(Function(p) p.Y)))
+            Dst.AddPoint(d.Key.Add(tod).ToOADate, v)
+        Next
+        Notes = $"Daily {Calc} of {Src.Label.Text}: {Dst.NPts} days"
+    End Sub
+
+    Friend Structure structLoessCurve
+        ''' <summary>Fraction of the points used in each local fit (0.01 to 1).</summary>
+        Dim Bandwidth As Double
+    End Structure
+
+    ''' <summary>LOESS: at each X a straight line fitted to the nearest Bandwidth share of the points, weighted by the tricube of distance.</summary>
+    Friend Shared Sub ComputeLoess(Curve As structLoessCurve, Src As LineItem, Dst As LineItem, ByRef Notes As String)
+        Dst.Clear()
+        Dim pts = Enumerable.Range(0, Src.NPts).Select(Function(i) Src.Points(i)).Where(Function(p) p.X <> Double.MaxValue AndAlso p.Y <> Double.MaxValue).OrderBy(Function(p) p.X).ToList
+        Dim n As Integer = pts.Count
+        If n < 3 Then Notes = "Too few points for a LOESS fit." : Return
+        Dim k As Integer = Math.Max(3, Math.Min(n, CInt(Math.Ceiling(Curve.Bandwidth * n))))
+        For Each p0 As PointPair In pts
+            Dim x0 As Double = p0.X
+            Dim near = pts.OrderBy(Function(p) Math.Abs(p.X - x0)).Take(k).ToList
+            Dim h As Double = Math.Max(near.Max(Function(p) Math.Abs(p.X - x0)), Double.Epsilon)
+            Dim sw, swx, swy, swxx, swxy As Double
+            For Each p As PointPair In near
+                Dim u As Double = Math.Abs(p.X - x0) / h
+                Dim w As Double = If(u >= 1, 0, (1 - u ^ 3) ^ 3)
+                sw += w : swx += w * p.X : swy += w * p.Y : swxx += w * p.X * p.X : swxy += w * p.X * p.Y
+            Next
+            Dim den As Double = sw * swxx - swx * swx
+            Dim y As Double = If(sw = 0, p0.Y, If(Math.Abs(den) < 0.000000000001, swy / sw, ((swy * swxx - swx * swxy) + (sw * swxy - swx * swy) * x0) / den))
+            Dst.AddPoint(x0, y)
+        Next
+        Notes = $"LOESS fit, span {Curve.Bandwidth} ({k} of {n} points)"
+    End Sub
+
+    Friend Structure structSineCurve
+        ''' <summary>Period of the fitted cycle in days.</summary>
+        Dim Period As Double
+    End Structure
+
+    ''' <summary>Sine curve Y = M + A sin(2 pi T / Period + C) fitted to a time series (WRDB.Data.modNLFit), drawn at each point's date.</summary>
+    Friend Shared Sub ComputeSineCurve(Curve As structSineCurve, Src As LineItem, Dst As LineItem, ByRef Notes As String)
+        Dst.Clear()
+        Dim pts = Enumerable.Range(0, Src.NPts).Select(Function(i) Src.Points(i)).Where(Function(p) p.X <> Double.MaxValue AndAlso p.Y <> Double.MaxValue).OrderBy(Function(p) p.X).ToList
+        If pts.Count < 4 Then Notes = "Too few points for a sine curve fit." : Return
+        Dim x As Double() = pts.Select(Function(p) p.X).ToArray
+        Dim cm, ca, cc, sd As Double
+        Dim desc As String = ""
+        If Not modNLFit.ComputeSineCurve(x, pts.Select(Function(p) p.Y).ToArray, cm, ca, cc, Curve.Period, sd, desc) Then Notes = "Unable to fit a sine curve." : Return
+        For Each xi As Double In x
+            Dst.AddPoint(xi, cm + ca * Math.Sin(2 * Math.PI / Curve.Period * xi + cc))
+        Next
+        Notes = desc
+    End Sub
+
 #End Region
 
 End Class

@@ -147,10 +147,20 @@ Public Module modGraph
     End Property
 
     ''' <summary>Tables open in the graph window.</summary>
-    Friend ReadOnly Property OpenTables As List(Of clsTable)
+    Friend Property OpenTables As List(Of clsTable)
         Get
             If GraphForm Is Nothing Then GraphForm = New frmGraph
             Return GraphForm._OpenTables
+        End Get
+        Set(value As List(Of clsTable))
+            If GraphForm IsNot Nothing Then GraphForm._OpenTables = If(value, New List(Of clsTable))
+        End Set
+    End Property
+
+    ''' <summary>Folder of the WRDB workspace (first folder of the file dialogs).</summary>
+    Friend ReadOnly Property WorkspacePath As String
+        Get
+            Return modSettings.ApplicationSettings.WorkspacePath
         End Get
     End Property
 
@@ -158,6 +168,12 @@ Public Module modGraph
     Friend Function ActiveGraphTab(Optional Index As Integer = -1) As clsGraphTab
         If GraphForm Is Nothing Then Return Nothing
         Return GraphForm.ActiveGraphTab(Index)
+    End Function
+
+    ''' <summary>Table or field name without its [ ] or " quotes.</summary>
+    Friend Function RemoveBrackets(Name As String) As String
+        If Name Is Nothing Then Return Name
+        Return Name.Replace("[", "").Replace("]", "").Replace("""", "")
     End Function
 
     ''' <summary>The open calibration table whose calibration is named Name.</summary>

@@ -1,6 +1,6 @@
 Imports System.Runtime.CompilerServices
 
-Public Module Extensions_Enums
+Partial Public Module Extensions_String
 
     ''' <summary>
     ''' Gets an Enum value formatted (replacing underscores with spaces and trimming the result).

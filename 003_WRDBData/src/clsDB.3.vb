@@ -96,22 +96,6 @@ Partial Public MustInherit Class clsDB
         Return da
     End Function
 
-    Public Function ArrayToCSV(ar() As String, Optional AddTextDelimiters As Boolean = False) As String
-        'Converts an array of strings to a comma delimited list
-        Dim s = "", sDel As String = IIf(AddTextDelimiters, "'", "")
-        For Each sar In ar
-            ' The separator depends on s still being empty, so without delimiters leading blank
-            ' items leave no trace: {"", "b"} gives "b". Items are trimmed: {"a", " b"} with
-            ' delimiters gives 'a','b'.
-            s &= IIf(s = "", "", ",") & sDel & sar.Trim & sDel
-        Next
-        Return s
-    End Function
-
-    Public Function ArrayToCSV(List As List(Of String), Optional AddTextDelimiters As Boolean = False) As String
-        Return ArrayToCSV(List.ToArray, AddTextDelimiters)
-    End Function
-
     ''' <summary>
     ''' Reinterprets the bytes as 4-byte Singles in machine byte order. The length is expected to be
     ''' a multiple of 4: 8 bytes give 2 values.

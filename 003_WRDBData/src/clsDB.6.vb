@@ -31,27 +31,6 @@ Partial Public MustInherit Class clsDB
         End Select
     End Function
 
-    ''' <summary>
-    ''' Lowercases everything, then capitalises the first character and any character after a space,
-    ''' |, \, ;, _ or (. For example, "SITE_ID" becomes "Site_Id". Lookups below match only if the
-    ''' lists hold names in this same form.
-    ''' </summary>
-    Public Function Proper(s As String) As String
-
-        Dim chars() As Char
-
-        chars = s.ToLower.ToCharArray
-
-        For i = 0 To chars.Length - 1
-            If i = 0 OrElse " |\;_(".Contains(chars(i - 1)) Then
-                chars(i) = System.Char.ToUpper(chars(i))
-            End If
-        Next
-
-        Return New String(chars)
-
-    End Function
-
     Public Function RemoveBrackets(s As String) As String
         If String.IsNullOrEmpty(s) Then Return s
 

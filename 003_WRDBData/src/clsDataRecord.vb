@@ -20,6 +20,8 @@ Public Class clsDataRecord
     Public CreateUpdate
     Public PQual, Units, Sample_ID, Sample_Type, Test_Type, Comment
     Public Tag
+    ''' <summary>The value a missing Result, LEWPct or DepthM holds (the constructors store Single.MinValue).</summary>
+    Public Const MinValue As Single = Single.MinValue
     Sub New()
     End Sub
 

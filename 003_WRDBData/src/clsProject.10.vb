@@ -1,7 +1,6 @@
 Imports System.Data.Common
 Imports Ookii.Dialogs.WinForms
 Imports BMD2Net
-Imports WRDB.Data.Extensions_Enums
 Imports WRDB.Data.Extensions_DataTable
 
 Partial Public Class clsProject

@@ -160,7 +160,7 @@ Partial Public Class clsProject
             ' Names already in the list, compared without regard to case, skip the existence
             ' check. Only tables or views that exist are added.
             Dim exists = If(Not MasterTableList.Contains(TableName.Trim, StringComparer.OrdinalIgnoreCase), Await DB.TableViewExistsAsync(TableName.Trim), False)
-            If exists Then MasterTableList.Add(DB.Proper(TableName.Trim))
+            If exists Then MasterTableList.Add(Proper(TableName.Trim))
         Next
 
     End Sub

@@ -414,6 +414,13 @@ Partial Public Class clsProject
         End Set
     End Property
 
+    ''' <summary>The WRDB temp directory (TempPathRoot), under the name the import forms use.</summary>
+    Public Shared ReadOnly Property TempPath As String
+        Get
+            Return TempPathRoot
+        End Get
+    End Property
+
     ''' <summary>Returns default temp table prefix (e.g. "TEMP_")</summary>
     Public Shared Property TempPrefix As String
         Get

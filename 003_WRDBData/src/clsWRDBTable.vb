@@ -138,6 +138,11 @@ Public Class clsWRDBTable
         None
         Commit
         Rollback
+        ' Names some callers use for the same two endings
+        CommitTransaction = Commit
+        RollbackTransaction = Rollback
+        eCommitTrans = Commit
+        eRollbackTrans = Rollback
     End Enum
 
     Public Sub BeginTransaction()

@@ -204,6 +204,47 @@ Public Module modCommon
 
 #End Region
 
+#Region "Strings"
+
+    ''' <summary>
+    ''' Lowercases everything, then capitalises the first character and any character after a space,
+    ''' |, \, ;, _ or (. For example, "SITE_ID" becomes "Site_Id". Lookups below match only if the
+    ''' lists hold names in this same form.
+    ''' </summary>
+    Public Function Proper(s As String) As String
+
+        Dim chars() As Char
+
+        chars = s.ToLower.ToCharArray
+
+        For i = 0 To chars.Length - 1
+            If i = 0 OrElse " |\;_(".Contains(chars(i - 1)) Then
+                chars(i) = System.Char.ToUpper(chars(i))
+            End If
+        Next
+
+        Return New String(chars)
+
+    End Function
+
+    Public Function ArrayToCSV(ar() As String, Optional AddTextDelimiters As Boolean = False) As String
+        'Converts an array of strings to a comma delimited list
+        Dim s = "", sDel As String = IIf(AddTextDelimiters, "'", "")
+        For Each sar In ar
+            ' The separator depends on s still being empty, so without delimiters leading blank
+            ' items leave no trace: {"", "b"} gives "b". Items are trimmed: {"a", " b"} with
+            ' delimiters gives 'a','b'.
+            s &= IIf(s = "", "", ",") & sDel & sar.Trim & sDel
+        Next
+        Return s
+    End Function
+
+    Public Function ArrayToCSV(List As List(Of String), Optional AddTextDelimiters As Boolean = False) As String
+        Return ArrayToCSV(List.ToArray, AddTextDelimiters)
+    End Function
+
+#End Region
+
 #Region "Dates and sizes"
 
     Public Function MyCDate(Value As Object) As Date

@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports System.Runtime.CompilerServices
 Imports System.Security.Principal
 Imports System.Windows.Forms
 
@@ -13,11 +14,12 @@ Public Module Extensions_Forms
     ''' A replacement for ShowDialog() that allows the MacroRecorder
     ''' to record macros inside children forms.
     ''' </summary>
+    <Extension()>
     Public Function ShowDialogEx(frm As Form, Optional owner As Form = Nothing) As DialogResult
 
         ' The main form is never hooked for recording or playback. Only other forms get the Shown
         ' handler.
-        If Not frm Is frmMain Then
+        If Not frm Is MainForm Then
             AddHandler frm.Shown, AddressOf OnShown
         End If
 
@@ -33,9 +35,10 @@ Public Module Extensions_Forms
     ''' A replacement for Show() that allows the MacroRecorder
     ''' to record macros inside children forms.
     ''' </summary>
+    <Extension()>
     Public Sub ShowEx(frm As Form, Optional owner As Form = Nothing)
 
-        If Not frm Is frmMain Then
+        If Not frm Is MainForm Then
             AddHandler frm.Shown, AddressOf OnShown
         End If
 
@@ -60,7 +63,7 @@ Public Module Extensions_Forms
 
                     'record controls 
                     For Each btn In FindAllButtons(Form)
-                        dictButtonForms.TryAdd(btn, Form)
+                        If Not dictButtonForms.ContainsKey(btn) Then dictButtonForms.Add(btn, Form)
                         AddHandler btn.Click, AddressOf ButtonClick
                     Next
 

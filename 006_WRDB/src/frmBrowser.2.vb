@@ -45,7 +45,7 @@ Partial Public Class frmBrowser
                 ' Time series blobs are written as tsf text for viewing. Other types use the
                 ' Blob_Type text itself as the file extension.
                 Select Case tempBlobType
-                    Case clsBlob.enumBlobType.TimeSeriesTable, clsBlob.enumBlobType.TimeSeriesBinary, clsBlob.enumBlobType.TimeSeriesPasted
+                    Case clsBlob.enumBlobType.TimeSeriesOffset, clsBlob.enumBlobType.TimeSeriesDates, clsBlob.enumBlobType.ValueSeries
                         Extension = "tsf"
                     Case Else
                         Extension = Val
@@ -105,9 +105,9 @@ Partial Public Class frmBrowser
                         'set blob type from file extension
                         Select Case Path.GetExtension(FilePath).Replace(".", "").ToUpper
                             Case "TSF", "TSB"
-                                tempBlobType = clsBlob.enumBlobType.TimeSeriesBinary
+                                tempBlobType = clsBlob.enumBlobType.TimeSeriesDates
                             Case Else
-                                tempBlobType = clsBlob.enumBlobType.LoadFromFile
+                                tempBlobType = clsBlob.enumBlobType.File
                         End Select
 
                         ' Blob_Type stores the upper-case extension without the dot, e.g. data.csv
@@ -119,7 +119,7 @@ Partial Public Class frmBrowser
                         .CurrentRow.Cells("Blob").Value = tmp
                         ' Only time series imports set Result to the average and report a record
                         ' count.
-                        If Not tempBlobType = clsBlob.enumBlobType.LoadFromFile Then
+                        If Not tempBlobType = clsBlob.enumBlobType.File Then
                             .CurrentRow.Cells("Result").Value = avgValue
                             WarningMsg(String.Format("A total of {0:N0} time series records were added to this record.", recCount))
                         End If
@@ -178,7 +178,7 @@ Partial Public Class frmBrowser
                             tw.Close()
                             tw.Dispose()
                             'set blob type to import from clipboard
-                            tempBlobType = clsBlob.enumBlobType.TimeSeriesPasted
+                            tempBlobType = clsBlob.enumBlobType.TimeSeriesOffset
                             .Item("Blob", .CurrentCell.RowIndex).Value = clsBlob.LoadBlob(tempBlobType, TempPath, t, c, avgValue)
                             .CurrentCell.Value = clsBlob.BlobName(tempBlobType)
                         Else
@@ -190,7 +190,7 @@ Partial Public Class frmBrowser
                             End If
                             My.Computer.FileSystem.WriteAllText(TempPath, st, False)
                             'set blob type to import from clipboard
-                            tempBlobType = clsBlob.enumBlobType.TimeSeriesBinary
+                            tempBlobType = clsBlob.enumBlobType.TimeSeriesDates
                             If .CurrentRow.Index = .NewRowIndex Then
                                 btnEndEdit.PerformClick()
                                 AllowEditing = True
@@ -228,7 +228,7 @@ Partial Public Class frmBrowser
                 dlg.SupportMultiDottedExtensions = False
                 dlg.Title = "Save Attachment As File"
                 Select Case tempBlobType
-                    Case clsBlob.enumBlobType.TimeSeriesTable, clsBlob.enumBlobType.TimeSeriesBinary, clsBlob.enumBlobType.TimeSeriesPasted
+                    Case clsBlob.enumBlobType.TimeSeriesOffset, clsBlob.enumBlobType.TimeSeriesDates, clsBlob.enumBlobType.ValueSeries
                         dlg.Filter = "Time Series Files (*.tsf)|*.tsf|Binary Time Series Files (*.tsb)|*.tsb"
                     Case Else
                         ' The filter comes from Blob_Type, e.g. pdf gives "PDF Files
@@ -242,7 +242,7 @@ Partial Public Class frmBrowser
                     dlg = Nothing
 
                     Select Case tempBlobType
-                        Case clsBlob.enumBlobType.TimeSeriesTable, clsBlob.enumBlobType.TimeSeriesBinary, clsBlob.enumBlobType.TimeSeriesPasted
+                        Case clsBlob.enumBlobType.TimeSeriesOffset, clsBlob.enumBlobType.TimeSeriesDates, clsBlob.enumBlobType.ValueSeries
                             ' Choose is 1-based: FilterIndex 1 gives tsf and 2 gives tsb. The
                             ' extension is forced to match the chosen format.
                             FilePath = Path.ChangeExtension(FilePath, Choose(FilterIndex, "tsf", "tsb"))
@@ -273,7 +273,7 @@ Partial Public Class frmBrowser
                 Dim DataBlob() As Byte = .CurrentRow.Cells("Blob").Value
                 Dim Prop As String = ""
 
-                If tempBlobType = clsBlob.enumBlobType.LoadFromFile Then
+                If tempBlobType = clsBlob.enumBlobType.File Then
                     Prop = String.Format("Attachment Type: {0}{2}File Size: {1:N0} B", Val, DataBlob.Length, vbCrLf)
                     If Val = "ZIP" Then
                         ' The zip is written to a temp file so its entries can be counted.

@@ -12,7 +12,7 @@ Partial Public Class frmBrowser
 
         Using conn As DbConnection = MyProject.DB.CreateConnection
             Await conn.OpenAsync()
-            Using reader As DbDataReader = Await MyProject.DB.ExecuteReaderAsync($"Select PCode,Sig_Figs FROM {MyProject.FullTableName(enumTableTypes.Parameters)} WHERE PCode Is Not NULL And Sig_Figs Is Not NULL", conn)
+            Using reader As DbDataReader = Await MyProject.DB.ExecuteReaderAsync($"Select PCode,Sig_Figs FROM {MyProject.FullTableName(enumTableTypes.PCodes)} WHERE PCode Is Not NULL And Sig_Figs Is Not NULL", conn)
                 While reader IsNot Nothing AndAlso reader.HasRows AndAlso reader.Read()
                     Dim key As String = reader.GetString(0)
                     Dim sigfigs As Object = TestNull(reader.GetValue(1), 3)
@@ -25,7 +25,7 @@ Partial Public Class frmBrowser
         Await FillGridAsync()
 
 
-        If MyTableType = enumTableTypes.SelectedRecords Then
+        If MyTableType = enumTableTypes.Selected Then
             ' The window height minus the client height gives the caption-and-border allowance
             ' used as the offset unit. For example, a 400-pixel form with a 370-pixel client area
             ' gives 30, so the form sits 30 px in from the right and 90 px up from the bottom of
@@ -41,7 +41,7 @@ Partial Public Class frmBrowser
                     Dim frm As frmBrowser = DirectCast(open_form, frmBrowser)
                     ' Browsers still loading have no final position, and selected-records browsers
                     ' sit bottom-right, so neither counts toward the cascade.
-                    If frm.MyTableType <> enumTableTypes.SelectedRecords AndAlso Not frm.IsLoading Then
+                    If frm.MyTableType <> enumTableTypes.Selected AndAlso Not frm.IsLoading Then
                         intMaxLeft = Math.Max(intMaxLeft, open_form.Location.X)
                         intMaxTop = Math.Max(intMaxTop, open_form.Location.Y)
                     End If
@@ -190,7 +190,7 @@ Partial Public Class frmBrowser
 
         ' Checked only for editor role or above, when other owners' records are hidden and rows
         ' exist.
-        If dgBrowser.RowCount > 0 AndAlso MyRecordCount > 0 AndAlso Not ShowAllOwnerRecords AndAlso MyProject.IsMinUserRole(enumRoles.Editor) Then
+        If dgBrowser.RowCount > 0 AndAlso MyRecordCount > 0 AndAlso Not ShowAllOwnerRecords AndAlso MyProject.IsMinUserRole(enumRoles.Standard) Then
             Dim lstOwners As List(Of String) = MyProject.DB.GetRecordList(MyTableName, "Owner", "")
             For Each owner As String In lstOwners
                 ' The first owner other than the current user triggers one prompt. The result is

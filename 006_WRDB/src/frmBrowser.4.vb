@@ -10,12 +10,12 @@ Partial Public Class frmBrowser
 
             ' Selected data shows the saved SELECT statement below the grid, so the grid is
             ' shortened to end above the text box, keeping the same gap as above the grid.
-            If MyTableType = clsProject.enumTableTypes.Data Then
+            If MyTableType = clsProject.enumTableTypes.Working Then
                 Text = "Opening selected data table..."
                 MyFileName = MyTableName
                 txtSQLString.Visible = True
                 dgBrowser.Height = txtSQLString.Top - dgBrowser.Top * 2
-                Dim SQL As String = FormatSQL(ApplicationSettings.GetKey(modSettings.enumKey.SelectSQL, "No Prior SQL String!"), True)
+                Dim SQL As String = FormatSQL(ApplicationSettings.GetKey(modSettings.enumKey.LastQuerySQL, "No Prior SQL String!"), True)
                 ' With no WHERE clause the saved query has no filter, so a short summary is shown
                 ' instead of the SQL.
                 Dim WherePos As Integer = SQL.IndexOf("WHERE")
@@ -73,7 +73,7 @@ Partial Public Class frmBrowser
                 Await PageCache.InitializeAsync(cts.Token)
                 cts.Token.ThrowIfCancellationRequested()
 
-                Dim tlt As DataTable = MyProject.GetTableTemplate(clsProject.enumTableTypes.Data)
+                Dim tlt As DataTable = MyProject.GetTableTemplate(clsProject.enumTableTypes.Working)
                 Dim HiddenColumns As New List(Of String)({"RECID", "CREATE_UPDATE", "DTA.RECID", "DTA.CREATE_UPDATE"})
                 If Not MyProject.WRDB8Visible Then
                     HiddenColumns.AddRange({"PQUAL", "UNITS", "SAMPLE_ID", "SAMPLE_TYPE", "TEST_TYPE", "COMMENT"})
@@ -263,7 +263,7 @@ Partial Public Class frmBrowser
                 .ResumeLayout(True)
 
                 ' Centralize the form
-                If MyTableType = clsProject.enumTableTypes.Data AndAlso mnuOptionsShowExtended.Checked Then
+                If MyTableType = clsProject.enumTableTypes.Working AndAlso mnuOptionsShowExtended.Checked Then
                 Else
                     ' Width is row headers, visible columns, scroll bar, margins on both sides and
                     ' 5 pixels; e.g. 41 + 600 + 17 + 2 × 6 + 5 = 675. Height is half the main
@@ -277,14 +277,14 @@ Partial Public Class frmBrowser
             RefreshDisplay()
 
             ' Show the number of records in the file that were just loaded.
-            If MyTableType <> clsProject.enumTableTypes.Data Then MainForm.StatusText.Text =
+            If MyTableType <> clsProject.enumTableTypes.Working Then MainForm.StatusText.Text =
                  String.Format("{0:N0} records from {1} are displayed", MyRecordCount, MyFileName)
 
             MainForm.EnableBrowserMenus()
 
             ' A total of -1 means the count could not be completed, so the user is warned about
             ' the database timeout.
-            If _MyRecordCountTotal = -1 AndAlso ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.Automatic Then
+            If _MyRecordCountTotal = -1 AndAlso ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.Always Then
                 WarningMsg(
                      $"It appears that the browser for {MyTableName} is empty or the record count could not be completed because a database timeout occurred. Set the database timeout option to a larger number to prevent this problem.",
                      "", Nothing, False, "WRDB Warning")
@@ -293,8 +293,8 @@ Partial Public Class frmBrowser
             ' If none of the data in this browser to be loaded is owned by this user, then simply give them the option of making them owner,
             ' or looking at the whole thing.
             If dgBrowser.RowCount = 0 AndAlso _MyRecordCountTotal > 0 AndAlso ApplicationSettings.DisplayRecordCount =
-                 clsApplicationSettings.enumDisplayRecordCount.Automatic AndAlso Not ShowAllOwnerRecords AndAlso MyProject.IsMinUserRole(clsProject.enumRoles.Collector) Then
-                Dim Details As String = IIf(ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.DisplayNone, "",
+                 clsApplicationSettings.enumDisplayRecordCount.Always AndAlso Not ShowAllOwnerRecords AndAlso MyProject.IsMinUserRole(clsProject.enumRoles.Standard) Then
+                Dim Details As String = IIf(ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.Never, "",
                                             $" There are actually a total of {Await MyProject.GetTrackingRecordCountAsync(MyTableName):N0} records owned by other people that are not being displayed.")
                 Select Case frmSelectOption.SelectOption(Me, "Why is this table empty?", $"This browser for {MyTableName} is empty because you don't own any of the records in the shared table (based on your user name of {ApplicationSettings.UserName}).{Details}",
                     "Always do this action for the remainder of this session", "Temporarily show all records regardless of ownership", "Permanently claim ownership of all the records in the table", "Just display the empty browser")

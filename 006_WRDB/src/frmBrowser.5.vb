@@ -48,7 +48,7 @@ Partial Public Class frmBrowser
 
       Select Case ApplicationSettings.DisplayRecordCount
 
-        Case clsApplicationSettings.enumDisplayRecordCount.Full
+        Case clsApplicationSettings.enumDisplayRecordCount.Always
 
           prog.Report(New clsProgress("Filling browser", False))
           lblRecord.Text = "Filling browser..."
@@ -63,7 +63,7 @@ Partial Public Class frmBrowser
           If Timer.Elapsed.TotalSeconds >= 10 Then MainForm.CheckRecordCountWarning(MyProject)
 
           ' Spatial tables do not get their tracking record updated.
-          If MyTableType <> clsProject.enumTableTypes.Spatial Then
+          If MyTableType <> clsProject.enumTableTypes.Othr_ Then
 
             MyProject.UpdateTrackingRecord(MyTableName, MyRecordCount, False, Integer.MinValue)
 
@@ -85,7 +85,7 @@ Partial Public Class frmBrowser
 
     ' The whole-table count, with no owner filter, is a fallback only in Full mode. Otherwise it
     ' stays -1.
-    If _MyRecordCountTotal = -1 AndAlso ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.Full Then _MyRecordCountTotal = Await MyProject.GetRecordCountAsync(MyTableName, "")
+    If _MyRecordCountTotal = -1 AndAlso ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.Always Then _MyRecordCountTotal = Await MyProject.GetRecordCountAsync(MyTableName, "")
 
     lblRecord.Text = ""
 

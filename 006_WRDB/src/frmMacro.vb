@@ -435,4 +435,15 @@ Public Class frmMacro
 
     End Sub
 
+    ''' <summary>
+    ''' Adds each node of the tree (and its children) to the dictionary: key is the node's Name (its Text where it has none), value its check state.
+    ''' </summary>
+    Private Sub GetTreeNodeList(Nodes As TreeNodeCollection, dict As Dictionary(Of String, Boolean))
+        For Each nd As TreeNode In Nodes
+            Dim key = If(String.IsNullOrEmpty(nd.Name), nd.Text, nd.Name)
+            If Not dict.ContainsKey(key) Then dict.Add(key, nd.Checked)
+            GetTreeNodeList(nd.Nodes, dict)
+        Next
+    End Sub
+
 End Class

@@ -48,19 +48,19 @@ Partial Public Class frmMain
 				Dim dbe As New frmDBExplorer
 				' The explorer is shown, and forms refreshed afterwards, only if the support
 				' tables exist. The dialog is disposed either way.
-				If Await CheckSupportTablesExistAsync(prog) Then ShowDialogEx(dbe, Me) : Await RefreshAllFormsAsync(prog)
+				If Await CheckSupportTablesExistAsync(prog) Then Extensions_Forms.ShowDialogEx(dbe, Me) : Await RefreshAllFormsAsync(prog)
 				dbe.Dispose()
 				dbe = Nothing
 
 			Case mnuFileGIS.Name
 				Await CheckGisData(prog)
-				ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.DefaultMode,
+				Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.DefaultMode,
 													  MainWRDB.WRDBStationTypes, CStr(TestNull(Project.GisBasemapStations, Project.GISBasemap)),
 													  clsApplicationSettings.enumGisOutputOption.None), Me)
 
 			Case mnuFileGISAnimate.Name
 				Await CheckGisData(prog)
-				ShowEx(New frmGIS(frmGIS.enumMode.Animate, Nothing, ""), Me)
+				Extensions_Forms.ShowEx(New frmGIS(frmGIS.enumMode.Animate, Nothing, ""), Me)
 
 			Case mnuFileGraph.Name, tbFileGraph.Name
 				Await ShowGraph("")

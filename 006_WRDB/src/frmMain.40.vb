@@ -107,7 +107,7 @@ WHERE
     AND Dta.PCode=PCodes.PCode 
     AND Stations.{5}='{6}'
 ORDER BY 
-    Dta.PCode, Dta.Station_ID, Dta.Date_Time, Dta.Depth_M", SumField, Project.SQLResultUnits(), Project.FullTableName(clsProject.enumTableTypes.Data),
+    Dta.PCode, Dta.Station_ID, Dta.Date_Time, Dta.Depth_M", SumField, Project.SQLResultUnits(), Project.FullTableName(clsProject.enumTableTypes.Working),
                                                     Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.PCodes), SumField, sid.Replace("'", "''")))
                 Else
                     ' The rows come back ordered by PCode, station, time and depth, and the later
@@ -134,7 +134,7 @@ WHERE
     Dta.Station_ID=Stations.Station_ID 
     AND Dta.PCode=PCodes.PCode 
 ORDER BY 
-    Dta.PCode, Dta.Station_ID, Dta.Date_Time, Dta.Depth_M", Project.SQLResultUnits(), Project.FullTableName(clsProject.enumTableTypes.Data),
+    Dta.PCode, Dta.Station_ID, Dta.Date_Time, Dta.Depth_M", Project.SQLResultUnits(), Project.FullTableName(clsProject.enumTableTypes.Working),
                                                         Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.PCodes)))
                 End If
 

@@ -35,12 +35,12 @@ Partial Public Class frmMain
 		For x = 1 To 2
 			' Choose returns the private folder for x = 1 and the shared folder for x = 2, so a
 			' private report with the same name wins over a shared one.
-			Dim ReportFolder = Choose(x, Project.PrivateDir(clsAIAssistant.enumAIType.GEMSTIP), Project.SharedDir(clsAIAssistant.enumAIType.GEMSTIP))
+			Dim ReportFolder = Choose(x, Project.PrivateDir(clsAIAssistant.enumAIType.ReportBuilder), Project.SharedDir(clsAIAssistant.enumAIType.ReportBuilder))
 			' Any extension on the given name is replaced with .rdl, and the file is looked up
 			' only under that name.
 			ReportName = System.IO.Path.ChangeExtension(ReportName, "rdl")
 			If IO.File.Exists(System.IO.Path.Combine(CStr(ReportFolder), ReportName)) Then
-				ShowEx(New frmReporting(CStr(ReportFolder), 30, ReportName, Project, False), Me)
+				Extensions_Forms.ShowEx(New frmReporting(CStr(ReportFolder), 30, ReportName, Project, False), Me)
 				Exit For
 			End If
 		Next x
@@ -54,7 +54,7 @@ Partial Public Class frmMain
 		' The view list is checked against the Proper form of the name, and an absent view returns
 		' True without showing anything.
 		If Not (Await Project.DB.GetViewListAsync).Contains(Proper(viewName)) Then Return True
-		Dim count As Integer = Await Project.DB.GetRecordCountAsync(viewName, Nothing)
+		Dim count As Integer = Await Project.DB.GetRecordCountAsync(viewName)
 		prog.Report(New clsProgress($"Getting data For {viewName}", False))
 		Dim frm As New frmTableViewer
 		With frm.dgTable
@@ -64,7 +64,7 @@ Partial Public Class frmMain
 		End With
 		frm.Text = $"WRDB Table Viewer {viewName} (First {Min(count, 5000)} Of {count} records)"
 		prog.Report(Nothing)
-		ShowDialogEx(frm, Me)
+		Extensions_Forms.ShowDialogEx(frm, Me)
 		frm.Dispose()
 		frm = Nothing
 		prog.Report(Nothing)
@@ -119,7 +119,7 @@ Partial Public Class frmMain
 				frm = New frmCreateProject()
 				frm.txtProjectName.Text = defaultProjName
 				frm.txtDescription.Text = descr
-				If ShowDialogEx(frm, Me) = DialogResult.Cancel Then
+				If Extensions_Forms.ShowDialogEx(frm, Me) = DialogResult.Cancel Then
 					frm.Dispose()
 					Return False
 				End If
@@ -146,7 +146,7 @@ Partial Public Class frmMain
 			Dim frmPref = New frmPrefs(prog, "")
 			' If preferences are cancelled, the project has still been created and True is
 			' returned.
-			If ShowDialogEx(frmPref, Me) = DialogResult.OK Then
+			If Extensions_Forms.ShowDialogEx(frmPref, Me) = DialogResult.OK Then
 				If Not SetProject(defaultProjName, False, True) Then Return False
 
 				If (Await Project.GetTableListAsync(WorkingItems)).Count = 0 Then

@@ -102,7 +102,7 @@ Partial Public Class frmMain
         If Project Is Nothing Then Return False
 
         Select Case Project.DB.DatabaseType
-            Case clsDB.enumDBType.SQLServer, clsDB.enumDBType.Oracle
+            Case clsDB.enumDBType.SQL_Server, clsDB.enumDBType.Oracle
                 frmInfoMsg.ShowInfoMsg("Open Alternate Data Table",
                         "This will allow you to open Working or Master tables from other Projects that " &
                         "store their data on the same server as the current project. " &

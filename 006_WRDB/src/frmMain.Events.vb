@@ -184,7 +184,7 @@ Partial Public Class frmMain
             f.btnRename.Visible = False
             f.lnkSharedProject.Visible = False
             f.btnOpen.Text = "&Select"
-            If ShowDialogEx(f, Me) <> DialogResult.OK Then Exit Sub
+            If f.ShowDialogEx(Me) <> DialogResult.OK Then Exit Sub
             SetSharedProject(f.lvwProjects.SelectedItems(0).Text)
         End Using
         MessageTimerEnabled = True
@@ -216,7 +216,7 @@ Partial Public Class frmMain
         Using f As New frmTableViewer
             f.Text = "WRDB User Status"
             f.dgTable.DataSource = dt
-            ShowDialogEx(f, Me)
+            f.ShowDialogEx(Me)
         End Using
     End Sub
 

@@ -8,6 +8,11 @@ Partial Public Class frmMain
 #Region " Menus, Title and Recent Items "
 
     ''' <summary>
+    ''' The table type of the project's working (data) tables, as the menus and browsers ask for it.
+    ''' </summary>
+    Friend Const WorkingItems As clsProject.enumTableTypes = clsProject.enumTableTypes.Working
+
+    ''' <summary>
     ''' Disables the menus and toolbar while a long task runs; enabling them again sets each item
     ''' for the open project and browser.
     ''' </summary>
@@ -102,14 +107,14 @@ Partial Public Class frmMain
     Private Async Sub mnuGISOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGISOpen.DropDownItemClicked
         If e.ClickedItem.Text = "" Then Exit Sub
         Await CheckGisData(prog)
-        ShowEx(New Gis.frmGIS(e.ClickedItem.Text), Me)
+        Extensions_Forms.ShowEx(New Gis.frmGIS(e.ClickedItem.Text), Me)
         mruMenuGIS.AddFile(e.ClickedItem.Text)
     End Sub
 
     ''' <summary>Shows what the user can do next with the project just opened.</summary>
     Friend Sub NewProjectSelected()
         Using f As New frmNewProject(prog)
-            ShowDialogEx(f, Me)
+            f.ShowDialogEx(Me)
         End Using
     End Sub
 
@@ -171,7 +176,7 @@ Partial Public Class frmMain
     ''' <summary>Opens a project picked in the project manager.</summary>
     Friend Function FileOpenProject(prog As IProgress(Of clsProgress)) As Boolean
         Using f As New frmProject
-            If ShowDialogEx(f, Me) <> DialogResult.OK OrElse f.lvwProjects.SelectedItems.Count = 0 Then Return False
+            If f.ShowDialogEx(Me) <> DialogResult.OK OrElse f.lvwProjects.SelectedItems.Count = 0 Then Return False
             Return SetProject(f.lvwProjects.SelectedItems(0).Text, False, True)
         End Using
     End Function
@@ -179,7 +184,7 @@ Partial Public Class frmMain
     Friend Async Function FileOpenWorkingAsync(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
         If Project Is Nothing Then Return False
         Using f As New frmOpen(Project, True, prog, "", clsProject.enumTableTypes.Working)
-            If ShowDialogEx(f, Me) <> DialogResult.OK Then Return False
+            If f.ShowDialogEx(Me) <> DialogResult.OK Then Return False
             For Each Tbl In f.SelectedTables
                 If Not Await OpenDataTableAsync(Tbl, prog, Nothing, "") Then Return False
                 AddMruTable()
@@ -202,7 +207,7 @@ Partial Public Class frmMain
     Friend Async Function FilePrefs() As Task(Of Boolean)
         If Project Is Nothing Then Return False
         Using f As New frmPrefs(prog, "")
-            If ShowDialogEx(f, Me) <> DialogResult.OK Then Return False
+            If f.ShowDialogEx(Me) <> DialogResult.OK Then Return False
         End Using
         SetTitlebarText()
         SetBackgroundGraphic()

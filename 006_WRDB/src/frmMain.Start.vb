@@ -45,14 +45,14 @@ Partial Public Class frmMain
         ElseIf ApplicationSettings.ShowStartup Then
             'the welcome form opens the project and table the user picks
             Using f As New frmStartup(prog)
-                ShowDialogEx(f, Me)
+                f.ShowDialogEx(Me)
             End Using
         Else
             Dim DefaultProject As String = ApplicationSettings.GetKey(modSettings.enumKey.LastProjectName, "")
             If clsConnections.GetProjectList.ContainsKey(DefaultProject) Then SetProject(DefaultProject, False, True)
         End If
 
-        If ApplicationSettings.ShowGettingStarted Then ShowEx(New frmGettingStarted, Me)
+        If ApplicationSettings.ShowGettingStarted Then Call New frmGettingStarted().ShowEx(Me)
 
         EnableMenus(True)
         If Project IsNot Nothing AndAlso clsConnections.SharedProjectName <> "" Then MessageTimerEnabled = True

@@ -118,7 +118,7 @@ Public Class frmNewProject
         Try
             Dim p = Project
 
-            btnOpenWorking.Enabled = p.IsMinUserRole(clsProject.enumRoles.GeneralUser) OrElse p.IsLoggedIn
+            btnOpenWorking.Enabled = p.IsMinUserRole(clsProject.enumRoles.Standard) OrElse p.IsLoggedIn
 
             lblWorkspaceName.Text = clsConnections.WorkspaceName
             lblConfigFile.Text = clsProject.ReplaceMyDocs(IO.Path.Combine(ApplicationSettings.WorkspacePath, "WRDB.ini"))
@@ -126,7 +126,7 @@ Public Class frmNewProject
             lblDescription.Text = p.Description
             lblProvider.Text = p.DB.DatabaseType.ToFmt
             Select Case p.DB.DatabaseType
-                Case clsDB.enumDBType.Access, clsDB.enumDBType.SqlServer, clsDB.enumDBType.Oracle
+                Case clsDB.enumDBType.Access, clsDB.enumDBType.SQL_Server, clsDB.enumDBType.Oracle
                     ' For these providers the label shows the server or path joined to the
                     ' database name, as "server\db". Other providers show only the file name of
                     ' DataSource.
@@ -136,9 +136,9 @@ Public Class frmNewProject
             End Select
 
             ' Without a station table the label keeps its designer text "#".
-            If p.TableExists(clsProject.enumTableTypes.Station, "") Then
+            If p.TableExists(clsProject.enumTableTypes.Stations, "") Then
                 Dim Label = lblStations
-                Label.Text = (Await p.DB.GetRecordCountAsync("Stations", Nothing)).ToString("N0")
+                Label.Text = (Await p.DB.GetRecordCountAsync("Stations")).ToString("N0")
             End If
 
             lblNumTables.Text = CStr(p.GetTableList().Count)
@@ -148,7 +148,7 @@ Public Class frmNewProject
                 ' Negative counts add nothing. For example, counts 120, -1 and 30 give 150.
                 iCount += Math.Max(0, Await p.GetTrackingRecordCountAsync(sTbl))
             Next
-            For Each sTbl As String In p.GetTableList(enumTableTypes.Multi)
+            For Each sTbl As String In p.GetTableList(enumTableTypes.Working)
                 iCount += Math.Max(0, Await p.GetTrackingRecordCountAsync(sTbl))
             Next
             lblNumRecords.Text = iCount.ToString("N0")

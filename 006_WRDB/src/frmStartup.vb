@@ -233,15 +233,15 @@ Public Class frmStartup
 				' logged-in users.
 				If lstTables.SelectedIndex = -1 Then
 					'open Working tables
-					If .IsMinUserRole(clsProject.enumRoles.Publisher) OrElse .IsLoggedIn Then
+					If .IsMinUserRole(clsProject.enumRoles.Executor) OrElse .IsLoggedIn Then
 						Await MainForm.FileOpenWorkingAsync(Me.mProg)
 					End If
 
 				Else
 					' Users below Publisher who are not logged in may open data tables but not
 					' Working tables.
-					If .GetTableType(CStr(lstTables.SelectedItem)) = clsProject.enumTableTypes.WorkingTable AndAlso
-								Not (.IsMinUserRole(clsProject.enumRoles.Publisher) OrElse .IsLoggedIn) Then
+					If .GetTableType(CStr(lstTables.SelectedItem)) = clsProject.enumTableTypes.Working AndAlso
+								Not (.IsMinUserRole(clsProject.enumRoles.Executor) OrElse .IsLoggedIn) Then
                         WarningMsg("You do not have permission to open Working tables.", "", Nothing, False, "WRDB Warning")
 					Else
 						If Await MainForm.OpenDataTableAsync(CStr(lstTables.SelectedItem), Me.mProg, Nothing, "") Then

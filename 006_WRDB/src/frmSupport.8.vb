@@ -192,7 +192,7 @@ Partial Public Class frmSupport
             Await modWRDB.MainForm.CheckGisData(Prog)
 
             ' The station basemap is used when set, otherwise the general basemap.
-            ShowEx(New Gis.frmGIS(Project, ActiveTableName, clsProject.SelectedData,
+            Extensions_Forms.ShowEx(New Gis.frmGIS(Project, ActiveTableName, clsProject.SelectedData,
                                   Gis.frmGIS.enumMode.DatasetAndStations,
                                   MainWRDB.WRDBStationTypes,
                                   TestNull(Project.GisBasemapStations, Project.GISBasemap),

@@ -54,9 +54,9 @@ Partial Public Class frmMain
 
 			Case mnuFileGIS.Name
 				Await CheckGisData(prog)
-				Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.DefaultMode,
+				Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.Normal,
 													  MainWRDB.WRDBStationTypes, CStr(TestNull(Project.GisBasemapStations, Project.GISBasemap)),
-													  clsApplicationSettings.enumGisOutputOption.None), Me)
+													  clsApplicationSettings.enumGisOutputOption.Pnts), Me)
 
 			Case mnuFileGISAnimate.Name
 				Await CheckGisData(prog)

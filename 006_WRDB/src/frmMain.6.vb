@@ -170,7 +170,7 @@ Partial Public Class frmMain
                 'Get a valid table name for a permanent table from the user
                 Dim NewTableName As String = ""
                 Select Case CDW.GetSQLType()
-                    Case clsExternalData.enumSQLType.CreateTable, clsExternalData.enumSQLType.Insert, clsExternalData.enumSQLType.Update
+                    Case clsExternalData.enumSQLType.Import, clsExternalData.enumSQLType.ImportBypass, clsExternalData.enumSQLType.ImportDatasource
                         If Not HasTablePermissions(Project) Then Return False
                 End Select
 

@@ -56,8 +56,8 @@ Public Class frmOpenAlternate
                 SelectedProject = New clsProject(lstProjects.Text, False)
                 SelectedProject.CreateTableTemplates()
 
-                For Each TableName As String In SelectedProject.GetTableList(clsProject.enumTableTypes.DataTable _
-                                                                             , clsProject.enumTableTypes.Report)
+                For Each TableName As String In SelectedProject.GetTableList(clsProject.enumTableTypes.Working _
+                                                                             , clsProject.enumTableTypes.Master)
                     .Items.Add(TableName)
                 Next
 
@@ -78,7 +78,7 @@ Public Class frmOpenAlternate
     Private Sub btnOpen_Click(sender As Object, e As EventArgs) Handles btnOpen.Click
         Try
             Select Case SelectedProject.DB.DatabaseType
-                Case clsDB.enumDBType.MSSQLServer
+                Case clsDB.enumDBType.SQL_Server
                     ' SQL Server names get the DBO schema, e.g. database "Lake" and table "Flow"
                     ' give "Lake.DBO.Flow"; other types give "Lake.Flow".
                     SelectedTable = $"{SelectedProject.DB.DatabaseName}.DBO.{lstTables.Text}"

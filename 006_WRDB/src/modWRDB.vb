@@ -262,9 +262,9 @@ Module modWRDB
 
             If ApplicationSettings.ShowNewProject And ShowNewProjectForm Then
                 MainForm.AddMruProject()
-                ' Users with the plain User role on a password-protected project are offered a
+                ' Users whose role gives no use of a password-protected project are offered a
                 ' role request instead of the new-project handling.
-                If .UserRole = enumRoles.Restricted And Not .Password = "" Then
+                If .UserRole = enumRoles.Prohibited And Not .Password = "" Then
                     If WarningMsg("You have not been assigned a user role that allows" & " you to use this Project. Do you want to send a message to the" & " Project Supervisor requesting access?", "", Nothing, False, "WRDB Warning") = DialogResult.OK Then
                         MainForm.RequestRole()
                     End If

@@ -559,7 +559,7 @@ Public Module modCommon
             Dim c As ComboBox = CType(Cntl, ComboBox)
             If c.Items.Count = 0 Then
                 For Each l As String In GetSetting(RegAppName, Cntl.FindForm.Name, Cntl.Name & "_Items", "").Split(";")
-                    c.Items.Add(l)
+                    If l <> "" Then c.Items.Add(l)
                 Next
             End If
             If i > c.Items.Count - 1 Then
@@ -573,7 +573,7 @@ Public Module modCommon
             Dim c As ListBox = CType(Cntl, ListBox)
             If c.Items.Count = 0 Then
                 For Each l As String In GetSetting(RegAppName, Cntl.FindForm.Name, Cntl.Name & "_Items", "").Split(";")
-                    c.Items.Add(l)
+                    If l <> "" Then c.Items.Add(l)
                 Next
             End If
             c.SelectedIndex = If(i > c.Items.Count - 1, -1, i)

@@ -42,6 +42,9 @@ Public Class WebMapTests
                 ' The view is tiles 1..2 by 1..2 at zoom 2 (the Web Mercator square is 4 tiles across).
                 Dim half = Math.PI * 6378137.0
                 Using map As New Map With {.Width = 512, .Height = 512}
+                    ' Mono posts WinForms continuations to the thread that first made a control, which an
+                    ' earlier test's thread may have been: here they run on the pool and Pump waits for them.
+                    Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
                     Dim web As New clsWebMap(map)
                     Dim progress As New List(Of String)
                     AddHandler web.Progress, Sub(text) progress.Add(text)

@@ -311,6 +311,39 @@ Partial Public Class clsTable
                 End If
                 If Not KeepFileOpen Then .Close()
             End With
+        ElseIf _TableType = enumTableType.WRDBData Then
+            ' Data files (WRDB.Data readers): the reader's own time series where it has one (DSS),
+            ' else its records, a column named after the PCode or PCode/Result columns.
+            With _dsData
+                Dim iSta As Integer = .FieldIndex("Station_ID"), iDate As Integer = .FieldIndex("Date_Time")
+                For Each st In stations
+                    For Each pc In pcodes
+                        Dim own As DataTable = .GetDataTable(st, pc)
+                        If own IsNot Nothing AndAlso own.Rows.Count > 0 Then
+                            For Each r As DataRow In own.Rows
+                                Dim d As Date = CDate(r(0))
+                                If (useMin AndAlso d < MinDate) OrElse (useMax AndAlso d > MaxDate) OrElse IsDBNull(r(1)) Then Continue For
+                                dt.Rows.Add(d, CDbl(r(1)), DBNull.Value, DBNull.Value)
+                            Next
+                            Continue For
+                        End If
+                        Dim iVal As Integer = .FieldIndex(pc), iPCode As Integer = -1
+                        If iVal = -1 AndAlso .ContainsFieldName("PCode") AndAlso .ContainsFieldName("Result") Then iPCode = .FieldIndex("PCode") : iVal = .FieldIndex("Result")
+                        If iVal = -1 OrElse iDate = -1 Then Continue For
+                        .Rewind()
+                        Do While .Read()
+                            ct.ThrowIfCancellationRequested()
+                            If iSta <> -1 AndAlso Not String.Equals(.Items(iSta), st, StringComparison.OrdinalIgnoreCase) Then Continue Do
+                            If iPCode <> -1 AndAlso Not String.Equals(.Items(iPCode), pc, StringComparison.OrdinalIgnoreCase) Then Continue Do
+                            Dim d As Date, v As Double
+                            If Not ParseDateTime(.Items(iDate), d) OrElse Not Double.TryParse(.Items(iVal), v) Then Continue Do
+                            If (useMin AndAlso d < MinDate) OrElse (useMax AndAlso d > MaxDate) Then Continue Do
+                            dt.Rows.Add(d, v, DBNull.Value, DBNull.Value)
+                        Loop
+                        .Rewind()
+                    Next
+                Next
+            End With
         ElseIf IsDBTable Then
             Dim db As clsDB = _WRDBProject.DB
             Dim values As New List(Of Object)

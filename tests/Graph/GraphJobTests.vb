@@ -1,0 +1,117 @@
+Imports System.IO
+Imports System.Threading
+Imports Xunit
+Imports ZedGraph
+Imports WRDB.Data
+Imports WRDB.Graph
+
+''' <summary>
+''' Graph jobs as the other parts start them (clsGraph on a WRDB project table), against a SQLite
+''' project built with WRDB.Data's classes; the window runs on an STA thread under Xvfb.
+''' </summary>
+Public Class GraphJobTests
+
+    Private Shared ReadOnly Days As Date() = {#1/2/2020 10:00#, #1/5/2020 8:30#, #1/9/2020 14:00#, #1/20/2020#}
+    Private Shared ReadOnly DOValues As Double() = {8.5, 7.25, 6.0, 9.0}
+
+    ''' <summary>Runs Job on an STA thread, pumping messages until its task ends.</summary>
+    Friend Shared Sub RunSta(Job As Func(Of Task))
+        Dim err As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+                                    Dim tsk As Task = Job()
+                                    Dim limit As Date = Now.AddSeconds(60)
+                                    Do Until tsk.IsCompleted OrElse Now > limit
+                                        Application.DoEvents()
+                                        Thread.Sleep(5)
+                                    Loop
+                                    If Not tsk.IsCompleted Then Throw New TimeoutException("The graph job did not end.")
+                                    tsk.GetAwaiter.GetResult()
+                                Catch ex As Exception
+                                    err = ex
+                                Finally
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                        f.Dispose()
+                                    Next
+                                    GraphForm = Nothing
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If err IsNot Nothing Then Throw New Exception(err.ToString, err)
+    End Sub
+
+    ''' <summary>A SQLite project with working table Data1: DO at ST1 on four days, and temperature at ST1 and ST2.</summary>
+    Friend Shared Function CreateProject(fn As String) As clsProject
+        Dim Project As New clsProject
+        Assert.True(Project.CreateTempProject(clsDB.enumDBType.SQLite, fn))
+        Project.SchemaVersion = clsProject.enumSchemaVersion.WRDB_8
+        Assert.True(Project.DB.CreateDatabase(""))
+        Assert.True(Project.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+        Dim tbl As New clsWRDBTable(Project, "Data1")
+        For i As Integer = 0 To Days.Length - 1
+            Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", Days(i), "DO", CSng(DOValues(i)))))
+            Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", Days(i), "TEMP", CSng(10 + i))))
+            Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", Days(i), "TEMP", CSng(20 + 2 * i))))
+        Next
+        tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+        tbl.Close()
+        Return Project
+    End Function
+
+    Friend Shared Sub DeleteProject(fn As String)
+        Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
+        For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
+            Try
+                File.Delete(f)
+            Catch
+            End Try
+        Next
+    End Sub
+
+    Friend Shared Function OpenTable(Project As clsProject) As clsTable
+        Dim tbl As New clsTable("", False)
+        Assert.True(tbl.CreateWRDB6Table(Project))
+        tbl.TableName = "Data1"
+        Return tbl
+    End Function
+
+    <Fact>
+    Public Sub TimeSeries_OfAProjectTable_DrawsItsPoints()
+        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
+        Try
+            Using Project As clsProject = CreateProject(fn)
+                RunSta(Async Function()
+                           Dim g As New clsGraph
+                           Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
+                           ' As 006's calculation preview adds its series: symbols and line, with a note.
+                           Assert.True(Await g.AddSeries("ST1", "DO", True, True, "Preview"))
+                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                           Assert.Equal(enumGraphType.TimeSeries, tab.GraphType)
+                           Assert.Single(tab.Series)
+                           Dim curve As LineItem = tab.Series(0).ZedCurve
+                           Assert.Equal(Days.Length, curve.NPts)
+                           For i As Integer = 0 To Days.Length - 1
+                               Assert.Equal(Days(i).ToOADate, curve.Points(i).X, 6)
+                               Assert.Equal(DOValues(i), curve.Points(i).Y, 4)
+                           Next
+                           Assert.Contains(curve, tab.Zed.GraphPane.CurveList)
+                           Assert.Equal(AxisType.Date, tab.Zed.GraphPane.XAxis.Type)
+                           ' The window's series list shows it, and the graph draws.
+                           Assert.Equal(1, GraphForm.lstSeries.Items.Count)
+                           Using bmp As Image = tab.Zed.GraphPane.GetImage
+                               Assert.True(bmp.Width > 0)
+                           End Using
+                           ' A station without that PCode adds nothing.
+                           Assert.False(Await g.AddSeries("ST2", "DO", True, True, ""))
+                           Assert.Single(tab.Series)
+                       End Function)
+            End Using
+        Finally
+            DeleteProject(fn)
+        End Try
+    End Sub
+
+End Class

@@ -35,6 +35,7 @@ Public Class GraphJobTests
                                         f.Dispose()
                                     Next
                                     GraphForm = Nothing
+                                    ExpertMode = False
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
@@ -107,6 +108,55 @@ Public Class GraphJobTests
                            ' A station without that PCode adds nothing.
                            Assert.False(Await g.AddSeries("ST2", "DO", True, True, ""))
                            Assert.Single(tab.Series)
+                       End Function)
+            End Using
+        Finally
+            DeleteProject(fn)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OtherGraphTypes_OfAProjectTable_PlotTheirPositions()
+        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
+        Try
+            Using Project As clsProject = CreateProject(fn)
+                RunSta(Async Function()
+                           Dim g As New clsGraph
+                           Dim tbl As clsTable = OpenTable(Project)
+                           ' Probability (as 006's low-flow plot): plotting positions rank/(n+1) of the sorted values, and a fitted line.
+                           Assert.True(Await g.ShowTable(tbl, enumGraphType.Probability, True))
+                           Assert.True(Await g.AddSeries("ST1", "DO", enumProbOption.LessThan_Incr, enumProbFit.Normal, "Low flow"))
+                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                           Dim prob As LineItem = tab.Series(0).ZedCurve
+                           Dim sorted As Double() = DOValues.OrderBy(Function(v) v).ToArray
+                           For i As Integer = 0 To 3
+                               Assert.Equal((i + 1) / 5.0, prob.Points(i).X, 9)
+                               Assert.Equal(sorted(i), prob.Points(i).Y, 4)
+                           Next
+                           Assert.Equal(2, tab.Series.Count)
+                           Assert.True(tab.Series(1).IsCalc AndAlso tab.Series(1).ZedCurve.NPts > 0)
+
+                           ' Flow (load) duration: values from highest down at exceedance 100 rank/(n+1).
+                           ExpertMode = True  ' no confirmation before the series go
+                           Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.FlowDuration))
+                           Assert.Empty(tab.Series)
+                           Assert.True(Await g.AddSeries("ST2", "TEMP", True, False, ""))
+                           Dim dur As LineItem = tab.Series(0).ZedCurve
+                           Assert.Equal({20.0, 40.0, 60.0, 80.0}, Enumerable.Range(0, 4).Select(Function(i) Math.Round(dur.Points(i).X, 6)).ToArray)
+                           Assert.Equal({26.0, 24.0, 22.0, 20.0}, Enumerable.Range(0, 4).Select(Function(i) dur.Points(i).Y).ToArray)
+
+                           ' Scatter: X and Y series paired by date.
+                           Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Scatter))
+                           ExpertMode = False
+                           Assert.True(Await g.AddSeries("ST1", "DO", True, False, ""))
+                           Dim sc As clsSeriesScatter = CType(tab.Series(0), clsSeriesScatter)
+                           sc.StationIDX = "ST2" : sc.PCodeX = "TEMP"
+                           Assert.True(Await sc.GetData(CancellationToken.None))
+                           Assert.Equal(4, sc.ZedCurve.NPts)
+                           For i As Integer = 0 To 3
+                               Assert.Equal(20.0 + 2 * i, sc.ZedCurve.Points(i).X, 4)
+                               Assert.Equal(DOValues(i), sc.ZedCurve.Points(i).Y, 4)
+                           Next
                        End Function)
             End Using
         Finally

@@ -62,8 +62,10 @@ Public Class clsCalibration
     ''' <summary>Percentiles reported, in percent; index 0 is the low and the last the high percentile.</summary>
     Public Shared ReadOnly PercentileLevels() As Double = {10, 25, 50, 75, 90}
 
+    ''' <summary>A new calibration has one series format (the calibration form keeps at least one).</summary>
     Friend Sub New(CalName As String)
         Name = CalName
+        SeriesFormats.Add(New clsSeriesFormat)
     End Sub
 
     Friend Property Name As String

@@ -428,6 +428,7 @@ Partial Public Class frmCalibration
     Private Sub txtLength_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLength.Validated
         ' Val reads the leading numeric part and gives 0 for non-numeric text, so "12.5 km" stores
         ' 12.5.
+        If ActiveStation() Is Nothing Then Exit Sub
         ActiveStation.Length = Val(Me.txtLength.Text)
     End Sub
 

@@ -318,6 +318,8 @@ Partial Public Class frmGraph
             If GetSetting("WRDB6", Name, "splitMainCollapsed", "False") AndAlso Not splitMain.IsCollapsed Then splitMain.ToggleState()
             mru = New clsMruStripMenu(mnuFileRecent, AddressOf OnMruFile, "Software\WRDB6\WRDB Graph\MRU", 9)
             AnimTimer.Interval = AnimationInterval(3)
+            ' Page setup and printing work on the active layout, so a new graph has one: each tab on a page of its own.
+            If Not Layouts.ContainsKey(ActiveLayoutName) Then Layouts.Add(ActiveLayoutName, New clsLayout(ActiveLayoutName) With {.NumRows = 1, .NumCols = 1, .AutoAssign = True})
             If ActiveGraphTab() Is Nothing Then
                 TabGraph.TabPages.Insert(0, "Graph 1")
                 LoadingSettings = True

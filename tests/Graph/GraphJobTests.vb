@@ -20,6 +20,16 @@ Public Class GraphJobTests
         Dim t As New Thread(Sub()
                                 Try
                                     SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+                                    ' A message box or error dialog would wait for a user: it is noted and closed.
+                                    Dim dialogs As New List(Of String)
+                                    Dim watch As New System.Windows.Forms.Timer With {.Interval = 300}
+                                    AddHandler watch.Tick, Sub()
+                                                               For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                                                   dialogs.Add($"{f.GetType.Name}: {f.Text} {AllText(f)} {String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Where(Function(fi) GetType(Exception).IsAssignableFrom(fi.FieldType)).Select(Function(fi) fi.GetValue(f)?.ToString))}")
+                                                                   f.Close()
+                                                               Next
+                                                           End Sub
+                                    watch.Start()
                                     Dim tsk As Task = Job()
                                     Dim limit As Date = Now.AddSeconds(60)
                                     Do Until tsk.IsCompleted OrElse Now > limit
@@ -27,7 +37,9 @@ Public Class GraphJobTests
                                         Thread.Sleep(5)
                                     Loop
                                     If Not tsk.IsCompleted Then Throw New TimeoutException("The graph job did not end.")
+                                    watch.Stop()
                                     tsk.GetAwaiter.GetResult()
+                                    Assert.True(dialogs.Count = 0, "Dialogs shown: " & String.Join(vbCrLf, dialogs))
                                 Catch ex As Exception
                                     err = ex
                                 Finally
@@ -43,6 +55,10 @@ Public Class GraphJobTests
         t.Join()
         If err IsNot Nothing Then Throw New Exception(err.ToString, err)
     End Sub
+
+    Private Shared Function AllText(c As Control) As String
+        Return String.Join(" | ", c.Controls.Cast(Of Control).Select(Function(x) (x.Text & " " & AllText(x)).Trim).Where(Function(t) t <> ""))
+    End Function
 
     ''' <summary>A SQLite project with working table Data1: DO at ST1 on four days, and temperature at ST1 and ST2.</summary>
     Friend Shared Function CreateProject(fn As String) As clsProject

@@ -330,7 +330,9 @@ Partial Public Class frmGraph
     End Sub
 
     Private Sub mnuToolsGIS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsGIS.Click
+        ' The map part is built as WRDBGis (an .exe once it is the GIS program, a .dll until then).
         Dim fileName As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "WRDBGis.exe")
+        If Not IO.File.Exists(fileName) Then fileName = IO.Path.ChangeExtension(fileName, ".dll")
         If My.Computer.FileSystem.FileExists(fileName) = False Then
             WarningMsg("The WRDB GIS libraries were not found in the application folder. You need to use the WRDB application version of Graph to display GIS maps.", "", Nothing, False, "WRDB Warning")
         Else

@@ -180,4 +180,40 @@ Public Class GraphJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GraphFile_SavesTablesAndSeries_AndItsFormatLoadsBack()
+        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
+        Dim gf As String = Path.ChangeExtension(fn, ".graph")
+        Try
+            Using Project As clsProject = CreateProject(fn)
+                RunSta(Async Function()
+                           Dim g As New clsGraph
+                           Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
+                           Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))
+                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                           tab.GraphOptions.AutoGraphTitle = False
+                           tab.GraphOptions.GraphTitle = "Dissolved oxygen at ST1"
+                           tab.GraphOptions.LegendVisible = False
+                           Assert.True(GraphForm.SaveSettings(gf, False, False))
+
+                           Dim ini As New clsIniFile(gf, True)
+                           Assert.Equal("1", ini.GetKeyText("Tables", "NumTables", ""))
+                           Assert.Equal("Data1", ini.GetKeyText("Table0", "TableName", ""))
+                           Assert.Equal("ST1", ini.GetKeyText("Graph0-Series0", "StationID", ""))
+                           Assert.Equal("DO", ini.GetKeyText("Graph0-Series0", "PCode", ""))
+
+                           tab.GraphOptions.GraphTitle = "changed"
+                           tab.GraphOptions.LegendVisible = True
+                           Assert.True(Await GraphForm.LoadSettings(gf, True, False, Nothing))
+                           tab = GraphForm.ActiveGraphTab
+                           Assert.Equal("Dissolved oxygen at ST1", tab.GraphOptions.GraphTitle)
+                           Assert.False(tab.GraphOptions.LegendVisible)
+                       End Function)
+            End Using
+        Finally
+            DeleteProject(fn)
+            If File.Exists(gf) Then File.Delete(gf)
+        End Try
+    End Sub
+
 End Class

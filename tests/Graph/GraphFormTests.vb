@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Threading
 Imports Xunit
 Imports WRDB.Data
 Imports WRDB.Graph
@@ -9,54 +7,47 @@ Public Class GraphFormTests
 
     <Fact>
     Public Sub Forms_OpenOnAGraphOfAProjectTable()
-        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
-        Try
-            Using Project As clsProject = GraphJobTests.CreateProject(fn)
-                GraphJobTests.RunSta(Async Function()
-                                         Dim g As New clsGraph
-                                         Assert.True(Await g.ShowTable(GraphJobTests.OpenTable(Project), enumGraphType.TimeSeries, True))
-                                         ' A second table, so the calibration forms have a measured and a simulated one.
-                                         OpenTables.Add(GraphJobTests.OpenTable(Project))
+        GraphJobTests.RunWithProject(Async Function(Project)
+                             Dim g As New clsGraph
+                             Assert.True(Await g.ShowTable(GraphJobTests.OpenTable(Project), enumGraphType.TimeSeries, True))
+                             ' A second table, so the calibration forms have a measured and a simulated one.
+                             OpenTables.Add(GraphJobTests.OpenTable(Project))
 
-                                         ' Manage Series lists the open tables and the stations and PCodes of the selected one.
-                                         ' (Opened before any series is added: with rows in its grid, WRDB.Controls' DGVEditor
-                                         ' sets the current cell from its own SelectionChanged, which recurses under Mono.)
-                                         GraphForm.ManageSeries(False)
-                                         Application.DoEvents()
-                                         Dim fs As frmSeries = GraphForm.OwnedForms.OfType(Of frmSeries).Single
-                                         Assert.Equal(2, fs.lstFiles.Items.Count)
-                                         Await Task.Delay(500)
-                                         Assert.Equal({"ST1", "ST2"}, fs.lstStations.Items.Cast(Of String).ToArray)
-                                         Assert.Equal({"DO", "TEMP"}, fs.lstPCodes.Items.Cast(Of String).ToArray)
-                                         fs.Close()
-                                         Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))
+                             ' Manage Series lists the open tables and the stations and PCodes of the selected one.
+                             ' (Opened before any series is added: with rows in its grid, WRDB.Controls' DGVEditor
+                             ' sets the current cell from its own SelectionChanged, which recurses under Mono.)
+                             GraphForm.ManageSeries(False)
+                             Application.DoEvents()
+                             Dim fs As frmSeries = GraphForm.OwnedForms.OfType(Of frmSeries).Single
+                             Assert.Equal(2, fs.lstFiles.Items.Count)
+                             Await Task.Delay(500)
+                             Assert.Equal({"ST1", "ST2"}, fs.lstStations.Items.Cast(Of String).ToArray)
+                             Assert.Equal({"DO", "TEMP"}, fs.lstPCodes.Items.Cast(Of String).ToArray)
+                             fs.Close()
+                             Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))
 
-                                         ' The data table shows the series' points.
-                                         Dim ft As New frmTable
-                                         ft.SetGraphTab(GraphForm.ActiveGraphTab)
-                                         ft.Show(GraphForm)
-                                         Assert.Equal(4, CType(ft.dgTable.DataSource, DataTable).Rows.Count)
+                             ' The data table shows the series' points.
+                             Dim ft As New frmTable
+                             ft.SetGraphTab(GraphForm.ActiveGraphTab)
+                             ft.Show(GraphForm)
+                             Assert.Equal(4, CType(ft.dgTable.DataSource, DataTable).Rows.Count)
 
-                                         Dim cal As New frmCalibration(New clsCalibration("Cal"))
-                                         cal.Show(GraphForm)
-                                         Assert.Equal(2, cal.cboTableMeas.Items.Count)
+                             Dim cal As New frmCalibration(New clsCalibration("Cal"))
+                             cal.Show(GraphForm)
+                             Assert.Equal(2, cal.cboTableMeas.Items.Count)
 
-                                         For Each f As Form In {New frmLayout With {.DefaultLayoutName = GraphForm.ActiveLayoutName}, New frmImage, New frmStats, New frmOptions, New frmAbout, New frmClose, New frmSelectDate,
-                                                                New frmSelectStaPCode, New frmCalibrationMgr, New frmCalibrationRpt, New frmSelect2Series, New frmCalcAvgMinMax,
-                                                                New frmSaveDefaults, New frmSeriesCriteria, New frmVerifyTables, New frmInputBox}
-                                             f.Show(GraphForm)
-                                             Application.DoEvents()
-                                             Assert.True(f.Visible, f.GetType.Name)
-                                             f.Close()
-                                         Next
-                                         For Each f As Form In {ft, cal}
-                                             f.Close()
-                                         Next
+                             For Each f As Form In {New frmLayout With {.DefaultLayoutName = GraphForm.ActiveLayoutName}, New frmImage, New frmStats, New frmOptions, New frmAbout, New frmClose, New frmSelectDate,
+                                                    New frmSelectStaPCode, New frmCalibrationMgr, New frmCalibrationRpt, New frmSelect2Series, New frmCalcAvgMinMax,
+                                                    New frmSaveDefaults, New frmSeriesCriteria, New frmVerifyTables, New frmInputBox}
+                                 f.Show(GraphForm)
+                                 Application.DoEvents()
+                                 Assert.True(f.Visible, f.GetType.Name)
+                                 f.Close()
+                             Next
+                             For Each f As Form In {ft, cal}
+                                 f.Close()
+                             Next
                                      End Function)
-            End Using
-        Finally
-            GraphJobTests.DeleteProject(fn)
-        End Try
     End Sub
 
 End Class

@@ -60,6 +60,18 @@ Public Class GraphJobTests
         Return String.Join(" | ", c.Controls.Cast(Of Control).Select(Function(x) (x.Text & " " & AllText(x)).Trim).Where(Function(t) t <> ""))
     End Function
 
+    ''' <summary>Runs Job on an STA thread with the test project open, then deletes the project.</summary>
+    Friend Shared Sub RunWithProject(Job As Func(Of clsProject, Task))
+        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
+        Try
+            Using Project As clsProject = CreateProject(fn)
+                RunSta(Function() Job(Project))
+            End Using
+        Finally
+            DeleteProject(fn)
+        End Try
+    End Sub
+
     ''' <summary>A SQLite project with working table Data1: DO at ST1 on four days, and temperature at ST1 and ST2.</summary>
     Friend Shared Function CreateProject(fn As String) As clsProject
         Dim Project As New clsProject
@@ -97,121 +109,103 @@ Public Class GraphJobTests
 
     <Fact>
     Public Sub TimeSeries_OfAProjectTable_DrawsItsPoints()
-        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
-        Try
-            Using Project As clsProject = CreateProject(fn)
-                RunSta(Async Function()
-                           Dim g As New clsGraph
-                           Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
-                           ' As 006's calculation preview adds its series: symbols and line, with a note.
-                           Assert.True(Await g.AddSeries("ST1", "DO", True, True, "Preview"))
-                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
-                           Assert.Equal(enumGraphType.TimeSeries, tab.GraphType)
-                           Assert.Single(tab.Series)
-                           Dim curve As LineItem = tab.Series(0).ZedCurve
-                           Assert.Equal(Days.Length, curve.NPts)
-                           For i As Integer = 0 To Days.Length - 1
-                               Assert.Equal(Days(i).ToOADate, curve.Points(i).X, 6)
-                               Assert.Equal(DOValues(i), curve.Points(i).Y, 4)
-                           Next
-                           Assert.Contains(curve, tab.Zed.GraphPane.CurveList)
-                           Assert.Equal(AxisType.Date, tab.Zed.GraphPane.XAxis.Type)
-                           ' The window's series list shows it, and the graph draws.
-                           Assert.Equal(1, GraphForm.lstSeries.Items.Count)
-                           Using bmp As Image = tab.Zed.GraphPane.GetImage
-                               Assert.True(bmp.Width > 0)
-                           End Using
-                           ' A station without that PCode adds nothing.
-                           Assert.False(Await g.AddSeries("ST2", "DO", True, True, ""))
-                           Assert.Single(tab.Series)
-                       End Function)
-            End Using
-        Finally
-            DeleteProject(fn)
-        End Try
+        RunWithProject(Async Function(Project)
+                   Dim g As New clsGraph
+                   Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
+                   ' As 006's calculation preview adds its series: symbols and line, with a note.
+                   Assert.True(Await g.AddSeries("ST1", "DO", True, True, "Preview"))
+                   Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                   Assert.Equal(enumGraphType.TimeSeries, tab.GraphType)
+                   Assert.Single(tab.Series)
+                   Dim curve As LineItem = tab.Series(0).ZedCurve
+                   Assert.Equal(Days.Length, curve.NPts)
+                   For i As Integer = 0 To Days.Length - 1
+                       Assert.Equal(Days(i).ToOADate, curve.Points(i).X, 6)
+                       Assert.Equal(DOValues(i), curve.Points(i).Y, 4)
+                   Next
+                   Assert.Contains(curve, tab.Zed.GraphPane.CurveList)
+                   Assert.Equal(AxisType.Date, tab.Zed.GraphPane.XAxis.Type)
+                   ' The window's series list shows it, and the graph draws.
+                   Assert.Equal(1, GraphForm.lstSeries.Items.Count)
+                   Using bmp As Image = tab.Zed.GraphPane.GetImage
+                       Assert.True(bmp.Width > 0)
+                   End Using
+                   ' A station without that PCode adds nothing.
+                   Assert.False(Await g.AddSeries("ST2", "DO", True, True, ""))
+                   Assert.Single(tab.Series)
+               End Function)
     End Sub
 
     <Fact>
     Public Sub OtherGraphTypes_OfAProjectTable_PlotTheirPositions()
-        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
-        Try
-            Using Project As clsProject = CreateProject(fn)
-                RunSta(Async Function()
-                           Dim g As New clsGraph
-                           Dim tbl As clsTable = OpenTable(Project)
-                           ' Probability (as 006's low-flow plot): plotting positions rank/(n+1) of the sorted values, and a fitted line.
-                           Assert.True(Await g.ShowTable(tbl, enumGraphType.Probability, True))
-                           Assert.True(Await g.AddSeries("ST1", "DO", enumProbOption.LessThan_Incr, enumProbFit.Normal, "Low flow"))
-                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
-                           Dim prob As LineItem = tab.Series(0).ZedCurve
-                           Dim sorted As Double() = DOValues.OrderBy(Function(v) v).ToArray
-                           For i As Integer = 0 To 3
-                               Assert.Equal((i + 1) / 5.0, prob.Points(i).X, 9)
-                               Assert.Equal(sorted(i), prob.Points(i).Y, 4)
-                           Next
-                           Assert.Equal(2, tab.Series.Count)
-                           Assert.True(tab.Series(1).IsCalc AndAlso tab.Series(1).ZedCurve.NPts > 0)
+        RunWithProject(Async Function(Project)
+                   Dim g As New clsGraph
+                   Dim tbl As clsTable = OpenTable(Project)
+                   ' Probability (as 006's low-flow plot): plotting positions rank/(n+1) of the sorted values, and a fitted line.
+                   Assert.True(Await g.ShowTable(tbl, enumGraphType.Probability, True))
+                   Assert.True(Await g.AddSeries("ST1", "DO", enumProbOption.LessThan_Incr, enumProbFit.Normal, "Low flow"))
+                   Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                   Dim prob As LineItem = tab.Series(0).ZedCurve
+                   Dim sorted As Double() = DOValues.OrderBy(Function(v) v).ToArray
+                   For i As Integer = 0 To 3
+                       Assert.Equal((i + 1) / 5.0, prob.Points(i).X, 9)
+                       Assert.Equal(sorted(i), prob.Points(i).Y, 4)
+                   Next
+                   Assert.Equal(2, tab.Series.Count)
+                   Assert.True(tab.Series(1).IsCalc AndAlso tab.Series(1).ZedCurve.NPts > 0)
 
-                           ' Flow (load) duration: values from highest down at exceedance 100 rank/(n+1).
-                           ExpertMode = True  ' no confirmation before the series go
-                           Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.FlowDuration))
-                           Assert.Empty(tab.Series)
-                           Assert.True(Await g.AddSeries("ST2", "TEMP", True, False, ""))
-                           Dim dur As LineItem = tab.Series(0).ZedCurve
-                           Assert.Equal({20.0, 40.0, 60.0, 80.0}, Enumerable.Range(0, 4).Select(Function(i) Math.Round(dur.Points(i).X, 6)).ToArray)
-                           Assert.Equal({26.0, 24.0, 22.0, 20.0}, Enumerable.Range(0, 4).Select(Function(i) dur.Points(i).Y).ToArray)
+                   ' Flow (load) duration: values from highest down at exceedance 100 rank/(n+1).
+                   ExpertMode = True  ' no confirmation before the series go
+                   Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.FlowDuration))
+                   Assert.Empty(tab.Series)
+                   Assert.True(Await g.AddSeries("ST2", "TEMP", True, False, ""))
+                   Dim dur As LineItem = tab.Series(0).ZedCurve
+                   Assert.Equal({20.0, 40.0, 60.0, 80.0}, Enumerable.Range(0, 4).Select(Function(i) Math.Round(dur.Points(i).X, 6)).ToArray)
+                   Assert.Equal({26.0, 24.0, 22.0, 20.0}, Enumerable.Range(0, 4).Select(Function(i) dur.Points(i).Y).ToArray)
 
-                           ' Scatter: X and Y series paired by date.
-                           Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Scatter))
-                           ExpertMode = False
-                           Assert.True(Await g.AddSeries("ST1", "DO", True, False, ""))
-                           Dim sc As clsSeriesScatter = CType(tab.Series(0), clsSeriesScatter)
-                           sc.StationIDX = "ST2" : sc.PCodeX = "TEMP"
-                           Assert.True(Await sc.GetData(CancellationToken.None))
-                           Assert.Equal(4, sc.ZedCurve.NPts)
-                           For i As Integer = 0 To 3
-                               Assert.Equal(20.0 + 2 * i, sc.ZedCurve.Points(i).X, 4)
-                               Assert.Equal(DOValues(i), sc.ZedCurve.Points(i).Y, 4)
-                           Next
-                       End Function)
-            End Using
-        Finally
-            DeleteProject(fn)
-        End Try
+                   ' Scatter: X and Y series paired by date.
+                   Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Scatter))
+                   ExpertMode = False
+                   Assert.True(Await g.AddSeries("ST1", "DO", True, False, ""))
+                   Dim sc As clsSeriesScatter = CType(tab.Series(0), clsSeriesScatter)
+                   sc.StationIDX = "ST2" : sc.PCodeX = "TEMP"
+                   Assert.True(Await sc.GetData(CancellationToken.None))
+                   Assert.Equal(4, sc.ZedCurve.NPts)
+                   For i As Integer = 0 To 3
+                       Assert.Equal(20.0 + 2 * i, sc.ZedCurve.Points(i).X, 4)
+                       Assert.Equal(DOValues(i), sc.ZedCurve.Points(i).Y, 4)
+                   Next
+               End Function)
     End Sub
 
     <Fact>
     Public Sub GraphFile_SavesTablesAndSeries_AndItsFormatLoadsBack()
-        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
-        Dim gf As String = Path.ChangeExtension(fn, ".graph")
+        Dim gf As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.graph")
         Try
-            Using Project As clsProject = CreateProject(fn)
-                RunSta(Async Function()
-                           Dim g As New clsGraph
-                           Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
-                           Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))
-                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
-                           tab.GraphOptions.AutoGraphTitle = False
-                           tab.GraphOptions.GraphTitle = "Dissolved oxygen at ST1"
-                           tab.GraphOptions.LegendVisible = False
-                           Assert.True(GraphForm.SaveSettings(gf, False, False))
+            RunWithProject(Async Function(Project)
+                   Dim g As New clsGraph
+                   Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
+                   Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))
+                   Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                   tab.GraphOptions.AutoGraphTitle = False
+                   tab.GraphOptions.GraphTitle = "Dissolved oxygen at ST1"
+                   tab.GraphOptions.LegendVisible = False
+                   Assert.True(GraphForm.SaveSettings(gf, False, False))
 
-                           Dim ini As New clsIniFile(gf, True)
-                           Assert.Equal("1", ini.GetKeyText("Tables", "NumTables", ""))
-                           Assert.Equal("Data1", ini.GetKeyText("Table0", "TableName", ""))
-                           Assert.Equal("ST1", ini.GetKeyText("Graph0-Series0", "StationID", ""))
-                           Assert.Equal("DO", ini.GetKeyText("Graph0-Series0", "PCode", ""))
+                   Dim ini As New clsIniFile(gf, True)
+                   Assert.Equal("1", ini.GetKeyText("Tables", "NumTables", ""))
+                   Assert.Equal("Data1", ini.GetKeyText("Table0", "TableName", ""))
+                   Assert.Equal("ST1", ini.GetKeyText("Graph0-Series0", "StationID", ""))
+                   Assert.Equal("DO", ini.GetKeyText("Graph0-Series0", "PCode", ""))
 
-                           tab.GraphOptions.GraphTitle = "changed"
-                           tab.GraphOptions.LegendVisible = True
-                           Assert.True(Await GraphForm.LoadSettings(gf, True, False, Nothing))
-                           tab = GraphForm.ActiveGraphTab
-                           Assert.Equal("Dissolved oxygen at ST1", tab.GraphOptions.GraphTitle)
-                           Assert.False(tab.GraphOptions.LegendVisible)
-                       End Function)
-            End Using
+                   tab.GraphOptions.GraphTitle = "changed"
+                   tab.GraphOptions.LegendVisible = True
+                   Assert.True(Await GraphForm.LoadSettings(gf, True, False, Nothing))
+                   tab = GraphForm.ActiveGraphTab
+                   Assert.Equal("Dissolved oxygen at ST1", tab.GraphOptions.GraphTitle)
+                   Assert.False(tab.GraphOptions.LegendVisible)
+                           End Function)
         Finally
-            DeleteProject(fn)
             If File.Exists(gf) Then File.Delete(gf)
         End Try
     End Sub

@@ -406,8 +406,20 @@ Partial Public Class frmGraph
             {tbOpenLast, mnuFileOpenLast}, {tbOpen, mnuFileOpen}, {tbClose, mnuFileClose}, {tbReplace, mnuFileReplace},
             {tbExtData, mnuFileOpenExternal}, {tbCalib, mnuFileCalibration}, {tbExcel, mnuFileExcel}, {tbImage, mnuFileImage},
             {tbMovie, mnuFileMovie}, {tbArchive, mnuFileArchive}, {tbPageSetup, mnuFilePrintSetup}, {tbPrint, mnuFilePrint},
-            {tbSeries, mnuToolsManage}, {tbOptions, mnuToolsOptions}, {tbGIS, mnuToolsGIS}}
-        If map.ContainsKey(e.ClickedItem) Then map(e.ClickedItem).PerformClick()
+            {tbSeries, mnuToolsManage}, {tbOptions, mnuToolsOptions}, {tbGIS, mnuToolsGIS}, {tbPaste, mnuToolsPaste},
+            {tbDateTime, mnuGraphDateTime}, {tbIntervals, mnuGraphIntervals}, {tbHelp, mnuHelpContents}}
+        ' View buttons go to the View menu's own handler, as a click on its item would.
+        Dim viewMap As New Dictionary(Of ToolStripItem, ToolStripItem) From {
+            {tbCopy, mnuViewCopy}, {tbStats, mnuViewStats}, {tbZoomPrev, mnuViewZoomPrev}, {tbZoomLimits, mnuViewZoomLimits}, {tbZoomAll, mnuViewZoomAll},
+            {tbGridlines, mnuViewGridlines}, {tbLegend, mnuViewLegend}, {tbTable, mnuViewData}}
+        If map.ContainsKey(e.ClickedItem) Then
+            map(e.ClickedItem).PerformClick()
+        ElseIf viewMap.ContainsKey(e.ClickedItem) Then
+            Dim item As ToolStripMenuItem = CType(viewMap(e.ClickedItem), ToolStripMenuItem)
+            mnuView_DropDownItemClicked(mnuView, New ToolStripItemClickedEventArgs(item))
+            ' The handler reads the check mark before a click toggles it.
+            If item.CheckOnClick Then item.Checked = Not item.Checked
+        End If
     End Sub
 
     Private Sub mnuViewAnimateSpeed_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuViewAnimateSpeed.DropDownItemClicked, tbAnimSpeed.DropDownItemClicked

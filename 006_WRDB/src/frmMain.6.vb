@@ -102,7 +102,7 @@ Partial Public Class frmMain
         If Project Is Nothing Then Return False
 
         Select Case Project.DB.DatabaseType
-            Case clsDB.enumDBType.SQLServer, clsDB.enumDBType.Oracle
+            Case clsDB.enumDBType.SQL_Server, clsDB.enumDBType.Oracle
                 frmInfoMsg.ShowInfoMsg("Open Alternate Data Table",
                         "This will allow you to open Working or Master tables from other Projects that " &
                         "store their data on the same server as the current project. " &
@@ -170,7 +170,7 @@ Partial Public Class frmMain
                 'Get a valid table name for a permanent table from the user
                 Dim NewTableName As String = ""
                 Select Case CDW.GetSQLType()
-                    Case clsExternalData.enumSQLType.CreateTable, clsExternalData.enumSQLType.Insert, clsExternalData.enumSQLType.Update
+                    Case clsExternalData.enumSQLType.Import, clsExternalData.enumSQLType.ImportBypass, clsExternalData.enumSQLType.ImportDatasource
                         If Not HasTablePermissions(Project) Then Return False
                 End Select
 

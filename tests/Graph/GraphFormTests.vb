@@ -21,7 +21,7 @@ Public Class GraphFormTests
                              Dim fs As frmSeries = GraphForm.OwnedForms.OfType(Of frmSeries).Single
                              Assert.Equal(2, fs.lstFiles.Items.Count)
                              Await Task.Delay(500)
-                             Assert.Equal({"ST1", "ST2"}, fs.lstStations.Items.Cast(Of String).ToArray)
+                             Assert.Equal({"ST1 - Upper", "ST2 - Lower", "ST3"}, fs.lstStations.Items.Cast(Of String).ToArray)
                              Assert.Equal({"DO", "TEMP"}, fs.lstPCodes.Items.Cast(Of String).ToArray)
                              fs.Close()
                              Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))

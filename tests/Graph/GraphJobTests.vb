@@ -36,7 +36,7 @@ Public Class GraphJobTests
                                         Application.DoEvents()
                                         Thread.Sleep(5)
                                     Loop
-                                    If Not tsk.IsCompleted Then Throw New TimeoutException("The graph job did not end.")
+                                    If Not tsk.IsCompleted Then Throw New TimeoutException("The graph job did not end. Dialogs shown: " & String.Join(vbCrLf, dialogs))
                                     watch.Stop()
                                     tsk.GetAwaiter.GetResult()
                                     Assert.True(dialogs.Count = 0, "Dialogs shown: " & String.Join(vbCrLf, dialogs))
@@ -72,7 +72,7 @@ Public Class GraphJobTests
         End Try
     End Sub
 
-    ''' <summary>A SQLite project with working table Data1: DO at ST1 on four days, and temperature at ST1 and ST2.</summary>
+    ''' <summary>A SQLite project with working table Data1 (DO at ST1 on four days, temperature at ST1 and ST2, DO by depth at ST3) and stations ST1, ST2 on branch B1.</summary>
     Friend Shared Function CreateProject(fn As String) As clsProject
         Dim Project As New clsProject
         Assert.True(Project.CreateTempProject(clsDB.enumDBType.SQLite, fn))
@@ -85,8 +85,18 @@ Public Class GraphJobTests
             Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", Days(i), "TEMP", CSng(10 + i))))
             Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", Days(i), "TEMP", CSng(20 + 2 * i))))
         Next
+        ' Depth profile at ST3 on the second day.
+        For d As Integer = 0 To 2
+            Assert.True(tbl.InsertRecord(New clsDataRecord("ST3", Days(1), "DOZ", CSng(8 - d), _DepthM:=CSng(d))))
+        Next
         tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
         tbl.Close()
+        ' Stations on branch B1 at river miles 10 (ST1) and 5 (ST2).
+        Assert.True(Project.CreateTable(clsProject.enumTableTypes.Stations))
+        Dim sta As String = Project.FullTableName(clsProject.enumTableTypes.Stations)
+        For Each row In {"'ST1','Upper','B1',10", "'ST2','Lower','B1',5"}
+            Project.DB.ExecuteNonQuery($"INSERT INTO {sta} (Station_ID,Station_Name,Branch_ID,River_Mile) VALUES ({row})")
+        Next
         Return Project
     End Function
 
@@ -208,6 +218,32 @@ Public Class GraphJobTests
         Finally
             If File.Exists(gf) Then File.Delete(gf)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProfileAndDepthGraphs_PlotByRiverMileAndDepth()
+        RunWithProject(Async Function(Project)
+                           Dim g As New clsGraph
+                           Dim tbl As clsTable = OpenTable(Project)
+                           Assert.True(Await g.ShowTable(tbl, enumGraphType.Profile, True))
+                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                           tab.ProfileXPlot = clsGraphTab.enumProfileXPlot.RiverMile
+                           ' Longitudinal profile of branch B1 on the first day: temperature at each station's river mile.
+                           Assert.True(Await tab.AddSeries(tbl, "B1", "TEMP", Days(0), enumTimeWindow.None, enumAggregationPeriod.None, "", "", "",
+                                                           clsSeries.enumYAxis.Left, clsSeries.enumYAxisIndex.Axis_1, True, Nothing, "", "", False, CancellationToken.None))
+                           Dim prof = Enumerable.Range(0, tab.Series(0).ZedCurve.NPts).Select(Function(i) tab.Series(0).ZedCurve.Points(i)).OrderBy(Function(p) p.X).ToList
+                           Assert.Equal({5.0, 10.0}, prof.Select(Function(p) p.X).ToArray)
+                           Assert.Equal({20.0, 10.0}, prof.Select(Function(p) p.Y).ToArray)
+
+                           ' Depth profile at ST3 on the second day: values against depth.
+                           ExpertMode = True
+                           Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Depth))
+                           Assert.True(Await tab.AddSeries(tbl, "ST3", "DOZ", Days(1), enumTimeWindow.None, enumAggregationPeriod.None, "", "", "",
+                                                           clsSeries.enumYAxis.Left, clsSeries.enumYAxisIndex.Axis_1, True, Nothing, "", "", False, CancellationToken.None))
+                           Dim dep As LineItem = tab.Series(0).ZedCurve
+                           Assert.Equal({8.0, 7.0, 6.0}, Enumerable.Range(0, dep.NPts).Select(Function(i) dep.Points(i).X).ToArray)
+                           Assert.Equal({0.0, 1.0, 2.0}, Enumerable.Range(0, dep.NPts).Select(Function(i) dep.Points(i).Y).ToArray)
+                       End Function)
     End Sub
 
 End Class

@@ -85,10 +85,12 @@ Public Class GraphJobTests
             Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", Days(i), "TEMP", CSng(10 + i))))
             Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", Days(i), "TEMP", CSng(20 + 2 * i))))
         Next
-        ' Depth profile at ST3 on the second day.
+        ' Depth profile at ST3 on the second day, width profile there on the third.
         For d As Integer = 0 To 2
             Assert.True(tbl.InsertRecord(New clsDataRecord("ST3", Days(1), "DOZ", CSng(8 - d), _DepthM:=CSng(d))))
         Next
+        Assert.True(tbl.InsertRecord(New clsDataRecord("ST3", Days(2), "DOW", 6.0F, _LEWPct:=75.0F)))
+        Assert.True(tbl.InsertRecord(New clsDataRecord("ST3", Days(2), "DOW", 5.0F, _LEWPct:=25.0F)))
         tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
         tbl.Close()
         ' Stations on branch B1 at river miles 10 (ST1) and 5 (ST2).
@@ -175,7 +177,6 @@ Public Class GraphJobTests
 
                    ' Scatter: X and Y series paired by date.
                    Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Scatter))
-                   ExpertMode = False
                    Assert.True(Await g.AddSeries("ST1", "DO", True, False, ""))
                    Dim sc As clsSeriesScatter = CType(tab.Series(0), clsSeriesScatter)
                    sc.StationIDX = "ST2" : sc.PCodeX = "TEMP"
@@ -185,6 +186,13 @@ Public Class GraphJobTests
                        Assert.Equal(20.0 + 2 * i, sc.ZedCurve.Points(i).X, 4)
                        Assert.Equal(DOValues(i), sc.ZedCurve.Points(i).Y, 4)
                    Next
+
+                   ' Histogram: percent of the values in each of 8 equal intervals from 20 to 26.
+                   Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Histogram))
+                   Assert.True(Await g.AddSeries("ST2", "TEMP", False, True, ""))
+                   Dim hist As LineItem = tab.Series(0).ZedCurve
+                   Assert.Equal({25.0, 0, 25.0, 0, 0, 25.0, 0, 25.0}, Enumerable.Range(0, 8).Select(Function(i) Math.Round(hist.Points(4 * i + 1).Y, 6)).ToArray)
+                   Assert.Equal(26.0, hist.Points(31).X, 6)
                End Function)
     End Sub
 
@@ -243,6 +251,13 @@ Public Class GraphJobTests
                            Dim dep As LineItem = tab.Series(0).ZedCurve
                            Assert.Equal({8.0, 7.0, 6.0}, Enumerable.Range(0, dep.NPts).Select(Function(i) dep.Points(i).X).ToArray)
                            Assert.Equal({0.0, 1.0, 2.0}, Enumerable.Range(0, dep.NPts).Select(Function(i) dep.Points(i).Y).ToArray)
+                           ' Width profile at ST3 on the third day: values by percent of the width, in order.
+                           Assert.True(Await GraphForm.ChangeGraphType(enumGraphType.Width))
+                           Assert.True(Await tab.AddSeries(tbl, "ST3", "DOW", Days(2), enumTimeWindow.None, enumAggregationPeriod.None, "", "", "",
+                                                           clsSeries.enumYAxis.Left, clsSeries.enumYAxisIndex.Axis_1, True, Nothing, "", "", False, CancellationToken.None))
+                           Dim wid As LineItem = tab.Series(0).ZedCurve
+                           Assert.Equal({25.0, 75.0}, Enumerable.Range(0, wid.NPts).Select(Function(i) wid.Points(i).X).ToArray)
+                           Assert.Equal({5.0, 6.0}, Enumerable.Range(0, wid.NPts).Select(Function(i) wid.Points(i).Y).ToArray)
                        End Function)
     End Sub
 

@@ -1,0 +1,42 @@
+Imports System.Threading
+Imports Xunit
+Imports ZedGraph
+Imports WRDB.Data
+Imports WRDB.Graph
+
+''' <summary>A calibration dataset of two tables of the test project: its statistics report and its time series.</summary>
+Public Class CalibrationJobTests
+
+    <Fact>
+    Public Sub CalibrationTable_ReportsStatisticsAndGraphsTheSimulatedSeries()
+        GraphJobTests.RunWithProject(Async Function(Project)
+                                         ' Measured: temperature at ST1 (10..13); simulated: temperature at ST2 (20..26), same days.
+                                         Dim cal As New clsCalibration("Cal")
+                                         cal.tblMeasured = GraphJobTests.OpenTable(Project)
+                                         cal.tblSimulated = GraphJobTests.OpenTable(Project)
+                                         Dim st As New clsStation("S")
+                                         Dim p As New clsParameter("TEMP")
+                                         p.lstStationsMeas.Add("ST1") : p.lstParametersMeas.Add("TEMP")
+                                         p.lstStationsSim.Add("ST2") : p.lstParametersSim.Add("TEMP")
+                                         st.dictParameters.Add("TEMP", p)
+                                         Dim br As New clsBranch("B")
+                                         br.dictStations.Add("S", st)
+                                         cal.dictBranches.Add("B", br)
+
+                                         ' Errors are 10, 11, 12 and 13: mean 11.5, RMS sqrt(133.5).
+                                         Dim html As String = Await cal.CreateReport(New List(Of String) From {"S"}, New List(Of String) From {"TEMP"}, clsCalibration.enumReportStyle.Detailed, WRDB.Controls.clsHTMLBuilder.enumFontSize.Small, CancellationToken.None)
+                                         Assert.Contains($"<td>{11.5:N3}</td>", html)
+                                         Assert.Contains($"<td>{Math.Sqrt(133.5):N3}</td>", html)
+
+                                         ' As a table, the dataset graphs its simulated series.
+                                         Dim tbl As New clsTable("", False)
+                                         Assert.True(tbl.CreateCalibrationTable(cal))
+                                         Dim g As New clsGraph
+                                         Assert.True(Await g.ShowTable(tbl, enumGraphType.TimeSeries, True))
+                                         Assert.True(Await g.AddSeries("S", "TEMP", True, True, ""))
+                                         Dim curve As LineItem = GraphForm.ActiveGraphTab.Series(0).ZedCurve
+                                         Assert.Equal({20.0, 22.0, 24.0, 26.0}, Enumerable.Range(0, curve.NPts).Select(Function(i) curve.Points(i).Y).ToArray)
+                                     End Function)
+    End Sub
+
+End Class

@@ -71,7 +71,7 @@ Partial Public Class frmGraph
 
                 'Update series data
                 Select Case .GraphType
-                    Case enumGraphType.Animation, enumGraphType.Profile_Animation, enumGraphType.X_Y_Animation
+                    Case enumGraphType.Animation, enumGraphType.Profile_Animation, enumGraphType.X_Y_Animation, enumGraphType.Profile, enumGraphType.Depth, enumGraphType.Width
                         ' Step buttons stay disabled while the series update is awaited, so
                         ' another step cannot start meanwhile.
                         tbAnimNext.Enabled = False
@@ -185,9 +185,9 @@ Partial Public Class frmGraph
             .Zed.Refresh()
             .Zed.GraphPane.Title.Text = "" 'Wipe out the default title
             .AnimationInfo.ToolbarVisible = False
-            ' The animation toolbar is shown only for the three animation graph types.
+            ' The animation toolbar is shown only for the graph types that animate (the profiles).
             Select Case .GraphType
-                Case enumGraphType.Profile_Animation, enumGraphType.Animation, enumGraphType.X_Y_Animation
+                Case enumGraphType.Profile_Animation, enumGraphType.Animation, enumGraphType.X_Y_Animation, enumGraphType.Profile, enumGraphType.Depth, enumGraphType.Width
                     .AnimationInfo.ToolbarVisible = True
             End Select
 

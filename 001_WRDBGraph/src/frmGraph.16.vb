@@ -439,7 +439,8 @@ Partial Public Class frmGraph
 
     ''' <summary>Play: each tick steps the animation to the next time.</summary>
     Private Sub AnimTimer_Tick(sender As Object, e As EventArgs) Handles AnimTimer.Tick
-        tbAnimNext.PerformClick()
+        ' The toolbar's handler is called as a click on Next would (PerformClick raises only the item's Click under Mono).
+        tbAnim_ItemClicked(tbAnim, New ToolStripItemClickedEventArgs(tbAnimNext))
     End Sub
 
     Private Sub trkAnim_MouseDown(sender As Object, e As MouseEventArgs) Handles trkAnim.MouseDown
@@ -447,7 +448,7 @@ Partial Public Class frmGraph
     End Sub
 
     Private Sub tbRefresh_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles tbRefresh.DropDownItemClicked
-        If tbRefresh.DropDownItems.IndexOf(e.ClickedItem) = 0 Then mnuViewRefresh.PerformClick() Else mnuViewRefreshSave.PerformClick()
+        mnuView_DropDownItemClicked(mnuView, New ToolStripItemClickedEventArgs(If(tbRefresh.DropDownItems.IndexOf(e.ClickedItem) = 0, mnuViewRefresh, mnuViewRefreshSave)))
     End Sub
 
     Private Sub tbDraw_Click(sender As Object, e As EventArgs) Handles tbDrawArrow.Click, tbDrawLine.Click, tbDrawBox.Click, tbDrawEllipse.Click, tbDrawTextbox.Click, tbDrawDeleteAll.Click, tbDrawHideAll.Click, tbDrawShowAll.Click

@@ -261,4 +261,46 @@ Public Class GraphJobTests
                        End Function)
     End Sub
 
+    ''' <summary>Pumps messages until Done holds (at most 10 s): for the window's Async Sub handlers, which nothing awaits.</summary>
+    Friend Shared Sub PumpUntil(Done As Func(Of Boolean))
+        Dim limit As Date = Now.AddSeconds(10)
+        Do Until Done() OrElse Now > limit
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub ProfileAnimation_StepsTheProfileThroughTheDates()
+        RunWithProject(Async Function(Project)
+                           Dim g As New clsGraph
+                           Dim tbl As clsTable = OpenTable(Project)
+                           Assert.True(Await g.ShowTable(tbl, enumGraphType.Profile, True))
+                           Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
+                           tab.ProfileXPlot = clsGraphTab.enumProfileXPlot.RiverMile
+                           tab.AnimationInfo.TimeWindow = enumTimeWindow._1_Day
+                           Assert.True(Await tab.AddSeries(tbl, "B1", "TEMP", Days(0), enumTimeWindow._1_Day, enumAggregationPeriod.None, "", "", "",
+                                                           clsSeries.enumYAxis.Left, clsSeries.enumYAxisIndex.Axis_1, True, Nothing, "", "", False, CancellationToken.None))
+                           GraphForm.ResetAnimationLimits()
+                           PumpUntil(Function() tab.AnimationInfo.MaxDate = Days(3))
+                           Assert.Equal(Days(0), tab.AnimationInfo.MinDate)
+
+                           ' The map window moves the track bar: the profile shows the third day (ST2 24, ST1 12).
+                           Dim span As Double = Days(3).Subtract(Days(0)).TotalMinutes
+                           GraphForm.SetAnimationTrackbar(CInt(Days(2).Subtract(Days(0)).TotalMinutes / span * GraphForm.trkAnim.Maximum))
+                           Dim curve As LineItem = tab.Series(0).ZedCurve
+                           PumpUntil(Function() curve.NPts = 2 AndAlso curve.Points(0).Y <> 20)
+                           Assert.Equal({24.0, 12.0}, Enumerable.Range(0, 2).Select(Function(i) curve.Points(i)).OrderBy(Function(pt) pt.X).Select(Function(pt) pt.Y).ToArray)
+
+                           ' Play: each tick of the animation timer steps the date on by one step of the track bar.
+                           Dim d As Date = tab.AnimationInfo.DateTime
+                           ' View > Animate, as its menu item raises it.
+                           GetType(frmGraph).GetMethod("mnuView_DropDownItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                               Invoke(GraphForm, {GraphForm.mnuView, New ToolStripItemClickedEventArgs(GraphForm.mnuViewAnimate)})
+                           PumpUntil(Function() tab.AnimationInfo.DateTime > d)
+                           GraphForm.tbAnimPauseClick()
+                           Assert.True(tab.AnimationInfo.DateTime > d)
+                       End Function)
+    End Sub
+
 End Class

@@ -406,8 +406,20 @@ Partial Public Class frmGraph
             {tbOpenLast, mnuFileOpenLast}, {tbOpen, mnuFileOpen}, {tbClose, mnuFileClose}, {tbReplace, mnuFileReplace},
             {tbExtData, mnuFileOpenExternal}, {tbCalib, mnuFileCalibration}, {tbExcel, mnuFileExcel}, {tbImage, mnuFileImage},
             {tbMovie, mnuFileMovie}, {tbArchive, mnuFileArchive}, {tbPageSetup, mnuFilePrintSetup}, {tbPrint, mnuFilePrint},
-            {tbSeries, mnuToolsManage}, {tbOptions, mnuToolsOptions}, {tbGIS, mnuToolsGIS}}
-        If map.ContainsKey(e.ClickedItem) Then map(e.ClickedItem).PerformClick()
+            {tbSeries, mnuToolsManage}, {tbOptions, mnuToolsOptions}, {tbGIS, mnuToolsGIS}, {tbPaste, mnuToolsPaste},
+            {tbDateTime, mnuGraphDateTime}, {tbIntervals, mnuGraphIntervals}, {tbHelp, mnuHelpContents}}
+        ' View buttons go to the View menu's own handler, as a click on its item would.
+        Dim viewMap As New Dictionary(Of ToolStripItem, ToolStripItem) From {
+            {tbCopy, mnuViewCopy}, {tbStats, mnuViewStats}, {tbZoomPrev, mnuViewZoomPrev}, {tbZoomLimits, mnuViewZoomLimits}, {tbZoomAll, mnuViewZoomAll},
+            {tbGridlines, mnuViewGridlines}, {tbLegend, mnuViewLegend}, {tbTable, mnuViewData}}
+        If map.ContainsKey(e.ClickedItem) Then
+            map(e.ClickedItem).PerformClick()
+        ElseIf viewMap.ContainsKey(e.ClickedItem) Then
+            Dim item As ToolStripMenuItem = CType(viewMap(e.ClickedItem), ToolStripMenuItem)
+            mnuView_DropDownItemClicked(mnuView, New ToolStripItemClickedEventArgs(item))
+            ' The handler reads the check mark before a click toggles it.
+            If item.CheckOnClick Then item.Checked = Not item.Checked
+        End If
     End Sub
 
     Private Sub mnuViewAnimateSpeed_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuViewAnimateSpeed.DropDownItemClicked, tbAnimSpeed.DropDownItemClicked
@@ -427,7 +439,8 @@ Partial Public Class frmGraph
 
     ''' <summary>Play: each tick steps the animation to the next time.</summary>
     Private Sub AnimTimer_Tick(sender As Object, e As EventArgs) Handles AnimTimer.Tick
-        tbAnimNext.PerformClick()
+        ' The toolbar's handler is called as a click on Next would (PerformClick raises only the item's Click under Mono).
+        tbAnim_ItemClicked(tbAnim, New ToolStripItemClickedEventArgs(tbAnimNext))
     End Sub
 
     Private Sub trkAnim_MouseDown(sender As Object, e As MouseEventArgs) Handles trkAnim.MouseDown
@@ -435,7 +448,7 @@ Partial Public Class frmGraph
     End Sub
 
     Private Sub tbRefresh_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles tbRefresh.DropDownItemClicked
-        If tbRefresh.DropDownItems.IndexOf(e.ClickedItem) = 0 Then mnuViewRefresh.PerformClick() Else mnuViewRefreshSave.PerformClick()
+        mnuView_DropDownItemClicked(mnuView, New ToolStripItemClickedEventArgs(If(tbRefresh.DropDownItems.IndexOf(e.ClickedItem) = 0, mnuViewRefresh, mnuViewRefreshSave)))
     End Sub
 
     Private Sub tbDraw_Click(sender As Object, e As EventArgs) Handles tbDrawArrow.Click, tbDrawLine.Click, tbDrawBox.Click, tbDrawEllipse.Click, tbDrawTextbox.Click, tbDrawDeleteAll.Click, tbDrawHideAll.Click, tbDrawShowAll.Click

@@ -46,6 +46,14 @@ Partial Public Class frmImportScheduled
                 tblSCADA.Visible = (.ConnectionType = clsImport.enumConnectionType.SCADA)
                 tblAquarius.Visible = (.ConnectionType = clsImport.enumConnectionType.Aquarius)
                 tblHydrolynx.Visible = (.ConnectionType = clsImport.enumConnectionType.Hydrolynx)
+                ' The boxes of hidden panels are left out of validation (Mono validates every
+                ' child on close), because their Validating handlers cast the connection to
+                ' their own type.
+                For Each tbl As TableLayoutPanel In {tblFile, tblSCADA, tblAquarius, tblHydrolynx}
+                    For Each ctl As Control In tbl.Controls
+                        ctl.CausesValidation = tbl.Visible
+                    Next
+                Next
                 ' File connections do not use a minimum day count, so that box is disabled for
                 ' them.
                 txtMinDays.Enabled = (.ConnectionType <> clsImport.enumConnectionType.File)

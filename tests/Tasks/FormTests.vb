@@ -1,0 +1,45 @@
+Imports System.IO
+Imports Xunit
+Imports WRDB.Data
+Imports WRDB.Tasks
+
+Namespace Tasks
+
+    Public Class FormTests
+
+        <Fact>
+        Public Sub ImportForm_ShowsTheSavedConnectionsAndSavesThemBack()
+            Using ws As New TasksWorkspace
+                Dim imp As New clsImportHydrolynx("Creek") With {.WRDBProjectName = TasksWorkspace.ProjectName, .WRDBTable = "Data1",
+                    .ImportFolder = ws.Folder, .Resample = True, .ResampleInterval = 30, .ImportTimeOption = clsImport.enumImportTimeOption.Interval, .ImportInterval = 15}
+                imp.Save("Connection_0")
+                SetKey(enumTaskKey.NumConnections, 1)
+
+                RunOnUiThread(Async Function()
+                                  Using frm As New frmImportScheduled
+                                      frm.Show()
+                                      Assert.Equal("Creek", frm.cboConnectionName.Text)
+                                      Assert.Equal("(Hydrolynx)", frm.lblConnectionType.Text)
+                                      Assert.Equal(TasksWorkspace.ProjectName, frm.cboProjectDest.Text)
+                                      Assert.Equal(ws.Folder, frm.txtFolderHydrolynx.Text)
+                                      Assert.Equal(1, frm.cboResampleHydrolynx.SelectedIndex)
+                                      Assert.Equal("15", frm.txtTime.Text)
+                                      ' The resampling choice reaches the connection.
+                                      frm.cboResampleHydrolynx.SelectedIndex = 2
+                                      frm.chkResampleHydrolynx.Checked = False
+                                      frm.btnOK.PerformClick()
+                                  End Using
+                                  Await Task.Yield()
+                              End Function)
+
+                Dim imp2 As clsImportHydrolynx = clsImport.GetImport("Connection_0", Nothing)
+                Assert.True(imp2.Load("Connection_0"))
+                Assert.Equal(60, imp2.ResampleInterval)
+                Assert.False(imp2.Resample)
+                Assert.Equal(15, imp2.ImportInterval)
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace

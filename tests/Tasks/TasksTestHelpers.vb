@@ -22,6 +22,8 @@ Namespace Tasks
             modSettings.ApplicationSettings.SetTempWorkspacePath(Folder)
             clsConnections.ResetProjectList()
             LogFile = Path.Combine(Folder, "WRDBTasks.log")
+            ' No progress window (its Load turns on Mono's cross-thread check for every thread).
+            HideProgress = True
             Using p As New clsProject
                 p.CreateTempProject(clsDB.enumDBType.SQLite, Path.Combine(Folder, "tasks.sdb"))
                 p.SchemaVersion = clsProject.enumSchemaVersion.WRDB_8
@@ -90,6 +92,9 @@ Namespace Tasks
                 Dim ready As New ManualResetEvent(False)
                 Dim t As New Thread(Sub()
                                         WindowsFormsSynchronizationContext.AutoInstall = False
+                                        ' Mono parks new controls in a window of the first WinForms
+                                        ' thread, which this check would refuse.
+                                        Control.CheckForIllegalCrossThreadCalls = False
                                         Dim ctl As New Control
                                         ctl.CreateControl()
                                         UiContext = New ControlContext(ctl)

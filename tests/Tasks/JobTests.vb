@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Threading
 Imports Xunit
 Imports WRDB.Data
 Imports WRDB.Tasks
@@ -116,7 +115,7 @@ Namespace Tasks
                 RunOnUiThread(Async Function()
                                   AppContext = New clsAppContext
                                   Try
-                                      Await imp.Import(New Progress(Of clsProgress), New Progress(Of clsProgress), CancellationToken.None)
+                                      Await imp.Import(New Progress(Of clsProgress), New Progress(Of clsProgress), Threading.CancellationToken.None)
                                   Finally
                                       AppContext.mnuExit.PerformClick()
                                   End Try

@@ -164,6 +164,67 @@ Public Class DownloadTests
         Assert.Equal({"USW00013874|2020-01-01 00:00|TMAX|17.2|", "USW00013874|2020-01-01 00:00|PRCP|3.3|", "USW00013874|2020-01-02 00:00|TMAX|12.8|"}, Download(wp, #1/1/2020#, #12/31/2020#, {"USW00013874"}, {"TMAX", "PRCP"}))
     End Sub
 
+    ''' <summary>
+    ''' Another WRDB project as the source (a SQLite project, in the state InitializeWRDB leaves: project and data table
+    ''' set): its stations in the area, the PCodes of its data table and the selected records in the dates.
+    ''' </summary>
+    <Fact>
+    Public Sub WRDBProject_ListsStationsAndParametersAndCopiesRecords()
+        Dim fn = Path.Combine(Path.GetTempPath, $"WRDBDlPrj{Guid.NewGuid:N}.sdb")
+        Try
+            Using Project As New WRDB.Data.clsProject
+                Assert.True(Project.CreateTempProject(WRDB.Data.clsDB.enumDBType.SQLite, fn))
+                Project.SchemaVersion = WRDB.Data.clsProject.enumSchemaVersion.WRDB_8
+                Assert.True(Project.DB.CreateDatabase(""))
+                Assert.True(Project.CreateTable(WRDB.Data.clsProject.enumTableTypes.Working, "Data1"))
+                Using cn = Project.DB.CreateConnection
+                    cn.Open()
+                    For Each row In {New Object() {WRDB.Data.clsProject.enumTableTypes.Stations, "Station_ID,Station_Name,Agency,Latitude,Longitude", "ST1", "Peachtree Creek", "EPD", 33.82, -84.41},
+                                     New Object() {WRDB.Data.clsProject.enumTableTypes.Stations, "Station_ID,Station_Name,Agency,Latitude,Longitude", "ST2", "Savannah River", "EPD", 32.08, -81.09},
+                                     New Object() {WRDB.Data.clsProject.enumTableTypes.Agencies, "Agency,Agency_Name", "EPD", "Georgia EPD"},
+                                     New Object() {WRDB.Data.clsProject.enumTableTypes.PCodes, "PCode,Anal_Name,Units", "DO", "Dissolved oxygen", "mg/l"}}
+                        If Not Project.DB.TableExists(Project.TableName(row(0))) Then Assert.True(Project.CreateTable(row(0)))
+                        Dim Cols = CStr(row(1)).Split(","c)
+                        Using cmd = cn.CreateCommand
+                            cmd.CommandText = $"INSERT INTO {Project.FullTableName(CType(row(0), WRDB.Data.clsProject.enumTableTypes))} ({row(1)}) VALUES (@{String.Join(",@", Cols)})"
+                            For i = 0 To Cols.Length - 1
+                                Dim prm = cmd.CreateParameter
+                                prm.ParameterName = "@" & Cols(i)
+                                prm.Value = row(i + 2)
+                                cmd.Parameters.Add(prm)
+                            Next
+                            cmd.ExecuteNonQuery()
+                        End Using
+                    Next
+                End Using
+                Dim tbl As New WRDB.Data.clsWRDBTable(Project, "Data1")
+                tbl.InsertRecord(New WRDB.Data.clsDataRecord("ST1", #3/4/2020 10:30#, "DO", 7.5F))
+                tbl.InsertRecord(New WRDB.Data.clsDataRecord("ST1", #3/4/2021 10:30#, "DO", 6.5F))
+                tbl.InsertRecord(New WRDB.Data.clsDataRecord("ST1", #3/4/2020 10:30#, "TEMP", 14.2F))
+                tbl.InsertRecord(New WRDB.Data.clsDataRecord("ST2", #3/5/2020 10:30#, "DO", 8.1F))
+                tbl.EndTransaction(WRDB.Data.clsWRDBTable.enumEndTransaction.Commit)
+                tbl.Close()
+
+                Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.WRDB)
+                wp.WRDBProject = Project
+                wp.WRDBTableName = "Data1"
+                Run(wp.SetAreaOfInterest(Atlanta))
+                Assert.Equal({"ST1"}, StationIDs(wp, #1/1/2020#, #12/31/2020#))
+                Assert.Equal("Georgia EPD", wp.dictAgencies("EPD").AgencyName)
+                Assert.True(Run(wp.GetParametersAsync()), wp.LastException?.ToString)
+                Assert.Equal({"DO", "TEMP"}, wp.dictParameters.Keys.OrderBy(Function(k) k).ToArray)
+                Assert.Equal("mg/l", wp.dictParameters("DO").Units)
+                ' 2021 is after the end date; TEMP and ST2 are not selected.
+                Assert.Equal({"ST1|2020-03-04 10:30|DO|7.5|"}, Download(wp, #1/1/2020#, #12/31/2020#, {"ST1"}, {"DO"}))
+            End Using
+        Finally
+            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
     ''' <summary>The data-source list is filled in this order, and its index is handed to GetWebProvider.</summary>
     <Fact>
     Public Sub GetWebProvider_GivesAProviderForEveryDataSource()

@@ -601,7 +601,8 @@ Public Class clsAIAssistant
         ' Internal tables are removed so the model sees only data and support tables.
         ds.RemoveTable(clsProject.enumTableTypes.Settings.ToString)
         ds.RemoveTable(clsProject.enumTableTypes.Journal.ToString)
-        ds.RemoveTable(clsProject.enumTableTypes.HiddenData.ToString)
+        ' The schema dataset holds the hidden-data table under the name "Hidden".
+        ds.RemoveTable("Hidden")
         ds.WriteXmlSchema(schemaFile)
 
         ds = Nothing
@@ -1078,6 +1079,9 @@ Public Class clsAIAssistant
 
         Dim apiKey As String = ApplicationSettings.AIAPIKey
         Dim modelId As String = ApplicationSettings.AIModelName
+        ' The provider's address: the AIEndpoint setting kept beside the provider, key and model
+        ' settings; when it is empty each provider's own address is used.
+        Dim endpoint As String = clsApplicationSettings.GetKey("Settings", "AIEndpoint", "")
 
         Select Case ApplicationSettings.AIProvider
             Case enumProvider.None
@@ -1086,8 +1090,10 @@ Public Class clsAIAssistant
                 chatClient = Nothing
 
             Case enumProvider.OpenAI_ChatGPT
-                ' OpenAI uses the default endpoint
-                Dim aiClient As New OpenAI.OpenAIClient(New System.ClientModel.ApiKeyCredential(apiKey))
+                ' OpenAI uses the default endpoint unless the AIEndpoint setting names another
+                Dim options As New OpenAI.OpenAIClientOptions()
+                If endpoint <> "" Then options.Endpoint = New Uri(endpoint)
+                Dim aiClient As New OpenAI.OpenAIClient(New System.ClientModel.ApiKeyCredential(apiKey), options)
                 ' AsIChatClient adapts every provider to the same IChatClient interface, so the
                 ' streaming code below does not depend on the provider.
                 chatClient = aiClient.GetChatClient(modelId).AsIChatClient()
@@ -1099,7 +1105,7 @@ Public Class clsAIAssistant
                 ' Set ApplicationSettings.AIModelName to the deployment name for Azure
 
                 Dim options As New OpenAI.OpenAIClientOptions()
-                options.Endpoint = New Uri("https://your-resource.openai.azure.com/")
+                options.Endpoint = New Uri(If(endpoint <> "", endpoint, "https://your-resource.openai.azure.com/"))
                 Dim aiClient As New OpenAI.OpenAIClient(New System.ClientModel.ApiKeyCredential(apiKey), options)
                 chatClient = aiClient.GetChatClient(modelId).AsIChatClient()
 
@@ -1107,7 +1113,7 @@ Public Class clsAIAssistant
                 ' Google Gemini uses OpenAI-compatible API with custom endpoint
                 ' Use the OpenAI-compatible endpoint which properly supports the API key via Bearer token
                 Dim options As New OpenAI.OpenAIClientOptions()
-                options.Endpoint = New Uri("https://generativelanguage.googleapis.com/v1beta/openai/")
+                options.Endpoint = New Uri(If(endpoint <> "", endpoint, "https://generativelanguage.googleapis.com/v1beta/openai/"))
                 Dim aiClient As New OpenAI.OpenAIClient(New System.ClientModel.ApiKeyCredential(apiKey), options)
                 chatClient = aiClient.GetChatClient(modelId).AsIChatClient()
 
@@ -1115,6 +1121,7 @@ Public Class clsAIAssistant
                 ' Anthropic Claude requires ClientOptions with API key
                 Dim options As New Anthropic.Core.ClientOptions()
                 options.ApiKey = apiKey
+                If endpoint <> "" Then options.BaseUrl = endpoint
                 Dim claudeClient As New AnthropicClient(options)
                 ' For Anthropic, the model id is bound when the adapter is created, not on the
                 ' client.

@@ -8,7 +8,9 @@ Imports System.Globalization
 Public Class clsSpeechRecognition
     Implements IDisposable
 
-    Private WithEvents recognizer As SpeechRecognitionEngine
+    ' A SpeechRecognitionEngine, held as Object so that this class still loads where System.Speech
+    ' is missing (it exists on Windows only); New then fails with a plain message.
+    Private recognizer As Object
 
     Public Event SpeechRecognized(sender As Object, e As SpeechRecognizedEventArgs)
 
@@ -17,9 +19,29 @@ Public Class clsSpeechRecognition
     ''' new instance is made.
     ''' </summary>
     Public Sub New(ds As DataSet)
+        If Not RecognizerInstalled() Then Throw New PlatformNotSupportedException("No speech recognizer is installed on this computer, so dictation is not available.")
+        CreateRecognizer(ds)
+    End Sub
+
+    ''' <summary>False where System.Speech or any installed recognizer is missing.</summary>
+    Private Shared Function RecognizerInstalled() As Boolean
+        Try
+            Return InstalledRecognizerCount() > 0
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Private Shared Function InstalledRecognizerCount() As Integer
+        Return SpeechRecognitionEngine.InstalledRecognizers.Count
+    End Function
+
+    Private Sub CreateRecognizer(ds As DataSet)
         ' Needs an installed en-US recognizer. Dictation also raises SpeechRecognized, so handlers
         ' can tell commands from free speech by e.Result.Grammar.
-        recognizer = New SpeechRecognitionEngine(New CultureInfo("en-US"))
+        Dim recognizer As New SpeechRecognitionEngine(New CultureInfo("en-US"))
+        Me.recognizer = recognizer
+        AddHandler recognizer.SpeechRecognized, AddressOf Recognizer_SpeechRecognized
 
         ' Load dictation grammar for general speech
         recognizer.LoadGrammar(New DictationGrammar())
@@ -48,15 +70,15 @@ Public Class clsSpeechRecognition
     ''' </summary>
     Public Sub StartRecognition()
         ' Start recognizing speech asynchronously.
-        recognizer.RecognizeAsync(RecognizeMode.Multiple)
+        DirectCast(recognizer, SpeechRecognitionEngine).RecognizeAsync(RecognizeMode.Multiple)
     End Sub
 
     Public Sub StopRecognition()
         ' Lets the phrase in progress finish before stopping.
-        recognizer.RecognizeAsyncStop()
+        DirectCast(recognizer, SpeechRecognitionEngine).RecognizeAsyncStop()
     End Sub
 
-    Private Sub Recognizer_SpeechRecognized(sender As Object, e As SpeechRecognizedEventArgs) Handles recognizer.SpeechRecognized
+    Private Sub Recognizer_SpeechRecognized(sender As Object, e As SpeechRecognizedEventArgs)
         ' Re-raised with Me as sender, so subscribers see this wrapper, not the engine.
         RaiseEvent SpeechRecognized(Me, e)
     End Sub
@@ -66,10 +88,10 @@ Public Class clsSpeechRecognition
             ' Stop errors are ignored so the engine is still disposed; clearing the field makes a
             ' second Dispose do nothing.
             Try
-                recognizer.RecognizeAsyncStop()
+                DirectCast(recognizer, SpeechRecognitionEngine).RecognizeAsyncStop()
             Catch
             End Try
-            recognizer.Dispose()
+            DirectCast(recognizer, SpeechRecognitionEngine).Dispose()
             recognizer = Nothing
         End If
     End Sub

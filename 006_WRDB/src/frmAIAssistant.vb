@@ -31,14 +31,14 @@ Public Class frmAIAssistant
         OutputFile = outputFilename
         AIType = assistantType
         Select Case assistantType
-            Case clsAIAssistant.enumAIType.Chat, clsAIAssistant.enumAIType.Import_Table_Script, clsAIAssistant.enumAIType.SQL_Query, clsAIAssistant.enumAIType.Select_Data, clsAIAssistant.enumAIType.Create_Prompt
+            Case clsAIAssistant.enumAIType.Chat, clsAIAssistant.enumAIType.Import, clsAIAssistant.enumAIType.AIQuery, clsAIAssistant.enumAIType.SavedQuery, clsAIAssistant.enumAIType.Explorer
                 ActiveTable = ActiveTableName()
-            Case clsAIAssistant.enumAIType.General
+            Case clsAIAssistant.enumAIType.Help
                 ActiveTable = ""
             Case Else
                 ActiveTable = clsProject.SelectedData
         End Select
-        Dim db As clsDatabase = Project.DB
+        Dim db As clsDB = Project.DB
         aiAssistant = New clsAIAssistant(assistantType, Project, ActiveTable, outputFilename)
 
     End Sub
@@ -256,14 +256,14 @@ Public Class frmAIAssistant
             ' Show the instruction in htmlOutput as a question (like a chat)
             Await AppendQuestion(Me.txtInstructions.Text)
 
-            DisableFormInteraction(Me)
+            Extensions_Form.DisableFormInteraction(Me)
             Application.UseWaitCursor = True
             Me.pnlOutput.Visible = True
             Me.pnlOutput.Enabled = False
 
             ' If using AI to perform AIAssistant functions, make sure the associated AI provider type is specified
             Select Case Me.AIType
-                Case clsAIAssistant.enumAIType.Chat, clsAIAssistant.enumAIType.Import_Table_Script
+                Case clsAIAssistant.enumAIType.Chat, clsAIAssistant.enumAIType.Import
                     If ApplicationSettings.AIProvider = clsAIAssistant.enumProvider.None Then
                         WarningMsg("You have not specified an AI Provider Type so this type of operation is not allowed.", "", Nothing, False, "WRDB Warning")
                     End If
@@ -276,7 +276,7 @@ Public Class frmAIAssistant
                     ' Handle AI Chat conversational workflow
                     Await HandleAIChatWorkflow()
 
-                Case clsAIAssistant.enumAIType.Import_Table_Script
+                Case clsAIAssistant.enumAIType.Import
                     ' Handle AI Import workflow which involves 3 steps:
                     ' 1. AI generates a Python script that will acquire the imported data.
                     ' 2. The generated Python script is executed which will import data using MainForm.prog.
@@ -299,7 +299,7 @@ Public Class frmAIAssistant
             UpdateStatus("Error occurred.")
             WarningMsg($"An error occurred when generating AI output: {ex.Message}", "", Nothing, False, "WRDB Warning")
         Finally
-            EnableFormInteraction(Me)
+            Extensions_Form.EnableFormInteraction(Me)
             Application.UseWaitCursor = False
             Me.txtInstructions.Clear()
             Me.txtInstructions.Focus()
@@ -311,7 +311,7 @@ Public Class frmAIAssistant
 
         UpdateStatus("Testing AI generated output...")
         Select Case Me.AIType
-            Case clsAIAssistant.enumAIType.Import_Table_Script, clsAIAssistant.enumAIType.Create_PDF, clsAIAssistant.enumAIType.Plot_OxyPlot, clsAIAssistant.enumAIType.Map_MapWindow
+            Case clsAIAssistant.enumAIType.Import, clsAIAssistant.enumAIType.PythonReport, clsAIAssistant.enumAIType.PythonGraph, clsAIAssistant.enumAIType.PythonMap
                 ' Make sure the output is not already open, then run the generated Python script
                 If IsFileOpen(IO.Path.ChangeExtension(Me.OutputFile, Me.cboFormat.Text)) Then
                     WarningMsg("The report output is already open by another application; close it and try again.", "", Nothing, False, "WRDB Warning")
@@ -337,11 +337,11 @@ Public Class frmAIAssistant
                     End If
                 End If
 
-            Case clsAIAssistant.enumAIType.Report_Builder
+            Case clsAIAssistant.enumAIType.ReportBuilder
                 ' Open the saved report in a report window
                 Await MainForm.ShowRBReport(IO.Path.Combine(Me.OutputPath, Me.OutputFile))
 
-            Case clsAIAssistant.enumAIType.Select_Data, clsAIAssistant.enumAIType.Create_Summary, clsAIAssistant.enumAIType.Create_Prompt
+            Case clsAIAssistant.enumAIType.SavedQuery, clsAIAssistant.enumAIType.SQLReport, clsAIAssistant.enumAIType.Explorer
                 ' Check the validity of the generated SQL
                 Dim sql As String = IO.File.ReadAllText(Me.OutputFile)
                 If sql.ToUpper.Contains("SELECT") Then
@@ -413,42 +413,42 @@ Public Class frmAIAssistant
                 ActiveTable = ActiveBrowser?.TableName
                 If Me.cboHistory.Items.Count = 0 Then Me.txtInstructions.Text = "How many records are there?"
 
-            Case clsAIAssistant.enumAIType.SQL_Query
+            Case clsAIAssistant.enumAIType.AIQuery
                 Me.lblReportFormat.Visible = False
                 Me.cboFormat.Visible = False
                 Me.lblNote.Text = $"Will query data in selected browser table: {Me.ActiveTable}."
                 ActiveTable = ActiveBrowser.TableName
                 If Me.cboHistory.Items.Count = 0 Then Me.txtInstructions.Text = "Select all records with a Station ID of B1 and PCode of TEMP."
 
-            Case clsAIAssistant.enumAIType.Select_Data
+            Case clsAIAssistant.enumAIType.SavedQuery
                 Me.lblReportFormat.Visible = False
                 Me.cboFormat.Visible = False
                 Me.lblNote.Text = $"Will query data in selected browser table: {Me.ActiveTable}. Note: you can include {{Prompts}} and |TableNames| in your instructions."
                 ActiveTable = ActiveBrowser.TableName
                 If Me.cboHistory.Items.Count = 0 Then Me.txtInstructions.Text = "Select all salinity records."
 
-            Case clsAIAssistant.enumAIType.Create_Prompt
+            Case clsAIAssistant.enumAIType.Explorer
                 Me.lblReportFormat.Visible = False
                 Me.cboFormat.Visible = False
                 Me.lblNote.Text = "Note: create the SQL query and test it. When done, close the form and the SQL will be copied to the Database Explorer."
                 ActiveTable = ActiveBrowser?.TableName
                 If Me.cboHistory.Items.Count = 0 Then Me.txtInstructions.Text = "Select all records in the Stations table having a Station name starting with B."
 
-            Case clsAIAssistant.enumAIType.Create_Summary
+            Case clsAIAssistant.enumAIType.SQLReport
                 Me.lblReportFormat.Visible = False
                 Me.cboFormat.Visible = False
                 Me.lblNote.Text = $"Will create from selected data in view: {Me.ActiveTable}. Note: you can include {{Prompts}} and |TableNames| in your instructions."
                 ActiveTable = ActiveBrowser.TableName
                 If Me.cboHistory.Items.Count = 0 Then Me.txtInstructions.Text = "Generate a SQL query that summarizes the data by station_id and pcode, calculating min, max, and avg result values as well as the record count."
 
-            Case clsAIAssistant.enumAIType.Report_Builder
+            Case clsAIAssistant.enumAIType.ReportBuilder
                 Me.lblReportFormat.Visible = False
                 Me.cboFormat.Visible = False
                 Me.lblNote.Text = $"Will create from selected data in view: {Me.ActiveTable}. Note: The AI will generate a Report Builder report (.rdl) file using ReportTemplate.rdl as a template."
                 ActiveTable = clsProject.SelectedData
                 If Me.cboHistory.Items.Count = 0 Then Me.txtInstructions.Text = "Generate a tabular summary report grouping by station_id and pcode and reporting min, max, and avg result values as well as the record count."
 
-            Case clsAIAssistant.enumAIType.Create_PDF, clsAIAssistant.enumAIType.Plot_OxyPlot, clsAIAssistant.enumAIType.Map_MapWindow
+            Case clsAIAssistant.enumAIType.PythonReport, clsAIAssistant.enumAIType.PythonGraph, clsAIAssistant.enumAIType.PythonMap
                 Me.lblReportFormat.Visible = True
                 Me.cboFormat.Visible = True
                 Me.cboFormat.Text = ".html"
@@ -461,16 +461,16 @@ Public Class frmAIAssistant
                 End With
                 If Me.cboHistory.Items.Count = 0 Then
                     Select Case Me.AIType
-                        Case clsAIAssistant.enumAIType.Create_PDF
+                        Case clsAIAssistant.enumAIType.PythonReport
                             Me.txtInstructions.Text = "Generate a tabular summary report grouping by station_id and pcode and reporting min, max, and avg result values as well as the record count."
-                        Case clsAIAssistant.enumAIType.Plot_OxyPlot
+                        Case clsAIAssistant.enumAIType.PythonGraph
                             Me.txtInstructions.Text = "Generate a time series graph that plots the selected data."
-                        Case clsAIAssistant.enumAIType.Map_MapWindow
+                        Case clsAIAssistant.enumAIType.PythonMap
                             Me.txtInstructions.Text = "Generate a map that plots the selected data."
                     End Select
                 End If
 
-            Case clsAIAssistant.enumAIType.Import_Table_Script
+            Case clsAIAssistant.enumAIType.Import
                 Me.lblReportFormat.Visible = False
                 Me.cboFormat.Visible = False
                 Me.lblNote.Text = $"Will create a Python script to acquire data which will later be imported: {Me.ActiveTable}."
@@ -497,7 +497,7 @@ Public Class frmAIAssistant
         ' Hook up to speech engine to recognize speech and type what it heard in the textbox at the caret position
         UpdateStatus("Initializing speech recognition engine...")
         Try
-            speechRecognizer = New clsSpeechRecognition(Project.dsWRDB(clsProject.enumSchemaVersion.Current))
+            speechRecognizer = New clsSpeechRecognition(Project.dsWRDB(clsProject.enumSchemaVersion.Unknown))
         Catch ex As Exception
             UpdateStatus("Error initializing speech recognition: " & ex.Message)
             Me.chkDictate.Enabled = False
@@ -778,7 +778,7 @@ Public Class frmAIAssistant
         End If
 
         ' Step 3: Read the imported data to show to the user
-        newData = Await IO.File.ReadAllTextAsync(importTextFile)
+        newData = Await Task.Run(Function() IO.File.ReadAllText(importTextFile))
         NumRecordsImported = newData.Split(New String() {Environment.NewLine}, StringSplitOptions.None).Count - 1
 
         ' Since the import text file already contains the new and updated records, all it needs more from the user is to import it using the import utility; it is only important to get the count of the number of new records
@@ -843,11 +843,11 @@ Public Class frmAIAssistant
 
         ' Get the expected content type based on the assistant type being used
         Select Case Me.AIType
-            Case clsAIAssistant.enumAIType.Create_Prompt, clsAIAssistant.enumAIType.Create_Summary, clsAIAssistant.enumAIType.Select_Data, clsAIAssistant.enumAIType.SQL_Query
+            Case clsAIAssistant.enumAIType.Explorer, clsAIAssistant.enumAIType.SQLReport, clsAIAssistant.enumAIType.SavedQuery, clsAIAssistant.enumAIType.AIQuery
                 fileEnding = "sql"
-            Case clsAIAssistant.enumAIType.Import_Table_Script, clsAIAssistant.enumAIType.Map_MapWindow, clsAIAssistant.enumAIType.Plot_OxyPlot, clsAIAssistant.enumAIType.Create_PDF
+            Case clsAIAssistant.enumAIType.Import, clsAIAssistant.enumAIType.PythonMap, clsAIAssistant.enumAIType.PythonGraph, clsAIAssistant.enumAIType.PythonReport
                 fileEnding = "python"
-            Case clsAIAssistant.enumAIType.Report_Builder
+            Case clsAIAssistant.enumAIType.ReportBuilder
                 fileEnding = "xml"
             Case Else
                 Throw New InvalidEnumArgumentException()

@@ -1,0 +1,56 @@
+Imports System.Collections.Concurrent
+Imports System.Threading
+Imports Xunit
+
+''' <summary>
+''' A UI thread for a test: an STA thread whose awaits come back to it (a synchronization context it
+''' pumps along with the WinForms messages), as on the program's main thread.
+''' </summary>
+Public Class UiThread
+    Inherits SynchronizationContext
+
+    Private ReadOnly Posted As New ConcurrentQueue(Of Action)
+
+    Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+        Posted.Enqueue(Sub() d(state))
+    End Sub
+
+    ''' <summary>Runs start on a new UI thread, which keeps pumping until the task it returns ends.</summary>
+    Public Shared Function Start(Of T)(body As Func(Of Task(Of T))) As Task(Of T)
+        Dim started As New TaskCompletionSource(Of Task(Of T))
+        Dim th As New Thread(
+            Sub()
+                Dim ctx As New UiThread
+                SynchronizationContext.SetSynchronizationContext(ctx)
+                ' Mono's own WinForms context (installed by each new control unless this is off) posts to
+                ' the one thread that first made it, which an earlier test may have ended
+                Dim autoInstall = Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall
+                Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = False
+                Dim task As Task(Of T)
+                Try
+                    task = body()
+                Catch ex As Exception
+                    task = Global.System.Threading.Tasks.Task.FromException(Of T)(ex)
+                End Try
+                started.SetResult(task)
+                Dim a As Action = Nothing
+                Do Until task.IsCompleted AndAlso ctx.Posted.IsEmpty
+                    Windows.Forms.Application.DoEvents()
+                    Do While ctx.Posted.TryDequeue(a)
+                        a()
+                    Loop
+                    Thread.Sleep(10)
+                Loop
+                Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = autoInstall
+            End Sub) With {.IsBackground = True}
+        th.SetApartmentState(ApartmentState.STA)
+        th.Start()
+        Return started.Task.Result
+    End Function
+
+    Public Shared Function Wait(Of T)(task As Task(Of T), Optional seconds As Integer = 60) As T
+        Assert.True(task.Wait(seconds * 1000), "timed out")
+        Return task.Result
+    End Function
+
+End Class

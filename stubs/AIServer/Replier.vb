@@ -77,25 +77,26 @@ Public Class Replier
 
     ''' <summary>
     ''' A SELECT over the chosen table: "how many"/"count" gives COUNT(*); "&lt;field&gt; of/is/= &lt;value&gt;"
-    ''' gives a condition; other fields named in the request make the field list (else *).
+    ''' gives a condition; fields named elsewhere in the request make the field list (else *).
     ''' </summary>
     Private Shared Function SqlQuery(system As String, request As String, schema As DataSet) As String
         If schema Is Nothing OrElse schema.Tables.Count = 0 Then Return "No database schema came with the request, so I cannot write a query for it."
         Dim tbl = PickTable(system, request, schema)
+        ' A value is quoted, a {prompt} or |table|, or a code (holds a digit or is in capitals).
         Dim conditions As New List(Of String)
-        Dim conditionFields As New List(Of String)
+        Dim rest = request
         For Each col As DataColumn In tbl.Columns
-            Dim m = Regex.Match(request, NamePattern(col.ColumnName) & "\s+(?:of|=|is|equal to|equals)\s+('[^']*'|""[^""]*""|\{[^}]*\}|\|[^|]*\||[\w.\-]+)", RegexOptions.IgnoreCase)
-            If m.Success Then
+            Dim m = Regex.Match(rest, NamePattern(col.ColumnName) & "\s+(?:of|=|is|equal to|equals)\s+('[^']*'|""[^""]*""|\{[^}]*\}|\|[^|]*\||[\w.\-]*\d[\w.\-]*|[A-Z][A-Z0-9_.\-]*\b)", RegexOptions.IgnoreCase)
+            If m.Success AndAlso (m.Groups(1).Value.Any(AddressOf Char.IsDigit) OrElse Not m.Groups(1).Value.Any(AddressOf Char.IsLower) OrElse "'""{|".Contains(m.Groups(1).Value(0))) Then
                 conditions.Add($"{col.ColumnName} = {Literal(col, m.Groups(1).Value)}")
-                conditionFields.Add(col.ColumnName)
+                rest = rest.Remove(m.Index, m.Length)
             End If
         Next
         Dim sql As String
         If Regex.IsMatch(request, "\b(how many|count|number of)\b", RegexOptions.IgnoreCase) Then
             sql = "SELECT COUNT(*) AS Record_Count"
         Else
-            Dim fields = tbl.Columns.Cast(Of DataColumn).Where(Function(c) Not conditionFields.Contains(c.ColumnName) AndAlso Regex.IsMatch(request, NamePattern(c.ColumnName), RegexOptions.IgnoreCase)).Select(Function(c) c.ColumnName).ToList
+            Dim fields = tbl.Columns.Cast(Of DataColumn).Where(Function(c) Regex.IsMatch(rest, NamePattern(c.ColumnName), RegexOptions.IgnoreCase)).Select(Function(c) c.ColumnName).ToList
             If system.Contains("do not include the field list but use *") Then fields.Clear()
             sql = "SELECT " & If(fields.Count = 0, "*", String.Join(", ", fields))
         End If

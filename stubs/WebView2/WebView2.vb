@@ -56,11 +56,11 @@ Namespace Microsoft.Web.WebView2.WinForms
             Dim t = Regex.Replace(htmlContent, "<(script|style|head)[^>]*>.*?</\1>", "", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
             ' Line breaks count only inside <pre>, as in a browser.
             t = Regex.Replace(t, "<pre[^>]*>.*?</pre>", Function(m) m.Value.Replace(vbCr, "").Replace(vbLf, ChrW(1)), RegexOptions.Singleline Or RegexOptions.IgnoreCase)
-            t = Regex.Replace(t, "\s*\n\s*", " ").Replace(ChrW(1), vbCrLf)
+            t = Regex.Replace(t, "\s*\n\s*", " ")
             t = Regex.Replace(t, "<br\s*/?>|</(p|div|h\d|li|tr|pre|table|blockquote)>|<hr\s*/?>", vbCrLf, RegexOptions.IgnoreCase)
             t = Regex.Replace(t, "</t[dh]>", vbTab, RegexOptions.IgnoreCase)
-            t = Regex.Replace(t, "<[^>]+>", "")
-            Box.Text = WebUtility.HtmlDecode(t).Trim
+            t = Regex.Replace(Regex.Replace(t, "<[^>]+>", ""), "\r\n +", vbCrLf)
+            Box.Text = WebUtility.HtmlDecode(t).Replace(ChrW(1), vbCrLf).Trim
         End Sub
 
         ''' <summary>Scripts don't run; a script that scrolls to the end scrolls the text to its end. Returns the JSON "null".</summary>

@@ -16,7 +16,9 @@ Public Class frmAIAssistant
     Private OutputFile As String = ""
     Private outputHtml As New StringBuilder()
     Private OutputPath As String = ""
-    Private WithEvents speechRecognizer As clsSpeechRecognition = Nothing
+    ' Set only in Load: setting it hooks a handler typed from System.Speech, which fails to load where
+    ' System.Speech is missing (it exists on Windows only).
+    Private WithEvents speechRecognizer As clsSpeechRecognition
     Private UploadFile As String = ""
     Private swTimer As New Stopwatch()
     Private WithEvents tmrThinking As New Timer()

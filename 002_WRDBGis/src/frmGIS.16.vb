@@ -94,7 +94,7 @@ Partial Public Class frmGIS
 
                 ' A group never sets ShapeFilename, so it stops here. A layer with no file name
                 ' keeps only its legend text and visibility.
-                If Layer.LegendType = LegendType.Group AndAlso Not String.IsNullOrEmpty(ShapeFilename) Then
+                If Layer.LegendType <> LegendType.Group AndAlso Not String.IsNullOrEmpty(ShapeFilename) Then
                     IniFile.SetKeyText(Section, enumKey.ShapeFile.ToString, ShapeFilename, "alwayscreate")
                     ' Both paths are stored. The relative path is taken from the settings file's
                     ' own folder, for example "Data\rivers.shp" when the data sits in a Data

@@ -90,9 +90,9 @@ Partial Public Class frmGIS
 
                 Case enumMode.OutputData, enumMode.Animate
                     Dim lstStats As String() = {"Count", "Minimum", "Maximum", "Mean"}
-                    ' Median is offered only when the database reports a MEDIAN aggregate, so the
-                    ' list holds four or five entries.
-                    If WRDBProject.DB.GetAggregateFunctions().Contains("MEDIAN(fld)") Then
+                    ' Median is offered only when the database reports a MEDIAN aggregate (or, with
+                    ' no project, for the data file), so the list holds four or five entries.
+                    If WRDBProject Is Nothing OrElse WRDBProject.DB.GetAggregateFunctions().Contains("MEDIAN(fld)") Then
                         lstStats = lstStats.Append("Median").ToArray
                     End If
                     cboStatistic.Items.Clear()

@@ -265,7 +265,7 @@ Partial Public Class frmGIS
                 Dim numLayers = CInt(Val(settings(enumKey.NumLayers, "0")))
                 For i = 0 To numLayers - 1
                     ct.ThrowIfCancellationRequested()
-                    LayerLoad(ini, Nothing, "Layer_" & i)
+                    LayerLoad(ini, GISMap.MapFrame, "Layer_" & i)
                 Next
                 GISMap.Layers.ResumeEvents()
                 GraphObjLoad(ini)

@@ -27,14 +27,15 @@ Partial Public Class frmGIS
         AreaOfInterest
         DataAssessmentMode
         GroupedAssessmentMode
-        Display
-        DatasetAndStations
-        Selection
-        View
-        ViewOnly
-        DefaultMode
-        KRIGFIT
-        Empty
+        ' The names the main window passes for the same modes
+        Display = DisplayStations
+        DatasetAndStations = OutputData
+        Selection = SelectStations
+        View = SelectStations
+        ViewOnly = SelectStations
+        DefaultMode = DisplayStations
+        KRIGFIT = OutputData
+        Empty = Animate
     End Enum
     Public Mode As enumMode
 

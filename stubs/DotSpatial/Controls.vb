@@ -314,6 +314,11 @@ Namespace DotSpatial.Controls
             LegendType = LegendType.Group
         End Sub
 
+        ''' <summary>The map frame's top-level collection: its layers have no parent group.</summary>
+        Protected Sub New(map As Map)
+            _layers = New MapLayerCollection(map, Nothing)
+        End Sub
+
         Public Sub New(map As Map, name As String)
             _layers = New MapLayerCollection(map, Me)
             LegendText = name
@@ -371,7 +376,8 @@ Namespace DotSpatial.Controls
     End Interface
 
     Public Interface IMapFrame
-        Inherits IFrame
+        Inherits IFrame, IMapGroup
+        Shadows ReadOnly Property Layers As IMapLayerCollection
         Property View As Rectangle
         Property ViewExtents As Extent
         Sub ResetExtents()
@@ -379,20 +385,20 @@ Namespace DotSpatial.Controls
 
     ''' <summary>The map's top-level layers, its projection and the view (in pixels) being dragged or zoomed.</summary>
     Public Class MapFrame
+        Inherits MapGroup
         Implements IMapFrame
 
         Private ReadOnly _map As Map
-        Private ReadOnly _layers As MapLayerCollection
         Private _view As Rectangle
 
         Friend Sub New(map As Map)
+            MyBase.New(map)
             _map = map
-            _layers = New MapLayerCollection(map, Nothing)
         End Sub
 
-        Public ReadOnly Property Layers As IMapLayerCollection Implements IFrame.Layers
+        Private ReadOnly Property FrameLayers As IMapLayerCollection Implements IFrame.Layers, IMapFrame.Layers
             Get
-                Return _layers
+                Return Layers
             End Get
         End Property
 
@@ -427,7 +433,7 @@ Namespace DotSpatial.Controls
             End Set
         End Property
 
-        Public Property Projection As ProjectionInfo Implements IReproject.Projection
+        Public Overrides Property Projection As ProjectionInfo
             Get
                 Return _map.Projection
             End Get
@@ -436,15 +442,9 @@ Namespace DotSpatial.Controls
             End Set
         End Property
 
-        Public ReadOnly Property CanReproject As Boolean Implements IReproject.CanReproject
-            Get
-                Return True
-            End Get
-        End Property
-
         ''' <summary>Reprojects every layer and the view to another system.</summary>
-        Public Sub Reproject(targetProjection As ProjectionInfo) Implements IReproject.Reproject
-            For Each l In _layers
+        Public Overrides Sub Reproject(targetProjection As ProjectionInfo)
+            For Each l In Layers
                 If l.CanReproject Then l.Reproject(targetProjection)
             Next
             _map.Projection = targetProjection

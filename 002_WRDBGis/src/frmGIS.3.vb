@@ -252,8 +252,8 @@ Partial Public Class frmGIS
                         End If
 
                     Else 'just in case a new control is added and not written for
-                        Select Case sender
-                            Case cboStationType
+                        Select Case True
+                            Case sender Is cboStationType
                         End Select
                     End If
 

@@ -10,8 +10,8 @@ Imports Point = System.Drawing.Point
 
 Namespace DotSpatial.Controls
 
+    ''' <summary>DotSpatial's order (callers cast 7 to None).</summary>
     Public Enum FunctionMode
-        None
         Info
         ZoomIn
         ZoomOut
@@ -19,6 +19,7 @@ Namespace DotSpatial.Controls
         Pan
         [Select]
         Label
+        None
         Measure
     End Enum
 
@@ -561,7 +562,7 @@ Namespace DotSpatial.Controls
         Protected Overrides Sub OnMouseUp(e As GeoMouseArgs)
             If e.Button <> MouseButtons.Left OrElse Not _start.HasValue Then Return
             Dim m = TryCast(Map, Map)
-            If m IsNot Nothing AndAlso m.FunctionMode = FunctionMode.Select Then m.SelectByPixels(_start.Value, e.Location)
+            If m IsNot Nothing Then m.SelectByPixels(_start.Value, e.Location)
             _start = Nothing
         End Sub
     End Class
@@ -639,6 +640,10 @@ Namespace DotSpatial.Controls
             End Get
             Set(value As FunctionMode)
                 _functionMode = value
+                ' choosing a mode turns the map functions off; ActivateMapFunction turns one back on
+                For Each f In MapFunctions.OfType(Of MapFunction)
+                    f.Deactivate()
+                Next
                 Select Case value
                     Case FunctionMode.ZoomIn, FunctionMode.ZoomOut : Cursor = Cursors.Cross
                     Case FunctionMode.Pan : Cursor = Cursors.SizeAll

@@ -10,8 +10,8 @@ Imports Point = System.Drawing.Point
 
 Namespace DotSpatial.Controls
 
+    ''' <summary>DotSpatial's order (callers cast 7 to None).</summary>
     Public Enum FunctionMode
-        None
         Info
         ZoomIn
         ZoomOut
@@ -19,6 +19,7 @@ Namespace DotSpatial.Controls
         Pan
         [Select]
         Label
+        None
         Measure
     End Enum
 
@@ -314,6 +315,11 @@ Namespace DotSpatial.Controls
             LegendType = LegendType.Group
         End Sub
 
+        ''' <summary>The map frame's top-level collection: its layers have no parent group.</summary>
+        Protected Sub New(map As Map)
+            _layers = New MapLayerCollection(map, Nothing)
+        End Sub
+
         Public Sub New(map As Map, name As String)
             _layers = New MapLayerCollection(map, Me)
             LegendText = name
@@ -371,7 +377,8 @@ Namespace DotSpatial.Controls
     End Interface
 
     Public Interface IMapFrame
-        Inherits IFrame
+        Inherits IFrame, IMapGroup
+        Shadows ReadOnly Property Layers As IMapLayerCollection
         Property View As Rectangle
         Property ViewExtents As Extent
         Sub ResetExtents()
@@ -379,20 +386,20 @@ Namespace DotSpatial.Controls
 
     ''' <summary>The map's top-level layers, its projection and the view (in pixels) being dragged or zoomed.</summary>
     Public Class MapFrame
+        Inherits MapGroup
         Implements IMapFrame
 
         Private ReadOnly _map As Map
-        Private ReadOnly _layers As MapLayerCollection
         Private _view As Rectangle
 
         Friend Sub New(map As Map)
+            MyBase.New(map)
             _map = map
-            _layers = New MapLayerCollection(map, Nothing)
         End Sub
 
-        Public ReadOnly Property Layers As IMapLayerCollection Implements IFrame.Layers
+        Private ReadOnly Property FrameLayers As IMapLayerCollection Implements IFrame.Layers, IMapFrame.Layers
             Get
-                Return _layers
+                Return Layers
             End Get
         End Property
 
@@ -427,7 +434,7 @@ Namespace DotSpatial.Controls
             End Set
         End Property
 
-        Public Property Projection As ProjectionInfo Implements IReproject.Projection
+        Public Overrides Property Projection As ProjectionInfo
             Get
                 Return _map.Projection
             End Get
@@ -436,15 +443,9 @@ Namespace DotSpatial.Controls
             End Set
         End Property
 
-        Public ReadOnly Property CanReproject As Boolean Implements IReproject.CanReproject
-            Get
-                Return True
-            End Get
-        End Property
-
         ''' <summary>Reprojects every layer and the view to another system.</summary>
-        Public Sub Reproject(targetProjection As ProjectionInfo) Implements IReproject.Reproject
-            For Each l In _layers
+        Public Overrides Sub Reproject(targetProjection As ProjectionInfo)
+            For Each l In Layers
                 If l.CanReproject Then l.Reproject(targetProjection)
             Next
             _map.Projection = targetProjection
@@ -561,7 +562,7 @@ Namespace DotSpatial.Controls
         Protected Overrides Sub OnMouseUp(e As GeoMouseArgs)
             If e.Button <> MouseButtons.Left OrElse Not _start.HasValue Then Return
             Dim m = TryCast(Map, Map)
-            If m IsNot Nothing AndAlso m.FunctionMode = FunctionMode.Select Then m.SelectByPixels(_start.Value, e.Location)
+            If m IsNot Nothing Then m.SelectByPixels(_start.Value, e.Location)
             _start = Nothing
         End Sub
     End Class
@@ -639,6 +640,10 @@ Namespace DotSpatial.Controls
             End Get
             Set(value As FunctionMode)
                 _functionMode = value
+                ' choosing a mode turns the map functions off; ActivateMapFunction turns one back on
+                For Each f In MapFunctions.OfType(Of MapFunction)
+                    f.Deactivate()
+                Next
                 Select Case value
                     Case FunctionMode.ZoomIn, FunctionMode.ZoomOut : Cursor = Cursors.Cross
                     Case FunctionMode.Pan : Cursor = Cursors.SizeAll

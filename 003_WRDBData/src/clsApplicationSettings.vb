@@ -377,10 +377,13 @@ Public Class clsApplicationSettings
 
         clsApplicationSettings.SetKey(modSettings.enumKey.PromptJournal, Me.PromptJournal.ToString)
         clsApplicationSettings.SetKey(modSettings.enumKey.UserName, Me.UserName)
-        clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsLeft, modCommon.PrintDoc.DefaultPageSettings.Margins.Left.ToString)
-        clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsRight, modCommon.PrintDoc.DefaultPageSettings.Margins.Right.ToString)
-        clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsTop, modCommon.PrintDoc.DefaultPageSettings.Margins.Top.ToString)
-        clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsBottom, modCommon.PrintDoc.DefaultPageSettings.Margins.Bottom.ToString)
+        Try
+            clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsLeft, modCommon.PrintDoc.DefaultPageSettings.Margins.Left.ToString)
+            clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsRight, modCommon.PrintDoc.DefaultPageSettings.Margins.Right.ToString)
+            clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsTop, modCommon.PrintDoc.DefaultPageSettings.Margins.Top.ToString)
+            clsApplicationSettings.SetKey(modSettings.enumKey.PrintMarginsBottom, modCommon.PrintDoc.DefaultPageSettings.Margins.Bottom.ToString)
+        Catch ex As System.Drawing.Printing.InvalidPrinterException ' no printer installed: margins stay unset
+        End Try
         ' The font is saved only once one has been assigned. The name, size and style are written
         ' as three separate keys.
         If _GridFont IsNot Nothing Then
@@ -557,10 +560,13 @@ Public Class clsApplicationSettings
         End If
         ' Margins are in hundredths of an inch, so the default 100 is one inch. They live on the
         ' shared modCommon.PrintDoc, not on this object.
-        modCommon.PrintDoc.DefaultPageSettings.Margins.Left = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsLeft, "100"))
-        modCommon.PrintDoc.DefaultPageSettings.Margins.Right = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsRight, "100"))
-        modCommon.PrintDoc.DefaultPageSettings.Margins.Top = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsTop, "100"))
-        modCommon.PrintDoc.DefaultPageSettings.Margins.Bottom = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsBottom, "100"))
+        Try
+            modCommon.PrintDoc.DefaultPageSettings.Margins.Left = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsLeft, "100"))
+            modCommon.PrintDoc.DefaultPageSettings.Margins.Right = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsRight, "100"))
+            modCommon.PrintDoc.DefaultPageSettings.Margins.Top = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsTop, "100"))
+            modCommon.PrintDoc.DefaultPageSettings.Margins.Bottom = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.PrintMarginsBottom, "100"))
+        Catch ex As System.Drawing.Printing.InvalidPrinterException ' no printer installed: margins stay unset
+        End Try
         ' Val takes the leading number and gives 0 (Regular) for non-numeric text. For example,
         ' "3" is Bold Or Italic.
         Dim gfontstyle As FontStyle = Val(clsApplicationSettings.GetKey(modSettings.enumKey.GridFontStyle, CStr(FontStyle.Regular)))

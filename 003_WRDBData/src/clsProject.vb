@@ -22,7 +22,7 @@ Partial Public Class clsProject : Implements IDisposable
     Public Event Progress As ProgressEventHandler
 
     Private _UserRoleDefault As clsProject.enumRoles
-    Private _UserRoles As SortedDictionary(Of String, clsProject.enumRoles)
+    Private _UserRoles As New SortedDictionary(Of String, clsProject.enumRoles)
     Private _WQXVisible As Boolean
     Private _WRDB8Visible As Boolean
 
@@ -43,7 +43,7 @@ Partial Public Class clsProject : Implements IDisposable
     Private _HasTablePermissions As Boolean
     Private _HasViewPermissions As Boolean
     Private _MasterDir As String
-    Private _MasterTableList As List(Of String)
+    Private _MasterTableList As New List(Of String)
     Private _MasterTableName As String
     Private _Name As String
     Private _Password As String

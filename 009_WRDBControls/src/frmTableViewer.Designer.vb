@@ -254,7 +254,7 @@ Partial Class frmTableViewer
         ResumeLayout(False)
 
     End Sub
-    Friend WithEvents dgTable As System.Windows.Forms.DataGridView
+    Public WithEvents dgTable As System.Windows.Forms.DataGridView
     Friend WithEvents mnuBlob As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSaveAs As System.Windows.Forms.ToolStripMenuItem

@@ -63,7 +63,7 @@ Partial Public Class frmMain
     Friend Sub SetBackgroundGraphic()
         Dim Desktop As MdiClient = Me.Controls.OfType(Of MdiClient).FirstOrDefault
         If Desktop Is Nothing OrElse Project Is Nothing Then Exit Sub
-        If Not Project.DesktopColor.IsEmpty Then Desktop.BackColor = Project.DesktopColor
+        If Project.DesktopColor.A = 255 Then Desktop.BackColor = Project.DesktopColor ' an unset color is saved as "0" and reads back transparent
         Desktop.BackgroundImageLayout = Project.DesktopGraphicLayout
         Desktop.BackgroundImage = If(IO.File.Exists(Project.DesktopGraphicFile), Image.FromFile(Project.DesktopGraphicFile), Nothing)
     End Sub

@@ -82,7 +82,7 @@ Module modWRDB
 
     Friend Sub CloseAllForms()
         ' Close forms using a method that DOES NOT modify the reader while forms are being closed
-        For Each frm In Controls.WRDBForms
+        For Each frm In Controls.WRDBForms.ToList
             frm.Value.Close()
         Next
         ' The dictionary is cleared only after the loop, so it is not changed while it is being
@@ -101,7 +101,7 @@ Module modWRDB
     End Sub
 
     Friend Sub CloseBrowser(TableName As String)
-        For Each frm In Controls.WRDBForms
+        For Each frm In Controls.WRDBForms.ToList
             ' Closes every browser whose TableName matches exactly, not just the first one.
             If TypeOf frm.Value Is frmBrowser AndAlso CType(frm.Value, frmBrowser).TableName = TableName Then frm.Value.Close()
         Next

@@ -94,8 +94,9 @@ Public Class clsWRDB
 
 			Application.EnableVisualStyles()
 			Control.CheckForIllegalCrossThreadCalls = True
-			' Blocks until the main window closes. Everything below runs at shutdown.
-			.ShowDialog()
+			' Blocks until the main window closes. Everything below runs at shutdown. A message loop,
+			' not ShowDialog: a modal main window would leave its modeless forms without input.
+			Application.Run(MainForm)
 			If .Logger IsNot Nothing Then .Logger.Write("ShowMainForm", "MainForm closed.")
 
 			' An update command line is started only after the main window has closed.

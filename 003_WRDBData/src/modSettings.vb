@@ -248,6 +248,13 @@ Public Module modSettings
         SQL_Reports
         SQL_NumReports
         SQL_Report_
+        ' read by 006's reports, graphs and exports (saved by name like the others)
+        Download_AutoSaveGraphsFolder
+        ReportRegGroup
+        UseRegGroup
+        DefaultGraphTemplate
+        PBISelect
+        strStationRestriction
     End Enum
 
 End Module

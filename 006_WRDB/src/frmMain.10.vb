@@ -87,7 +87,7 @@ Partial Public Class frmMain
             ' The range covers every enum value from Basin through sys_Tracking inclusive, so the
             ' support tables must stay contiguous in that order; each table name is the
             ' Proper-cased enum name.
-            For IDType As clsProject.enumTableTypes = clsProject.enumTableTypes.Basin To clsProject.enumTableTypes.sys_Tracking
+            For IDType As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
                 s = Proper(IDType.ToString)
                 prog.Report(New clsProgress($"Summarizing table: {s}...", n, Total))
                 ' Cancellation is checked only between tables. Each count query uses
@@ -201,8 +201,8 @@ Partial Public Class frmMain
             If f2.ShowDialogEx(Me) = DialogResult.OK Then
                 ' sys_Tracking is excluded from copying. The checklist index is the enum's offset
                 ' from Basin, so the list order must match the enum order.
-                For [Type] As clsProject.enumTableTypes = clsProject.enumTableTypes.Basin To clsProject.enumTableTypes.sys_Tracking - 1
-                    [imports]([Type]) = f2.lstTable.GetItemChecked([Type] - clsProject.enumTableTypes.Basin)
+                For [Type] As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking - 1
+                    [imports]([Type]) = f2.lstTable.GetItemChecked([Type] - clsProject.enumTableTypes.Stations)
                 Next
                 f2.Dispose()
             Else
@@ -229,7 +229,7 @@ Partial Public Class frmMain
 
             'Copy selected support table from the source project, to the current project
             With Project
-                For SupportTable As clsProject.enumTableTypes = clsProject.enumTableTypes.Basin To clsProject.enumTableTypes.sys_Tracking - 1
+                For SupportTable As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking - 1
                     If [imports](SupportTable) Then
                         StatusText.Text = $"Importing {SupportTable.ToString}..."
                         ' Tables are emptied only in No mode, and this happens before the copy is
@@ -238,7 +238,7 @@ Partial Public Class frmMain
                         ' The source and destination use the same table name. If the copy fails,
                         ' the table is created if it does not exist, so it is left in place even
                         ' if it is empty.
-                        If Not Await Project.CopyTableAsync(SupportTable.ToString, SupportTable.ToString, OtherProject, Replace, , , prog, Cancel.Token) Then
+                        If Not Await Project.CopyTableAsync(SupportTable.ToString, SupportTable.ToString, OtherProject, Replace, False, "", prog, Cancel.Token) Then
                             WarningMsg($"Unable to copy Support table {SupportTable.ToString} from {OtherProject.Name}")
                             'Create the table if we don't have it, effectively importing the empty table
                             SupportTableName = Await .CreateTableAsync(SupportTable)

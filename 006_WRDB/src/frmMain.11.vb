@@ -91,7 +91,7 @@ Partial Public Class frmMain
 
                                    fileNum += 1
                                    prog.Report(New clsProgress($"Extracting {Path.GetFileName(fileName)} from archive", True))
-                                   prog.Report(New clsProgress() With {.Status = clsProgress.enumStatus.Processing, .ProgressPercent = 100 * fileNum / theEntry.ZipFileIndex})
+                                   prog.Report(New clsProgress() With {.Pct = 100 * fileNum / theEntry.ZipFileIndex})
 
                                    Using streamWriter As FileStream = System.IO.File.Create(fileName)
 
@@ -141,7 +141,7 @@ Partial Public Class frmMain
 
             ' With a single station selected, MIN returns that station's ID. TestNull turns a
             ' database null into "".
-            Dim StationID As Object = Await Project.DB.ExecuteScalarAsync(String.Format("SELECT MIN(Dta.Station_ID) FROM {0} Dta", Project.FullTableName()))
+            Dim StationID As Object = Await Project.DB.ExecuteScalarAsync(String.Format("SELECT MIN(Dta.Station_ID) FROM {0} Dta", Project.FullTableName(clsProject.SelectedData)))
 
             Dim StationName As String = TestNull(StationID, "")
 
@@ -168,7 +168,7 @@ Partial Public Class frmMain
                 Await Project.UpdateOwnerFieldAsync(TableName)
 
                 Await SelectDataAsync($"SELECT Dta.* FROM {Project.FullTableName(TableName)} Dta WHERE Dta.PCode='{PCode.Replace("'", "''")}' AND Dta.CCode {CCodeSQL}",
-                                      clsApplicationSettings.enumSelectOption.All,
+                                      clsApplicationSettings.enumSelectOption.SelectAllCreate,
                                       prog,
                                       CT.Token)
 

@@ -15,7 +15,7 @@ Partial Public Class frmMain
             prog.Report(New clsProgress("Checking for invalid records"))
 
             Dim proj As clsProject = Project
-            If proj.DataCheckOption = clsProject.enumDataCheckOption.NoCheck Then Return True
+            If proj.DataCheckOption = clsProject.enumDataCheckOption.None Then Return True
 
             ' "1=1" keeps the WHERE clause valid when every record is checked.
             Dim WhereClause As String = IIf(CheckOnlyValidated, $"Dta.Validated={proj.DB.SQLLogical(True)}", "1=1")
@@ -116,7 +116,7 @@ WHERE
 
             Dim proj = Project
             ' Only the DuplicatesCheck option runs this check. Any other option skips it.
-            If proj.DataCheckOption <> clsProject.enumDataCheckOption.DuplicatesCheck Then Return True
+            If proj.DataCheckOption <> clsProject.enumDataCheckOption.Duplicates Then Return True
 
             '-- way faster than countrows on the entire view
             Dim SQLDuplicates As String =
@@ -156,7 +156,7 @@ WHERE EXISTS (
         prog.Report(New clsProgress("Checking for duplicates"))
 
         Dim proj = Project
-        If proj.DataCheckOption <> clsProject.enumDataCheckOption.DuplicatesCheck Then Return True
+        If proj.DataCheckOption <> clsProject.enumDataCheckOption.Duplicates Then Return True
 
         Dim SQLDuplicates As String =
             $"SELECT COUNT(*) 

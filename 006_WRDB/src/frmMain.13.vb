@@ -55,7 +55,7 @@ Partial Public Class frmMain
                         ' table is offered.
                         If Not IsSameSchema(Project, SourceProject) Then Return False
 
-                        Dim SelectTableForm As New frmOpen(SourceProject, False, prog, "", enumTableTypes.DataTable)
+                        Dim SelectTableForm As New frmOpen(SourceProject, False, prog, "", enumTableTypes.Working)
 
                         SelectTableForm.btnJournal.Visible = True
 
@@ -148,7 +148,7 @@ Partial Public Class frmMain
             Dim OutputFileName As String = CreateTempFile("Clipboard", ".txt")
 
             If Await ConfirmSelectionAsync() Then
-                If Await Project.ExportTableAsync(SelectedData, OutputFileName, $"SELECT * FROM {Project.FullTableName(enumTableTypes.WorkingTable)}", prog, cts.Token, True) Then
+                If Await Project.ExportTableAsync(SelectedData, OutputFileName, $"SELECT * FROM {Project.FullTableName(enumTableTypes.Selected)}", prog, cts.Token, True) Then
                     Clipboard.Clear()
 
                     Using SR As New StreamReader(OutputFileName, Encoding.UTF8)
@@ -184,7 +184,7 @@ Partial Public Class frmMain
                     If TypeOf kvp.Value Is frmBrowser Then
                         Dim Browser As frmBrowser = kvp.Value
 
-                        If Browser.TableType = enumTableTypes.WorkingTable Then
+                        If Browser.TableType = enumTableTypes.Working Then
                             RecordCount = Await Browser.GetRecordCountAsync()
                             Exit For
                         End If
@@ -203,7 +203,7 @@ Partial Public Class frmMain
             Else
                 Dim ExtraText As String = ""
 
-                If Project.GetTableType(TableName) = enumTableTypes.WorkingTable Then
+                If Project.GetTableType(TableName) = enumTableTypes.Working Then
                     MessageBox.Show($"The previous query selected a total of {RecordCount:N0} record(s).{ExtraText}".ToFmt(), "Display Record Count", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show($"The current browser's table ({TableName}) contains a total of {RecordCount:N0} record(s).{ExtraText}".ToFmt(), "Display Record Count", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -82,8 +82,8 @@ Partial Public Class frmMain
         mnuEditGrid.Checked = Not mnuEditGrid.Checked
 
         With ActiveBrowser
-            If mnuEditGrid.Checked AndAlso .ShowAllOwnerRecords AndAlso Not Project.IsLoggedIn AndAlso Not Project.IsMinUserRole(clsProject.enumRoles.ProgramManager) Then
-                Dim msg = String.Format("Because you are not logged in as Supervisor or have the {0} role, you do not have permission to edit displayed records that don't belong to you. Do you want to continue, editing only records that you own?", clsProject.enumRoles.ProgramManager)
+            If mnuEditGrid.Checked AndAlso .ShowAllOwnerRecords AndAlso Not Project.IsLoggedIn AndAlso Not Project.IsMinUserRole(clsProject.enumRoles.Executor) Then
+                Dim msg = String.Format("Because you are not logged in as Supervisor or have the {0} role, you do not have permission to edit displayed records that don't belong to you. Do you want to continue, editing only records that you own?", clsProject.enumRoles.Executor)
                 If WarningMsg(msg, "", Nothing, False, "WRDB Warning") = vbCancel Then
                     mnuEditGrid.Checked = False
                     Return False

@@ -41,7 +41,7 @@ Partial Public Class frmMain
 
             prog.Report(New clsProgress("Checking for unvalidated records"))
             cancel.CancelAfter(Project.DB.CommandTimeout * progMinUpdateTimeMS)
-            ct = Await proj.DB.ExecuteScalarAsync(String.Format("SELECT COUNT(*) FROM {0} Dta WHERE Dta.Validated<>{1} OR Dta.Validated IS NULL", Project.FullTableName(), proj.DB.SQLLogical(True)), cancel.Token)
+            ct = Await proj.DB.ExecuteScalarAsync(String.Format("SELECT COUNT(*) FROM {0} Dta WHERE Dta.Validated<>{1} OR Dta.Validated IS NULL", Project.FullTableName(clsProject.SelectedData), proj.DB.SQLLogical(True)), cancel.Token)
             prog.Report(Nothing)
             ' Finding nothing to validate is not treated as a failure, so True is returned
             ' after the message.
@@ -75,7 +75,7 @@ Partial Public Class frmMain
     MIN(Dta.Create_Update) AS MinUpdate, 
     MAX(Dta.Create_Update) as MaxUpdate 
 FROM 
-    {Project.FullTableName} Dta 
+    {Project.FullTableName(clsProject.SelectedData)} Dta 
 WHERE 
     Dta.Validated<>{proj.DB.SQLLogical(True)} OR Dta.Validated IS NULL
 GROUP BY 
@@ -94,7 +94,7 @@ GROUP BY
             Dim journal As String = $"Owners: {Owners}; Data Range: {dtMinDate:d}{DashSeparator}{dtMaxDate:d}; Entry Range: {dtMinCreateDate:d}{DashSeparator}{dtMaxCreateDate:d}"
             ' Only RecIDs in the current selection are updated in the active table. A return
             ' of -2 is treated as failure, and the cause is read from LastException.
-            Dim ret As Integer = Await proj.DB.ExecuteNonQueryAsync($"UPDATE {proj.FullTableName(ActiveTableName)} SET Validated={proj.DB.SQLLogical(True)} WHERE RecID IN (SELECT RecID FROM {Project.FullTableName()})", cancel.Token)
+            Dim ret As Integer = Await proj.DB.ExecuteNonQueryAsync($"UPDATE {proj.FullTableName(ActiveTableName)} SET Validated={proj.DB.SQLLogical(True)} WHERE RecID IN (SELECT RecID FROM {Project.FullTableName(clsProject.SelectedData)})", cancel.Token)
             If ret = -2 Then
                 WarningMsg($"Unable to validate records. The error message was: {proj.DB.LastException.Message}", "", Nothing, False, "WRDB Warning")
             Else

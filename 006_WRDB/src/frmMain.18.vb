@@ -26,10 +26,10 @@ Partial Public Class frmMain
 
             ' The array is sized so that it can be indexed directly by every table type up to
             ' tAgencyTable.
-            Dim importCount(clsProject.enumTableTypes.tAgencyTable) As Integer
+            Dim importCount(clsProject.enumTableTypes.Agencies) As Integer
 
             Dim recs As Integer = 0
-            For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.tStationTable To clsProject.enumTableTypes.tAgencyTable
+            For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Agencies
                 Dim sr As New StreamReader(Path.Combine(.TempPath.Path, tt.ToString & ".txt"), System.Text.Encoding.UTF8)
                 importCount(tt) = 0
                 Dim line As String = Await sr.ReadLineAsync
@@ -59,7 +59,7 @@ Partial Public Class frmMain
                                      "Import Support Records", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             If result = DialogResult.Cancel Then Return True
 
-            For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.tStationTable To clsProject.enumTableTypes.tAgencyTable
+            For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Agencies
                 ' Tables with no counted records are neither imported nor journalled.
                 If importCount(tt) > 0 Then
 
@@ -88,10 +88,10 @@ Partial Public Class frmMain
 
             With WRDBImport
 
-                For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.tStationTable To clsProject.enumTableTypes.tConvGroupTable
+                For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.ConvGrp
                     ' When not all support tables are wanted, the station and PCode lists are left
                     ' unset.
-                    If (AllSupportTables = False AndAlso (tt = clsProject.enumTableTypes.tStationTable OrElse tt = clsProject.enumTableTypes.tPCodeTable)) Then Continue For
+                    If (AllSupportTables = False AndAlso (tt = clsProject.enumTableTypes.Stations OrElse tt = clsProject.enumTableTypes.PCodes)) Then Continue For
                     ' Choose is 1-based, so the enum value of tt picks the argument at that
                     ' position; the two leading zeros fill positions 1 and 2.
                     Dim tn As clsWRDBImport.enumTables = Choose(tt, 0, 0,
@@ -112,7 +112,7 @@ Partial Public Class frmMain
                 Dim conn As DbConnection = project.DB.CreateConnection
                 Using conn
                     Await conn.OpenAsync()
-                    Using dbRead As DbDataReader = Await project.DB.ExecuteReaderAsync($"SELECT PCodes.PCode,PCodes.Min_Limit,PCodes.Max_Limit FROM {project.FullTableName(clsProject.enumTableTypes.tPCodeTable)} PCodes ORDER BY PCodes.PCode", conn)
+                    Using dbRead As DbDataReader = Await project.DB.ExecuteReaderAsync($"SELECT PCodes.PCode,PCodes.Min_Limit,PCodes.Max_Limit FROM {project.FullTableName(clsProject.enumTableTypes.PCodes)} PCodes ORDER BY PCodes.PCode", conn)
                         If dbRead IsNot Nothing Then
                             ' The token lets a cancellation stop the read between rows.
                             Do While Await dbRead.ReadAsync(cts.Token)

@@ -234,7 +234,7 @@ Partial Public Class frmMain
 
                     Case mnuSelectAllTbl.Name, tbSelectAllTbl.Name
 
-                        Await SelectDataAsync(SelectBuildQuery(clsApplicationSettings.enumSelectOption.All, ""), clsApplicationSettings.enumSelectOption.All, False, prog, CancelSource.Token)
+                        Await SelectDataAsync(SelectBuildQuery(clsApplicationSettings.enumSelectOption.SelectAllCreate, ""), clsApplicationSettings.enumSelectOption.SelectAllCreate, False, prog, CancelSource.Token)
 
                     Case mnuSelectDisplay.Name, tbSelectDisplay.Name
 
@@ -301,7 +301,7 @@ Partial Public Class frmMain
                     sql = sql.Replace($"<Data_Fields_{i}>", Project.DataFields(CStr(i))).ToFmt
 
                 Next
-                Return Await SelectDataAsync(sql, clsApplicationSettings.enumSelectOption.Requery, True, prog, CancellellationToken.Token)
+                Return Await SelectDataAsync(sql, clsApplicationSettings.enumSelectOption.SelectActiveCreate, True, prog, CancellellationToken.Token)
 
             End If
 

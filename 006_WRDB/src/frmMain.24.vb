@@ -21,7 +21,7 @@ Partial Public Class frmMain
                                         modWRDB.Project.DataFields(""),
                                         modWRDB.Project.FullTableName(ActiveTableName))
             ' None applies no station status filter.
-            Await SelectDataAsync(SelectString, Data.clsApplicationSettings.enumSelectOption.None,
+            Await SelectDataAsync(SelectString, Data.clsApplicationSettings.enumSelectOption.SelectAllCreate,
                                         SuppressConfirmation, prog, src.Token)
         End Using
         ' Reached only after the selection has finished; the result of SelectDataAsync is not used

@@ -104,7 +104,7 @@ Partial Public Class frmMain
                     Loop
 
                     ' Run the saved query.
-                    If Not Await SelectDataAsync(strSQL, clsApplicationSettings.enumSelectOption.Default, False, prog, cs.Token) Then Return False
+                    If Not Await SelectDataAsync(strSQL, clsApplicationSettings.enumSelectOption.SelectActiveCreate, False, prog, cs.Token) Then Return False
                     ' Stop after the first folder that has the file.
                     Exit For
 

@@ -31,37 +31,37 @@ Partial Public Class frmMain
           Case enumSavedItems.Import
             Prompt = "Enter the desired import name:"
             dlgTitle = "Create Saved Import"
-            AIType = clsAIAssistant.enumAIType.python
+            AIType = clsAIAssistant.enumAIType.Import
             Suffix = "py"
           Case enumSavedItems.Select
             Prompt = "Enter the desired SQL query name:"
             dlgTitle = "Create Saved SQL Query"
-            AIType = clsAIAssistant.enumAIType.sql
+            AIType = clsAIAssistant.enumAIType.SavedQuery
             Suffix = "sql"
           Case enumSavedItems.Report_SQL
             Prompt = "Enter the desired SQL report name:"
             dlgTitle = "Create Saved SQL Report"
-            AIType = clsAIAssistant.enumAIType.rptsql
+            AIType = clsAIAssistant.enumAIType.SQLReport
             Suffix = "rpt"
           Case enumSavedItems.Report_RB
             Prompt = "Enter the desired Report Builder report name:"
             dlgTitle = "Create Report Builder Report"
-            AIType = clsAIAssistant.enumAIType.rptbuilder
+            AIType = clsAIAssistant.enumAIType.ReportBuilder
             Suffix = "rdl"
           Case enumSavedItems.Report_Py
             Prompt = "Enter the desired Python report name:"
             dlgTitle = "Create Saved Python Report"
-            AIType = clsAIAssistant.enumAIType.rptpy
+            AIType = clsAIAssistant.enumAIType.PythonReport
             Suffix = "py"
           Case enumSavedItems.Graph
             Prompt = "Enter the desired Python graph name:"
             dlgTitle = "Create Saved Python Graph"
-            AIType = clsAIAssistant.enumAIType.graph
+            AIType = clsAIAssistant.enumAIType.PythonGraph
             Suffix = "py"
           Case enumSavedItems.Map
             Prompt = "Enter the desired Python map name:"
             dlgTitle = "Create Saved Python Map"
-            AIType = clsAIAssistant.enumAIType.map
+            AIType = clsAIAssistant.enumAIType.PythonMap
             Suffix = "py"
           Case enumSavedItems.Export
             Throw New NotSupportedException
@@ -117,7 +117,7 @@ Partial Public Class frmMain
               Case enumSavedItems.Select
                 ' A new query is built from the last SQL run. If none is stored there is nothing
                 ' to save, and the action ends.
-                Dim SQLString As String = ApplicationSettings.GetKey(enumKey.LastSQL, "")
+                Dim SQLString As String = ApplicationSettings.GetKey(enumKey.LastQuerySQL, "")
                 If SQLString = "" Then Return
                 ' Contains is case-sensitive, so the second argument is True only when an
                 ' uppercase UNION appears anywhere in the text.
@@ -314,43 +314,43 @@ Partial Public Class frmMain
       Case enumSavedItems.Select
         Suffix1 = "sql"
         ItemCat = "Queries"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.sql)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.sql)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.SavedQuery)
       Case enumSavedItems.Report_SQL
         Suffix1 = "rpt"
         ItemCat = "Reports"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.rptsql)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.rptsql)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.SQLReport)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.SQLReport)
       Case enumSavedItems.Export
         Suffix1 = "exp"
         ItemCat = "Exports"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.exp)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.exp)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.Export)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.Export)
       Case enumSavedItems.Report_RB
         Suffix1 = "rdl"
         ItemCat = "Report Builder Reports"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.rptbuilder)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.rptbuilder)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.ReportBuilder)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.ReportBuilder)
       Case enumSavedItems.Report_Py
         Suffix1 = "py"
         ItemCat = "Python Reports"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.rptpy)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.rptpy)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.PythonReport)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.PythonReport)
       Case enumSavedItems.Graph
         Suffix1 = "py"
         ItemCat = "Graphs"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.graph)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.graph)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.PythonGraph)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.PythonGraph)
       Case enumSavedItems.Map
         Suffix1 = "py"
         ItemCat = "Maps"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.map)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.map)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.PythonMap)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.PythonMap)
       Case enumSavedItems.Import
         Suffix1 = "py"
         ItemCat = "Imports"
-        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.python)
-        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.python)
+        ItemDir = Project.PrivateDir(clsAIAssistant.enumAIType.Import)
+        ItemDir2 = Project.SharedDir(clsAIAssistant.enumAIType.Import)
       Case enumSavedItems.Macro
         Suffix1 = "macro"
         ItemCat = "Macros"
@@ -479,7 +479,7 @@ Partial Public Class frmMain
                 Project.DB.DropView($"{clsProject.DataPrefix}{SelectedItem}")
                 Dim ViewScript As String = My.Computer.FileSystem.ReadAllText(TempFile)
                 Try
-                  Await Project.DB.ExecuteNonQueryAsync(ViewScript, Nothing)
+                  Await Project.DB.ExecuteNonQueryAsync(ViewScript)
                   EditComplete = False
                 Catch ex As Exception
                   ' OK reopens the same temp file, which still holds the text that failed, so the
@@ -507,7 +507,7 @@ Partial Public Class frmMain
           End Select
         Case enumSavedAction.Delete
           ' Each selected entry is cut at its first colon, the same way as a single selection.
-          For Each ListItem In uSelect.lstItems.SelectedItems  'For-each needed to process all selected entries
+          For Each ListItem As Object In uSelect.lstItems.SelectedItems  'For-each needed to process all selected entries
             Dim SelectedViewName As String = ListItem
             SelectedViewName = SelectedViewName.Split(":")(0)
             If ItemType = enumSavedItems.View Then

@@ -34,16 +34,16 @@ Partial Public Class frmMain
         frmInfoMsg.ShowInfoMsg("Save Query", "You are about to save this query so it can be reused at a later time." &
                           "\n\nBy default, single table queries from the current Working or Master table name will be replaced with the then-currently active table name when the saved query is run. If you want to prevent this substitution so that the table name does not change, edit the query using a text editor (or using Select | Saved Queries | Edit) and surround the table name with the pipe character (|)." &
                           "\n\nNote that WRDB can also embed parameters in your queries to make it more convenient to reuse them. For each named parameter you place into your query enclosed in brackets (e.g., WHERE PCode = '{Enter Desired Parameter Code}'), a prompt will appear when you rerun the query which allows you to specify the desired value at that time.")
-        Dim Path = TestNull(Project.PrivateDir(), WRDBPath)
+        Dim Path = TestNull(Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), WRDBPath)
 
         ' The private/shared choice is offered only when logged in and the two folders differ.
         ' Otherwise the private path is used without asking.
-        If Project.IsLoggedIn And Project.PrivateDir <> Project.SharedDir Then
-            Select Case frmSelectOption.SelectOption(Me, "Save Prior Query", "Because you have Supervisor privileges, you can choose whether to save this as a private or shared query.", "", $"Make this a private query (save in {TestNull(Project.PrivateDir, WRDBPath)}).", $"Make this a shared query (save in {Project.SharedDir}).")
+        If Project.IsLoggedIn And Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery) <> Project.SharedDir(clsAIAssistant.enumAIType.SavedQuery) Then
+            Select Case frmSelectOption.SelectOption(Me, "Save Prior Query", "Because you have Supervisor privileges, you can choose whether to save this as a private or shared query.", "", $"Make this a private query (save in {TestNull(Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), WRDBPath)}).", $"Make this a shared query (save in {Project.SharedDir(clsAIAssistant.enumAIType.SavedQuery)}).")
                 Case frmSelectOption.enumResult.Button1
-                    Path = TestNull(Project.PrivateDir, WRDBPath)
+                    Path = TestNull(Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), WRDBPath)
                 Case frmSelectOption.enumResult.Button2
-                    Path = TestNull(Project.SharedDir, WRDBPath)
+                    Path = TestNull(Project.SharedDir(clsAIAssistant.enumAIType.SavedQuery), WRDBPath)
                 ' Cancelling here returns False before any file dialog opens.
                 Case frmSelectOption.enumResult.Cancel
                     Return False
@@ -171,7 +171,7 @@ Partial Public Class frmMain
     Stations.{Field} as SumFld 
 FROM 
     Stations, 
-    {Project.FullTableName(clsProject.enumTableTypes.Data)} Dta 
+    {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta 
 WHERE 
     Stations.Station_ID=Dta.Station_ID 
     AND Stations.{Field} IS NOT NULL")
@@ -208,7 +208,7 @@ WHERE
                                    While sr.Read
                                        Fld = TestZeroNull(sr("Station_ID"))
                                        Dim sta As clsStation = clsStation.GetStation(Project, Fld)
-                                       cmd = Project.DB.GetCommand("StationResultList", StationAttrResults, Project.FullTableName(clsProject.enumTableTypes.Results) & " Results, " & StationFromWhere, clsProject.enumTableTypes.Stations, clsProject.enumTableTypes.Data)
+                                       cmd = Project.DB.GetCommand("StationResultList", StationAttrResults, Project.FullTableName(clsProject.enumTableTypes.Selected) & " Results, " & StationFromWhere, clsProject.enumTableTypes.Stations, clsProject.enumTableTypes.Data)
                                        cmd.Parameters("StationID").Value = Fld
                                        cmd.Parameters("Field").Value = ""
                                        cmd.Parameters("Value").Value = SumFld
@@ -292,7 +292,7 @@ WHERE
                 ' one.
                 cols = IIf(doSummary, Field & ",", "") & "PCode,Station ID,Station Name,#Exceed,#Obs,%Exceed,Mean,Median,GeoMean" & IIf(showDetails, ",Date & Time,LEW,Depth,LCode,Value,Units,CritType,MinCrit,MaxCrit", "")
                 rpt = "Parameter Excursion Report"
-            Case clsProject.enumReportLanguage.Espanol
+            Case clsProject.enumReportLanguage.Spanish
                 cols = IIf(doSummary, Field & ",", "") & "Parámetro,Estación,Nombre de la Estación,#Supere,#Obs,%Supere,Media,Mediana,GeoMedia" & IIf(showDetails, ",Fecia y Hora,LEW,Depth,LCode,Valir,Unidades,TipoCrit,CritMín,CritMáx", "")
                 rpt = "Parámetro de Informe Excursión"
         End Select

@@ -86,7 +86,7 @@ RestartReport:
                                                "    AND Stations.{3} IS NOT NULL " & vbCrLf &
                                                "ORDER BY " & vbCrLf &
                                                "    Stations.{4}",
-                                               sumFld, Project.FullTableName(enumTableTypes.eStations), Project.FullTableName(enumTableTypes.eData), sumFld, sumFld))
+                                               sumFld, Project.FullTableName(enumTableTypes.Stations), Project.FullTableName(enumTableTypes.Selected), sumFld, sumFld))
             Else
                 Project.DB.CreateDataTable(sumIDs, String.Format("SELECT DISTINCT " & vbCrLf &
                                                "    Dta.Station_ID as SumFld " & vbCrLf &
@@ -94,7 +94,7 @@ RestartReport:
                                                "    {0} Dta " & vbCrLf &
                                                "ORDER BY " & vbCrLf &
                                                "    Dta.Station_ID",
-                                               Project.FullTableName(enumTableTypes.eData)))
+                                               Project.FullTableName(enumTableTypes.Selected)))
             End If
 
             Dim ind As Integer = 0
@@ -129,7 +129,7 @@ RestartReport:
                                                    "    AND Stations.{5}='{6}' " & vbCrLf &
                                                    "ORDER BY " & vbCrLf &
                                                    "    Dta.PCode",
-                                                   sumFld, Project.SQLResultUnits(), Project.FullTableName(enumTableTypes.eData), Project.FullTableName(enumTableTypes.eStations), Project.FullTableName(enumTableTypes.ePCodes), sumFld, row("SumFld").ToString.Replace("'", "''")))
+                                                   sumFld, Project.SQLResultUnits(), Project.FullTableName(enumTableTypes.Selected), Project.FullTableName(enumTableTypes.Stations), Project.FullTableName(enumTableTypes.PCodes), sumFld, row("SumFld").ToString.Replace("'", "''")))
                 Else
                     ' The constant SumFld keeps the column set identical to the grouped query.
                     Project.DB.CreateDataTable(dt, String.Format("SELECT DISTINCT " & vbCrLf &
@@ -153,7 +153,7 @@ RestartReport:
                                                    "    AND Dta.Station_ID='{4}' " & vbCrLf &
                                                    "ORDER BY " & vbCrLf &
                                                    "    Dta.PCode",
-                                                   Project.SQLResultUnits(), Project.FullTableName(enumTableTypes.eData), Project.FullTableName(enumTableTypes.eStations), Project.FullTableName(enumTableTypes.ePCodes), row("SumFld").ToString.Replace("'", "''")))
+                                                   Project.SQLResultUnits(), Project.FullTableName(enumTableTypes.Selected), Project.FullTableName(enumTableTypes.Stations), Project.FullTableName(enumTableTypes.PCodes), row("SumFld").ToString.Replace("'", "''")))
                 End If
 
                 ' Rows with no applicable criteria keep IsExceedance null. The TestNull wrappers

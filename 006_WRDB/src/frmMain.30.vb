@@ -156,7 +156,7 @@ WHERE
     AND Dta.PCode = '{5}' 
 ORDER BY 
     Stations.{6}, 
-    Dta.Station_ID", SummaryField, Project.SQLResultUnits(), Project.FullTableName(clsProject.enumTableTypes.Data), Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.PCodes), PCode.Replace("'", "''"), SummaryField)
+    Dta.Station_ID", SummaryField, Project.SQLResultUnits(), Project.FullTableName(clsProject.enumTableTypes.Selected), Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.PCodes), PCode.Replace("'", "''"), SummaryField)
 
                 ' A failed query abandons the whole report, while a PCode with no rows is just
                 ' skipped.
@@ -213,7 +213,7 @@ FROM
 WHERE 
     Dta.Station_ID=Stations.Station_ID 
     AND Dta.PCode='{3}'",
-                                SummaryField, Project.FullTableName(clsProject.enumTableTypes.Data), Project.FullTableName(clsProject.enumTableTypes.Stations), PCode.Replace("'", "''"))), Task(Of List(Of Object())))
+                                SummaryField, Project.FullTableName(clsProject.enumTableTypes.Selected), Project.FullTableName(clsProject.enumTableTypes.Stations), PCode.Replace("'", "''"))), Task(Of List(Of Object())))
 
                 ' The query is DISTINCT on summary and station, so each list holds a station once
                 ' and its Count is the station count.

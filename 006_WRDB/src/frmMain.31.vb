@@ -81,8 +81,8 @@ Partial Public Class frmMain
                 End If
                 MinResult = Min(MinResult, Value)
                 MaxResult = Max(MaxResult, Value)
-                FirstDate = Min(FirstDate, TestNull(dr.Item("Date_Time"), Date.MinValue))
-                LastDate = Max(LastDate, TestNull(dr.Item("Date_Time"), Date.MaxValue))
+                FirstDate = Min(FirstDate, CDate(TestNull(dr.Item("Date_Time"), Date.MinValue)))
+                LastDate = Max(LastDate, CDate(TestNull(dr.Item("Date_Time"), Date.MaxValue)))
                 AllResults.Add(Value)
                 If HasCriteria Then
                     If MinCriteria <> Double.MinValue Then
@@ -195,7 +195,7 @@ Partial Public Class frmMain
         For i = 1 To total
             ' Choose is 1-based, so the private folder is searched before the shared one. The
             ' extension is always replaced with .rpt.
-            Dim RptDir As String = Path.Combine(Choose(i, Project.PrivateDir(clsAIAssistant.enumAIType.enum_report), Project.SharedDir(clsAIAssistant.enumAIType.enum_report)), Path.ChangeExtension(ReportName, ".rpt"))
+            Dim RptDir As String = Path.Combine(Choose(i, Project.PrivateDir(clsAIAssistant.enumAIType.SQLReport), Project.SharedDir(clsAIAssistant.enumAIType.SQLReport)), Path.ChangeExtension(ReportName, ".rpt"))
             If My.Computer.FileSystem.FileExists(RptDir) Then
                 Dim rpt As String = My.Computer.FileSystem.ReadAllText(RptDir)
                 Dim success As Boolean = Await ShowReportAsync(enumReportType.SavedReport, False, ReportName, rpt, prog)

@@ -46,7 +46,7 @@ Partial Public Class frmMain
            If Not Await ConfirmSelectionAsync() Then Return False
 
            Dim graph As New Graph.clsGraph
-           Dim TemplateFileName = ApplicationSettings.GetKey(modSettings.enumKey.DefaultGraphTemplate)
+           Dim TemplateFileName = ApplicationSettings.GetKey(modSettings.enumKey.DefaultGraphTemplate, "")
 
 
            Await graph.ShowGraph(modWRDB.Project.Name, modWRDB.Project.FullTableName(clsProject.SelectedData), GraphType, BypassManageSeries, TemplateFileName)

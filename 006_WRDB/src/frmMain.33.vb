@@ -87,7 +87,7 @@ Partial Public Class frmMain
                     If Not ExportAllRecords Then ExportTable = clsProject.SelectedData Else ExportTable = TableName
 
                     Dim sql As String = ""
-                    If Project.GetTableType(ExportTable) = clsProject.enumTableTypes.Result Then
+                    If Project.GetTableType(ExportTable) = clsProject.enumTableTypes.Working Then
                         'WRDB Isn't set up to handle duplicate records (meaning records with both the same Station_ID and Date_Time).
                         'So that we don't have to wait for aggregate functions, we just need to grab one record from the list.
                         'A simple solution is to order by Station_ID, Date_Time and Result and just grab the first record.
@@ -97,7 +97,7 @@ Partial Public Class frmMain
                         Dim tmpCols As String = ""
                         ' Result tables get an explicit column list from the Results template,
                         ' each prefixed with the Dta alias, instead of SELECT *.
-                        For Each col As DataColumn In Project.GetTableTemplate(clsProject.enumTableTypes.Results).Columns
+                        For Each col As DataColumn In Project.GetTableTemplate(clsProject.enumTableTypes.Working).Columns
                             tmpCols &= IIf(tmpCols = "", "", ", ") & $"Dta.{col.ColumnName}"
                         Next
                         sql = $"SELECT {tmpCols} FROM {Project.FullTableName(ExportTable)} Dta"
@@ -433,7 +433,7 @@ ORDER BY
                                         For i As Integer = 0 To .Columns.Count - 1
                                             ' The header is tab-separated column names: Date-Time,
                                             ' Station_ID, then each PCode.
-                                            Await sw.WriteAsync(IIf(i = 0, "", vbTab) & .Columns(i).ColumnName, Cache.Token)
+                                            Await sw.WriteAsync(IIf(i = 0, "", vbTab) & .Columns(i).ColumnName)
                                         Next
                                         Await sw.WriteLineAsync()
                                         For Each dr As DataRow In dtaSum.Rows
@@ -442,9 +442,9 @@ ORDER BY
                                                     Case 0
                                                         ' Dates are written as MM/dd/yyyy HH:mm, so seconds
                                                         ' are dropped.
-                                                        Await sw.WriteAsync(CDate(dr(i)).ToString("MM/dd/yyyy HH:mm"), Cache.Token)
+                                                        Await sw.WriteAsync(CDate(dr(i)).ToString("MM/dd/yyyy HH:mm"))
                                                     Case 1
-                                                        Await sw.WriteAsync(vbTab & TestNull(dr(i), ""), Cache.Token)
+                                                        Await sw.WriteAsync(vbTab & TestNull(dr(i), ""))
                                                     Case Else
                                                         ' A missing value is written as an empty field.
                                                         ' Numbers are written with five decimals, so 3.2
@@ -454,7 +454,7 @@ ORDER BY
                                                             Dim dblVal As Double = Val(strVal)
                                                             strVal = dblVal.ToString("0.00000")
                                                         End If
-                                                        Await sw.WriteAsync(vbTab & strVal, Cache.Token)
+                                                        Await sw.WriteAsync(vbTab & strVal)
                                                 End Select
                                             Next
                                             Await sw.WriteLineAsync()

@@ -30,7 +30,7 @@ Partial Public Class frmMain
     Private Async Sub mnuSaveProject_Click(sender As Object, e As EventArgs) Handles mnuSaveProject.Click
         If Await Me.ConfirmSelectionAsync Then
             ' If no query has been run, this placeholder text is shown instead of a query.
-            Dim lcSQL As Object = FormatSQL(ApplicationSettings.GetKey(enumKey.sLastSelectSQL, "No Prior SQL String!"), True)
+            Dim lcSQL As Object = FormatSQL(ApplicationSettings.GetKey(enumKey.LastQuerySQL, "No Prior SQL String!"), True)
             Dim liRecordCount = Await ActiveBrowser.GetSelectedRecordCountAsync()
             frmInfoMsg.ShowInfoMsg("Save to Project", String.Format("The most recent query criteria were:\n\n{0}\n\nwhich resulted in the selection of {1:N0} records.\n\n" &
                                    "These records will be sent to a different project and appended to an existing Working table (or you can create a new table) using the " &
@@ -65,7 +65,7 @@ Partial Public Class frmMain
                     End Try
 
                     lcTableName = ActiveTableName()
-                    Dim loOpenProject As New frmOpen(OtherProject, False, prog, lcTableName, clsProject.enumTableTypes.tblSelect)
+                    Dim loOpenProject As New frmOpen(OtherProject, False, prog, lcTableName, clsProject.enumTableTypes.Working)
                     If loOpenProject.ShowDialogEx(Me) = DialogResult.Cancel Or loOpenProject.SelectedTables.Count = 0 Then Return
                     lcTableName = loOpenProject.SelectedTables(0)
                     If Not Await Me.CheckDataTableSchemaAsync(lcTableName, OtherProject, prog) Then Return
@@ -84,7 +84,7 @@ Partial Public Class frmMain
                             Return
                         End If
 
-                        For lnSupptTable = clsProject.enumTableTypes.tblSupportType To clsProject.enumTableTypes.tblSupportLast
+                        For lnSupptTable = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
                             Dim lcKey As String
                             ' Choose is 1-based, so the position of each entry must match the enum
                             ' value of its support table. A blank entry means that table is not
@@ -96,7 +96,7 @@ Partial Public Class frmMain
                             StatusText.Text = $"Importing {lnSupptTable.ToString}..."
                             If lcKey = "" Then Continue For
                             Dim lcWhere As String = ""
-                            If lnSupptTable = clsProject.enumTableTypes.tblSupportFields Then
+                            If lnSupptTable = clsProject.enumTableTypes.Validation Then
                                 ' Support-field rows hold valid values for more than one field, so
                                 ' only the SCode and LCode rows actually used by the selected data
                                 ' are copied.

@@ -172,7 +172,7 @@ criteria group to identify where the criteria came from
     WHEN Stations.EcoRegion     = Criteria.EcoRegion     THEN Criteria.CritGroup
     WHEN Stations.PlanRegion    = Criteria.PlanRegion    THEN Criteria.CritGroup
     WHEN dta.PCode IS NULL THEN NULL
-/*    ELSE {proj.DB.SQLCastAs("'PCODE TABLE'", clsDB.enumCastType.ansiStr60, 60)}*/ --doesn't always work with Oracle 
+/*    ELSE {proj.DB.SQLCastAs("'PCODE TABLE'", clsDB.enumCastType.String_, 60)}*/ --doesn't always work with Oracle 
     ELSE {proj.DB.SQLLiteral("PCODE TABLE")}
 END AS CritGroup
 /*
@@ -230,7 +230,7 @@ FROM ({data_flds}) dta
         ' The description sits between AS and the SELECT, so it becomes part of the CREATE VIEW
         ' text.
         sql = $"CREATE VIEW {proj.DB.AddBrackets(view_name)} AS \n\n{desc}\n{sql}".ToFmt()
-        Await proj.DB.ExecuteNonQueryAsync(sql, Nothing)
+        Await proj.DB.ExecuteNonQueryAsync(sql)
     End Sub
 
 End Class

@@ -26,7 +26,7 @@ Partial Public Class frmMain
             ' Stops with "" unless the user confirms the current selection.
             If Not Await ConfirmSelectionAsync() Then Return ""
 
-            Dim SQL As Object = FormatSQL(ApplicationSettings.GetKey(enumKey.PreviousSQL, "No Prior SQL String!"), True)
+            Dim SQL As Object = FormatSQL(ApplicationSettings.GetKey(enumKey.LastQuerySQL, "No Prior SQL String!"), True)
             ' Shows the last stored query (or a placeholder if none is stored) and the selected
             ' record count before asking for the target table.
             frmInfoMsg.ShowInfoMsg("Save to Table", ToFmt($"The most recent query criteria were:\n\n{SQL}\n\nwhich resulted in the selection of {Await ActiveBrowser.GetSelectedRecordCountAsync:N0} records.\n\nThese records will be appended to an existing table (or you can create a new table) using the following selection form."))
@@ -37,7 +37,7 @@ Partial Public Class frmMain
 
             ' Open a form to select a table and populate the NewTableName field
             NewTableName = ""
-            Dim FO As New frmOpen(Project, False, prog, NewTableName, clsProject.enumTableTypes.DataTable)
+            Dim FO As New frmOpen(Project, False, prog, NewTableName, clsProject.enumTableTypes.Working)
             ' Cancelling the dialog or choosing no table ends the save.
             If FO.ShowDialogEx(Me) = DialogResult.Cancel Or FO.SelectedTables.Count = 0 Then Return ""
 
@@ -65,13 +65,13 @@ Partial Public Class frmMain
 
             ' The selected records of the active table are written to the temporary file, then
             ' read back into the target table.
-            If Not Await Project.ExportTableAsync(clsProject.SelectedData, tmpFile, $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.None)}", prog, CTS.Token, False) Then Return ""
+            If Not Await Project.ExportTableAsync(clsProject.SelectedData, tmpFile, $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)}", prog, CTS.Token, False) Then Return ""
 
             If Not Await Project.ImportTableAsync(NewTableName, tmpFile, True, True, prog, CTS.Token) Then Return ""
 
             ' The target's tracking record gets its new total row count, which includes any rows
             ' it held before the append.
-            Project.UpdateTrackingRecord(NewTableName, Await Project.DB.GetRecordCountAsync(NewTableName, Nothing), True, Integer.MinValue)
+            Project.UpdateTrackingRecord(NewTableName, Await Project.DB.GetRecordCountAsync(NewTableName), True, Integer.MinValue)
 
             Dim LName As String = ""
             ' Open the target table in a browser
@@ -194,11 +194,11 @@ Partial Public Class frmMain
             If .BypassSchemaChecks Then Return True
 
             ' This schema check only applies to data tables
-            If .GetTableType(TableName) > clsProject.enumTableTypes.TempQueryTable AndAlso .GetTableType(TableName) <> clsProject.enumTableTypes.BackupTable Then Return True
+            If Not .IsDataTable(TableName) Then Return True
 
             ' A matching version number passes without comparing fields. A mismatched number still
             ' passes if the fields match the template for the project's version.
-            If .SchemaVersion = .GetSchemaVersion(TableName, clsProject.enumTableTypes.Any) Then Return True
+            If .SchemaVersion = .GetSchemaVersion(TableName, clsProject.enumTableTypes.Othr_) Then Return True
             ' If the version number is appropriate then we are done...
             Dim ErrMsg As String = ""
             ' Does the table FIELDS match the template?
@@ -206,7 +206,7 @@ Partial Public Class frmMain
 
             ' Only a field mismatch reaches this warning. The False result makes SaveTable abandon
             ' the copy.
-            WarningMsg($"The structure of table {TableName} ({ .GetSchemaVersion(TableName, clsProject.enumTableTypes.Any)}) is not consistent with this Project's WRDB schema version ({ .SchemaVersion.ToFmt}) for data tables. Error message: {ErrMsg}\n\nUse the Database Explorer to change the schema versions of individual tables so they are consistent.", "", Nothing, False, "WRDB Warning")
+            WarningMsg($"The structure of table {TableName} ({ .GetSchemaVersion(TableName, clsProject.enumTableTypes.Othr_)}) is not consistent with this Project's WRDB schema version ({ .SchemaVersion.ToFmt}) for data tables. Error message: {ErrMsg}\n\nUse the Database Explorer to change the schema versions of individual tables so they are consistent.", "", Nothing, False, "WRDB Warning")
             Return False
         End With
 

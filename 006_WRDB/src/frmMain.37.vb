@@ -94,12 +94,12 @@ Partial Public Class frmMain
 
         Dim allFinished As Boolean = False
         For Each SupportTable As Data.clsProject.enumTableTypes In [Enum].GetValues(GetType(Data.clsProject.enumTableTypes))
-            ' Support tables are the enum values from Constituents through Parameters inclusive,
+            ' Support tables are the enum values from Stations through Tracking inclusive,
             ' so this relies on the enum's declared order.
-            If SupportTable >= Data.clsProject.enumTableTypes.Constituents AndAlso SupportTable <= Data.clsProject.enumTableTypes.Parameters Then
-                ' Progress is the offset from Constituents out of 16; Constituents itself reports
+            If SupportTable >= Data.clsProject.enumTableTypes.Stations AndAlso SupportTable <= Data.clsProject.enumTableTypes.Tracking Then
+                ' Progress is the offset from Stations out of 16; Stations itself reports
                 ' 0.
-                prog.Report(New Data.clsProgress($"Checking Support table structures...", SupportTable - Data.clsProject.enumTableTypes.Constituents, 16, True))
+                prog.Report(New Data.clsProgress($"Checking Support table structures...", SupportTable - Data.clsProject.enumTableTypes.Stations, 16, True))
                 allFinished = allFinished Or Not Await Project.TableExistsAsync(SupportTable, "") OrElse Not Await CheckTableSchema(SupportTable.ToString(), prog)
             End If
         Next
@@ -108,7 +108,7 @@ Partial Public Class frmMain
 
         If (Not allFinished) Then
             Dim Tasks As List(Of Task(Of Boolean)) = (From SupportTable As Data.clsProject.enumTableTypes In [Enum].GetValues(GetType(Data.clsProject.enumTableTypes))
-                                                      Where SupportTable >= Data.clsProject.enumTableTypes.Constituents AndAlso SupportTable <= Data.clsProject.enumTableTypes.Parameters
+                                                      Where SupportTable >= Data.clsProject.enumTableTypes.Stations AndAlso SupportTable <= Data.clsProject.enumTableTypes.Tracking
                                                       Select CheckTableSchema(SupportTable.ToString(), prog)).ToList()
             For Each checked As Boolean In Await Task.WhenAll(Tasks)
                 If Not checked Then Return False

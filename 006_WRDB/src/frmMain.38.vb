@@ -29,12 +29,12 @@ Partial Public Class frmMain
             Dim ListOfMissingSupportTables As New List(Of String)
 
             Dim p As clsProject = Project
-            ' Holds 17 names (indices 0 to 16). The loop below writes index i - MidValueMin, so
-            ' the range MidValueMin..Top_Unassigned must not span more than 17 values, or the
+            ' Holds 17 names (indices 0 to 16). The loop below writes index i - Stations, so
+            ' the range Stations..Settings must not span more than 17 values, or the
             ' assignment throws IndexOutOfRangeException.
             Dim aTableTypes(19 - 3) As String ' Sized to the difference between our Show Mid and Top Valued enumerations
-            For i As clsProject.enumTableTypes = clsProject.enumTableTypes.MidValueMin To clsProject.enumTableTypes.Top_Unassigned
-                aTableTypes(i - clsProject.enumTableTypes.MidValueMin) = i.ToString
+            For i As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Settings
+                aTableTypes(i - clsProject.enumTableTypes.Stations) = i.ToString
             Next
             'Create list of none found
             If Not Await p.DB.TableViewExistsAsync(aTableTypes) Then
@@ -47,7 +47,7 @@ Partial Public Class frmMain
             If NotifyUser Then
                 ' The per-table checks run only when the batch check fails, so a complete database
                 ' costs one round trip.
-                For i As clsProject.enumTableTypes = clsProject.enumTableTypes.MidValueMin To clsProject.enumTableTypes.Top_Unassigned
+                For i As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Settings
                     If Not Await p.DB.TableViewExistsAsync(i.ToString) Then
                         NotifyUser = True
                         ListOfMissingSupportTables.Add(i.ToString)
@@ -61,10 +61,10 @@ Partial Public Class frmMain
                     If Not Await SupervisorEnabled() Then Return False
 
                     'Update the table info templates in case the database pre-existed
-                    If Project.SchemaVersion = clsProject.enumSchemaVersion.Undefined OrElse p.GetTableListAll.Count = 0 Then
+                    If Project.SchemaVersion = clsProject.enumSchemaVersion.Unknown OrElse p.GetTableListAll.Count = 0 Then
                         Project.SchemaVersion = SelectSchemaVersion()
                         Project.SavePreferences()
-                        If Project.SchemaVersion = clsProject.enumSchemaVersion.Undefined Then Return False
+                        If Project.SchemaVersion = clsProject.enumSchemaVersion.Unknown Then Return False
                     End If
 
                     ' Every exit path re-enables the form in Finally, including the returns before
@@ -85,7 +85,7 @@ Partial Public Class frmMain
                     End If
 
                     If JournalCreated AndAlso InstrCreated Then
-                        Dim CreateStr As String = Await p.CreateTableAsync(clsProject.enumTableTypes.Journal, "", clsProject.enumSchemaVersion.Undefined, "")
+                        Dim CreateStr As String = Await p.CreateTableAsync(clsProject.enumTableTypes.Journal, "", clsProject.enumSchemaVersion.Unknown, "")
                         ' An empty string from CreateTableAsync means the table was not created.
                         If CreateStr = "" Then
                             WarningMsg("The following Support tables needed to be created\n\nJournal\n\nHowever WRDB was unable to create one or more required Support tables. " & IIf(p.HasTablePermissions(), "", "You do not have adequate database permissions to create new tables. ") & "Please correct this problem before continuing.", "", Nothing, False, "WRDB Warning")

@@ -18,7 +18,7 @@ Partial Public Class frmMain
         For i = 1 To 2
             Dim Script As String = Path.Combine(Choose(i, Project.PrivateDir(savedDir), Project.SharedDir(savedDir)), Path.ChangeExtension(ScriptName, "py"))
             If File.Exists(Script) Then
-                If savedDir = clsAIAssistant.enumAIType.DatabaseToTable Then
+                If savedDir = clsAIAssistant.enumAIType.Import Then
                     ' The control file has to be written before the script runs, because the
                     ' script reads it.
                     Call New clsAIAssistant(savedDir, Project, ActiveTableName(), Script).SaveControlFile(Project, ActiveTableName())
@@ -38,7 +38,7 @@ Partial Public Class frmMain
                     Dim tblName As String = clsAIAssistant.ExtractTableNameFromMarkdown(File.ReadAllText(Markdown))
                     ' Splitting on NewLine keeps the empty piece after a final line break:
                     ' "a\r\nb\r\nc\r\n" gives 4 pieces, so the count is 2.
-                    Dim lineCount As Integer = (Await File.ReadAllTextAsync(SavedFile, Threading.CancellationToken.None)).Split(Environment.NewLine, StringSplitOptions.None).Count - 2
+                    Dim lineCount As Integer = File.ReadAllText(SavedFile).Split({Environment.NewLine}, StringSplitOptions.None).Count - 2
                     If Await Project.ImportTableAsync(tblName, SavedFile, True, True, MainForm.prog, Threading.CancellationToken.None) Then
                         WarningMsg($"A total of {lineCount:N0} records were acquired and imported to {tblName}.")
                         Return True
@@ -63,14 +63,14 @@ Partial Public Class frmMain
         ' Maps and reports need the selection confirmed first, but imports run without that check.
         If Await MainForm.ConfirmSelectionAsync() Then
             Dim MapName As String = CType(sender, ToolStripMenuItem).Text
-            Await SavedPyClicked(MapName, clsAIAssistant.enumAIType.Mapping)
+            Await SavedPyClicked(MapName, clsAIAssistant.enumAIType.PythonMap)
         End If
     End Sub
 
     Private Async Sub SavedPyReportClicked(sender As Object, e As EventArgs)
         If Await MainForm.ConfirmSelectionAsync() Then
             Dim ReportName As String = CType(sender, ToolStripMenuItem).Text
-            Await SavedPyClicked(ReportName, clsAIAssistant.enumAIType.PyReport)
+            Await SavedPyClicked(ReportName, clsAIAssistant.enumAIType.PythonReport)
         End If
     End Sub
 
@@ -85,7 +85,7 @@ Partial Public Class frmMain
         Dim isExport As Boolean = MenuItem.OwnerItem Is Me.mnuExportSaved
         Dim ReportName As String = MenuItem.Text
         For i = 1 To 2
-            Dim ReportFile As String = Path.Combine(Choose(i, Project.PrivateDir(clsAIAssistant.enumAIType.Others), Project.SharedDir(clsAIAssistant.enumAIType.Others)), Path.ChangeExtension(ReportName, IIf(isExport, ".exp", ".rpt")))
+            Dim ReportFile As String = Path.Combine(Choose(i, Project.PrivateDir(IIf(isExport, clsAIAssistant.enumAIType.Export, clsAIAssistant.enumAIType.SQLReport)), Project.SharedDir(IIf(isExport, clsAIAssistant.enumAIType.Export, clsAIAssistant.enumAIType.SQLReport))), Path.ChangeExtension(ReportName, IIf(isExport, ".exp", ".rpt")))
             If My.Computer.FileSystem.FileExists(ReportFile) Then
                 Dim ReportText As String = My.Computer.FileSystem.ReadAllText(ReportFile)
                 If isExport Then
@@ -100,7 +100,7 @@ Partial Public Class frmMain
 
     Private Async Sub SavedImportClicked(sender As Object, e As EventArgs)
         Dim ImportName As String = CType(sender, ToolStripMenuItem).Text
-        Await SavedPyClicked(ImportName, clsAIAssistant.enumAIType.DatabaseToTable)
+        Await SavedPyClicked(ImportName, clsAIAssistant.enumAIType.Import)
     End Sub
 
     Private Async Sub SavedSelectClicked(sender As Object, e As EventArgs)

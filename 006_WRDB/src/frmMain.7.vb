@@ -217,7 +217,7 @@ Skip:
                         For Each tablename In tablenames
                             ' Only views get a .sql script here; each view's data is also exported
                             ' as .txt.
-                            If ExportPrj.GetTableType(tablename) <> clsProject.enumTableTypes.View Then Continue For
+                            If Not (Await ExportPrj.DB.GetViewListAsync).Contains(tablename, System.StringComparer.OrdinalIgnoreCase) Then Continue For
                             ExportPrj.CreateTableScript(tablename, Path.Combine(ExportPath.Path, $"{tablename}.sql"))
                             If Not Await ExportPrj.ExportTableAsync(tablename, Path.Combine(ExportPath.Path, $"{tablename}.txt"), "",
                                                                     prog, CancellationTokenSourceEx.Token, False) Then

@@ -60,8 +60,8 @@ Partial Public Class frmMain
                 ProjectOld = Project
                 Dim lstTables As List(Of String) = Await OtherProject.DB.GetTableListAsync()
                 For i As Integer = 0 To lstTables.Count - 1
-                    ' Views are skipped based on their type in the target project, not the source.
-                    If ProjectOld.GetTableType(lstTables(i)) = clsProject.enumTableTypes.Views Then Continue For
+                    ' Views are skipped by the views of the target project, not the source.
+                    If (Await ProjectOld.DB.GetViewListAsync).Contains(lstTables(i), System.StringComparer.OrdinalIgnoreCase) Then Continue For
 
                     progAll.Report(New clsProgress($"Copying from {sProject};", i, lstTables.Count - 1 <> 0))
                     prog.Report(New clsProgress("Importing " & lstTables(i), CLng(i), CLng(lstTables.Count), True))

@@ -273,11 +273,11 @@ Partial Public Class frmMain
 
                                 ElseIf CurrentProject.IsOtherTable(TableName) Then
                                     ' Restore .sql if it exists
-                                    Dim sqlFile = File.Replace(".txt", ".sql", StringComparison.InvariantCultureIgnoreCase)
+                                    Dim sqlFile = System.Text.RegularExpressions.Regex.Replace(File, "\.txt", ".sql", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                                     If My.Computer.FileSystem.FileExists(sqlFile) Then
                                         Dim sqlContent As String = My.Computer.FileSystem.ReadAllText(sqlFile)
                                         Select Case CurrentProject.DB.DatabaseType
-                                            Case Data.clsDB.enumDBType.Oracle, Data.clsDB.enumDBType.OpenAccess
+                                            Case Data.clsDB.enumDBType.Oracle
                                                 'Do nothing
                                             Case Else
                                                 sqlContent = sqlContent.Replace("[dbo].", "")
@@ -309,7 +309,7 @@ Partial Public Class frmMain
                                 Await modWRDB.Project.SynchTrackingRecordsAsync()
                                 prog.Report(Nothing)
                             Catch ex As Exception
-                                WarningMsg(ex.Message, ex)
+                                WarningMsg(ex.Message, , ex)
                             End Try
 
                     End Select

@@ -119,7 +119,7 @@ Partial Public Class frmMain
     Dta.Date_Time,
     Dta.Result 
 FROM 
-    {Project.FullTableName(clsProject.enumTableTypes.Data)} Dta 
+    {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta 
 WHERE 
     Dta.Station_ID='{StationID.Replace("'", "''")}' 
     AND Dta.PCode='{PCode.Replace("'", "''")}' 
@@ -211,7 +211,7 @@ ORDER BY
                 delSQL1 = sr.Substring(sr.ToUpper.IndexOf(" WHERE "))
             End If
 
-            If Not Project.IsLoggedIn AndAlso Not Project.IsMinUserRole(clsProject.enumRoles.GroupAdmin) Then
+            If Not Project.IsLoggedIn AndAlso Not Project.IsMinUserRole(clsProject.enumRoles.Supervisor) Then
                 ' The owner filter joins with WHERE or AND depending on whether a restriction
                 ' clause already exists.
                 delSQL1 &= $" {IIf(delSQL1 = "", "WHERE", "AND")} Owner ='{ApplicationSettings.UserName.Replace("'", "''")}'"

@@ -357,4 +357,52 @@ Module modWRDB
         End If
         Return True
     End Function
+
+    ''' <summary>Shows an error through the error form (text, exception and project as frmError.ErrorMsg takes them).</summary>
+    Friend Sub ErrorMsg(Optional ErrorText As String = "", Optional ex As Exception = Nothing, Optional Project As clsProject = Nothing)
+        Controls.frmError.ErrorMsg(ErrorText, ex, Project)
+    End Sub
+
+    ''' <summary>A table name the open project's database accepts.</summary>
+    Friend Function GetValidTableName(TableName As String) As String
+        Return Project.DB.SQLGetValidTableName(TableName.Trim)
+    End Function
+
+    ''' <summary>
+    ''' The first prompt of a saved query: the text between the first pair of braces, e.g. "Station" for
+    ''' "WHERE Station_ID='{Station}'"; "" when none is left.
+    ''' </summary>
+    Friend Function GetSQLPrompt(SQL As String) As String
+        Dim m = System.Text.RegularExpressions.Regex.Match(If(SQL, ""), "\{([^{}]+)\}")
+        Return If(m.Success, m.Groups(1).Value, "")
+    End Function
+
+    ''' <summary>The first comment (-- or /* */) of a saved SQL item, given as its text or as the file holding it.</summary>
+    Friend Function SQLGetComment(SQLOrFile As String) As String
+        Dim sql As String = If(SQLOrFile, "")
+        If sql.IndexOfAny(IO.Path.GetInvalidPathChars) = -1 AndAlso IO.File.Exists(sql) Then sql = IO.File.ReadAllText(sql)
+        Dim m = System.Text.RegularExpressions.Regex.Match(sql, "--(.*)|/\*(.*?)\*/", System.Text.RegularExpressions.RegexOptions.Singleline)
+        If Not m.Success Then Return ""
+        Return If(m.Groups(1).Success, m.Groups(1).Value, m.Groups(2).Value).Trim
+    End Function
+
+    ''' <summary>The first # comment of a saved Python script.</summary>
+    Friend Function PythonGetComment(FileName As String) As String
+        If Not IO.File.Exists(FileName) Then Return ""
+        For Each line As String In IO.File.ReadLines(FileName)
+            If line.TrimStart.StartsWith("#") AndAlso Not line.TrimStart.StartsWith("#!") Then Return line.TrimStart.TrimStart("#"c).Trim
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>Turns the \n and \t written in a form's tooltips, help strings, labels and text boxes into line breaks and tabs.</summary>
+    Friend Sub ReplaceTooltipAndHelpText(CtlParent As Control, Tool As ToolTip, Help As HelpProvider)
+        For Each Ctl As Control In CtlParent.Controls
+            If Tool IsNot Nothing Then Tool.SetToolTip(Ctl, Tool.GetToolTip(Ctl).Replace("\n", Environment.NewLine).Replace("\t", vbTab))
+            If TypeOf Ctl Is Label OrElse TypeOf Ctl Is TextBox Then Ctl.Text = Ctl.Text.Replace("\n", Environment.NewLine)
+            Dim h As String = Help?.GetHelpString(Ctl)
+            If h IsNot Nothing Then Help.SetHelpString(Ctl, h.Replace("\n", Environment.NewLine).Replace("\t", vbTab))
+            ReplaceTooltipAndHelpText(Ctl, Tool, Help)
+        Next
+    End Sub
 End Module

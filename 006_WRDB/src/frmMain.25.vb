@@ -13,7 +13,7 @@ Partial Public Class frmMain
 
         ' Return to the primary database view.
         For Each frmEach As KeyValuePair(Of String, Form) In WRDBForms
-            If TypeOf frmEach.Value Is frmBrowser AndAlso CType(frmEach.Value, frmBrowser).TableType = clsProject.enumTableTypes.Primary Then
+            If TypeOf frmEach.Value Is frmBrowser AndAlso CType(frmEach.Value, frmBrowser).TableType = clsProject.enumTableTypes.Selected Then
                 With CType(frmEach.Value, frmBrowser)
                     .Activate()
                     Await .FillGridAsync()
@@ -27,7 +27,7 @@ Partial Public Class frmMain
             ' Without an active browser there are no settings to copy into a new primary browser.
             Return False
         End If
-        Call (New frmBrowser("", clsProject.enumTableTypes.Primary, Project, Me.prog, "") With {.MdiParent = Me, .ShowAllOwnerRecords = ActiveBrowser.ShowAllOwnerRecords}).ShowEx(Nothing)
+        Call (New frmBrowser("", clsProject.enumTableTypes.Selected, Project, Me.prog, "") With {.MdiParent = Me, .ShowAllOwnerRecords = ActiveBrowser.ShowAllOwnerRecords}).ShowEx(Nothing)
         Return True
 
     End Function  ' SelectDisplay

@@ -26,6 +26,8 @@ Partial Public Class frmPrefs
                     ProjectMustClose = True
                 End If
                 If Project.DB.DatabaseType = clsDB.enumDBType.SQLite AndAlso Not IO.File.Exists(Project.DB.DataSource) Then Project.DB.CreateDatabase(Project.DB.DatabaseName)
+                'a new database gets its Settings table here (as clsProject.Initialize does), so saving doesn't report it missing
+                If Not Project.TableExists(clsProject.enumTableTypes.Settings, "") Then Project.CreateTable(clsProject.enumTableTypes.Settings, "")
                 If cboSchemaVersion.Enabled AndAlso cboSchemaVersion.SelectedIndex > 0 Then Project.SchemaVersion = CType(cboSchemaVersion.SelectedIndex - 1, clsProject.enumSchemaVersion)
                 If cboMasterTable.Text.Trim <> "" AndAlso Not cboMasterTable.Text.StartsWith("-") Then Project.MasterTableName = cboMasterTable.Text.Trim
             End If

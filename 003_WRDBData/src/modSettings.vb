@@ -255,6 +255,11 @@ Public Module modSettings
         DefaultGraphTemplate
         PBISelect
         strStationRestriction
+        ' the prior selection (frmMain.SelectDataAsync writes them, ConfirmSelectionAsync reads them)
+        PriorSelectSQL
+        PriorSelectDateTime
+        ActiveTableSelectCount
+        Data_Fields_Name
     End Enum
 
 End Module

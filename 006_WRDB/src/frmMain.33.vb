@@ -24,7 +24,7 @@ Partial Public Class frmMain
         Try
             ' The schema check runs only for plain tables. Reports and saved report queries skip
             ' it.
-            If ReportSQL = "" AndAlso Project.GetTableType(TableName) <> clsProject.enumTableTypes.Report Then
+            If ReportSQL = "" AndAlso Project.GetTableType(TableName) <> clsProject.enumTableTypes.HiddenData Then
                 If Not Await CheckDataTableSchemaAsync(TableName, prog) Then Return False
             End If
 

@@ -87,4 +87,147 @@ Partial Public Class frmMain
         End Select
     End Function
 
+    ''' <summary>The Python interpreter PythonVersion found.</summary>
+    Private PythonExe As String = "python"
+
+    ''' <summary>
+    ''' Finds Python on the PATH ("python", then "python3") and returns its version, e.g. "Python 3.11.2";
+    ''' "" after a warning when none is installed.
+    ''' </summary>
+    Friend Async Function PythonVersion() As Task(Of String)
+        For Each exe As String In {"python", "python3"}
+            Try
+                Using p As Process = Process.Start(New ProcessStartInfo(exe, "--version") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True})
+                    Dim Version As String = (Await p.StandardOutput.ReadToEndAsync) & (Await p.StandardError.ReadToEndAsync)
+                    p.WaitForExit()
+                    If p.ExitCode = 0 Then PythonExe = exe : Return Version.Trim
+                End Using
+            Catch ex As ComponentModel.Win32Exception
+                'not installed under this name
+            End Try
+        Next
+        WarningMsg("Python was not found on this computer. Install Python and make sure it is on the PATH to run Python scripts.")
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Runs a Python script in its own folder, writing what it prints to Script.out and its errors to
+    ''' Script.err; with ShowOutput, the files the script created are then opened with their programs.
+    ''' True when the script ended without error.
+    ''' </summary>
+    Friend Async Function PythonRunScript(Script As String, ShowOutput As Boolean, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If Await PythonVersion() = "" Then Return False
+        Dim Folder As String = IO.Path.GetDirectoryName(Script)
+        Dim Before As New HashSet(Of String)(IO.Directory.GetFiles(Folder), System.StringComparer.OrdinalIgnoreCase)
+        prog?.Report(New clsProgress($"Running {IO.Path.GetFileName(Script)}..."))
+        Try
+            Using p As Process = Process.Start(New ProcessStartInfo(PythonExe, $"""{Script}""") With {.WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True})
+                Dim Output As Task(Of String) = p.StandardOutput.ReadToEndAsync, Errors As Task(Of String) = p.StandardError.ReadToEndAsync
+                IO.File.WriteAllText(IO.Path.ChangeExtension(Script, ".out"), Await Output)
+                IO.File.WriteAllText(IO.Path.ChangeExtension(Script, ".err"), Await Errors)
+                Await Task.Run(Sub() p.WaitForExit())
+                If ShowOutput Then
+                    For Each f As String In IO.Directory.GetFiles(Folder)
+                        If Not Before.Contains(f) AndAlso Not {".out", ".err"}.Contains(IO.Path.GetExtension(f).ToLower) Then StartProcess(f, Nothing)
+                    Next
+                End If
+                Return p.ExitCode = 0
+            End Using
+        Finally
+            prog?.Report(Nothing)
+        End Try
+    End Function
+
+    ''' <summary>Import > Open Data File/Table: imports a data file of any of the supported formats into the active table.</summary>
+    Friend Async Sub ImportData(prog As IProgress(Of clsProgress))
+        Await ImportFile("", prog)
+    End Sub
+
+#Region " Selection "
+
+    ''' <summary>
+    ''' The main selection: makes the user's selected-data view (clsProject.SelectedView) hold the
+    ''' records of SelectString and shows them in the selected-data browser. SelectActiveAppend adds
+    ''' the records to the prior selection, SelectDrilldown selects among the prior selection's
+    ''' records; the create options replace it. The query, its time, its record count and the table it
+    ''' came from are kept for ConfirmSelectionAsync and ReselectDataAsync. Unless SuppressConfirmation,
+    ''' the number of records selected is shown.
+    ''' </summary>
+    Friend Async Function SelectDataAsync(SelectString As String,
+                                          SelectOption As clsApplicationSettings.enumSelectOption,
+                                          SuppressConfirmation As Boolean,
+                                          prog As IProgress(Of clsProgress),
+                                          ct As Threading.CancellationToken) As Task(Of Boolean)
+        If Project Is Nothing OrElse String.IsNullOrWhiteSpace(SelectString) Then Return False
+        Dim SQL As String = SelectString
+        Try
+            prog?.Report(New clsProgress("Selecting data..."))
+            Dim PriorSQL As String = FormatSQL(ApplicationSettings.GetKey(modSettings.enumKey.PriorSelectSQL, ""), True)
+            Select Case SelectOption
+                Case clsApplicationSettings.enumSelectOption.SelectActiveAppend
+                    If PriorSQL <> "" Then SQL = $"{PriorSQL} UNION {SelectString}"
+                Case clsApplicationSettings.enumSelectOption.SelectDrilldown
+                    If PriorSQL <> "" AndAlso ActiveTableName() <> "" Then SQL = SelectString.Replace(Project.FullTableName(ActiveTableName), $"({PriorSQL})")
+            End Select
+
+            If Not Await ClearPriorQueryAsync(prog, ct) Then Return False
+            Await Project.DB.ExecuteNonQueryAsync($"CREATE VIEW {Project.DB.FullTableName(clsProject.SelectedView)} AS {SQL}", Nothing, ct)
+            Dim Count As Integer = CInt(TestNull(Await Project.DB.ExecuteScalarAsync($"SELECT COUNT(*) FROM {Project.DB.FullTableName(clsProject.SelectedView)}", ct), 0))
+
+            ApplicationSettings.SetKey(modSettings.enumKey.PriorSelectSQL, SQL)
+            ApplicationSettings.SetKey(modSettings.enumKey.LastQuerySQL, SQL)
+            ApplicationSettings.SetKey(modSettings.enumKey.PriorSelectDateTime, Now.ToString(Globalization.CultureInfo.InvariantCulture))
+            ApplicationSettings.SetKey(modSettings.enumKey.ActiveTableSelectCount, Count.ToString)
+            ApplicationSettings.SetKey(modSettings.enumKey.Data_Fields_Name, If(ActiveTableName() = "", "", Project.FullTableName(ActiveTableName)))
+
+            prog?.Report(Nothing)
+            Await SelectDisplay()
+            If SuppressConfirmation OrElse ApplicationSettings.ExpertMode Then
+                WriteStatus($"{Count:N0} records selected", 5)
+            Else
+                MessageBox.Show(Me, $"{Count:N0} records were selected.", "Select Data", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+            Return True
+        Catch ex As OperationCanceledException
+            Return False
+        Catch ex As Exception
+            WarningMsg("Unable to select the data.", SQL, ex)
+            Return False
+        Finally
+            prog?.Report(Nothing)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' "" when the prior selection came from the active table; otherwise what the user should know
+    ''' about it before an operation uses the selected records (shown by frmConfirmSelection).
+    ''' </summary>
+    Friend Function IsSelectionCurrent(TableName As String) As String
+        If TableName = "" Then TableName = ActiveTableName()
+        If TableName = "" Then Return ""
+        Dim PriorTable As String = ApplicationSettings.GetKey(modSettings.enumKey.Data_Fields_Name, "")
+        If ApplicationSettings.GetKey(modSettings.enumKey.PriorSelectSQL, "") = "" OrElse PriorTable = "" Then Return $"No records have been selected from table {TableName} yet."
+        If Not PriorTable.Equals(Project.FullTableName(TableName), StringComparison.OrdinalIgnoreCase) Then Return $"The selected records came from table {PriorTable}, not from the active table {TableName}."
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The query of a menu selection: every record of the active table (SelectActiveCreate) or of all
+    ''' open Working and Master tables (SelectAllCreate), with an optional WHERE clause.
+    ''' </summary>
+    Friend Function SelectBuildQuery(SelectOption As clsApplicationSettings.enumSelectOption, WhereClause As String) As String
+        Dim Tables As New List(Of String)
+        If SelectOption = clsApplicationSettings.enumSelectOption.SelectAllCreate Then
+            For Each frm As Form In WRDBForms.Values
+                Dim b = TryCast(frm, frmBrowser)
+                If b IsNot Nothing AndAlso (b.TableType = clsProject.enumTableTypes.Working OrElse b.TableType = clsProject.enumTableTypes.Master) AndAlso Not Tables.Contains(b.TableName) Then Tables.Add(b.TableName)
+            Next
+        End If
+        If Tables.Count = 0 AndAlso ActiveTableName() <> "" Then Tables.Add(ActiveTableName)
+        Dim Where As String = If(String.IsNullOrWhiteSpace(WhereClause), "", $" WHERE {WhereClause}")
+        Return String.Join(" UNION ", From t In Tables Select $"SELECT {Project.DataFields("")} FROM {Project.FullTableName(t)} Dta{Where}")
+    End Function
+
+#End Region
+
 End Class

@@ -165,6 +165,36 @@ Partial Public Class frmBrowser
         dgBrowser.Invalidate()
     End Sub
 
+    Private Sub btnOptions_Click(sender As Object, e As EventArgs) Handles btnOptions.Click
+        mnuOptions.Show(btnOptions, New Point(0, btnOptions.Height))
+    End Sub
+
+    ''' <summary>The options menu shows the main Edit menu's current states.</summary>
+    Private Sub mnuOptions_Opening(sender As Object, e As ComponentModel.CancelEventArgs) Handles mnuOptions.Opening
+        mnuOptionsDropdowns.Checked = MainForm.mnuEditDropdowns.Checked
+        mnuOptionsEdit.Checked = AllowEditing
+        mnuOptionsShowAll.Checked = ShowAllOwnerRecords
+    End Sub
+
+    ''' <summary>Ends editing in the grid as Edit | Edit in Grid does.</summary>
+    Private Sub btnEndEdit_Click(sender As Object, e As EventArgs) Handles btnEndEdit.Click
+        If AllowEditing AndAlso MainForm.mnuEditGrid.Checked Then MainForm.mnuEditGrid.PerformClick()
+    End Sub
+
+    Private Sub btnJournal_Click(sender As Object, e As EventArgs) Handles btnJournal.Click
+        frmJournal.GetJournalDescription()
+    End Sub
+
+    Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
+        ShowHelp(modHelp.enumHelpManuals.WRDB, modHelp.enumHelpTopics.TablesGrid)
+    End Sub
+
+    ''' <summary>The Blob_Type button of a record opens the attachment menu.</summary>
+    Private Sub dgBrowser_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgBrowser.CellContentClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
+        If dgBrowser.Columns(e.ColumnIndex).Name.ToUpper = "BLOB_TYPE" Then mnuBlob.Show(Cursor.Position)
+    End Sub
+
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Close()
     End Sub

@@ -84,7 +84,7 @@ Partial Public Class frmMain
             h.AppendTableRow().AppendTableCell()
             h.AppendHeading(clsHTMLBuilder.enumHeading.h3, clsHTMLBuilder.enumAlign.Center, "Support Tables:")
             h.AppendTableCellEnd().AppendTableRowEnd()
-            ' The range covers every enum value from Basin through sys_Tracking inclusive, so the
+            ' The range covers every enum value from Stations through Tracking inclusive, so the
             ' support tables must stay contiguous in that order; each table name is the
             ' Proper-cased enum name.
             For IDType As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
@@ -195,12 +195,12 @@ Partial Public Class frmMain
             'Ask user which support tables to import
             Dim SupportTableName As String
             ' The array covers indices 0 to 18 and is indexed directly by enum value, so every
-            ' support enum value below sys_Tracking must be 18 or less.
+            ' support enum value below Tracking must be 18 or less.
             Dim [imports](18) As Boolean
             Dim f2 As frmCopySupport = New frmCopySupport
             If f2.ShowDialogEx(Me) = DialogResult.OK Then
-                ' sys_Tracking is excluded from copying. The checklist index is the enum's offset
-                ' from Basin, so the list order must match the enum order.
+                ' Tracking is excluded from copying. The checklist index is the enum's offset
+                ' from Stations, so the list order must match the enum order.
                 For [Type] As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking - 1
                     [imports]([Type]) = f2.lstTable.GetItemChecked([Type] - clsProject.enumTableTypes.Stations)
                 Next

@@ -230,4 +230,48 @@ Partial Public Class frmMain
 
 #End Region
 
+#Region " Edit menu "
+
+    ''' <summary>
+    ''' Edit | Restore Table: puts back the copy of the active table that Edit | Backup Table made this
+    ''' session (TempPathRoot\Table.txt), replacing the table's records.
+    ''' </summary>
+    Private Async Function EditRestore() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        Dim BackupFile As String = IO.Path.Combine(clsProject.TempPathRoot, $"{ActiveTableName}.txt")
+        If Not IO.File.Exists(BackupFile) Then
+            WarningMsg($"No backup of {ActiveTableName} was made during this session; use Edit | Backup Table before a change you may want to undo.")
+            Return False
+        End If
+        If MessageBox.Show($"Replace all records of {ActiveTableName} with the backup made at {IO.File.GetLastWriteTime(BackupFile):t}?", "Restore Table", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) <> DialogResult.OK Then Return False
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            If Not Await Project.ImportTableAsync(ActiveTableName, BackupFile, False, False, prog, cts.Token) Then Return False
+        End Using
+        frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Restore, Project.GetRecordCount(ActiveTableName), "", "", "", Nothing, False)
+        Await ActiveBrowser.FillGridAsync
+        WriteStatus($"{ActiveTableName} was restored from its backup.", 5)
+        Return True
+    End Function
+
+    ''' <summary>Edit | Show All Owners' Records: the active browser shows every owner's records (and the Owner column), or only the user's.</summary>
+    Private Async Function EditShowAll() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        mnuEditShowAll.Checked = Not mnuEditShowAll.Checked
+        ActiveBrowser.ShowAllOwnerRecords = mnuEditShowAll.Checked
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>Edit | Allow Editing of Master Table: the Master table's browser may then be edited like a Working table's.</summary>
+    Private Sub EditMaster()
+        If Not Project.IsLoggedIn AndAlso Not Project.IsMinUserRole(clsProject.enumRoles.Executor) Then
+            WarningMsg($"Only the Project Supervisor or users with the {clsProject.enumRoles.Executor} role may edit the Master table.")
+            Exit Sub
+        End If
+        AllowEditMaster = Not AllowEditMaster
+        mnuEditMaster.Checked = AllowEditMaster
+        EnableBrowserMenus()
+    End Sub
+
+#End Region
+
 End Class

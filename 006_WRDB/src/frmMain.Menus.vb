@@ -46,6 +46,8 @@ Partial Public Class frmMain
                     item.Enabled = HasBrowser
             End Select
         Next
+        'a Master table is edited in the grid only once Edit | Allow Editing of Master Table is checked
+        If HasBrowser Then mnuEditGrid.Enabled = ActiveBrowser.TableType <> clsProject.enumTableTypes.Master OrElse AllowEditMaster : tbEditGrid.Enabled = mnuEditGrid.Enabled
         mnuFileRecentProjects.Enabled = mnuFileRecentProjects.DropDownItems.Count > 0
         mnuWindowClose1.Enabled = ActiveMdiChild IsNot Nothing
         mnuWindowCloseAll.Enabled = MdiChildren.Length > 0

@@ -274,4 +274,11 @@ Partial Public Class frmMain
 
 #End Region
 
+    ''' <summary>Zips the files of a folder (and its subfolders) into an archive file, as the archive commands save their exports.</summary>
+    Friend Async Function ArchiveFolderContents(ZipFile As String, FolderName As String, prog As IProgress(Of clsProgress), ct As Threading.CancellationToken) As Task(Of Boolean)
+        prog?.Report(New clsProgress($"Saving to zip file {ZipFile}", False))
+        Await Task.Run(Sub() Call New ICSharpCode.SharpZipLib.Zip.FastZip().CreateZip(ZipFile, FolderName, True, Nothing), ct)
+        Return True
+    End Function
+
 End Class

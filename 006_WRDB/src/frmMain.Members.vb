@@ -281,4 +281,72 @@ Partial Public Class frmMain
         Return True
     End Function
 
+    ''' <summary>Edit | Sort: the order of the active browser's records (its sort fields, e.g. "Station_ID ASC").</summary>
+    Private Async Function EditSort() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        Using f As New frmSort
+            f.lstSort.Items.AddRange(ActiveBrowser.lstSortFields.ToArray)
+            If f.ShowDialogEx(Me) <> DialogResult.OK Then Return False
+            ActiveBrowser.lstSortFields.Clear()
+            ActiveBrowser.lstSortFields.AddRange(f.lstSort.Items.Cast(Of String))
+        End Using
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>
+    ''' Edit | Paste/Import Records: appends the records on the clipboard (tab-separated, a heading
+    ''' line of field names first, as copied from a spreadsheet or a browser) to the active table.
+    ''' </summary>
+    Private Async Function EditPaste() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        If Not Clipboard.ContainsText Then
+            WarningMsg("The clipboard holds no records to paste; copy them (with a line of field names first) from a spreadsheet or another table.")
+            Return False
+        End If
+        Dim PasteFile As String = CreateTempFile("Paste", ".txt")
+        IO.File.WriteAllText(PasteFile, Clipboard.GetText)
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            If Not Await Project.ImportTableAsync(ActiveTableName, PasteFile, True, True, prog, cts.Token) Then Return False
+        End Using
+        frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Import, 0, "Records pasted from the clipboard", "", "", Nothing, False)
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>Edit | Reset Ownership of All Records: the Supervisor makes every record of the active table the current user's.</summary>
+    Private Async Function EditResetOwner(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        If Not Project.IsLoggedIn Then
+            WarningMsg("Only the Project Supervisor may reset the ownership of records; log in as Supervisor first.")
+            Return False
+        End If
+        If MessageBox.Show($"Make {ApplicationSettings.UserName} the owner of every record in {ActiveTableName}?", "Reset Ownership", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) <> DialogResult.OK Then Return False
+        prog.Report(New clsProgress($"Resetting the owner of the records in {ActiveTableName}..."))
+        Await Project.DB.ExecuteNonQueryAsync($"UPDATE {Project.FullTableName(ActiveTableName)} SET OWNER=NULL")
+        Await Project.UpdateOwnerFieldAsync(ActiveTableName)
+        prog.Report(Nothing)
+        frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Change, 0, "Ownership of all records reset", "", "", Nothing, False)
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>
+    ''' Edit | Transfer to Master Table: adds the validated records of the current selection from the
+    ''' active Working table to the project's Master table.
+    ''' </summary>
+    Private Async Function EditTransfer(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If ActiveBrowser Is Nothing OrElse ActiveTableType() <> clsProject.enumTableTypes.Working Then Return False
+        If Project.MasterTableName = "" Then
+            WarningMsg("No Master table has been set for this Project; select or create one in the Project Preferences.")
+            Return False
+        End If
+        If Not Await ConfirmSelectionAsync() Then Return False
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            If Not Await Project.CopyTableAsync(Project.MasterTableName, clsProject.SelectedData, Project, True, False,
+                                                $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} WHERE Validated={Project.DB.SQLLogical(True)}",
+                                                prog, cts.Token) Then Return False
+        End Using
+        frmJournal.AddJournalEntry(Project, Project.MasterTableName, frmJournal.enumJournalEntry.Transfer, 0, $"Validated records transferred from {ActiveTableName}", "", "", Nothing, False)
+        WriteStatus($"The validated records were transferred to {Project.MasterTableName}.", 5)
+        Return True
+    End Function
+
 End Class

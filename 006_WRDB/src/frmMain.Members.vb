@@ -349,4 +349,40 @@ Partial Public Class frmMain
         Return True
     End Function
 
+    ''' <summary>
+    ''' Project Management | Change Schema Version: the Supervisor picks the Project's WRDB schema
+    ''' version, and the data and support tables are changed to its structure.
+    ''' </summary>
+    Private Async Function MgmtChangeSchema(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If Not Await SupervisorEnabled() Then Return False
+        Dim Version As clsProject.enumSchemaVersion = SelectSchemaVersion()
+        If Version = clsProject.enumSchemaVersion.Unknown OrElse Version = Project.SchemaVersion Then Return False
+        If MessageBox.Show($"All tables of Project {Project.Name} will be changed to schema {Version.ToFmt}; data may be truncated when an older version is chosen, so back up the Project first. Continue?",
+                           "Change Schema Version", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> DialogResult.OK Then Return False
+        Project.SchemaVersion = Version
+        Project.SavePreferences()
+        Dim Tables As List(Of String) = Await Project.GetTableListAsync(clsProject.enumTableTypes.Working, clsProject.enumTableTypes.Master)
+        For t As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
+            If Await Project.TableExistsAsync(t, "") Then Tables.Add(Project.TableName(t))
+        Next
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            For Each TableName As String In Tables
+                prog.Report(New clsProgress($"Changing the structure of {TableName}..."))
+                If Not Await Project.DB.ChangeTableSchemaAsync(TableName, Project.GetTableTemplate(TableName), prog, cts.Token) Then
+                    prog.Report(Nothing)
+                    WarningMsg($"Unable to change the structure of table {TableName} to schema {Version.ToFmt}.")
+                    Return False
+                End If
+            Next
+        End Using
+        prog.Report(Nothing)
+        WriteStatus($"All tables now have schema {Version.ToFmt}.", 5)
+        Return True
+    End Function
+
+    ''' <summary>Help | Register Software: registration is made on the WRDB web site (the one Help | Web Site opens).</summary>
+    Private Sub HelpRegister()
+        StartProcess("http://www.wrdb.example", Nothing)
+    End Sub
+
 End Class

@@ -248,6 +248,18 @@ Public Module modSettings
         SQL_Reports
         SQL_NumReports
         SQL_Report_
+        ' read by 006's reports, graphs and exports (saved by name like the others)
+        Download_AutoSaveGraphsFolder
+        ReportRegGroup
+        UseRegGroup
+        DefaultGraphTemplate
+        PBISelect
+        strStationRestriction
+        ' the prior selection (frmMain.SelectDataAsync writes them, ConfirmSelectionAsync reads them)
+        PriorSelectSQL
+        PriorSelectDateTime
+        ActiveTableSelectCount
+        Data_Fields_Name
     End Enum
 
 End Module

@@ -46,6 +46,8 @@ Partial Public Class frmMain
                     item.Enabled = HasBrowser
             End Select
         Next
+        'a Master table is edited in the grid only once Edit | Allow Editing of Master Table is checked
+        If HasBrowser Then mnuEditGrid.Enabled = ActiveBrowser.TableType <> clsProject.enumTableTypes.Master OrElse AllowEditMaster : tbEditGrid.Enabled = mnuEditGrid.Enabled
         mnuFileRecentProjects.Enabled = mnuFileRecentProjects.DropDownItems.Count > 0
         mnuWindowClose1.Enabled = ActiveMdiChild IsNot Nothing
         mnuWindowCloseAll.Enabled = MdiChildren.Length > 0
@@ -63,7 +65,7 @@ Partial Public Class frmMain
     Friend Sub SetBackgroundGraphic()
         Dim Desktop As MdiClient = Me.Controls.OfType(Of MdiClient).FirstOrDefault
         If Desktop Is Nothing OrElse Project Is Nothing Then Exit Sub
-        If Not Project.DesktopColor.IsEmpty Then Desktop.BackColor = Project.DesktopColor
+        If Project.DesktopColor.A = 255 Then Desktop.BackColor = Project.DesktopColor ' an unset color is saved as "0" and reads back transparent
         Desktop.BackgroundImageLayout = Project.DesktopGraphicLayout
         Desktop.BackgroundImage = If(IO.File.Exists(Project.DesktopGraphicFile), Image.FromFile(Project.DesktopGraphicFile), Nothing)
     End Sub

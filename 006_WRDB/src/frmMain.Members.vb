@@ -1,0 +1,388 @@
+Imports WRDB.Controls
+Imports WRDB.Data
+Imports WRDB.Data.modCommon
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Tables are copied or compared between two projects only when both use the same WRDB schema
+    ''' version; otherwise the user is told and False returned.
+    ''' </summary>
+    Friend Function IsSameSchema(Project1 As clsProject, Project2 As clsProject) As Boolean
+        If Project1.SchemaVersion = Project2.SchemaVersion Then Return True
+        WarningMsg($"Project {Project1.Name} uses schema {Project1.SchemaVersion.ToFmt} but project {Project2.Name} uses schema {Project2.SchemaVersion.ToFmt}; tables can only be transferred between projects having the same schema.", "", Nothing, False, "WRDB Warning")
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Before records are changed, deleted or exported: warns when the active browser shows the
+    ''' records of all owners, not only the user's own.
+    ''' </summary>
+    Friend Sub ShowAllRecordsWarning()
+        If ActiveBrowser Is Nothing OrElse Not ActiveBrowser.ShowAllOwnerRecords Then Exit Sub
+        frmInfoMsg.ShowInfoMsg("Show All Records", "The browser is displaying the records of all owners, not just your own; the operation will apply to every displayed record.")
+    End Sub
+
+    ''' <summary>
+    ''' Called when counting a table's records took ten seconds or more: offers to count records only
+    ''' for queries from now on (the DisplayRecordCount option).
+    ''' </summary>
+    Friend Sub CheckRecordCountWarning(Project As clsProject)
+        If ApplicationSettings.DisplayRecordCount <> clsApplicationSettings.enumDisplayRecordCount.Always Then Exit Sub
+        If MessageBox.Show($"Counting the records of this table in Project {Project.Name} took a long time. Do you want WRDB to count records only for query results from now on? (You can change this in the Preferences' Application Options.)",
+                           "Record Count", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            ApplicationSettings.DisplayRecordCount = clsApplicationSettings.enumDisplayRecordCount.Queries_Only
+            ApplicationSettings.SaveSettings()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Statistics of screened result rows (Result, IsExceedance, MinCrit, MaxCrit as filled by
+    ''' SumCharDataCompiler): count of results having criteria, count of exceedances, lowest minimum
+    ''' and highest maximum criterion, standard deviation and mean of the results. Rows whose Result
+    ''' is the Double.MinValue sentinel (no applicable criteria) are left out.
+    ''' </summary>
+    Friend Sub CalcCritStats(Rows() As DataRow, ByRef N As Integer, ByRef NExceed As Integer, ByRef MinCrit As Double, ByRef MaxCrit As Double, ByRef StdDev As Double, ByRef Mean As Double)
+        Dim Values As New List(Of Double)
+        N = 0 : NExceed = 0 : MinCrit = 0 : MaxCrit = 0 : StdDev = 0 : Mean = 0
+        Dim HasMin As Boolean = False, HasMax As Boolean = False
+        For Each r As DataRow In Rows
+            Dim Result As Double = TestNull(r("Result"), Double.MinValue)
+            If Result = Double.MinValue Then Continue For
+            Values.Add(Result)
+            If TestNull(r("IsExceedance"), 0) = 1 Then NExceed += 1
+            If Not IsDBNull(r("MinCrit")) Then MinCrit = If(HasMin, Math.Min(MinCrit, CDbl(r("MinCrit"))), CDbl(r("MinCrit"))) : HasMin = True
+            If Not IsDBNull(r("MaxCrit")) Then MaxCrit = If(HasMax, Math.Max(MaxCrit, CDbl(r("MaxCrit"))), CDbl(r("MaxCrit"))) : HasMax = True
+        Next
+        N = Values.Count
+        If N = 0 Then Exit Sub
+        Mean = Values.Average
+        Dim m As Double = Mean
+        If N > 1 Then StdDev = Math.Sqrt(Values.Sum(Function(v) (v - m) ^ 2) / (N - 1))
+    End Sub
+
+    ''' <summary>
+    ''' Asks the name of a new saved item and returns its file in the user's folder for that kind of
+    ''' item (e.g. Saved Python Graphs\Name.py); "" when cancelled or an existing file is not to be
+    ''' replaced.
+    ''' </summary>
+    Friend Function SavedItemActionPrompt(AIType As clsAIAssistant.enumAIType, Prompt As String, dlgTitle As String, Suffix As String) As String
+        Dim ItemName As String = InputBox(Prompt, dlgTitle).Trim
+        If ItemName = "" Then Return ""
+        Dim ItemFile As String = IO.Path.Combine(Project.PrivateDir(AIType), IO.Path.ChangeExtension(ItemName, Suffix))
+        If IO.File.Exists(ItemFile) AndAlso MessageBox.Show($"{ItemFile} already exists; do you want to replace it?", dlgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return ""
+        Return ItemFile
+    End Function
+
+    ''' <summary>Asks the WRDB schema version of a project whose tables are about to be created; Unknown when cancelled.</summary>
+    Friend Function SelectSchemaVersion() As clsProject.enumSchemaVersion
+        Select Case frmSelectOption.SelectOption(Me, "Select Schema Version", "Select the WRDB schema version for the tables of this Project.", "",
+                                                 clsProject.enumSchemaVersion.WRDB_8.ToFmt, clsProject.enumSchemaVersion.WRDB_6_Extended.ToFmt, clsProject.enumSchemaVersion.WRDB_6.ToFmt, clsProject.enumSchemaVersion.WRDB_5.ToFmt)
+            Case frmSelectOption.enumResult.Button1 : Return clsProject.enumSchemaVersion.WRDB_8
+            Case frmSelectOption.enumResult.Button2 : Return clsProject.enumSchemaVersion.WRDB_6_Extended
+            Case frmSelectOption.enumResult.Button3 : Return clsProject.enumSchemaVersion.WRDB_6
+            Case frmSelectOption.enumResult.Button4 : Return clsProject.enumSchemaVersion.WRDB_5
+            Case Else : Return clsProject.enumSchemaVersion.Unknown
+        End Select
+    End Function
+
+    ''' <summary>The Python interpreter PythonVersion found.</summary>
+    Private PythonExe As String = "python"
+
+    ''' <summary>
+    ''' Finds Python on the PATH ("python", then "python3") and returns its version, e.g. "Python 3.11.2";
+    ''' "" after a warning when none is installed.
+    ''' </summary>
+    Friend Async Function PythonVersion() As Task(Of String)
+        For Each exe As String In {"python", "python3"}
+            Try
+                Using p As Process = Process.Start(New ProcessStartInfo(exe, "--version") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True})
+                    Dim Version As String = (Await p.StandardOutput.ReadToEndAsync) & (Await p.StandardError.ReadToEndAsync)
+                    p.WaitForExit()
+                    If p.ExitCode = 0 Then PythonExe = exe : Return Version.Trim
+                End Using
+            Catch ex As ComponentModel.Win32Exception
+                'not installed under this name
+            End Try
+        Next
+        WarningMsg("Python was not found on this computer. Install Python and make sure it is on the PATH to run Python scripts.")
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Runs a Python script in its own folder, writing what it prints to Script.out and its errors to
+    ''' Script.err; with ShowOutput, the files the script created are then opened with their programs.
+    ''' True when the script ended without error.
+    ''' </summary>
+    Friend Async Function PythonRunScript(Script As String, ShowOutput As Boolean, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If Await PythonVersion() = "" Then Return False
+        Dim Folder As String = IO.Path.GetDirectoryName(Script)
+        Dim Before As New HashSet(Of String)(IO.Directory.GetFiles(Folder), System.StringComparer.OrdinalIgnoreCase)
+        prog?.Report(New clsProgress($"Running {IO.Path.GetFileName(Script)}..."))
+        Try
+            Using p As Process = Process.Start(New ProcessStartInfo(PythonExe, $"""{Script}""") With {.WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True})
+                Dim Output As Task(Of String) = p.StandardOutput.ReadToEndAsync, Errors As Task(Of String) = p.StandardError.ReadToEndAsync
+                IO.File.WriteAllText(IO.Path.ChangeExtension(Script, ".out"), Await Output)
+                IO.File.WriteAllText(IO.Path.ChangeExtension(Script, ".err"), Await Errors)
+                Await Task.Run(Sub() p.WaitForExit())
+                If ShowOutput Then
+                    For Each f As String In IO.Directory.GetFiles(Folder)
+                        If Not Before.Contains(f) AndAlso Not {".out", ".err"}.Contains(IO.Path.GetExtension(f).ToLower) Then StartProcess(f, Nothing)
+                    Next
+                End If
+                Return p.ExitCode = 0
+            End Using
+        Finally
+            prog?.Report(Nothing)
+        End Try
+    End Function
+
+    ''' <summary>Import > Open Data File/Table: imports a data file of any of the supported formats into the active table.</summary>
+    Friend Async Sub ImportData(prog As IProgress(Of clsProgress))
+        Await ImportFile("", prog)
+    End Sub
+
+#Region " Selection "
+
+    ''' <summary>
+    ''' The main selection: makes the user's selected-data view (clsProject.SelectedView) hold the
+    ''' records of SelectString and shows them in the selected-data browser. SelectActiveAppend adds
+    ''' the records to the prior selection, SelectDrilldown selects among the prior selection's
+    ''' records; the create options replace it. The query, its time, its record count and the table it
+    ''' came from are kept for ConfirmSelectionAsync and ReselectDataAsync. Unless SuppressConfirmation,
+    ''' the number of records selected is shown.
+    ''' </summary>
+    Friend Async Function SelectDataAsync(SelectString As String,
+                                          SelectOption As clsApplicationSettings.enumSelectOption,
+                                          SuppressConfirmation As Boolean,
+                                          prog As IProgress(Of clsProgress),
+                                          ct As Threading.CancellationToken) As Task(Of Boolean)
+        If Project Is Nothing OrElse String.IsNullOrWhiteSpace(SelectString) Then Return False
+        Dim SQL As String = SelectString
+        Try
+            prog?.Report(New clsProgress("Selecting data..."))
+            Dim PriorSQL As String = FormatSQL(ApplicationSettings.GetKey(modSettings.enumKey.PriorSelectSQL, ""), True)
+            Select Case SelectOption
+                Case clsApplicationSettings.enumSelectOption.SelectActiveAppend
+                    If PriorSQL <> "" Then SQL = $"{PriorSQL} UNION {SelectString}"
+                Case clsApplicationSettings.enumSelectOption.SelectDrilldown
+                    If PriorSQL <> "" AndAlso ActiveTableName() <> "" Then SQL = SelectString.Replace(Project.FullTableName(ActiveTableName), $"({PriorSQL})")
+            End Select
+
+            If Not Await ClearPriorQueryAsync(prog, ct) Then Return False
+            Await Project.DB.ExecuteNonQueryAsync($"CREATE VIEW {Project.DB.FullTableName(clsProject.SelectedView)} AS {SQL}", Nothing, ct)
+            Dim Count As Integer = CInt(TestNull(Await Project.DB.ExecuteScalarAsync($"SELECT COUNT(*) FROM {Project.DB.FullTableName(clsProject.SelectedView)}", ct), 0))
+
+            ApplicationSettings.SetKey(modSettings.enumKey.PriorSelectSQL, SQL)
+            ApplicationSettings.SetKey(modSettings.enumKey.LastQuerySQL, SQL)
+            ApplicationSettings.SetKey(modSettings.enumKey.PriorSelectDateTime, Now.ToString(Globalization.CultureInfo.InvariantCulture))
+            ApplicationSettings.SetKey(modSettings.enumKey.ActiveTableSelectCount, Count.ToString)
+            ApplicationSettings.SetKey(modSettings.enumKey.Data_Fields_Name, If(ActiveTableName() = "", "", Project.FullTableName(ActiveTableName)))
+
+            prog?.Report(Nothing)
+            Await SelectDisplay()
+            If SuppressConfirmation OrElse ApplicationSettings.ExpertMode Then
+                WriteStatus($"{Count:N0} records selected", 5)
+            Else
+                MessageBox.Show(Me, $"{Count:N0} records were selected.", "Select Data", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+            Return True
+        Catch ex As OperationCanceledException
+            Return False
+        Catch ex As Exception
+            WarningMsg("Unable to select the data.", SQL, ex)
+            Return False
+        Finally
+            prog?.Report(Nothing)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' "" when the prior selection came from the active table; otherwise what the user should know
+    ''' about it before an operation uses the selected records (shown by frmConfirmSelection).
+    ''' </summary>
+    Friend Function IsSelectionCurrent(TableName As String) As String
+        If TableName = "" Then TableName = ActiveTableName()
+        If TableName = "" Then Return ""
+        Dim PriorTable As String = ApplicationSettings.GetKey(modSettings.enumKey.Data_Fields_Name, "")
+        If ApplicationSettings.GetKey(modSettings.enumKey.PriorSelectSQL, "") = "" OrElse PriorTable = "" Then Return $"No records have been selected from table {TableName} yet."
+        If Not PriorTable.Equals(Project.FullTableName(TableName), StringComparison.OrdinalIgnoreCase) Then Return $"The selected records came from table {PriorTable}, not from the active table {TableName}."
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The query of a menu selection: every record of the active table (SelectActiveCreate) or of all
+    ''' open Working and Master tables (SelectAllCreate), with an optional WHERE clause.
+    ''' </summary>
+    Friend Function SelectBuildQuery(SelectOption As clsApplicationSettings.enumSelectOption, WhereClause As String) As String
+        Dim Tables As New List(Of String)
+        If SelectOption = clsApplicationSettings.enumSelectOption.SelectAllCreate Then
+            For Each frm As Form In WRDBForms.Values
+                Dim b = TryCast(frm, frmBrowser)
+                If b IsNot Nothing AndAlso (b.TableType = clsProject.enumTableTypes.Working OrElse b.TableType = clsProject.enumTableTypes.Master) AndAlso Not Tables.Contains(b.TableName) Then Tables.Add(b.TableName)
+            Next
+        End If
+        If Tables.Count = 0 AndAlso ActiveTableName() <> "" Then Tables.Add(ActiveTableName)
+        Dim Where As String = If(String.IsNullOrWhiteSpace(WhereClause), "", $" WHERE {WhereClause}")
+        Return String.Join(" UNION ", From t In Tables Select $"SELECT {Project.DataFields("")} FROM {Project.FullTableName(t)} Dta{Where}")
+    End Function
+
+#End Region
+
+#Region " Edit menu "
+
+    ''' <summary>
+    ''' Edit | Restore Table: puts back the copy of the active table that Edit | Backup Table made this
+    ''' session (TempPathRoot\Table.txt), replacing the table's records.
+    ''' </summary>
+    Private Async Function EditRestore() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        Dim BackupFile As String = IO.Path.Combine(clsProject.TempPathRoot, $"{ActiveTableName}.txt")
+        If Not IO.File.Exists(BackupFile) Then
+            WarningMsg($"No backup of {ActiveTableName} was made during this session; use Edit | Backup Table before a change you may want to undo.")
+            Return False
+        End If
+        If MessageBox.Show($"Replace all records of {ActiveTableName} with the backup made at {IO.File.GetLastWriteTime(BackupFile):t}?", "Restore Table", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) <> DialogResult.OK Then Return False
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            If Not Await Project.ImportTableAsync(ActiveTableName, BackupFile, False, False, prog, cts.Token) Then Return False
+        End Using
+        frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Restore, Project.GetRecordCount(ActiveTableName), "", "", "", Nothing, False)
+        Await ActiveBrowser.FillGridAsync
+        WriteStatus($"{ActiveTableName} was restored from its backup.", 5)
+        Return True
+    End Function
+
+    ''' <summary>Edit | Show All Owners' Records: the active browser shows every owner's records (and the Owner column), or only the user's.</summary>
+    Private Async Function EditShowAll() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        mnuEditShowAll.Checked = Not mnuEditShowAll.Checked
+        ActiveBrowser.ShowAllOwnerRecords = mnuEditShowAll.Checked
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>Edit | Allow Editing of Master Table: the Master table's browser may then be edited like a Working table's.</summary>
+    Private Sub EditMaster()
+        If Not Project.IsLoggedIn AndAlso Not Project.IsMinUserRole(clsProject.enumRoles.Executor) Then
+            WarningMsg($"Only the Project Supervisor or users with the {clsProject.enumRoles.Executor} role may edit the Master table.")
+            Exit Sub
+        End If
+        AllowEditMaster = Not AllowEditMaster
+        mnuEditMaster.Checked = AllowEditMaster
+        EnableBrowserMenus()
+    End Sub
+
+#End Region
+
+    ''' <summary>Zips the files of a folder (and its subfolders) into an archive file, as the archive commands save their exports.</summary>
+    Friend Async Function ArchiveFolderContents(ZipFile As String, FolderName As String, prog As IProgress(Of clsProgress), ct As Threading.CancellationToken) As Task(Of Boolean)
+        prog?.Report(New clsProgress($"Saving to zip file {ZipFile}", False))
+        Await Task.Run(Sub() Call New ICSharpCode.SharpZipLib.Zip.FastZip().CreateZip(ZipFile, FolderName, True, Nothing), ct)
+        Return True
+    End Function
+
+    ''' <summary>Edit | Sort: the order of the active browser's records (its sort fields, e.g. "Station_ID ASC").</summary>
+    Private Async Function EditSort() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        Using f As New frmSort
+            f.lstSort.Items.AddRange(ActiveBrowser.lstSortFields.ToArray)
+            If f.ShowDialogEx(Me) <> DialogResult.OK Then Return False
+            ActiveBrowser.lstSortFields.Clear()
+            ActiveBrowser.lstSortFields.AddRange(f.lstSort.Items.Cast(Of String))
+        End Using
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>
+    ''' Edit | Paste/Import Records: appends the records on the clipboard (tab-separated, a heading
+    ''' line of field names first, as copied from a spreadsheet or a browser) to the active table.
+    ''' </summary>
+    Private Async Function EditPaste() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        If Not Clipboard.ContainsText Then
+            WarningMsg("The clipboard holds no records to paste; copy them (with a line of field names first) from a spreadsheet or another table.")
+            Return False
+        End If
+        Dim PasteFile As String = CreateTempFile("Paste", ".txt")
+        IO.File.WriteAllText(PasteFile, Clipboard.GetText)
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            If Not Await Project.ImportTableAsync(ActiveTableName, PasteFile, True, True, prog, cts.Token) Then Return False
+        End Using
+        frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Import, 0, "Records pasted from the clipboard", "", "", Nothing, False)
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>Edit | Reset Ownership of All Records: the Supervisor makes every record of the active table the current user's.</summary>
+    Private Async Function EditResetOwner(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        If Not Project.IsLoggedIn Then
+            WarningMsg("Only the Project Supervisor may reset the ownership of records; log in as Supervisor first.")
+            Return False
+        End If
+        If MessageBox.Show($"Make {ApplicationSettings.UserName} the owner of every record in {ActiveTableName}?", "Reset Ownership", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) <> DialogResult.OK Then Return False
+        prog.Report(New clsProgress($"Resetting the owner of the records in {ActiveTableName}..."))
+        Await Project.DB.ExecuteNonQueryAsync($"UPDATE {Project.FullTableName(ActiveTableName)} SET OWNER=NULL")
+        Await Project.UpdateOwnerFieldAsync(ActiveTableName)
+        prog.Report(Nothing)
+        frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Change, 0, "Ownership of all records reset", "", "", Nothing, False)
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
+    ''' <summary>
+    ''' Edit | Transfer to Master Table: adds the validated records of the current selection from the
+    ''' active Working table to the project's Master table.
+    ''' </summary>
+    Private Async Function EditTransfer(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If ActiveBrowser Is Nothing OrElse ActiveTableType() <> clsProject.enumTableTypes.Working Then Return False
+        If Project.MasterTableName = "" Then
+            WarningMsg("No Master table has been set for this Project; select or create one in the Project Preferences.")
+            Return False
+        End If
+        If Not Await ConfirmSelectionAsync() Then Return False
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            If Not Await Project.CopyTableAsync(Project.MasterTableName, clsProject.SelectedData, Project, True, False,
+                                                $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} WHERE Validated={Project.DB.SQLLogical(True)}",
+                                                prog, cts.Token) Then Return False
+        End Using
+        frmJournal.AddJournalEntry(Project, Project.MasterTableName, frmJournal.enumJournalEntry.Transfer, 0, $"Validated records transferred from {ActiveTableName}", "", "", Nothing, False)
+        WriteStatus($"The validated records were transferred to {Project.MasterTableName}.", 5)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Project Management | Change Schema Version: the Supervisor picks the Project's WRDB schema
+    ''' version, and the data and support tables are changed to its structure.
+    ''' </summary>
+    Private Async Function MgmtChangeSchema(prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If Not Await SupervisorEnabled() Then Return False
+        Dim Version As clsProject.enumSchemaVersion = SelectSchemaVersion()
+        If Version = clsProject.enumSchemaVersion.Unknown OrElse Version = Project.SchemaVersion Then Return False
+        If MessageBox.Show($"All tables of Project {Project.Name} will be changed to schema {Version.ToFmt}; data may be truncated when an older version is chosen, so back up the Project first. Continue?",
+                           "Change Schema Version", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> DialogResult.OK Then Return False
+        Project.SchemaVersion = Version
+        Project.SavePreferences()
+        Dim Tables As List(Of String) = Await Project.GetTableListAsync(clsProject.enumTableTypes.Working, clsProject.enumTableTypes.Master)
+        For t As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
+            If Await Project.TableExistsAsync(t, "") Then Tables.Add(Project.TableName(t))
+        Next
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            For Each TableName As String In Tables
+                prog.Report(New clsProgress($"Changing the structure of {TableName}..."))
+                If Not Await Project.DB.ChangeTableSchemaAsync(TableName, Project.GetTableTemplate(TableName), prog, cts.Token) Then
+                    prog.Report(Nothing)
+                    WarningMsg($"Unable to change the structure of table {TableName} to schema {Version.ToFmt}.")
+                    Return False
+                End If
+            Next
+        End Using
+        prog.Report(Nothing)
+        WriteStatus($"All tables now have schema {Version.ToFmt}.", 5)
+        Return True
+    End Function
+
+    ''' <summary>Help | Register Software: registration is made on the WRDB web site (the one Help | Web Site opens).</summary>
+    Private Sub HelpRegister()
+        StartProcess("http://www.wrdb.example", Nothing)
+    End Sub
+
+End Class

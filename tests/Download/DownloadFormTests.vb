@@ -71,7 +71,7 @@ Public Class DownloadFormTests
 
     ' Waits for WRDB.Data's GetControlValue to stop adding a blank item to an empty ListBox (it reads a "_Items" list
     ' SetControlValue never writes for one): the blank project is then selected and opening it throws.
-    <Fact(Skip:="Needs the WRDB.Data mend of GetControlValue (ListBox branch adds a blank item)")>
+    <Fact>
     Public Sub DownloadWindow_WritesTheFilesTheMainWindowReads()
         Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
         ' An empty workspace: no WRDB projects to list (and open) on the WRDB tab.

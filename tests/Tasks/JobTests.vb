@@ -11,7 +11,6 @@ Namespace Tasks
         ''' Opening a named project (New clsProject(Name)) fails in WRDB.Data for now:
         ''' clsProject._MasterTableList and _UserRoles are never created. Remove the Skip once they are.
         ''' </summary>
-        Private Const NeedsNamedProject As String = "WRDB.Data cannot open a named project yet (clsProject._MasterTableList/_UserRoles are Nothing)"
 
         Private Shared Sub WriteTextImport(ws As TasksWorkspace, Folder As String, Header As String)
             Directory.CreateDirectory(Folder)
@@ -22,7 +21,7 @@ Namespace Tasks
                                                                       $"ST2,{Now.AddHours(-1):yyyy-MM-dd HH:mm},12.3,8"})
         End Sub
 
-        <Fact(Skip:=NeedsNamedProject)>
+        <Fact>
         Public Sub ScheduledImport_TimerImportsATextFileIntoTheProject()
             Using ws As New TasksWorkspace
                 Dim imp As New clsImportFile("Logger") With {.WRDBProjectName = TasksWorkspace.ProjectName, .WRDBTable = "Data1",
@@ -61,7 +60,7 @@ Namespace Tasks
             End Using
         End Sub
 
-        <Fact(Skip:=NeedsNamedProject)>
+        <Fact>
         Public Sub ScheduledArchive_WritesAZipOfTheProjectTables()
             Using ws As New TasksWorkspace
                 Dim ArchiveFolder As String = Path.Combine(ws.Folder, "Archives")
@@ -95,7 +94,7 @@ Namespace Tasks
             End Using
         End Sub
 
-        <Fact(Skip:=NeedsNamedProject)>
+        <Fact>
         Public Sub AquariusImport_ParsesTheServerRepliesIntoRecords()
             Using ws As New TasksWorkspace, srv As New AquariusStandIn
                 srv.Parameters.Add("Stage", ("Stage", "ft"))

@@ -284,6 +284,18 @@ Namespace BMD2Net
             Next
         End Sub
 
+        ''' <summary>Variables of the file: VarNum, VarName, VarUnits (as WRDB.Data.clsBMD.GetVariableTable).</summary>
+        Public Function GetVariableTable() As System.Data.DataTable
+            Dim dt As New System.Data.DataTable("Variables")
+            dt.Columns.Add("VarNum", GetType(Integer))
+            dt.Columns.Add("VarName", GetType(String))
+            dt.Columns.Add("VarUnits", GetType(String))
+            For v As Integer = 0 To NumVariables - 1
+                dt.Rows.Add(v, VariableName(v), VariableUnits(v))
+            Next
+            Return dt
+        End Function
+
 #End Region
 
     End Class

@@ -580,7 +580,8 @@ Public Class DGVEditor
                     If CurrentCol > .ColumnCount - 1 Then CurrentCol = 0 : CurrentRow += 1
                     If CurrentRow > .RowCount - 1 Then Exit Sub
                 Loop
-                .CurrentCell = .Item(CurrentCol, CurrentRow)
+                ' Setting the same cell again raises SelectionChanged again under Mono, without end.
+                If .CurrentCell IsNot .Item(CurrentCol, CurrentRow) Then .CurrentCell = .Item(CurrentCol, CurrentRow)
             End If
         End With
     End Sub

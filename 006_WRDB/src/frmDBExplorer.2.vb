@@ -101,7 +101,7 @@ Partial Public Class frmDBExplorer
         'Prepare an AI response for the SQL query
         Dim PathFilename As String
         PathFilename = IO.Path.Combine(WRDBPath(), "AIQuery.sqldb")
-        Dim Response As New frmAIAssistant(PathFilename, clsAIAssistant.enumAIType.SQL)
+        Dim Response As New frmAIAssistant(PathFilename, clsAIAssistant.enumAIType.Explorer)
         Response.ShowDialog(Me)
 
         ' The prompt appears however the assistant dialog was closed, and ReadAllText throws if
@@ -186,7 +186,7 @@ Partial Public Class frmDBExplorer
         With Project
             For Each strItem As String In lstTables.SelectedItems
                 'Toggle the state of the selected tables as major or minor
-                If .MasterTableList.Contains(strItem, StringComparer.OrdinalIgnoreCase) Then
+                If .MasterTableList.Contains(strItem, System.StringComparer.OrdinalIgnoreCase) Then
                     .MasterTableRemove(strItem)
                 Else
                     .MasterTableAdd(strItem)

@@ -211,14 +211,14 @@ Partial Public Class frmDBExplorer
                 'add to list according to selected list type
                 TableType = Project.GetTableType(TableName)
                 ' A table is listed when the type list starts with "All" or the table's type
-                ' matches the chosen prefix. Support covers every enum value from ControlCode
-                ' through CountyShape, so this depends on the enum's ordering.
+                ' matches the chosen prefix. Support covers every enum value from Stations
+                ' through Tracking, so this depends on the enum's ordering.
                 If Not cboTableType.Text.StartsWith("All") AndAlso
                             Not (cboTableType.Text.StartsWith("Working") AndAlso TableType = clsProject.enumTableTypes.Working) AndAlso
                             Not (cboTableType.Text.StartsWith("Master") AndAlso TableType = clsProject.enumTableTypes.Master) AndAlso
-                            Not (cboTableType.Text.StartsWith("Support") AndAlso TableType >= clsProject.enumTableTypes.ControlCode And TableType <= clsProject.enumTableTypes.CountyShape) AndAlso
-                            Not (cboTableType.Text.StartsWith("Temporary") AndAlso TableType = clsProject.enumTableTypes.Temporary) AndAlso
-                            Not (cboTableType.Text.StartsWith("Non-WRDB") AndAlso TableType = clsProject.enumTableTypes.NonWRDB) Then
+                            Not (cboTableType.Text.StartsWith("Support") AndAlso TableType >= clsProject.enumTableTypes.Stations And TableType <= clsProject.enumTableTypes.Tracking) AndAlso
+                            Not (cboTableType.Text.StartsWith("Temporary") AndAlso TableType = clsProject.enumTableTypes.Selected) AndAlso
+                            Not (cboTableType.Text.StartsWith("Non-WRDB") AndAlso TableType = clsProject.enumTableTypes.Othr_) Then
                     Continue For
                 Else
                     lstTables.Items.Add(TableName)

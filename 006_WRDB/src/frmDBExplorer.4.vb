@@ -79,7 +79,7 @@ Partial Public Class frmDBExplorer
                                         ' A same-project copy is detected only by comparing the
                                         ' project names.
                                         If .cboProject.Text = Project.Name Then
-                                            If Await Project.CopyTableAsync(t2, t, , , , True, prog, ts.Token) Then
+                                            If Await Project.CopyTableAsync(t2, t, Nothing, False, False, "", prog, ts.Token) Then
                                                 FillTableList()
                                             End If
                                         Else

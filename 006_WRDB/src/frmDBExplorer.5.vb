@@ -88,8 +88,8 @@ Partial Public Class frmDBExplorer
                             If TypeOf frm.Value Is frmBrowser Then
                                 Dim f As frmBrowser = CType(frm.Value, frmBrowser)
                                 ' Close any browser showing the deleted table, and also every
-                                ' browser on a Source table, whatever table it shows.
-                                If String.Compare(f.TableName, item, True) = 0 Or f.TableType = clsProject.enumTableTypes.Source Then frm.Value.Close()
+                                ' browser on the selected data, whatever table it shows.
+                                If String.Compare(f.TableName, item, True) = 0 Or f.TableType = clsProject.enumTableTypes.Selected Then frm.Value.Close()
                                 f = Nothing
                             End If
                         Next

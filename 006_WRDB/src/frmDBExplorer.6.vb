@@ -24,7 +24,7 @@ Partial Public Class frmDBExplorer
             MainTable = ""
 
             'find main table in query
-            TempStrings = txtSQL.Text.Split(" ", vbCr)
+            TempStrings = txtSQL.Text.Split({" "c, CChar(vbCr)})
             ' The loop stops one short of the end so TempStrings(i + 1) is always in range; the
             ' first FROM, UPDATE or INTO found names the table to reload.
             For i = 0 To TempStrings.Length - 2
@@ -142,9 +142,9 @@ Partial Public Class frmDBExplorer
 
     Private Async Sub btnImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnImport.Click, mnuImport.Click
 
-        ' Lookup tables skip the schema check; any other table must pass it or the import is
+        ' Support tables skip the schema check; any other table must pass it or the import is
         ' abandoned.
-        If Project.GetTableType(CStr(lstTables.SelectedItem)) <> clsProject.enumTableTypes.LookupTable Then
+        If Not Project.IsSupportTable(CStr(lstTables.SelectedItem)) Then
             If Not Await modWRDB.MainForm.CheckDataTableSchemaAsync(CStr(lstTables.SelectedItem), prog) Then Exit Sub
         End If
 

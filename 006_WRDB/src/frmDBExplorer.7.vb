@@ -198,7 +198,7 @@ Partial Public Class frmDBExplorer
             update_label = ""
 
             Select Case Project.DB.DatabaseType
-                Case clsDB.enumDBType.ptAccess, clsDB.enumDBType.Sqlite
+                Case clsDB.enumDBType.Access, clsDB.enumDBType.Sqlite
                     name_label = My.Computer.FileSystem.GetName(Project.DB.DataSource)
                     ' The file length is divided by 1,000,000, so 2,400,000 bytes shows as "Size:
                     ' 2 Mb".

@@ -21,9 +21,9 @@ Partial Public Class frmDBExplorer
             Using tsx As New CancellationTokenSourceEx(Me.Cancellation)
                 Dim mytable As String = lstTables.Text
 
-                ' Table types at or below Sample use the data table schema check; others use the
+                ' Table types at or below Master (data tables) use the data table schema check; others use the
                 ' general one. A failed check ends the handler.
-                If Project.GetTableType(mytable) <= clsProject.enumTableTypes.Sample Then
+                If Project.GetTableType(mytable) <= clsProject.enumTableTypes.Master Then
                     If Not Await MainForm.CheckDataTableSchemaAsync(mytable, prog) Then Exit Sub
                 Else
                     If Not Await MainForm.CheckTableSchema(mytable, prog) Then Exit Sub
@@ -68,9 +68,9 @@ Partial Public Class frmDBExplorer
 
                             Select Case myaction
                                 Case enumIndexAction.Create
-                                    Await Project.DB.CreateIndexAsync(mytable, index, Project.GetTableTemplate(clsProject.enumTableTypes.DataArray), tsx.Token)
+                                    Await Project.DB.CreateIndexAsync(mytable, index, Project.GetTableTemplate(mytable), tsx.Token)
                                 Case enumIndexAction.Drop
-                                    Await Project.DB.DropIndexAsync(mytable, index, Project.GetTableTemplate(clsProject.enumTableTypes.Structure), tsx.Token)
+                                    Await Project.DB.DropIndexAsync(mytable, index, Project.GetTableTemplate(mytable), tsx.Token)
                             End Select
 
                             ' Checked after each field finishes, so fields already handled keep
@@ -132,7 +132,7 @@ Partial Public Class frmDBExplorer
                                 ' Name matching ignores case. Only the first matching browser is
                                 ' closed, and the renamed table is reopened afterwards.
                                 If String.Compare(myform.TableName, mytable, True) = 0 Or
-                                   myform.TableType = clsProject.enumTableTypes.Structure Then
+                                   myform.TableType = clsProject.enumTableTypes.Selected Then
                                     f.Value.Close() : myopen = True : Exit For
                                 End If
                                 myform = Nothing

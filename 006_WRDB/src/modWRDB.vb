@@ -405,4 +405,10 @@ Module modWRDB
             ReplaceTooltipAndHelpText(Ctl, Tool, Help)
         Next
     End Sub
+
+    ''' <summary>The value at time x on the straight line through (x1, y1) and (x2, y2); y1 when both points share a time.</summary>
+    Friend Function InterpolateY(x As Date, x1 As Date, y1 As Single, x2 As Date, y2 As Single) As Single
+        If x2 = x1 Then Return y1
+        Return CSng(y1 + (y2 - y1) * (x - x1).TotalSeconds / (x2 - x1).TotalSeconds)
+    End Function
 End Module

@@ -385,4 +385,89 @@ Partial Public Class frmMain
         StartProcess("http://www.wrdb.example", Nothing)
     End Sub
 
+#Region " Reports "
+
+    ''' <summary>
+    ''' The standard reports (Reports menu) and saved SQL reports, made from the selected data: the
+    ''' report's records are kept in the project's report table (clsProject.RptData, which other forms
+    ''' read) and, unless DataOnly, shown in a report window. Summaries group the records by the fields
+    ''' the report is named after; listings sort them; Lab Test Limits lists results outside the
+    ''' PCodes table's limits; Statistics, Water Quality Criteria and Excursions come from their own
+    ''' routines; a saved report runs its SQL after asking for its {prompts}.
+    ''' </summary>
+    Friend Async Function ShowReportAsync(ReportType As enumReportType, DataOnly As Boolean, ReportName As String, ReportSQL As String, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If Project Is Nothing Then Return False
+        If Not DataOnly AndAlso Not Await ConfirmSelectionAsync() Then Return False
+        Dim Sel As String = Project.FullTableName(clsProject.enumTableTypes.Selected)
+        Dim dt As New DataTable, Title As String = ReportName, Cols As String = "", Landscape As Boolean = False, CrossTab As Boolean = False
+        Dim Fields() As String = Nothing
+        Using cts As New CancellationTokenSourceEx(Cancellation)
+            Try
+                Select Case ReportType
+                    Case enumReportType.SumStaPCode : Fields = {"Station_ID", "PCode"} : Title = "Summary by Station and Parameter"
+                    Case enumReportType.SumPCodeSta : Fields = {"PCode", "Station_ID"} : Title = "Summary by Parameter and Station"
+                    Case enumReportType.SumCCodePCodeSta : Fields = {"CCode", "PCode", "Station_ID"} : Title = "Summary by CCode, Parameter and Station"
+                    Case enumReportType.SumSta : Fields = {"Station_ID"} : Title = "Summary by Station"
+                    Case enumReportType.SumPCode : Fields = {"PCode"} : Title = "Summary by Parameter"
+                    Case enumReportType.SumCCode : Fields = {"CCode"} : Title = "Summary by CCode"
+                    Case enumReportType.SumDepth : Fields = {"Station_ID", "PCode", "Date_Time", "Depth_M"} : Title = "Summary by Station, Parameter, Date and Depth"
+                    Case enumReportType.SumCCodeRCode : Fields = {"CCode", "RCode"} : Title = "Summary by CCode and RCode"
+                    Case enumReportType.SumCCodePCode : Fields = {"CCode", "PCode"} : Title = "Summary by CCode and Parameter"
+                    Case enumReportType.SortSta, enumReportType.SortPCode, enumReportType.SortCCode, enumReportType.SortDate
+                        Dim Order As String = Choose(ReportType - enumReportType.SortSta + 1, "Station_ID,PCode,Date_Time", "PCode,Station_ID,Date_Time", "CCode,Station_ID,PCode,Date_Time", "Date_Time,Station_ID,PCode")
+                        Title = $"Data Sorted by {Order.Split(","c)(0).Replace("_", " ")}"
+                        Landscape = True
+                        Await Project.DB.CreateDataTableAsync(dt, $"SELECT Dta.* FROM {Sel} Dta ORDER BY {String.Join(",", From f In Order.Split(","c) Select "Dta." & f)}", cts.Token)
+                    Case enumReportType.ScreenLab
+                        Title = "Screen by Lab Test Limits"
+                        Await Project.DB.CreateDataTableAsync(dt, $"SELECT Dta.Station_ID, Dta.Date_Time, Dta.PCode, Dta.Result, PCodes.Min_Limit, PCodes.Max_Limit FROM {Sel} Dta, {Project.FullTableName(clsProject.enumTableTypes.PCodes)} PCodes " &
+                                                                 "WHERE Dta.PCode=PCodes.PCode AND (Dta.Result<PCodes.Min_Limit OR Dta.Result>PCodes.Max_Limit) ORDER BY Dta.Station_ID, Dta.PCode, Dta.Date_Time", cts.Token)
+                    Case enumReportType.SumStats
+                        Dim r = Await ShowReportStats(dt, False, False, "", prog, progAll)
+                        If r.dtRpt Is Nothing Then Return False
+                        dt = r.dtRpt : CrossTab = r.TabularFormat : Landscape = True
+                        Title = If(r.SummaryField = "", "Parameter Statistics", $"Parameter Statistics by {r.SummaryField}")
+                    Case enumReportType.ScreenCrit
+                        Dim r = Await ShowReportScreenCrit(dt, Title, Cols, Landscape, prog)
+                        If r.dt Is Nothing Then Return False
+                        dt = r.dt : Title = r.rpt : Cols = r.cols : Landscape = r.landscape
+                    Case enumReportType.SumExcursions
+                        Dim r = Await ShowReportExcursions(dt, "Parameter Excursions", Cols, Landscape, prog, cts.Token)
+                        If r.Item1 Is Nothing Then Return False
+                        dt = r.Item1 : Title = r.Item2 : Cols = r.Item3 : Landscape = r.Item4
+                    Case enumReportType.SavedReport
+                        Dim SQL As String = ReportSQL.Replace("<Data_Fields>", Project.DataFields(""))
+                        Dim Prompt As String = GetSQLPrompt(SQL)
+                        Do While Prompt <> ""
+                            Dim Answer As String = InputBox($"This saved report is prompting you for input.{vbCrLf}{vbCrLf}{Prompt}:", "Saved Report Prompt")
+                            If Answer = "" Then Return False
+                            SQL = SQL.Replace("{" & Prompt & "}", Answer)
+                            Prompt = GetSQLPrompt(SQL)
+                        Loop
+                        Await Project.DB.CreateDataTableAsync(dt, SQL, cts.Token)
+                    Case Else
+                        Throw New NotSupportedException($"The {ReportType} report is not part of this version of WRDB.")
+                End Select
+
+                If Fields IsNot Nothing Then
+                    Dim g As String = String.Join(",", From f In Fields Select "Dta." & f)
+                    Await Project.DB.CreateDataTableAsync(dt, $"SELECT {g}, COUNT(*) AS Num, MIN(Dta.Date_Time) AS First_Date, MAX(Dta.Date_Time) AS Last_Date, " &
+                                                              $"MIN(Dta.Result) AS Min_Result, AVG(Dta.Result) AS Avg_Result, MAX(Dta.Result) AS Max_Result FROM {Sel} Dta GROUP BY {g} ORDER BY {g}", cts.Token)
+                End If
+
+                prog.Report(New clsProgress("Saving report data..."))
+                If Not Await Project.DB.SaveTableAsync(clsProject.RptData, dt, prog, cts.Token) Then Return False
+                prog.Report(Nothing)
+                If Not DataOnly Then Call New frmReport(dt, Title, Cols, Landscape, True, CrossTab, False).ShowEx(Me)
+                Return True
+            Catch ex As OperationCanceledException
+                Return False
+            Finally
+                prog.Report(Nothing)
+            End Try
+        End Using
+    End Function
+
+#End Region
+
 End Class

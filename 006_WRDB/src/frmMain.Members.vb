@@ -470,4 +470,12 @@ Partial Public Class frmMain
 
 #End Region
 
+    ''' <summary>Edit | Edit as Time Series: the time-series editor corrects the selected records of the active table.</summary>
+    Private Async Function EditTimeSeries() As Task(Of Boolean)
+        If ActiveBrowser Is Nothing Then Return False
+        If Not Await ConfirmSelectionAsync() Then Return False
+        Call New frmTimeSeriesEditor().ShowEx(Me)
+        Return True
+    End Function
+
 End Class

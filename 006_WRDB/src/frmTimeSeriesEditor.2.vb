@@ -45,7 +45,7 @@ Partial Public Class frmTimeSeriesEditor
 			ClearSelected()
 			tbSelect.Checked = False
 			tbSelectWin.Checked = True
-			DrawMode = enumDrawMode.FirstPoint
+			DrawMode = Graph.clsGraphTab.enumDrawMode.FirstPoint
 			Zed.Capture = False
 			e.SuppressKeyPress = True
 		ElseIf e.Modifiers = Keys.Control Then
@@ -136,14 +136,14 @@ Partial Public Class frmTimeSeriesEditor
 	Private Sub SetGraphMode()
 		With Zed
 			If tbZoomWin.Checked Then
-				DrawMode = enumDrawMode.None
+				DrawMode = Graph.clsGraphTab.enumDrawMode.None
 				.Cursor = Cursors.Arrow
 				' In zoom mode a plain drag zooms. In the select modes a plain drag draws the
 				' selection box, so zooming needs Alt.
 				.ZoomModifierKeys = Keys.None
 				.PanModifierKeys = Keys.Alt
 			Else
-				DrawMode = enumDrawMode.FirstPoint
+				DrawMode = Graph.clsGraphTab.enumDrawMode.FirstPoint
 				.Cursor = Cursors.Cross
 				.ZoomModifierKeys = Keys.Alt
 				.PanModifierKeys = Keys.Alt
@@ -216,14 +216,14 @@ Partial Public Class frmTimeSeriesEditor
 	''' </summary>
 	Private Function Zed_MouseDownEvent(ByVal sender As ZedGraphControl, ByVal e As MouseEventArgs) As Boolean Handles Zed.MouseDownEvent
 		Select Case DrawMode
-			Case enumDrawMode.FirstPoint
+			Case Graph.clsGraphTab.enumDrawMode.FirstPoint
 				DrawPt1 = e.Location
 				LastPt2 = DrawPt1
-				DrawMode = enumDrawMode.SecondPoint
+				DrawMode = Graph.clsGraphTab.enumDrawMode.SecondPoint
 				' Capture keeps mouse events coming to the graph while the box is dragged outside
 				' the control.
 				Zed.Capture = True
-			Case enumDrawMode.SecondPoint
+			Case Graph.clsGraphTab.enumDrawMode.SecondPoint
 				Dim pt2 = e.Location
 				Zed.Capture = False
 				' The repaint wipes the XOR rubber band from the screen.
@@ -277,12 +277,12 @@ Partial Public Class frmTimeSeriesEditor
 	Private Function Zed_MouseMoveEvent(ByVal sender As ZedGraphControl, ByVal e As MouseEventArgs) As Boolean Handles Zed.MouseMoveEvent
 		With Zed
 			If e.Button = MouseButtons.Left Then
-				If DrawMode = enumDrawMode.FirstPoint Then
+				If DrawMode = Graph.clsGraphTab.enumDrawMode.FirstPoint Then
 					' Clearing LastPt2 stops the next drag from "erasing" a rectangle that is no
 					' longer on screen.
 					LastPt2 = Point.Empty
 					.Cursor = Cursors.Cross
-				ElseIf DrawMode = enumDrawMode.SecondPoint Then
+				ElseIf DrawMode = Graph.clsGraphTab.enumDrawMode.SecondPoint Then
 					Dim g = .CreateGraphics
 					' XOR drawing is its own inverse. Redrawing the previous rectangle erases it
 					' before the new one is drawn. An empty LastPt2 means nothing has been drawn
@@ -292,7 +292,7 @@ Partial Public Class frmTimeSeriesEditor
 					LastPt2 = e.Location
 					.Cursor = Cursors.Cross
 				End If
-			ElseIf DrawMode = enumDrawMode.None Then
+			ElseIf DrawMode = Graph.clsGraphTab.enumDrawMode.None Then
 				With .GraphPane
 					Dim x, y As Double
 					.ReverseTransform(e.Location, x, y)
@@ -359,7 +359,7 @@ Partial Public Class frmTimeSeriesEditor
 
 		' Returning False lets ZedGraph run its own zoom and pan for left or middle drags in zoom
 		' mode. Returning True in the select modes stops ZedGraph from acting on the drag.
-		Return If(DrawMode = enumDrawMode.None And (e.Button = MouseButtons.Left Or e.Button = MouseButtons.Middle), False, True)
+		Return If(DrawMode = Graph.clsGraphTab.enumDrawMode.None And (e.Button = MouseButtons.Left Or e.Button = MouseButtons.Middle), False, True)
 	End Function
 
 End Class

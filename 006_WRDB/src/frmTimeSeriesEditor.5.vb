@@ -8,7 +8,7 @@ Imports WRDB.Graph.clsWRDBGraph
 
 Imports ZedGraph
 
-Imports DRAWMODE = WRDB.Graph.clsWRDBGraph.enumDrawMode
+Imports DRAWMODE = WRDB.Graph.clsGraphTab.enumDrawMode
 Imports QC = WRDB.Data.enumQCType
 Imports SYMBOL = ZedGraph.SymbolType
 Imports TBSTYLE = WRDB.Controls.clsToolBarEx.enumTbStyles
@@ -34,7 +34,7 @@ Partial Public Class frmTimeSeriesEditor
                 .Clear()
                 .Add("(Selected Data)")
                 ' Index 0 is the "(Selected Data)" entry; field and lab data tables follow it.
-                Dim TableList As List(Of String) = Await modWRDB.Project.GetTableListAsync({enumTableTypes.Fld_Table, enumTableTypes.Lab_Data_Table})
+                Dim TableList As List(Of String) = Await modWRDB.Project.GetTableListAsync({enumTableTypes.Working, enumTableTypes.Master})
                 .AddRange(TableList.ToArray)
             End With
             ' Each pick list is refilled before its saved choice is restored, so the saved value
@@ -106,8 +106,8 @@ Partial Public Class frmTimeSeriesEditor
             ' Only these actions plot field data; for all others the records are cleared so
             ' earlier field points are not shown.
             Select Case PendingAction
-                Case enumAction.Edit,
-                     enumAction.Accept,
+                Case enumAction.AutoDriftCorr,
+                     enumAction.ManualDriftCorr,
                      enumAction.CorrelateMissing
                     Me.FldDataRecords = Await FldDataTable.SelectRecordsAsync(SelectSQL(enumSelectType.Fld), "Date_Time", CTS.Token)
                 Case Else
@@ -148,7 +148,7 @@ Partial Public Class frmTimeSeriesEditor
             tbSelect.Checked = False
             tbSelectWin.Checked = False
             tbZoomWin.Checked = True
-            DrawMode = enumDrawMode.None
+            DrawMode = Graph.clsGraphTab.enumDrawMode.None
 
             lblRefreshing.Visible = False
             Zed.Visible = True

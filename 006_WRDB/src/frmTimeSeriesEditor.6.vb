@@ -13,7 +13,7 @@ Partial Public Class frmTimeSeriesEditor
         AdjDataRecords.Clear()
         SelDataRecords.Clear()
         Dim CorrMinPts As Double = 0
-        Dim LSCoefs As LeastSquaresCoefs
+        Dim LSCoefs As structFitStats
         Dim PickList As String = Project.GetPickList(cboQCode).ToUpper
         SelectedByWindow = False
         Dim sDatesText As Tuple(Of Date, Date) = GetMonDates()

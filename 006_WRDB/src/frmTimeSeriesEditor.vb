@@ -56,7 +56,7 @@ Partial Public Class frmTimeSeriesEditor
     ''' DrawMode and PendingAction start at the enum member whose value is 0, and SelectedByWindow
     ''' starts False, until code sets them.
     ''' </summary>
-    Private DrawMode As enumDrawMode
+    Private DrawMode As clsGraphTab.enumDrawMode
     Private FldDataRecords As List(Of clsDataRecord)
     Private FldDataTable As clsWRDBTable
     Private FormHelp As String

@@ -96,7 +96,7 @@ WHERE
     Dta.Station_ID=Stations.Station_ID 
     AND Result IS NOT NULL 
 ORDER BY 
-    Dta.Date_Time", cboSummaryField.Text, Project.FullTableName(clsProject.enumTableTypes.Data), Project.FullTableName(clsProject.enumTableTypes.Stations))
+    Dta.Date_Time", cboSummaryField.Text, Project.FullTableName(clsProject.enumTableTypes.Working), Project.FullTableName(clsProject.enumTableTypes.Stations))
 
                     For Each record As Object() In Await Project.DB.GetRecordListAsync(SQL)
                         Recs.Add(New clsDataRecord(record))
@@ -721,7 +721,7 @@ FROM
 WHERE 
     Station_ID IN (SELECT DISTINCT Dta.Station_ID FROM {1} Dta) 
     AND Latitude IS NOT NULL 
-    AND Longitude IS NOT NULL", Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.Data)),
+    AND Longitude IS NOT NULL", Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.Working)),
                                                          String.Format("SELECT 
     SUM(Latitude) as Lat, 
     SUM(Longitude) as Lon, 

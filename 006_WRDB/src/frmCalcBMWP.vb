@@ -58,7 +58,7 @@ Public Class frmCalcBMWP
     Private Sub frmCalcBMWP_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         ' The PIVOT syntax used for the crosstab is SQL Server only.
-        If Project.DB.DatabaseType <> clsDB.enumDBType.SqlServer Then
+        If Project.DB.DatabaseType <> clsDB.enumDBType.SQL_Server Then
 
             WarningMsg("This calculator will only work with SQL Server databases.", "", Nothing, False, "WRDB Warning")
 

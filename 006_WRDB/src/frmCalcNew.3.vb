@@ -238,9 +238,9 @@ Partial Public Class frmCalcNew
     Public Shared Sub RefreshTableList(ByRef cbo As ComboBox)
         With cbo.Items
             .Clear()
-            ' "(Current Table)" is added only for the Current table type, so the position of "(New
+            ' "(Current Table)" is added only for the Working table type, so the position of "(New
             ' Table)" depends on that setting.
-            If ActiveTableType() = clsProject.enumTableTypes.Current Then .Add("(Current Table)")
+            If ActiveTableType() = clsProject.enumTableTypes.Working Then .Add("(Current Table)")
             .Add("(New Table)")
             .AddRange(Project.GetTableList().ToArray)
         End With

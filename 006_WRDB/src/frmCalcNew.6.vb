@@ -118,7 +118,7 @@ Partial Public Class frmCalcNew
                 'Augment the graph (if appropriate)
                 Dim g As New clsGraph
 
-                Dim cmd As String = ApplicationSettings.GetKey(modSettings.enumKey.Graph_SQL_Command, "")
+                Dim cmd As String = ApplicationSettings.GetKey(modSettings.enumKey.LastQuerySQL, "")
                 Await g.ShowGraph(Project.Name, clsProject.SelectedData, modGraph.enumGraphType.Line, True, ToFmt(FormatSQL(cmd, True)))
                 ' The first record's station is used for both the input series and the filtered
                 ' series.

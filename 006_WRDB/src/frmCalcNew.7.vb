@@ -75,7 +75,7 @@ Partial Public Class frmCalcNew
                 Await wrdbtable.CloseAsync(clsWRDBTable.enumEndTransaction.Commit, True)
                 If wrdbtable.TableName = ActiveTableName() Then ApplicationSettings.ResetEditTime()
             Else
-                Await wrdbtable.CloseAsync(clsWRDBTable.enumEndTransaction.Abort, True)
+                Await wrdbtable.CloseAsync(clsWRDBTable.enumEndTransaction.Rollback, True)
                 Return False
             End If
 
@@ -115,8 +115,8 @@ Partial Public Class frmCalcNew
                         WarningMsg("The CCode you entered already exists.")
                     Else
                         ' Single quotes are doubled so the code stays a valid SQL string literal.
-                        Await Project.DB.ExecuteNonQueryAsync($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.CCode)} (CCode) VALUES ('{NewCCode.Replace("'", "''")}')")
-                        Await Project.FillPickListAsync(cbo, , "CCodes", "CCode", "CCode_Name", "(Create New)", NewCCode)
+                        Await Project.DB.ExecuteNonQueryAsync($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.CCodes)} (CCode) VALUES ('{NewCCode.Replace("'", "''")}')")
+                        Await Project.FillPickListAsync(cbo, "", "CCodes", "CCode", "CCode_Name", "(Create New)", NewCCode)
                     End If
                 End If
             End If

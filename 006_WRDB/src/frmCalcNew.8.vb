@@ -69,7 +69,7 @@ Partial Public Class frmCalcNew
                     WarningMsg("The PCode you entered already exists.", "", Nothing, False, "WRDB Warning")
                 Else
                     ' Single quotes are doubled so the code can sit inside an SQL string literal.
-                    Await Project.DB.ExecuteNonQueryAsync(String.Format("INSERT INTO {0} (PCode) VALUES ('{1}')", Project.FullTableName(clsProject.enumTableTypes.PCodes), NewPCode.Replace("'", "''")), Nothing)
+                    Await Project.DB.ExecuteNonQueryAsync(String.Format("INSERT INTO {0} (PCode) VALUES ('{1}')", Project.FullTableName(clsProject.enumTableTypes.PCodes), NewPCode.Replace("'", "''")))
                     Await Project.DB.UpdateRecordTimeStampAsync("PCodes", String.Format("WHERE PCode='{0}'", NewPCode.Replace("'", "''")))
                     ' Refill the list with the new code passed in, so it appears in the list and
                     ' is shown.

@@ -81,9 +81,9 @@ Public Class frmChangeRecords
 
         ' Process current selections in Query form
         If optPriorSelection.Checked Then
-            Dim Query As String = FormatSQL(ApplicationSettings.GetKey(enumKey.CurrentDataSelectionSQL, "").Replace("Dta.", ""), True).ToFmt
+            Dim Query As String = FormatSQL(ApplicationSettings.GetKey(enumKey.LastQuerySQL, "").Replace("Dta.", ""), True).ToFmt
             If Query.ToUpper.Contains(" WHERE ") Then WhereClause = Query.Substring(Query.ToUpper.IndexOf(" WHERE "))
-            If Not (Project.IsMinUserRole(clsProject.enumRoles.Manager)) Then
+            If Not (Project.IsMinUserRole(clsProject.enumRoles.Supervisor)) Then
                 WhereClause &= $" {IIf(WhereClause = "", "WHERE", "AND")} Owner ='{ApplicationSettings.UserName.Replace("'", "''")}'"
             End If
             If ChangeDelete = enumChangeDelete.Change Then
@@ -117,7 +117,7 @@ Public Class frmChangeRecords
                 If Formula <> "" Then WhereClause &= $"{IIf(WhereClause = "", " WHERE", " AND")} {IIf(Formula.ToUpper.Contains(ColumnName.ToUpper), "", ColumnName)}  {Formula}"
             Next
             ' Unless all owners' records are shown to a logged-in user or manager, limit the selection to the user's own records
-            If ActiveBrowser IsNot Nothing AndAlso Not (ActiveBrowser.ShowAllOwnerRecords And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Manager))) Then
+            If ActiveBrowser IsNot Nothing AndAlso Not (ActiveBrowser.ShowAllOwnerRecords And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Supervisor))) Then
                 WhereClause &= $"{IIf(WhereClause = "", " WHERE", " AND")} Owner='{ApplicationSettings.UserName.Replace("'", "''")}'"
             End If
         End If
@@ -291,7 +291,7 @@ Public Class frmChangeRecords
                         If Modifier.EndsWith("MONTH") Then Modifier = "MONTH"
                         If Modifier.EndsWith("YEAR") Then Modifier = "YEAR"
                         Select Case Project.DB.DatabaseType
-                            Case clsDB.enumDBType.MSAccess
+                            Case clsDB.enumDBType.Access
                                 Select Case Modifier
                                     Case "HOUR"
                                         Modifier = "h"
@@ -305,7 +305,7 @@ Public Class frmChangeRecords
                                         Exit Sub
                                 End Select
                                 cell.Value = $"DATEADD(""{Modifier}"",{Sign}{Interval},{ColumnName})"
-                            Case clsDB.enumDBType.OracleDB
+                            Case clsDB.enumDBType.Oracle
                                 Select Case Modifier
                                     Case "HOUR"
                                         Modifier = "hh"
@@ -473,14 +473,14 @@ Public Class frmChangeRecords
 
         Dim msg As String = MainForm.IsSelectionCurrent(TableName)
         Dim bSameTable As Boolean = (msg = "")
-        Dim Query As String = FormatSQL(ApplicationSettings.GetKey(enumKey.CurrentDataSelectionSQL, "").Replace("Dta.", ""), True)
+        Dim Query As String = FormatSQL(ApplicationSettings.GetKey(enumKey.LastQuerySQL, "").Replace("Dta.", ""), True)
         If Query.Contains(" UNION ") Or Query.ToUpper.Contains("(SELECT") Then
             bSameTable = False
             msg = "You must reselect data or enter criteria because prior query was too complex"
         End If
         If bSameTable Then
-            lblPriorSelection.Text = $"&{ActionTaking} {Project.GetRecordCount(clsProject.SelectedData, IIf(Project.IsMinUserRole(clsProject.enumRoles.Manager) OrElse Project.IsLoggedIn, "", ApplicationSettings.UserName)):N0} records that were previously selected"
-            Dim StartLogic As DateTime = MyCDate(ApplicationSettings.GetKey(enumKey.LogicStartEditing, "1/1/1900"))
+            lblPriorSelection.Text = $"&{ActionTaking} {Project.GetRecordCount(clsProject.SelectedData, IIf(Project.IsMinUserRole(clsProject.enumRoles.Supervisor) OrElse Project.IsLoggedIn, "", ApplicationSettings.UserName)):N0} records that were previously selected"
+            Dim StartLogic As DateTime = MyCDate(ApplicationSettings.GetKey(enumKey.LastEditTime, "1/1/1900"))
             If Now.Subtract(StartLogic).TotalMinutes < 15 Then
                 optPriorSelection.Checked = True
             Else
@@ -616,7 +616,7 @@ Public Class frmChangeRecords
             If RecordCount > 0 And Not ApplicationSettings.ExpertMode Then MessageBox.Show($"A total of {RecordCount:N0} records were {IIf(ChangeDelete = enumChangeDelete.Change, "changed", "deleted")}.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             ' Add record to Tracking table
-            Project.UpdateTrackingRecord(Me.TableName, Await Project.DB.GetRecordCountAsync(Me.TableName, Nothing), True, Integer.MinValue)
+            Project.UpdateTrackingRecord(Me.TableName, Await Project.DB.GetRecordCountAsync(Me.TableName), True, Integer.MinValue)
             frmJournal.AddJournalEntry(Project, TableName, IIf(ChangeDelete = enumChangeDelete.Delete, frmJournal.enumJournalEntry.Delete, frmJournal.enumJournalEntry.Change), RecordCount, "", SqlUpdate, "", Date.MinValue, False)
             frmJournal.ClearJournalDescription()
         End Using

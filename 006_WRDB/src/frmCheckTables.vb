@@ -82,8 +82,8 @@ Public Class frmCheckTables
                     For Each frm In WRDBForms
                         If TypeOf frm.Value Is frmBrowser Then
                             Dim br As frmBrowser = frm.Value
-                            If br.TableType = clsProject.enumTableTypes.WorkingTable Or
-                               br.TableType = clsProject.enumTableTypes.MasterTable Then
+                            If br.TableType = clsProject.enumTableTypes.Working Or
+                               br.TableType = clsProject.enumTableTypes.Master Then
                                 tables.Add(br.TableName)
                             End If
                             br = Nothing
@@ -100,8 +100,8 @@ Public Class frmCheckTables
                 Dim tbltype = proj.GetTableType(tblName)
                 ' Every table name from the list is re-checked here, so support and other table
                 ' types are skipped.
-                If (tbltype <> clsProject.enumTableTypes.WorkingTable _
-                    And tbltype <> clsProject.enumTableTypes.MasterTable) Then Continue For
+                If (tbltype <> clsProject.enumTableTypes.Working _
+                    And tbltype <> clsProject.enumTableTypes.Master) Then Continue For
 
                 MainForm.WriteProgressOverall($"Searching table {tblName};", i, tables.Count - 1)
                 ' A False result (cancel, failed schema check or any error) stops the remaining
@@ -184,7 +184,7 @@ Public Class frmCheckTables
                     sql = $"INSERT INTO {Project.FullTableName(TableName)} ({Ftype},Create_Update) VALUES ('{sqlValue}',{Project.DB.SQLDateTime(Now)})"
                 End If
 
-                Dim ret As Integer = Await Project.DB.ExecuteNonQueryAsync(sql, Nothing)
+                Dim ret As Integer = Await Project.DB.ExecuteNonQueryAsync(sql)
                 ' A return of -2 is treated as a failed insert. Cancel stops the whole update; any
                 ' other reply goes on, and the value is still recorded as handled.
                 If ret = -2 Then

@@ -20,7 +20,7 @@ Partial Public Class frmExportLSPC
                 dgvCrossTabRaw = New DGVEditor(dgCrosstabRaw)
                 dgvCrossTabProc = New DGVEditor(dgCrosstabProc)
                 dgvTimeseries = New DGVEditor(dgTimeseries)
-                Using db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.mdb, _MDBFile, "", "", "", 30)
+                Using db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.Access, _MDBFile, "", "", "", 30)
                     'Connect to the database
                     With db
                         Using cn As Common.DbConnection = .CreateConnection

@@ -56,7 +56,7 @@ Partial Public Class frmQueryAssist
                 End Select
             ElseIf AssistType = enumAssist.DateTimeValue AndAlso optYear.Checked Then
                 Select Case ActiveProject.DB.DatabaseType
-                    Case clsDB.enumDBType.Access, clsDB.enumDBType.SQLServer
+                    Case clsDB.enumDBType.Access, clsDB.enumDBType.SQL_Server
                         FieldNamePart = $"YEAR({FieldName})"
                     Case clsDB.enumDBType.Sqlite
                         ' STRFTIME returns the year as text, unlike YEAR and EXTRACT.

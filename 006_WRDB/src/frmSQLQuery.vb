@@ -156,7 +156,7 @@ Public Class frmSQLQuery
                     Case "Tracking"
                         JoinField = "Track_ID"
                 End Select
-                If lstTables.Text = "Tracking" And ActiveTableType() = clsProject.enumTableTypes.TempTable Then
+                If lstTables.Text = "Tracking" And ActiveTableType() = clsProject.enumTableTypes.Selected Then
                     'Build special join clause for tracking table located in a browser
                     JoinClause = String.Format(" INNER JOIN {0} {1} ON {2}.Temp_DB_Name = '{3}' AND {4}.Master_DB_Name = '{5}'", ActiveProject.FullTableName(lstTables.Text), lstTables.Text, lstTables.Text, ActiveTableName, lstTables.Text, ActiveProject.MasterTableName)
                 Else 'Build normal join clause using selected field
@@ -230,21 +230,17 @@ Public Class frmSQLQuery
         lstTables.Items.Add("Current Browser")
         ' Only lookup table types in the enum range are listed, by enum name. These names must
         ' match the dsWRDB table names and the names tested in BuildSQL and FillConditionLists.
-        For i = clsProject.enumTableTypes.ReaderCode To clsProject.enumTableTypes.FieldCode
+        For i = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
             Select Case CType(i, clsProject.enumTableTypes)
                 Case clsProject.enumTableTypes.Agencies _
                     , clsProject.enumTableTypes.CCodes _
-                    , clsProject.enumTableTypes.FactorGroups _
-                    , clsProject.enumTableTypes.FactorList _
                     , clsProject.enumTableTypes.PCodeGrp _
                     , clsProject.enumTableTypes.PCodes _
                     , clsProject.enumTableTypes.QCodes _
                     , clsProject.enumTableTypes.RCodes _
                     , clsProject.enumTableTypes.StaGrp _
                     , clsProject.enumTableTypes.Stations _
-                    , clsProject.enumTableTypes.TrackGrp _
-                    , clsProject.enumTableTypes.Tracking _
-                    , clsProject.enumTableTypes.FieldCode
+                    , clsProject.enumTableTypes.Tracking
                 Case Else
                     Continue For
             End Select

@@ -38,7 +38,7 @@ Public Class frmSort
         Dim dc As DataColumn
         lstAvailable.Items.Clear()
         ' RECID is never offered, whatever its case.
-        For Each dc In Project.GetTableTemplate(clsProject.enumTableTypes.enumWQ).Columns
+        For Each dc In Project.GetTableTemplate(clsProject.enumTableTypes.Working).Columns
             If dc.ColumnName.ToUpper <> "RECID" Then
                 ' A column already chosen in either direction is hidden, so each column appears at
                 ' most once in the sort list.

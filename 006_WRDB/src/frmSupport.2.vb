@@ -45,9 +45,9 @@ Partial Class frmSupport
                         "All such omissions will be reported and you will have the opportunity to append missing records." & vbCrLf & vbCrLf & _
                         "Do you want to continue?") = System.Windows.Forms.DialogResult.Yes Then
             Dim mods As Integer = 0
-            ' This assumes the support tables form one contiguous run in the enum, from DataGroups
-            ' to SamplingFrequencies, and that each DataSet table is named after its enum value.
-            For i As Data.clsProject.enumTableTypes = Data.clsProject.enumTableTypes.DataGroups To Data.clsProject.enumTableTypes.SamplingFrequencies
+            ' This assumes the support tables form one contiguous run in the enum, from Stations
+            ' to Tracking, and that each DataSet table is named after its enum value.
+            For i As Data.clsProject.enumTableTypes = Data.clsProject.enumTableTypes.Stations To Data.clsProject.enumTableTypes.Tracking
                 ' GetChanges returns Nothing when a table has no added, modified or deleted rows.
                 If Not Project.DataSet.Tables(i.ToString()).GetChanges Is Nothing Then mods += Project.DataSet.Tables(i.ToString()).GetChanges.Rows.Count
             Next i

@@ -92,9 +92,9 @@ Partial Public Class frmSupport
         End If
         If LastCombo Is cboConvGrp Then
             gt = "ConvGrp" : gt2 = "ConvGroup" : gc = "ConvFrom"
-            st = clsProject.enumTableTypes.Conversion
+            st = clsProject.enumTableTypes.ConvGrp
         End If
-        If st = clsProject.enumTableTypes.Conversion Then
+        If st = clsProject.enumTableTypes.ConvGrp Then
             WarningMsg("This feature does not work for conversion groups.")
             Exit Sub
         End If
@@ -107,10 +107,10 @@ Partial Public Class frmSupport
         ' group, whose name is asked for below.
         If s.Contains(vbTab) Then 'we should have two columns (Group,Station or PCode, Group,ConvFrom,ConvTo)
 
-            Dim temp As String() = s.Split(vbCrLf, StringSplitOptions.RemoveEmptyEntries Or StringSplitOptions.TrimEntries)
+            Dim temp As String() = s.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             For Each v As String In temp
                 If v.Trim <> "" Then
-                    Dim v2 As String() = v.Split(vbTab, StringSplitOptions.RemoveEmptyEntries Or StringSplitOptions.TrimEntries)
+                    Dim v2 As String() = v.Split({vbTab}, StringSplitOptions.RemoveEmptyEntries)
                     If v2.Length > 2 Then
                         WarningMsg("The text on the clipboard has more than two columns so the data cannot be pasted.")
                         Exit Sub
@@ -123,7 +123,7 @@ Partial Public Class frmSupport
             Dim gn2 As String = InputBox($"You are about to paste a single column to create a new {gt2}. Please enter the desired group name for the new entries:", "Paste Groups", gn)
             ' InputBox returns an empty string on Cancel, which aborts the paste.
             If gn2 = "" Then Exit Sub
-            Dim temp As String() = s.Split(vbCrLf, StringSplitOptions.RemoveEmptyEntries Or StringSplitOptions.TrimEntries)
+            Dim temp As String() = s.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             For Each v As String In temp
                 values.Add(New Tuple(Of String, String)(gn2.Trim.ToUpper, v.Trim.ToUpper))
             Next
@@ -150,7 +150,7 @@ Partial Public Class frmSupport
         Dim st As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations
         If LastCombo Is cboStationGrp Then gt = "StaGrp" : gt2 = "StationGroup" : st = clsProject.enumTableTypes.Stations
         If LastCombo Is cboPCodeGrp Then gt = "PCodeGrp" : gt2 = "PCodeGroup" : st = clsProject.enumTableTypes.PCodes
-        If LastCombo Is cboConvGrp Then gt = "ConvGrp" : gt2 = "ConvGroup" : st = clsProject.enumTableTypes.Conversion
+        If LastCombo Is cboConvGrp Then gt = "ConvGrp" : gt2 = "ConvGroup" : st = clsProject.enumTableTypes.ConvGrp
 
         ' LastCombo is set only by the focus and commit handlers of the three group combos, so it
         ' is Nothing until one of them has been used.
@@ -329,7 +329,7 @@ Partial Public Class frmSupport
             If Not IsDBNull(dtr("Month_List")) AndAlso dtr("Month_List") <> "" Then
                 ' Each item must be a whole month number. Val("") is 0, so "1,,3" fails, "1.5"
                 ' fails on the dot, and "3,4,13" fails on 13.
-                Dim ca As String() = CStr(dtr("Month_List")).Split(",", StringSplitOptions.None)
+                Dim ca As String() = CStr(dtr("Month_List")).Split({","}, StringSplitOptions.None)
                 For Each s As String In ca
                     Dim n As Integer = CInt(Val(s))
                     If s.Contains(".") Or n < 1 Or n > 12 Then

@@ -132,19 +132,19 @@ Partial Public Class frmSupport
 
         ' Editing and import actions need a logged-in user or at least the CallerApp role. Find,
         ' Filter and GIS depend only on Enabled.
-        btnCheck.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnImport.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnBuild.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnRename.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnPaste.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnApply.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnJournal.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
+        btnCheck.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnImport.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnBuild.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnRename.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnPaste.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnApply.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnJournal.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
         btnGIS.Enabled = Enabled
 
-        chkStationDropdown.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        chkPCodeDropDown.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnGroups.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
-        btnSync.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.CallerApp))
+        chkStationDropdown.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        chkPCodeDropDown.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnGroups.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
+        btnSync.Enabled = Enabled And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
     End Sub
 
     Private Sub FillTrackingCombos()

@@ -22,14 +22,14 @@ Partial Public Class frmSupport
         EnableControls(False)
 
         'Set the checkbox to the previous setting
-        chkStationDropdown.Checked = GetSetting("WRDB6", Me.Name, chkStationDropdown.Name, "True") And Project.IsMinUserRole(clsProject.enumRoles.ReadWrite_Engineer)
+        chkStationDropdown.Checked = GetSetting("WRDB6", Me.Name, chkStationDropdown.Name, "True") And Project.IsMinUserRole(clsProject.enumRoles.Standard)
         ' The saved setting is combined with the role check, so users below ReadWrite_Engineer
         ' always start with the drop-down unchecked, whatever was saved.
-        chkPCodeDropDown.Checked = GetSetting("WRDB6", Me.Name, chkPCodeDropDown.Name, "True") And Project.IsMinUserRole(clsProject.enumRoles.ReadWrite_Engineer)
+        chkPCodeDropDown.Checked = GetSetting("WRDB6", Me.Name, chkPCodeDropDown.Name, "True") And Project.IsMinUserRole(clsProject.enumRoles.Standard)
         ' Only the enabled state depends on WQX; the checked state is still restored from the
         ' saved setting.
         chkPCodeDropDown.Enabled = Project.WQXVisible
-        chkCriteriaDropDown.Checked = GetSetting("WRDB6", Me.Name, chkCriteriaDropDown.Name, "True") And Project.IsMinUserRole(clsProject.enumRoles.ReadWrite_Engineer)
+        chkCriteriaDropDown.Checked = GetSetting("WRDB6", Me.Name, chkCriteriaDropDown.Name, "True") And Project.IsMinUserRole(clsProject.enumRoles.Standard)
 
         With modSettings.ApplicationSettings
             dgeBranches = New DGVEditor(dgBranches, .GridFont, .GridForeColor, .GridBackColor, .ReportScaling, PrintDoc)
@@ -127,7 +127,7 @@ Partial Public Class frmSupport
         LastCombo = cboStationGrp
 
         'Allow editing 
-        If Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.ReadWrite_Engineer)) Then
+        If Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard)) Then
             ' Same condition as the grid ReadOnly rule in LoadGrids; being logged in alone is
             ' enough to allow editing, so keep both in step.
             Me.Text &= " (Read-Only)"
@@ -214,7 +214,7 @@ Partial Public Class frmSupport
         For i As Integer = 1 To 9
 
             'Get unfiltered table from view
-            Dim Table As clsProject.enumTableTypes = Choose(i, enumTableTypes.Station, enumTableTypes.PCode, enumTableTypes.ConvBranch, _
+            Dim Table As clsProject.enumTableTypes = Choose(i, enumTableTypes.Stations, enumTableTypes.PCodes, enumTableTypes.Branches, _
                                                             enumTableTypes.StaGrp, enumTableTypes.PCodeGrp, enumTableTypes.ConvGrp, _
                                                             enumTableTypes.Criteria, enumTableTypes.Journal, enumTableTypes.Tracking)
 
@@ -297,7 +297,7 @@ Partial Public Class frmSupport
                 .AutoResizeRows(DataGridViewAutoSizeRowsMode.DisplayedCells)
                 ' Stations size on displayed rows only, which avoids measuring every row; the
                 ' other tables measure all cells.
-                .AutoResizeColumns(IIf(Table = enumTableTypes.Station, _
+                .AutoResizeColumns(IIf(Table = enumTableTypes.Stations, _
                                        DataGridViewAutoSizeColumnsMode.DisplayedCells, _
                                        DataGridViewAutoSizeColumnsMode.AllCells))
 
@@ -308,7 +308,7 @@ Partial Public Class frmSupport
                 If Table = enumTableTypes.Criteria Then .Columns(1).Frozen = True
 
                 ' Same rule as the "(Read-Only)" title in the Load handler.
-                .ReadOnly = Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.ReadWrite_Engineer))
+                .ReadOnly = Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
                 ' Without this a read-only grid would still show the new-row line.
                 .AllowUserToAddRows = Not .ReadOnly
 

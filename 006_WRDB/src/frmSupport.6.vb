@@ -13,11 +13,11 @@ Partial Public Class frmSupport
             With Project
                 If .DataSet Is Nothing Then .DataSet = New DataSet
                 Dim start As clsProject.enumTableTypes, last As clsProject.enumTableTypes
-                ' -1 loads every table from ArchivedGroups to Variables in enum order; any other
+                ' -1 loads every support table from Stations to Tracking in enum order; any other
                 ' value loads just that table.
                 If SingleTableToLoad = -1 Then
-                    start = clsProject.enumTableTypes.ArchivedGroups
-                    last = clsProject.enumTableTypes.Variables
+                    start = clsProject.enumTableTypes.Stations
+                    last = clsProject.enumTableTypes.Tracking
                 Else
                     start = SingleTableToLoad
                     last = start
@@ -25,10 +25,10 @@ Partial Public Class frmSupport
                 For TableType As clsProject.enumTableTypes = start To last
                     ' A cancel stops before the next table, but the function still returns True.
                     If Cancellation.IsCancellationRequested Then Exit For
-                    Dim TotalSteps = Project.DataTableCount
-                    ' Step is counted from ArchivedGroups, so the third table in the enum reports
+                    Dim TotalSteps = last - start + 1
+                    ' Step is counted from Stations, so the third table in the enum reports
                     ' step 3 of DataTableCount.
-                    Dim StepNumber = TableType - clsProject.enumTableTypes.ArchivedGroups + 1
+                    Dim StepNumber = TableType - clsProject.enumTableTypes.Stations + 1
                     MainForm.WriteProgress($"Loading {TableType.ToString} table...", StepNumber, TotalSteps, True)
                     Dim strOrderClause As String = ""
                     With .GetTableTemplate(TableType)
@@ -68,21 +68,21 @@ Partial Public Class frmSupport
         ' table, and an index outside 0 to 20 leaves strTable empty.
         Select Case cboValidate.SelectedIndex
             Case 0
-                strTable = clsProject.enumTableTypes.Ecoregions.ToString
+                strTable = clsProject.enumTableTypes.CCodes.ToString
             Case 1
-                strTable = clsProject.enumTableTypes.Seasons.ToString
+                strTable = clsProject.enumTableTypes.RCodes.ToString
             Case 2 To 3
                 strTable = clsProject.enumTableTypes.Validation.ToString
             Case 4
-                strTable = clsProject.enumTableTypes.Species.ToString
+                strTable = clsProject.enumTableTypes.QCodes.ToString
             Case 5
-                strTable = clsProject.enumTableTypes.IndexAbbreviations.ToString
+                strTable = clsProject.enumTableTypes.Agencies.ToString
             Case 6
-                strTable = clsProject.enumTableTypes.UnivariateIndexes.ToString
+                strTable = clsProject.enumTableTypes.FIPSCodes.ToString
             Case 7 To 19
                 strTable = clsProject.enumTableTypes.Validation.ToString
             Case 20
-                strTable = clsProject.enumTableTypes.Links.ToString
+                strTable = clsProject.enumTableTypes.WQXMethods.ToString
         End Select
         drView = Project.DataSet.Tables(strTable)
 
@@ -106,7 +106,7 @@ Partial Public Class frmSupport
             .DataSource = Nothing
             ' The grid is editable only when logged in or at least Subproject_Leader; new rows
             ' follow the same rule.
-            .ReadOnly = Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Subproject_Leader))
+            .ReadOnly = Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Executor))
             .AllowUserToAddRows = Not .ReadOnly
             .AllowUserToOrderColumns = False
             .AllowUserToResizeRows = False
@@ -162,8 +162,8 @@ Partial Public Class frmSupport
                     .Columns(i).HeaderText = Project.GetTableTemplate(strTable).Columns(i).Caption
                     .Columns(i).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
                 Next
-                If Project.GetTableType(strTable) = clsProject.enumTableTypes.Ecoregions Then
-                    ' The last Ecoregions column is hidden.
+                If Project.GetTableType(strTable) = clsProject.enumTableTypes.CCodes Then
+                    ' The last CCodes column is hidden.
                     .Columns(.ColumnCount - 1).Visible = False
                 End If
             End If

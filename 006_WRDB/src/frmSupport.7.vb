@@ -59,12 +59,12 @@ Partial Public Class frmSupport
                                 Dim ColName As String = .DataGridView.Columns(Col).Name.ToUpper
                                 sTableName = ""
                                 Select Case ColName
-                                    Case "AGENCY" : en = enumTableTypes.Agency : sTableName = "Agency"
+                                    Case "AGENCY" : en = enumTableTypes.Agencies : sTableName = "Agency"
                                     Case "BRANCH_ID" : en = enumTableTypes.Branches : sTableName = "Branch_ID"
                                     Case "STATION_TYPE", "BASIN_NAME", "WATERBODYTYPE", "ECOREGION", "PLANREGION", "SITE_TYPE"
-                                        en = enumTableTypes.VV
+                                        en = enumTableTypes.Validation
                                         sTableName = "Valid_Value"
-                                    Case "FIPS_CODE_STRING" : en = enumTableTypes.FIPS : sTableName = "FIPS_Code"
+                                    Case "FIPS_CODE_STRING" : en = enumTableTypes.FIPSCodes : sTableName = "FIPS_Code"
                                 End Select
                                 If sTableName <> "" Then
                                     If chkStationDropdown.Checked Then
@@ -77,7 +77,7 @@ Partial Public Class frmSupport
                                             .ReadOnlyColumn(Col) = False
                                             Using cn = Project.DB.CreateConnection
                                                 cn.Open()
-                                                Using dr = Project.DB.ExecuteReader(String.Format("SELECT FIPS_Code, County_Name, State FROM {0} ORDER BY FIPS_Code", Project.FullTableName(enumTableTypes.FIPS)), cn)
+                                                Using dr = Project.DB.ExecuteReader(String.Format("SELECT FIPS_Code, County_Name, State FROM {0} ORDER BY FIPS_Code", Project.FullTableName(enumTableTypes.FIPSCodes)), cn)
                                                     ' If the reader comes back Nothing, the list stays
                                                     ' empty.
                                                     While dr IsNot Nothing AndAlso dr.Read
@@ -87,7 +87,7 @@ Partial Public Class frmSupport
                                             End Using
                                         Else
                                             Dim Where As String = ""
-                                            If en = enumTableTypes.VV Then
+                                            If en = enumTableTypes.Validation Then
                                                 ' Valid_Value rows are matched to the grid column by
                                                 ' upper-casing Field_Name, so the stored case does
                                                 ' not matter.
@@ -109,10 +109,10 @@ Partial Public Class frmSupport
                                 sTableName = ""
                                 Select Case .DataGridView.Columns(Col).Name.ToUpper
                                     Case "UNITS", "WQX_CHARACTERISTICNAME", "WQX_RESULTSAMPFRACTION", "WQX_RESULTMEASUREUNIT"
-                                        en = enumTableTypes.VV
+                                        en = enumTableTypes.Validation
                                         sTableName = "Valid_Value"
                                     Case "WQX_ANALYTICALMETHOD_STRING"
-                                        en = enumTableTypes.WQX_AnalyticalMethodIDContext
+                                        en = enumTableTypes.WQXMethods
                                         sTableName = Project.DB.GetValidObjectName("WQX_AnalyticalMethodIDContext")
                                 End Select
                                 If sTableName <> "" Then
@@ -127,10 +127,10 @@ Partial Public Class frmSupport
                                                 ' Builds the concatenation for "ID ~ Name" from the
                                                 ' database's own concatenation syntax.
                                                 Dim Concat = String.Format("{0} ' ~ ' {1}", Project.DB.SQLConcat, Project.DB.SQLConcat)
-                                                sl = Project.DB.GetRecordList(enumTableTypes.WQX_AnalyticalMethodIDContext.ToString, String.Format("{0} {1} WQX_AnalyticalMethodID {2} WQX_AnalyticalMethodName)", Project.DB.GetValidObjectName("WQX_AnalyticalMethodIDContext"), Concat, Concat), "")
+                                                sl = Project.DB.GetRecordList(enumTableTypes.WQXMethods.ToString, String.Format("{0} {1} WQX_AnalyticalMethodID {2} WQX_AnalyticalMethodName)", Project.DB.GetValidObjectName("WQX_AnalyticalMethodIDContext"), Concat, Concat), "")
                                             Else
                                                 Dim Where As String = ""
-                                                If en = enumTableTypes.VV Then
+                                                If en = enumTableTypes.Validation Then
                                                     Where = String.Format("WHERE {0}(Field_Name)='{1}'", Project.DB.SQLUCase, .DataGridView.Columns(Col).Name.ToUpper)
                                                 End If
                                                 sl = Project.DB.GetRecordList(en.ToString, sTableName, Where)
@@ -153,16 +153,16 @@ Partial Public Class frmSupport
                             For Col As Integer = 0 To .DataGridView.ColumnCount - 1
                                 sTableName = ""
                                 Select Case .DataGridView.Columns(Col).Name.ToUpper
-                                    Case "PCODE" : en = enumTableTypes.PCode : sTableName = "PCode"
+                                    Case "PCODE" : en = enumTableTypes.PCodes : sTableName = "PCode"
                                     Case "STATION_ID", "HUC", "REACH_ID", "REMARKS", "OTHER", "COUNTY_NAME"
                                         en = enumTableTypes.Stations
                                         ' Stations columns use their own column name as the field
                                         ' to list.
                                         sTableName = .DataGridView.Columns(Col).Name
-                                    Case "AGENCY" : en = enumTableTypes.Agency : sTableName = "Agency"
+                                    Case "AGENCY" : en = enumTableTypes.Agencies : sTableName = "Agency"
                                     Case "BRANCH_ID" : en = enumTableTypes.Branches : sTableName = "Branch_ID"
                                     Case "STATION_TYPE", "BASIN_NAME", "WATERBODYTYPE", "ECOREGION", "PLANREGION"
-                                        en = enumTableTypes.VV
+                                        en = enumTableTypes.Validation
                                         sTableName = "Valid_Value"
                                 End Select
                                 If sTableName <> "" Then
@@ -170,7 +170,7 @@ Partial Public Class frmSupport
                                         'Dropdown enabled
                                         Dim sl As New List(Of String)
                                         Dim Where As String = ""
-                                        If en = enumTableTypes.VV Then
+                                        If en = enumTableTypes.Validation Then
                                             Where = String.Format("WHERE {0}(Field_Name)='{1}'", Project.DB.SQLUCase, .DataGridView.Columns(Col).Name.ToUpper)
                                         End If
                                         sl = Project.DB.GetRecordList(en.ToString, sTableName, Where)
@@ -316,7 +316,7 @@ Partial Public Class frmSupport
                     ' The first rc columns of each row are treated as the primary key, in the
                     ' order the schema lists them. Null key values become empty strings, except
                     ' RecID. Deleted rows are skipped because their current values cannot be read.
-                    Dim rc = Project.dsWRDB(enumSchemaVersion.LastVersion).Tables(CInt(tt)).PrimaryKey.Length
+                    Dim rc = Project.dsWRDB(enumSchemaVersion.WRDB_8).Tables(CInt(tt)).PrimaryKey.Length
                     For Each row As DataRow In dt.Rows
                         For Col As Integer = 0 To rc - 1
                             If row.RowState <> DataRowState.Deleted Then

@@ -21,32 +21,32 @@ Partial Public Class frmSupport
                     'Save the pcodes and stations tables
                     Dim strCodeTable As String = ""
                     ' Several combo positions share one table: 2 and 3, and 7 through 19, all map
-                    ' to Validate_Parameter. An index outside 0 to 20 leaves strCodeTable empty.
+                    ' to Validation. An index outside 0 to 20 leaves strCodeTable empty.
                     Select Case SelectedIndex
                         Case 0
-                            'Station attributes
-                            strCodeTable = clsProject.enumTableTypes.Validate_Station_Code.ToString
+                            'CCodes
+                            strCodeTable = clsProject.enumTableTypes.CCodes.ToString
                         Case 1
-                            'Stations
-                            strCodeTable = clsProject.enumTableTypes.Validate_Station.ToString
+                            'RCodes
+                            strCodeTable = clsProject.enumTableTypes.RCodes.ToString
                         Case 2 To 3
-                            'Parameter attributes and parameters
-                            strCodeTable = clsProject.enumTableTypes.Validate_Parameter.ToString
+                            'SCode and LCode values
+                            strCodeTable = clsProject.enumTableTypes.Validation.ToString
                         Case 4
-                            'Field names
-                            strCodeTable = clsProject.enumTableTypes.Parameter_Group_ID.ToString
+                            'QCodes
+                            strCodeTable = clsProject.enumTableTypes.QCodes.ToString
                         Case 5
-                            'Init Method names
-                            strCodeTable = clsProject.enumTableTypes.Validate_Init_Method.ToString
+                            'Agencies
+                            strCodeTable = clsProject.enumTableTypes.Agencies.ToString
                         Case 6
-                            'SampleType
-                            strCodeTable = clsProject.enumTableTypes.Validate_Sample_Type.ToString
+                            'FIPS codes
+                            strCodeTable = clsProject.enumTableTypes.FIPSCodes.ToString
                         Case 7 To 19
-                            'The rest are conversion factor tables
-                            strCodeTable = clsProject.enumTableTypes.Validate_Parameter.ToString
+                            'The rest are validation values
+                            strCodeTable = clsProject.enumTableTypes.Validation.ToString
                         Case 20
-                            'Next one is the composites
-                            strCodeTable = clsProject.enumTableTypes.Station.ToString
+                            'WQX methods
+                            strCodeTable = clsProject.enumTableTypes.WQXMethods.ToString
                     End Select
                     'Sort
                     Dim pk As String = ""
@@ -102,18 +102,18 @@ Partial Public Class frmSupport
             Case Else
                 ' Any other menu is cancelled unless the user is logged in or has at least the
                 ' DatasetEditor role.
-                e.Cancel = Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.DatasetEditor))
+                e.Cancel = Not (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard))
         End Select
     End Sub
 
     Private Async Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Try
-            If (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.DatasetEditor)) Then
+            If (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard)) Then
                 Dim iSupportTables As Integer = 0
-                ' Every table type whose enum value lies between Station_Attribute_Name and
-                ' Tracking_Tables is counted, so the enum's order decides which tables are
+                ' Every table type whose enum value lies between Stations and
+                ' Tracking is counted, so the enum's order decides which tables are
                 ' included.
-                For tty As clsProject.enumTableTypes = clsProject.enumTableTypes.Station_Attribute_Name To clsProject.enumTableTypes.Tracking_Tables 'This is supplemental tables
+                For tty As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking 'This is supplemental tables
                     If Project.DataSet.Tables(tty.ToString).GetChanges Is Nothing = False Then iSupportTables += Project.DataSet.Tables(tty.ToString).GetChanges.Rows().Count
                 Next
                 If iSupportTables > 0 Then
@@ -124,9 +124,9 @@ Partial Public Class frmSupport
             'Save the differnt tables according their validation types
             'In this form, all the validation tables should be written after there is any change occured.
             UpdateValidateTable(cboValidate.SelectedIndex, True)
-            For tty = clsProject.enumTableTypes.Station_Attribute_Name To clsProject.enumTableTypes.Tracking_Tables
+            For tty = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
                 ' Station is left out of the duplicate-key check.
-                If tty = clsProject.enumTableTypes.Station Then Continue For
+                If tty = clsProject.enumTableTypes.Stations Then Continue For
                 ' An empty result means no duplicates; otherwise it lists the offending columns.
                 Dim r As String = Await Project.CheckUniqueFields(tty.ToString)
                 If r <> "" Then
@@ -177,7 +177,7 @@ Partial Public Class frmSupport
 
             'Delete the entries
             Me.Cursor = Cursors.WaitCursor
-            Dim recsDeleted As Integer = Await Project.DB.ExecuteNonQueryAsync(String.Format("DELETE FROM {0} WHERE Time_Stamp < '{1}-01-01'", Project.FullTableName(clsProject.enumTableTypes.Journal), intYear), Nothing)
+            Dim recsDeleted As Integer = Await Project.DB.ExecuteNonQueryAsync(String.Format("DELETE FROM {0} WHERE Time_Stamp < '{1}-01-01'", Project.FullTableName(clsProject.enumTableTypes.Journal), intYear))
 
             'Refresh the journal
             FilterJournal()
@@ -222,7 +222,7 @@ Partial Public Class frmSupport
                 End Try
 
                 'Reload and display the Tracking table
-                LoadTables(clsProject.enumTableTypes.Tracking_Tables)
+                LoadTables(clsProject.enumTableTypes.Tracking)
 
                 modWRDB.MainForm.WriteProgress()
             End If

@@ -38,7 +38,7 @@ Partial Public Class frmSupport
                If County = "" Or State = "" Then
                   Using Conn As DbConnection = Project.DB.CreateConnection()
                      Conn.Open()
-                     Using RS As DbDataReader = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT Fips_Code,County_Name,{0} FROM {1} {2}", Project.DB.GetValidObjectName("State"), Project.FullTableName(clsProject.enumTableTypes.Counties), Where), Conn)
+                     Using RS As DbDataReader = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT Fips_Code,County_Name,{0} FROM {1} {2}", Project.DB.GetValidObjectName("State"), Project.FullTableName(clsProject.enumTableTypes.FIPSCodes), Where), Conn)
                         If RS IsNot Nothing And RS.Read() Then
                            fips = TestNull(RS.GetValue(0), -1)
                            County = TestNull(RS.GetValue(1), "")
@@ -72,7 +72,7 @@ Partial Public Class frmSupport
                   Dim State As String = ""
                   Using Conn As DbConnection = Project.DB.CreateConnection()
                      Conn.Open()
-                     Using RS As DbDataReader = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT County_Name, State from {0} WHERE FIPS_Code={1}", Project.FullTableName(clsProject.enumTableTypes.Counties), Val(FipsID)), Conn)
+                     Using RS As DbDataReader = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT County_Name, State from {0} WHERE FIPS_Code={1}", Project.FullTableName(clsProject.enumTableTypes.FIPSCodes), Val(FipsID)), Conn)
                         ' If no county matches, the names are written back empty.
                         If RS IsNot Nothing AndAlso RS.Read Then
                            County = RS.GetString(0)

@@ -226,8 +226,21 @@ Partial Public Class frmTimeSeriesEditor
 			Case Graph.clsGraphTab.enumDrawMode.SecondPoint
 				Dim pt2 = e.Location
 				Zed.Capture = False
+				' The points inside the box drawn are selected.
+				Dim x1, y1, x2, y2 As Double
+				Zed.GraphPane.ReverseTransform(DrawPt1, x1, y1)
+				Zed.GraphPane.ReverseTransform(pt2, x2, y2)
+				For Each dr As clsDataRecord In MonDataRecords
+					If IsDate(dr.DateTime) AndAlso IsNumeric(dr.Result) Then
+						Dim x = CDate(dr.DateTime).ToOADate, y = CDbl(dr.Result)
+						If x >= Math.Min(x1, x2) AndAlso x <= Math.Max(x1, x2) AndAlso y >= Math.Min(y1, y2) AndAlso y <= Math.Max(y1, y2) Then dr.Tag = True : SelectedByWindow = True
+					End If
+				Next
+				DrawMode = Graph.clsGraphTab.enumDrawMode.FirstPoint
 				' The repaint wipes the XOR rubber band from the screen.
 				Zed.Refresh()
+				RefreshGraph()
+				RefreshNumSelected()
 			Case Else
 				With Me.Zed.GraphPane
 					Dim x, y As Double

@@ -220,7 +220,7 @@ Module modCompareStats
             Next
             ' Detected values are fitted against their normal scores. Each non-detect then gets
             ' the fitted value at its own normal score.
-            If modProbability.ComputeLeastSquares(DataXY, modProbability.enumCurveFit.AM, SqFitStats) Then
+            If modProbability.ComputeLeastSquares(DataXY, modProbability.enumCurveFit.Linear, SqFitStats) Then
               For i As Integer = 1 To NBDL
                 ' BDL_X was filled in sorted order, and the replacement loop below walks Data1 in
                 ' the same order, so the i-th estimate goes back to the i-th non-detect.

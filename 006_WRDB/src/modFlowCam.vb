@@ -78,10 +78,9 @@ Public Module modFlowCam
 
     Private Sub ProcessExcel(ByVal FileName As String, ByRef OutputRows As List(Of String))
 
-        ExcelPackage.License.SetNonCommercialOrganization("Sample Organization")
-        Dim package As New ExcelPackage(FileName)
-        ' Only the first worksheet is read. Column A holds the name and column B holds the result.
-        Dim ws As ExcelWorksheet = package.Workbook.Worksheets(0)
+        Dim package As New ExcelPackage(New IO.FileInfo(FileName))
+        ' Only the first worksheet (1 in EPPlus 4.5) is read. Column A holds the name and column B holds the result.
+        Dim ws As ExcelWorksheet = package.Workbook.Worksheets(1)
 
         Dim currentPCode As String = ""
         Dim inDataSection As Boolean = False

@@ -83,9 +83,12 @@ Namespace Tasks
 
         Private UiContext As SynchronizationContext
 
+        Private ReadOnly Jobs As New Concurrent.BlockingCollection(Of Action)
+
         ''' <summary>
-        ''' Runs the job on one STA thread with a message loop, kept for all the tests (the tray
-        ''' program's timer stays with the thread that made it).
+        ''' Runs the job on one STA thread, kept for all the tests (the tray program's timer stays with
+        ''' the thread that made it). The thread pumps messages only while a job runs: Mono's X11 driver
+        ''' is not safe with two threads pumping at once.
         ''' </summary>
         Friend Sub RunOnUiThread(Job As Func(Of Task))
             If UiContext Is Nothing Then
@@ -100,22 +103,29 @@ Namespace Tasks
                                         UiContext = New ControlContext(ctl)
                                         SynchronizationContext.SetSynchronizationContext(UiContext)
                                         ready.Set()
-                                        Application.Run()
+                                        For Each a In Jobs.GetConsumingEnumerable()
+                                            a()
+                                        Next
                                     End Sub) With {.IsBackground = True}
                 t.SetApartmentState(ApartmentState.STA)
                 t.Start()
                 ready.WaitOne()
             End If
             Dim done As New TaskCompletionSource(Of Boolean)
-            UiContext.Post(Async Sub()
-                               SynchronizationContext.SetSynchronizationContext(UiContext)
-                               Try
-                                   Await Job()
-                                   done.SetResult(True)
-                               Catch ex As Exception
-                                   done.SetException(ex)
-                               End Try
-                           End Sub, Nothing)
+            Jobs.Add(Sub()
+                         Dim running As Task
+                         Try
+                             running = Job()
+                         Catch ex As Exception
+                             running = Task.FromException(ex)
+                         End Try
+                         Do Until running.IsCompleted
+                             Application.DoEvents()
+                             Thread.Sleep(5)
+                         Loop
+                         Application.DoEvents()
+                         If running.IsFaulted Then done.SetException(running.Exception.InnerExceptions) Else done.SetResult(True)
+                     End Sub)
             Assert.True(done.Task.Wait(120000), "timed out")
         End Sub
 

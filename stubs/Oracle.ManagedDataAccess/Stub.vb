@@ -54,7 +54,7 @@ Namespace Oracle.ManagedDataAccess.Client
 
         ''' <summary>Always fails: there is no Oracle client here.</summary>
         Public Overrides Sub Open()
-            Throw New InvalidOperationException(NotAvailable)
+            Throw New OracleException(NotAvailable)
         End Sub
 
         Public Overrides Sub Close()
@@ -318,6 +318,14 @@ Namespace Oracle.ManagedDataAccess.Client
     End Class
 
     ''' <summary>Readers come only from an open connection, which the stand-in never gives.</summary>
+    ''' <summary>The error a connection raises: here always that no Oracle server can be reached.</summary>
+    Public Class OracleException
+        Inherits DbException
+        Public Sub New(message As String)
+            MyBase.New(message)
+        End Sub
+    End Class
+
     Public MustInherit Class OracleDataReader
         Inherits DbDataReader
 

@@ -92,6 +92,26 @@ Partial Public Class frmCalcNew
             Dim DevThresh As Single = Val(txtThreshDev.Text)
             Dim ss As New clsFilter(DevThresh)
             Dim success As Boolean = Await Task.Run(Async Function() As Task(Of Boolean)
+                                                        For i = 0 To lstExistData.Count - 1
+                                                            With lstExistData(i)
+                                                                .RecID = Nothing
+                                                                .PCode = pCodeOut
+                                                                .CCode = cCodeOut
+                                                                ' Only points for which FilterValue returns True are written.
+                                                                If ss.FilterValue(.DateTime, .Result) Then
+                                                                    If Not Await newTable.InsertRecordAsync(lstExistData(i), ct) Then Return False
+                                                                    NumAdded += 1
+                                                                End If
+                                                                If IsTimeElapsed(500) Then prog.Report(New clsProgress("Filtering values...", i, lstExistData.Count, True))
+                                                                If ct.IsCancellationRequested Then Return False
+                                                                ' The last record is always inserted and is not counted in NumAdded.
+                                                                If i = lstExistData.Count - 1 Then
+                                                                    ss.LastFilterValue(.DateTime, .Result)
+                                                                    Await newTable.InsertRecordAsync(lstExistData(i), ct)
+                                                                End If
+                                                            End With
+                                                        Next
+                                                        Return True
                                                     End Function)
 
             If Not success Then

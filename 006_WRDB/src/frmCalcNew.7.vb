@@ -37,8 +37,8 @@ Partial Public Class frmCalcNew
             Dim UnitsPerYear As Double = Choose(cboPeriod.SelectedIndex + 1, 1, 7, 30, 365)
 
             Dim MinX, MaxX As Double
-            Dim XValsToComp() As Double
-            Dim Ycalc() As Double
+            Dim XValsToComp As Double
+            Dim Ycalc As Double
 
             If Not ComputeSineCurve(allXvalues, allYvalues, MinX, MaxX, XValsToComp, UnitsPerYear, Ycalc, message) Then Return False
 
@@ -61,6 +61,21 @@ Partial Public Class frmCalcNew
             Dim CCodesOut As String = Project.GetPickList(cboCCodeOut)
 
             Dim currentdate As Date = FirstDate
+
+            ' The fitted curve MinX + MaxX * sin(2 Pi / period * t + XValsToComp), shifted by Zpercent
+            ' standard deviations (Ycalc), from FirstDate to LastDate every SpacingPerComp hours.
+            Dim AddSineCalcs = Function(tbl As clsWRDBTable) As Boolean
+                                   Do While currentdate <= LastDate
+                                       Dim Result As Double = MinX + MaxX * Math.Sin(2 * Math.PI / UnitsPerYear * currentdate.ToOADate + XValsToComp) + Zpercent * Ycalc
+                                       Dim r As New clsDataRecord(StationID, currentdate, PCodesOut, Math.Round(Result, 3), CCodesOut, Nothing, Nothing, Nothing, Agency)
+                                       If Not tbl.InsertRecord(r) Then Return False
+                                       NumAdded += 1
+                                       currentdate = currentdate.AddHours(SpacingPerComp)
+                                       If IsTimeElapsed(500) Then prog.Report(New clsProgress("Saving computed data to table...", CLng(currentdate.Subtract(FirstDate).TotalHours), CLng(LastDate.Subtract(FirstDate).TotalHours), True))
+                                       If ct.IsCancellationRequested Then Return False
+                                   Loop
+                                   Return True
+                               End Function
 
             ' NumAdded counts the records written, so on failure it gives the record number that
             ' stopped the run.

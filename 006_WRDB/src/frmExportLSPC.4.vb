@@ -443,13 +443,13 @@ Partial Public Class frmExportLSPC
                                               "AND Station_ID IN ({5}) " & vbNewLine &
                                               "GROUP BY Station_ID, {6}, PCode " & vbNewLine &
                                               "ORDER BY Station_ID, {7}, PCode",
-                                              Project.DB.SQLDateFormat("Date_Time", Data.clsDB.enumDateFormat.Monthly),
+                                              Project.DB.SQLDateFormat("Date_Time", Data.clsDB.enumDateFormat.MM01YYYY),
                                               Project.DB.SQLAvgRound("Result"),
                                               Data.clsProject.SelectedData,
                                               Project.DB.SQLDateTime(dtStartDate.Value),
                                               Project.DB.SQLDateTime(dtEndDate.Value),
                                               Stations,
-                                              Project.DB.SQLDateFormat("Date_Time", Data.clsDB.enumDateFormat.Backend), 4)
+                                              Project.DB.SQLDateFormat("Date_Time", Data.clsDB.enumDateFormat.MM01YYYY), 4)
                     Else
                         ' Otherwise each distinct timestamp is kept, and only duplicates at the
                         ' same station, time and code are averaged.

@@ -701,7 +701,7 @@ Public Class clsImportICIS
             ' Each database dialect needs its own year-extraction syntax. SQLite compares the year
             ' as text.
             Select Case _Project.DB.DatabaseType
-                Case clsDB.enumDBType.Access, clsDB.enumDBType.SQLServer, clsDB.enumDBType.OleDb, clsDB.enumDBType.Odbc, clsDB.enumDBType.MySQL
+                Case clsDB.enumDBType.Access, clsDB.enumDBType.SQL_Server, clsDB.enumDBType.Odbc, clsDB.enumDBType.MySQL
                     strDateFilter = $"YEAR(Date_Time)={Year}"
                 Case clsDB.enumDBType.SQLite
                     strDateFilter = $"STRFTIME('%Y',Date_Time)='{Year}'"
@@ -717,14 +717,14 @@ Public Class clsImportICIS
             Await _Project.DB.DropTableAsync(tempTable)
             Dim strQuery As String = ""
             Select Case _Project.DB.DatabaseType
-                Case clsDB.enumDBType.Access, clsDB.enumDBType.OleDb
+                Case clsDB.enumDBType.Access
                     strQuery = sqlRecords.Replace("*", $"* INTO {tempTable}")
                 Case clsDB.enumDBType.SQLite
                     strQuery = $"CREATE TABLE {tempTable} AS {sqlRecords}"
                 Case Else
-                    ' Other databases need the table created up front from the TempData layout
+                    ' Other databases need the table created up front with the data-table layout
                     ' before INSERT ... SELECT.
-                    _Project.CreateTable(clsProject.TempData)
+                    _Project.CreateTable(clsProject.enumTableTypes.Working, tempTable)
                     strQuery = $"INSERT INTO {tempTable} {sqlRecords}"
             End Select
 
@@ -829,7 +829,7 @@ Public Class clsImportICIS
                 Next
             End Using
 
-            If Not Await _Project.DB.SaveTableAsync($"{clsProject.TempPrefix}RptAnnual", report) Then Return False
+            If Not Await _Project.DB.SaveTableAsync($"{clsProject.TempPrefix}RptAnnual", report, Nothing, Threading.CancellationToken.None) Then Return False
         End Using
 
         _Project.DB.DropTable(tempTable)

@@ -91,6 +91,13 @@ Namespace CsvReader
             Return _headers
         End Function
 
+        ''' <summary>Index of the record last read, counting data records from 0 (-1 before the first).</summary>
+        Public ReadOnly Property CurrentRecordIndex As Long
+            Get
+                Return _recordIndex
+            End Get
+        End Property
+
         Public ReadOnly Property FieldCount As Integer
             Get
                 EnsureInitialized()

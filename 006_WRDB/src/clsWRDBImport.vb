@@ -181,6 +181,8 @@ Public Class clsWRDBImport
     ''' <summary>The RCode column is converted through its conversion group too.</summary>
     Public Property RCodeConvGroup As Boolean
     Public Property ConvertGroup As clsConvertGroup
+    ''' <summary>Conversion group for the PCodes of the columns that have none of their own.</summary>
+    Public Property PCodeConvGroup As String = "(None)"
     Public Property Multiplier As Double = 1
     Public Property LEW_Pct As String = ""
     Public Property Depth_M As String = ""
@@ -204,6 +206,8 @@ Public Class clsWRDBImport
     ''' <summary>The file holds support records (stations, PCodes, ...), written to the support files instead of the data.</summary>
     Public Property AssumeSupport As Boolean
     Public Property SkipPreview As Boolean
+    ''' <summary>Scenario of the WDM series to import (Observed, Computed); this version has no WDM reader.</summary>
+    Public Property WDMScenario As String = ""
     Public Property BackupFirst As Boolean
     ''' <summary>Warnings from the last conversion (bad dates, values, codes outside the support tables).</summary>
     Public ReadOnly Property Warnings As New List(Of String)
@@ -378,7 +382,7 @@ Public Class clsWRDBImport
         Dim ValueCols As New List(Of clsColumn)
         For i As Integer = 0 To NumCols - 1
             Dim c As New clsColumn With {.Index = i, .Field = If(Columns(i), "").Trim, .CCode = If(CCodes(i), "").Trim.ToUpper,
-                                         .Multiplier = If(IsNumeric(Multipliers(i)), Val(Multipliers(i)), 1), .ConvGroup = If(ConversionGroups(i), "(None)"),
+                                         .Multiplier = If(IsNumeric(Multipliers(i)), Val(Multipliers(i)), 1), .ConvGroup = If(If(ConversionGroups(i), "(None)") = "(None)", PCodeConvGroup, ConversionGroups(i)),
                                          .Depth = Depths(i), .Filter = If(Filters(i), "").Trim}
             If c.Field = "" OrElse c.Field.Equals("Ignore", StringComparison.OrdinalIgnoreCase) Then
                 If c.Filter <> "" Then FieldCol("Filter" & i) = c

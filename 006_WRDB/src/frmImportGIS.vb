@@ -15,6 +15,13 @@ Public Class frmImportGIS
 	''' </summary>
 	Private _WRDBImport As clsWRDBImport
 
+	''' <summary>Progress of the imports shows in the main window's status bar.</summary>
+	Private ReadOnly Property prog As IProgress(Of clsProgress)
+		Get
+			Return MainForm?.prog
+		End Get
+	End Property
+
 	''' <summary>
 	''' The ordinal indexes the scenario-name array in ImportMet, so Observed must stay 0 and
 	''' Computed must stay 1.
@@ -44,7 +51,7 @@ Public Class frmImportGIS
 	''' stops the rest. Exit Sub still runs the Finally block, so the dialog closes with OK and no
 	''' journal entry is written in that case.
 	''' </summary>
-	Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+	Private Async Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
 		Try
 			Visible = False ' Hide the form to prevent the user from using it while it's working
 
@@ -52,16 +59,16 @@ Public Class frmImportGIS
 			' gives 250.
 			Dim recCount As Integer = ActiveBrowser.GetRecordCount
 
-			If chkMetObs.Checked AndAlso Not ImportMet(enumMet.Observed) Then Exit Sub
-			If chkMetComp.Checked AndAlso Not ImportMet(enumMet.Computed) Then Exit Sub
-			If chkUSGSDaily.Checked AndAlso Not ImportUsgs(enumUsgs.Daily) Then Exit Sub
-			If chkUSGSFlow.Checked AndAlso Not ImportUsgs(enumUsgs.Measure) Then Exit Sub
-			If chkUSGSWQ.Checked AndAlso Not ImportUsgs(enumUsgs.WQ) Then Exit Sub
-			If chkSTORETLegacy.Checked AndAlso Not ImportStoret() Then Exit Sub
-			If chkSTORETModern.Checked AndAlso Not ImportStoretModern() Then Exit Sub
+			If chkMetObs.Checked AndAlso Not Await ImportMet(enumMet.Observed) Then Exit Sub
+			If chkMetComp.Checked AndAlso Not Await ImportMet(enumMet.Computed) Then Exit Sub
+			If chkUSGSDaily.Checked AndAlso Not Await ImportUsgs(enumUsgs.Daily) Then Exit Sub
+			If chkUSGSFlow.Checked AndAlso Not Await ImportUsgs(enumUsgs.Measure) Then Exit Sub
+			If chkUSGSWQ.Checked AndAlso Not Await ImportUsgs(enumUsgs.WQ) Then Exit Sub
+			If chkSTORETLegacy.Checked AndAlso Not Await ImportStoret() Then Exit Sub
+			If chkSTORETModern.Checked AndAlso Not Await ImportStoretModern() Then Exit Sub
 
-			If ApplicationSettings.PromptJournal >= ApplicationSettings.enumPrompt.Confirm Then frmJournal.GetJournalDescription()
-			frmJournal.AddJournalEntry(ActiveTableName, frmJournal.enumJournalEntry.Import, ActiveBrowser.GetRecordCount - recCount, "", "BASINS", "", Date.MinValue, False)
+			If ApplicationSettings.PromptJournal >= clsApplicationSettings.enumJournalPrompt.Import Then frmJournal.GetJournalDescription()
+			frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Import, ActiveBrowser.GetRecordCount - recCount, "", "BASINS", "", Date.MinValue, False)
 			ApplicationSettings.ResetEditTime()
 			DialogResult = System.Windows.Forms.DialogResult.OK
 
@@ -125,7 +132,7 @@ Public Class frmImportGIS
 	''' Writes new stations from the .dbf layer that shares the WDM file's base name, then imports
 	''' the chosen scenario's series from that WDM.
 	''' </summary>
-	Private Function ImportMet(Scenario As enumMet) As Boolean
+	Private Async Function ImportMet(Scenario As enumMet) As Task(Of Boolean)
 
 		Try
 			Dim File As String = GetFile(_GISProjectPath & "\met", "met*.wdm")
@@ -144,15 +151,11 @@ Public Class frmImportGIS
 			' Existing IDs are loaded so only new stations are written, and the same list later
 			' serves as the valid-station list.
 			Dim StationIDs As New List(Of String)
-			Dim r As DbDataReader = Project.DB.ExecuteReader("SELECT STATION_ID FROM STATIONS", CommandBehavior.Default)
-			Do While Not r Is Nothing AndAlso r.Read
-				StationIDs.Add(r.GetString(0))
-			Loop
-			r.Close()
+			StationIDs.AddRange(Project.DB.GetRecordList("Stations", "Station_ID"))
 
 			Dim DB As New clsDBDBase
 			With DB
-				.DatabaseType = clsDB.enumDBType.dBaseIII
+				.DatabaseType = clsDB.enumDBType.DBase
 				.DataSource = _GISProjectPath & "\met"
 				.CreateConnection()
 				If Not .CreateDataTable(dt, "SELECT * FROM " & File) Then Return False
@@ -173,26 +176,19 @@ Public Class frmImportGIS
 				sw.Dispose()
 
 				dt.Dispose()
-				.Connection.Close()
 				.Dispose()
 				DB = Nothing
 			End With
 
-			Project.ImportTable("Stations", clsProject.TempPath & "\Stations.txt", True, False)
+			Await Project.ImportTableAsync("Stations", clsProject.TempPath & "\Stations.txt", True, False, prog, Threading.CancellationToken.None)
 
 			Dim PCodes As New List(Of String)
-			r = Project.DB.ExecuteReader("SELECT PCODE FROM PCODES", CommandBehavior.Default)
-			Do While Not r Is Nothing AndAlso r.Read
-				PCodes.Add(r.GetString(0))
-			Loop
-			r.Close()
+			PCodes.AddRange(Project.DB.GetRecordList("PCodes", "PCode"))
 
 
 			With _WRDBImport
 				.PCodeConvGroup = cboConvGroup.Text
 				.ImportFilename = _GISProjectPath & "\met\" & File & ".wdm"
-				.AutoContinue = True
-				.AutoContinueDelay = 0
 				.SkipPreview = True
 				.SetValidList(clsWRDBImport.enumTables.tStationTable, StationIDs)
 				.SetValidList(clsWRDBImport.enumTables.tPCodeTable, PCodes)
@@ -201,14 +197,14 @@ Public Class frmImportGIS
 				.WDMScenario = New String() {"Observed", "Computed"}(Scenario)
 
 				' False means the user cancelled, which stops all remaining imports.
-				If .ShowPreview(Me) Then
-					If Project.ImportTable(ActiveBrowser.TableName, .DataTable, True, False) Then ApplicationSettings.ResetEditTime()
+				If Await .ShowPreview(Me, prog) Then
+					If Await Project.ImportTableAsync(ActiveBrowser.TableName, .DataTable, True, False, prog, Threading.CancellationToken.None) Then ApplicationSettings.ResetEditTime()
 					If .ValidateSupport Then
-						' Reads one text file per support table from PrivateDir, from AnalTable
-						' through SampSiteTable in enum order. The loop stops at the first table
+						' Reads one text file per support table from TempPath, from Stations
+						' through Agencies in enum order. The loop stops at the first table
 						' that fails to import.
-						For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.AnalTable To clsProject.enumTableTypes.SampSiteTable
-							If Not Project.ImportTable(Project.TableName(tt), .PrivateDir & Project.TableName(tt) & ".txt", True, False) Then Exit For
+						For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Agencies
+							If Not Await Project.ImportTableAsync(Project.TableName(tt), Path.Combine(.TempPath.Path, tt.ToString & ".txt"), True, False, prog, Threading.CancellationToken.None) Then Exit For
 						Next
 					End If
 				Else
@@ -228,7 +224,7 @@ Public Class frmImportGIS
 		End Try
 	End Function
 
-	Private Function ImportUsgs(UsgsType As enumUsgs) As Boolean
+	Private Async Function ImportUsgs(UsgsType As enumUsgs) As Task(Of Boolean)
 		Try
 			Dim File As String
 
@@ -250,7 +246,7 @@ Public Class frmImportGIS
 				Dim StationIDs As New List(Of String)
 				Dim DB As New clsDBDBase
 				With DB
-					.DatabaseType = clsDB.enumDBType.dBaseIII
+					.DatabaseType = clsDB.enumDBType.DBase
 					.DataSource = _GISProjectPath & "\nwis"
 					.CreateConnection()
 					If Not .CreateDataTable(dt, "SELECT * FROM " & File) Then Return False
@@ -278,11 +274,10 @@ Public Class frmImportGIS
 				sw.Dispose()
 
 				dt.Dispose()
-				DB.Connection.Close()
 				DB.Dispose()
 				DB = Nothing
 
-				Project.ImportTable("Stations", clsProject.TempPath & "\Stations.txt", True, False)
+				Await Project.ImportTableAsync("Stations", clsProject.TempPath & "\Stations.txt", True, False, prog, Threading.CancellationToken.None)
 				My.Computer.FileSystem.DeleteFile(clsProject.TempPath & "\Stations.txt")
 
 				With _WRDBImport
@@ -307,17 +302,15 @@ Public Class frmImportGIS
 						RDBFiles &= IIf(RDBFiles = "", "", ";") & files(i)
 					Next
 					.ImportFilename = RDBFiles
-					.AutoContinue = True
-					.AutoContinueDelay = 0
 					.SkipPreview = True
 					.SetValidList(clsWRDBImport.enumTables.tStationTable, StationIDs)
 					.ValidateSupport = True
 
-					If .ShowPreview(Me) Then
-						If Project.ImportTable(ActiveBrowser.TableName, .DataTable, True, False) Then ApplicationSettings.ResetEditTime()
+					If Await .ShowPreview(Me, prog) Then
+						If Await Project.ImportTableAsync(ActiveBrowser.TableName, .DataTable, True, False, prog, Threading.CancellationToken.None) Then ApplicationSettings.ResetEditTime()
 						If .ValidateSupport Then
-							For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.AnalTable To clsProject.enumTableTypes.SampSiteTable
-								If Not Project.ImportTable(Project.TableName(tt), .PrivateDir & Project.TableName(tt) & ".txt", True, False) Then Exit For
+							For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Agencies
+								If Not Await Project.ImportTableAsync(Project.TableName(tt), Path.Combine(.TempPath.Path, tt.ToString & ".txt"), True, False, prog, Threading.CancellationToken.None) Then Exit For
 							Next
 						End If
 					Else
@@ -339,14 +332,10 @@ Public Class frmImportGIS
 	''' Reads every .sta and .res file in STORET-Legacy. Lines without exactly 17 fields (.sta) or
 	''' 18 fields (.res) are skipped.
 	''' </summary>
-	Private Function ImportStoret() As Boolean
+	Private Async Function ImportStoret() As Task(Of Boolean)
 		Try
 			Dim StationIDs As New List(Of String)
-			Dim r As DbDataReader = Project.DB.ExecuteReader("SELECT STATION_ID FROM STATIONS", CommandBehavior.Default)
-			Do While Not r Is Nothing AndAlso r.Read
-				StationIDs.Add(r.GetString(0))
-			Loop
-			r.Close()
+			StationIDs.AddRange(Project.DB.GetRecordList("Stations", "Station_ID"))
 
 			Dim sw As New StreamWriter(clsProject.TempPath & "\Stations.txt", False)
 			sw.WriteLine("Station_ID\tStation_Name\tAgency\tLatitude\tLongitude\tHUC\tRiver_Mile\tReach_ID\tOther\tStation_Type\tRemarks".Replace("\t", vbTab))
@@ -356,7 +345,7 @@ Public Class frmImportGIS
 					.ReadLine() 'skip header
 					Dim Length As Long = .BaseStream.Length
 					Do While .Peek > 0
-						Dim rec As String() = .ReadLine.Split(vbTab, StringSplitOptions.None)
+						Dim rec As String() = .ReadLine.Split({vbTab}, StringSplitOptions.None)
 						If rec.Length = 17 Then
 							Dim OrgID As String = Microsoft.VisualBasic.Left(rec(0), 10)
 							Dim StationID As String = Microsoft.VisualBasic.Left(rec(1), 25)
@@ -387,14 +376,10 @@ Public Class frmImportGIS
 			sw.Close()
 			sw.Dispose()
 
-			Project.ImportTable("Stations", clsProject.TempPath & "\Stations.txt", True, False)
+			Await Project.ImportTableAsync("Stations", clsProject.TempPath & "\Stations.txt", True, False, prog, Threading.CancellationToken.None)
 
 			Dim PCodes As New List(Of String)
-			r = Project.DB.ExecuteReader("SELECT PCODE FROM PCODES", CommandBehavior.Default)
-			Do While Not r Is Nothing AndAlso r.Read
-				PCodes.Add(r.GetString(0))
-			Loop
-			r.Close()
+			PCodes.AddRange(Project.DB.GetRecordList("PCodes", "PCode"))
 
 			sw = New StreamWriter(clsProject.TempPath & "\StoretData.txt", False)
 			sw.WriteLine("Station_ID\tPCode\tDate_Time\tRCode\tResult".Replace("\t", vbTab))
@@ -404,7 +389,7 @@ Public Class frmImportGIS
 					.ReadLine() 'skip header
 					Dim Length As Long = .BaseStream.Length
 					Do While .Peek > 0
-						Dim rec As String() = .ReadLine.Split(vbTab, StringSplitOptions.None)
+						Dim rec As String() = .ReadLine.Split({vbTab}, StringSplitOptions.None)
 						If rec.Length = 18 Then
 							' Time "2500" is taken as midnight, and a 4-digit value gets a colon,
 							' so "1430" becomes "14:30". Any other length falls back to "00:00",
@@ -465,18 +450,16 @@ Public Class frmImportGIS
 				.UseHeadings = True
 				.Delimiters = vbTab
 				.ImportFilename = clsProject.TempPath & "\StoretData.txt"
-				.AutoContinue = True
-				.AutoContinueDelay = 0
 				.SkipPreview = True
 				.SetValidList(clsWRDBImport.enumTables.tStationTable, StationIDs)
 				.SetValidList(clsWRDBImport.enumTables.tPCodeTable, PCodes)
 				.ValidateSupport = True
 
-				If .ShowPreview(Me) Then
-					If Project.ImportTable(ActiveBrowser.TableName, .DataTable, True, False) Then ApplicationSettings.ResetEditTime()
+				If Await .ShowPreview(Me, prog) Then
+					If Await Project.ImportTableAsync(ActiveBrowser.TableName, .DataTable, True, False, prog, Threading.CancellationToken.None) Then ApplicationSettings.ResetEditTime()
 					If .ValidateSupport Then
-						For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.AnalTable To clsProject.enumTableTypes.SampSiteTable
-							If Not Project.ImportTable(Project.TableName(tt), .PrivateDir & Project.TableName(tt) & ".txt", True, False) Then Exit For
+						For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Agencies
+							If Not Await Project.ImportTableAsync(Project.TableName(tt), Path.Combine(.TempPath.Path, tt.ToString & ".txt"), True, False, prog, Threading.CancellationToken.None) Then Exit For
 						Next
 					End If
 				Else
@@ -498,7 +481,7 @@ Public Class frmImportGIS
 	''' Writes stations from storet.dbf, then imports each *.STORETresults file separately. Each
 	''' file gets its own preview, and cancelling any one stops the rest.
 	''' </summary>
-	Private Function ImportStoretModern() As Boolean
+	Private Async Function ImportStoretModern() As Task(Of Boolean)
 		Try
 			Dim File As String
 
@@ -518,7 +501,7 @@ Public Class frmImportGIS
 
 			Dim DB As New clsDBDBase
 			With DB
-				.DatabaseType = clsDB.enumDBType.dBaseIII
+				.DatabaseType = clsDB.enumDBType.DBase
 				.DataSource = _GISProjectPath & "\storet"
 				.CreateConnection()
 				If Not .CreateDataTable(dt, "SELECT * FROM " & File) Then Return False
@@ -540,27 +523,24 @@ Public Class frmImportGIS
 				sw.Dispose()
 
 				dt.Dispose()
-				.Connection.Close()
 				.Dispose()
 				DB = Nothing
 
-				Project.ImportTable("Stations", clsProject.TempPath & "\StoretStations.txt", True, False)
+				Await Project.ImportTableAsync("Stations", clsProject.TempPath & "\StoretStations.txt", True, False, prog, Threading.CancellationToken.None)
 
 				For Each File In My.Computer.FileSystem.GetFiles(_GISProjectPath & "\STORET", FileIO.SearchOption.SearchTopLevelOnly, "*.STORETresults")
 					With _WRDBImport
 						.PCodeConvGroup = cboConvGroup.Text
 						.ImportFilename = File
-						.AutoContinue = True
-						.AutoContinueDelay = 0
 						.SkipPreview = True
 						.SetValidList(clsWRDBImport.enumTables.tStationTable, StationIDs)
 						.ValidateSupport = True
 
-						If .ShowPreview(Me) Then
-							If Project.ImportTable(ActiveBrowser.TableName, .DataTable, True, False) Then ApplicationSettings.ResetEditTime()
+						If Await .ShowPreview(Me, prog) Then
+							If Await Project.ImportTableAsync(ActiveBrowser.TableName, .DataTable, True, False, prog, Threading.CancellationToken.None) Then ApplicationSettings.ResetEditTime()
 							If .ValidateSupport Then
-								For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.AnalTable To clsProject.enumTableTypes.SampSiteTable
-									If Not Project.ImportTable(Project.TableName(tt), .PrivateDir & Project.TableName(tt) & ".txt", True, False) Then Exit For
+								For tt As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Agencies
+									If Not Await Project.ImportTableAsync(Project.TableName(tt), Path.Combine(.TempPath.Path, tt.ToString & ".txt"), True, False, prog, Threading.CancellationToken.None) Then Exit For
 								Next
 							End If
 						Else
@@ -587,7 +567,7 @@ Public Class frmImportGIS
 	''' Stations come from the wqobs layer in the project root. Each table in the wqobs subfolder is
 	''' then written to Data.txt and imported into the active table in turn.
 	''' </summary>
-	Private Function ImportWQObs() As Boolean
+	Private Async Function ImportWQObs() As Task(Of Boolean)
 		Try
 			Dim File As String = GetFile(_GISProjectPath, "wqobs*.dbf")
 
@@ -598,7 +578,7 @@ Public Class frmImportGIS
 
 			Dim DB As New clsDBDBase
 			With DB
-				.DatabaseType = clsDB.enumDBType.dBaseIII
+				.DatabaseType = clsDB.enumDBType.DBase
 				.DataSource = _GISProjectPath
 				.CreateConnection()
 				If Not .CreateDataTable(dt, "SELECT * FROM " & File) Then Return False
@@ -621,9 +601,8 @@ Public Class frmImportGIS
 			sw.Dispose()
 
 			dt.Dispose()
-			.Connection.Close()
 
-			Project.ImportTable("Stations", clsProject.TempPath & "\Stations.txt", True, False)
+			Await Project.ImportTableAsync("Stations", clsProject.TempPath & "\Stations.txt", True, False, prog, Threading.CancellationToken.None)
 
 			Dim PCodes As New List(Of String)
 			DB.DataSource = DB.DataSource & "\wqobs"
@@ -677,8 +656,7 @@ Public Class frmImportGIS
 				sw.Dispose()
 
 				dt.Dispose()
-				.Connection.Close()
-				Project.ImportTable(ActiveBrowser.TableName, clsProject.TempPath & "\Data.txt", True, False)
+				Await Project.ImportTableAsync(ActiveBrowser.TableName, clsProject.TempPath & "\Data.txt", True, False, prog, Threading.CancellationToken.None)
 			Next
 
 			' Every PCode seen is added with the name "Unknown".
@@ -689,7 +667,7 @@ Public Class frmImportGIS
 			Next
 			sw.Close()
 			sw.Dispose()
-			Project.ImportTable("PCodes", clsProject.TempPath & "\PCodes.txt", True, False)
+			Await Project.ImportTableAsync("PCodes", clsProject.TempPath & "\PCodes.txt", True, False, prog, Threading.CancellationToken.None)
 
 			End With
 
@@ -705,7 +683,7 @@ Public Class frmImportGIS
 	''' Reads the pcs layer through the Jet dBase III provider, then reads CSV results from the pcs
 	''' subfolder.
 	''' </summary>
-	Private Function ImportPCS() As Boolean
+	Private Async Function ImportPCS() As Task(Of Boolean)
 		Try
 			Dim File As String = GetFile(_GISProjectPath, "pcs*.dbf")
 			If File = Nothing Then Return False
@@ -753,7 +731,7 @@ Public Class frmImportGIS
 			sw.Dispose()
 			Connection.Close()
 
-			Project.ImportTable("Stations", clsProject.TempPath & "\Stations.txt", True, False)
+			Await Project.ImportTableAsync("Stations", clsProject.TempPath & "\Stations.txt", True, False, prog, Threading.CancellationToken.None)
 
 			Dim PCodes As New List(Of String)
 			ConnectionStringBuilder.DataSource &= "\pcs"
@@ -795,7 +773,7 @@ Public Class frmImportGIS
 			sw.Close()
 			sw.Dispose()
 			Connection.Close()
-			Project.ImportTable(ActiveBrowser.TableName, clsProject.TempPath & "\Data.txt", True, False)
+			Await Project.ImportTableAsync(ActiveBrowser.TableName, clsProject.TempPath & "\Data.txt", True, False, prog, Threading.CancellationToken.None)
 
 			sw = New IO.StreamWriter(clsProject.TempPath & "\PCodes.txt", False)
 			sw.WriteLine("PCode\tAnal_Name".Replace("\t", vbTab))
@@ -804,7 +782,7 @@ Public Class frmImportGIS
 			Next
 			sw.Close()
 			sw.Dispose()
-			Project.ImportTable("PCodes", clsProject.TempPath & "\PCodes.txt", True, False)
+			Await Project.ImportTableAsync("PCodes", clsProject.TempPath & "\PCodes.txt", True, False, prog, Threading.CancellationToken.None)
 
 			Connection.Close()
 			Connection.Dispose()
@@ -828,7 +806,7 @@ Public Class frmImportGIS
 		_GISProjectPath = GISProjectPath
 		_WRDBImport = WRDBImport
 
-		GetWindowPos("WRDB6", Me)
+		GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)
 	End Sub
 
 	Private Sub chkAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles chkAll.Click
@@ -868,8 +846,8 @@ Public Class frmImportGIS
 		SaveWindowPos("WRDB6", Me)
 	End Sub
 
-	Private Sub frmImportGIS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-		Project.FillPickList(cboConvGroup, "", "ConvGrp", "ConvGroup", "", "(None)", GetSetting("WRDB6", Me.Name, "cboConvGroup", "(None)"), "")
+	Private Async Sub frmImportGIS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+		Await Project.FillPickListAsync(cboConvGroup, "", "ConvGrp", "ConvGroup", "", "(None)", GetSetting("WRDB6", Me.Name, "cboConvGroup", "(None)"), "")
 	End Sub
 
 	Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelp.Click

@@ -191,29 +191,21 @@ WHERE
                                prog.Report(New clsProgress(True))
                                Dim SumFld As String = TestNull(dr(0))
 
-                               Dim cmd As DbCommand = Project.DB.GetCommand(AP & "BrowserStaPCode")
-                               Dim StaPCode As Dictionary(Of String, String) = GetDictionaryFromSortedListCmd(Project, clsProject.SelectedData, Field, TestNull(dr("SumFld")), cmd)
-                               cmd.Dispose()
-
-                               'find minimum and maximum date for the core data table to limit the number of rows used in criteria look-ups (the date range may vary by group)
-                               Dim fldMin As Object = Project.DB.MinOf(clsProject.SelectedData, "Sample_Date", " WHERE " & (clsQueryBuilder.ListWhereStations(Project, clsProject.SelectedData, Field, TestZeroNull(dr(0)))).Replace(" Sample_Date", " CDate(Sample_Date)"))
-                               Dim fldMax As Object = Project.DB.MaxOf(clsProject.SelectedData, "Sample_Date", " WHERE " & (clsQueryBuilder.ListWhereStations(Project, clsProject.SelectedData, Field, TestZeroNull(dr(0)))).Replace(" Sample_Date", " CDate(Sample_Date)"))
-                               ' Limits are added once per group, with that group's date range.
-                               RptCrit.AddLimits(fldMin, fldMax)
-
-                               ' loop through stations within group
-                               Dim strSQL = String.Format(TDSSQL("SortedStationList"), AttrStations("Stations"), ProjectTable(Project,) & " Dta")
-                               Using sr = GetSortedStations(Project, clsProject.SelectedData, Field, TestZeroNull(dr(0)), strSQL)
+                               ' loop through stations within group (the selected table's stations having the group's summary value)
+                               Using cn As DbConnection = Project.DB.CreateConnection(), cmd As DbCommand = Project.DB.CreateCommand($"SELECT DISTINCT Dta.Station_ID FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta, {Project.FullTableName(clsProject.enumTableTypes.Stations)} Stations WHERE Dta.Station_ID=Stations.Station_ID{If(doSummary, $" AND Stations.{Field}=@SumFld", "")} ORDER BY Dta.Station_ID", cn)
+                                   cn.Open()
+                                   Dim pGrp As DbParameter = cmd.CreateParameter() : pGrp.ParameterName = "@SumFld" : pGrp.Value = SumFld : cmd.Parameters.Add(pGrp)
+                                   Dim dtSta As New DataTable
+                                   Using rdr = cmd.ExecuteReader() : dtSta.Load(rdr) : End Using
+                                   Using sr = dtSta.CreateDataReader()
                                    Dim Fld As String = ""
                                    While sr.Read
                                        Fld = TestZeroNull(sr("Station_ID"))
-                                       Dim sta As clsStation = clsStation.GetStation(Project, Fld)
-                                       cmd = Project.DB.GetCommand("StationResultList", StationAttrResults, Project.FullTableName(clsProject.enumTableTypes.Selected) & " Results, " & StationFromWhere, clsProject.enumTableTypes.Stations, clsProject.enumTableTypes.Data)
-                                       cmd.Parameters("StationID").Value = Fld
-                                       cmd.Parameters("Field").Value = ""
-                                       cmd.Parameters("Value").Value = SumFld
-                                       Dim sr3 = Project.DB.GetDataReader(cmd)
-                                       cmd.Dispose()
+                                       ' this version keeps date and time in Date_Time and the LEW in LEW_Pct
+                                       cmd.CommandText = $"SELECT Dta.PCode, Dta.LEW_Pct AS LEW, Dta.Date_Time AS Sample_Date, '' AS Sample_Time, Dta.Result FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta WHERE Dta.Station_ID=@StationID ORDER BY Dta.PCode, Dta.LEW_Pct, Dta.Date_Time"
+                                       cmd.Parameters.Clear()
+                                       Dim p As DbParameter = cmd.CreateParameter() : p.ParameterName = "@StationID" : p.Value = Fld : cmd.Parameters.Add(p)
+                                       Dim sr3 = cmd.ExecuteReader()
                                        ' Loop through all records for Station
                                        Dim lastPCode As String = "", lastLEW As String = ""
                                        Dim Minimum As Double, Maximum As Double, CritGrp As String = ""
@@ -249,7 +241,7 @@ WHERE
                                                ' Beach samples use their own criteria key, e.g.
                                                ' PCode "X" becomes "X.Beach".
                                                If lastLEW = "Beach" Then pCodeLew &= ".Beach"
-                                               Maximum = RptCrit.GetMaxLimit(Fld, pCodeLew, dt, lastLEW, CritGrp, limChanged)
+                                               RptCrit.TryGetCriteria(Fld, pCodeLew, dt, "", 0, Minimum, Maximum, CritGrp)
                                                a = "Value is less than lower limit: "
                                                ' A Maximum of Double.MaxValue means there is no
                                                ' upper limit, so the lower limit is fetched
@@ -257,7 +249,7 @@ WHERE
                                                ' Double.MinValue. Either way only one direction is
                                                ' tested per PCode/LEW.
                                                If Maximum = Double.MaxValue Then
-                                                   Minimum = RptCrit.GetMinLimit(Fld, pCodeLew, dt, lastLEW, CritGrp, limChanged)
+                                                   ' TryGetCriteria above set Minimum, the lower limit
                                                Else
                                                    Minimum = Double.MinValue
                                                    a = "Value is greater than the upper limit: "
@@ -278,6 +270,7 @@ WHERE
                                        End While
                                        sr3.Dispose()
                                    End While
+                                   End Using
                                End Using
                                i += 1
                            Next

@@ -272,6 +272,25 @@ Partial Public Class frmMain
         EnableBrowserMenus()
     End Sub
 
+    ''' <summary>Edit | Edit Table Info: the table's description in the Tracking table, through frmTracking in Edit mode.</summary>
+    Private Sub EditTableInfo(TableName As String)
+        If String.IsNullOrEmpty(TableName) Then Exit Sub
+        Try
+            Using cn As Common.DbConnection = Project.DB.CreateConnection(), cmd As Common.DbCommand = Project.DB.CreateCommand($"SELECT Description FROM {Project.FullTableName(clsProject.enumTableTypes.Tracking)} WHERE Temp_DB_Name=@Name", cn)
+                cn.Open()
+                Dim pName As Common.DbParameter = cmd.CreateParameter() : pName.ParameterName = "@Name" : pName.Value = TableName : cmd.Parameters.Add(pName)
+                Using frm As New frmTracking(frmTracking.enumTrackingMode.Edit, TableName, TestNull(cmd.ExecuteScalar(), ""))
+                    If frm.ShowDialogEx(Me) <> DialogResult.OK Then Exit Sub
+                    cmd.CommandText = $"UPDATE {Project.FullTableName(clsProject.enumTableTypes.Tracking)} SET Description=@Desc WHERE Temp_DB_Name=@Name"
+                    Dim pDesc As Common.DbParameter = cmd.CreateParameter() : pDesc.ParameterName = "@Desc" : pDesc.Value = frm.txtDescription.Text : cmd.Parameters.Insert(0, pDesc)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+        Catch ex As Exception
+            ErrorMsg("Unable to edit the table information.", ex, Project)
+        End Try
+    End Sub
+
 #End Region
 
     ''' <summary>Zips the files of a folder (and its subfolders) into an archive file, as the archive commands save their exports.</summary>

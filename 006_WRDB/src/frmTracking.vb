@@ -18,6 +18,7 @@ Public Class frmTracking
         Mode = TrackingMode
         txtTableName.Text = TableName
         txtDescription.Text = Description
+        txtTableName.ReadOnly = Mode = enumTrackingMode.Edit
         Text = If(Mode = enumTrackingMode.Create, "Create New Table", "Table Information")
     End Sub
 

@@ -293,6 +293,81 @@ Partial Public Class frmMain
 
 #End Region
 
+    ''' <summary>
+    ''' Edit | Import | LSPC/EFDC Files: the series of an LSPC .air or EFDC .out file that frmImportLSPC selects (stations, parameters
+    ''' with their multiplier or C2F/F2C code and new name, date range, optional filtering) are appended to the active Working table;
+    ''' with ImportAll every series is taken as read.
+    ''' </summary>
+    Friend Async Function EditImportLSPCAsync(ImportAll As Boolean, progAll As IProgress(Of clsProgress), prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        If ActiveBrowser Is Nothing OrElse ActiveTableType <> clsProject.enumTableTypes.Working Then
+            WarningMsg("Please open the Working table the model results are to be appended to.")
+            Return False
+        End If
+        Dim FileName As String
+        Using dlg As New OpenFileDialog With {.Title = "Import LSPC/EFDC File", .Filter = "LSPC Input Files|*.air|LSPC/EFDC Output Files|*.out|All Files|*.*"}
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Return False
+            FileName = dlg.FileName
+        End Using
+        Using ds As clsData = clsData.Instantiate(FileName)
+            Dim Stations As List(Of String) = ds.StationIDs, Params As List(Of String) = ds.PCodes
+            Dim Dates As List(Of Date) = ds.Dates
+            Dim SelSta As Dictionary(Of String, String) = Stations.ToDictionary(Function(x) x, Function(x) x)
+            Dim SelPar As Dictionary(Of String, String) = Params.ToDictionary(Function(x) x, Function(x) x & vbTab & "1")
+            Dim MinDate As Date = If(Dates.Count = 0, Date.MinValue, Dates.First), MaxDate As Date = If(Dates.Count = 0, Date.MaxValue, Dates.Last)
+            Dim ThreshDev As Single = Single.NaN
+            If Not ImportAll Then
+                Using frm As New frmImportLSPC
+                    frm.Initialize(Stations, Params.ToDictionary(Function(x) x, Function(x) x))
+                    If Dates.Count > 0 Then frm.dtStart.MinDate = MinDate : frm.dtStart.MaxDate = MaxDate : frm.dtEnd.MinDate = MinDate : frm.dtEnd.MaxDate = MaxDate
+                    If frm.ShowDialogEx(Me) <> DialogResult.OK Then Return False
+                    SelSta = frm.SelectedStations : SelPar = frm.SelectedParameters
+                    MinDate = frm.dtStart.Value : MaxDate = frm.dtEnd.Value
+                    If frm.chkFilter.Checked Then ThreshDev = Val(frm.txtThreshDev.Text)
+                End Using
+            End If
+            prog.Report(New clsProgress($"Reading {IO.Path.GetFileName(FileName)}...", True))
+            'one filter per series: a row is written for each value the filter keeps, and for each series' last value
+            Dim Filters As New Dictionary(Of String, clsFilter), Last As New Dictionary(Of String, (Date, Single))
+            Dim ImportFileName As String = CreateTempFile("LSPC", ".txt"), n As Integer = 0
+            Using sw As New IO.StreamWriter(ImportFileName)
+                sw.WriteLine("Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result")
+                ds.Rewind()
+                Do While ds.Read
+                    Dim Sta As String = ds.Item("Station_ID"), dt As Date
+                    If Not SelSta.ContainsKey(Sta) OrElse Not Date.TryParse(ds.Item("Date_Time"), dt) OrElse dt < MinDate OrElse dt > MaxDate Then Continue Do
+                    For Each kv In SelPar
+                        Dim Value As Single
+                        If Not Single.TryParse(ds.Item(kv.Key), Value) Then Continue For
+                        Dim PCode As String = kv.Value.Split(vbTab)(0), Mult As String = kv.Value.Split(vbTab)(1)
+                        Select Case Mult.ToUpper
+                            Case "C2F" : Value = Value * 9 / 5 + 32
+                            Case "F2C" : Value = (Value - 32) * 5 / 9
+                            Case Else : Value *= Val(Mult)
+                        End Select
+                        Dim Key As String = SelSta(Sta) & vbTab & PCode
+                        If Not Single.IsNaN(ThreshDev) Then
+                            If Not Filters.ContainsKey(Key) Then Filters.Add(Key, New clsFilter(ThreshDev))
+                            Last(Key) = (dt, Value)
+                            If Not Filters(Key).FilterValue(dt, Value) Then Continue For
+                        End If
+                        sw.WriteLine($"{SelSta(Sta)}{vbTab}{dt:yyyy-MM-dd HH:mm:ss}{vbTab}{PCode}{vbTab}{Value}")
+                        n += 1
+                    Next
+                Loop
+                For Each kv In Last
+                    sw.WriteLine($"{kv.Key.Split(vbTab)(0)}{vbTab}{kv.Value.Item1:yyyy-MM-dd HH:mm:ss}{vbTab}{kv.Key.Split(vbTab)(1)}{vbTab}{kv.Value.Item2}")
+                    n += 1
+                Next
+            End Using
+            Using cts As New CancellationTokenSourceEx(Cancellation)
+                If Not Await Project.ImportTableAsync(ActiveTableName, ImportFileName, True, True, prog, cts.Token) Then Return False
+            End Using
+            frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Import, n, $"Imported from {FileName}", "", "", Nothing, False)
+        End Using
+        prog.Report(Nothing)
+        Return Await ActiveBrowser.FillGridAsync
+    End Function
+
     ''' <summary>Zips the files of a folder (and its subfolders) into an archive file, as the archive commands save their exports.</summary>
     Friend Async Function ArchiveFolderContents(ZipFile As String, FolderName As String, prog As IProgress(Of clsProgress), ct As Threading.CancellationToken) As Task(Of Boolean)
         prog?.Report(New clsProgress($"Saving to zip file {ZipFile}", False))

@@ -368,6 +368,30 @@ Partial Public Class frmMain
         Return Await ActiveBrowser.FillGridAsync
     End Function
 
+    ''' <summary>
+    ''' Database Explorer | Compare Tables: the records of each table that the other lacks, matched on Station_ID, PCode, Date_Time and
+    ''' Depth_M (the keys the duplicate check uses), are counted and shown.
+    ''' </summary>
+    Friend Async Function CompareTables(Table1 As String, Table2 As String, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
+        prog.Report(New clsProgress($"Comparing {Table1} and {Table2}...", True))
+        Dim Missing = Function(A As String, B As String) $"SELECT COUNT(*) FROM {Project.DB.AddBrackets(A)} T1 WHERE NOT EXISTS (SELECT 1 FROM {Project.DB.AddBrackets(B)} T2 WHERE T1.Station_ID=T2.Station_ID AND T1.PCode=T2.PCode AND T1.Date_Time=T2.Date_Time AND (T1.Depth_M=T2.Depth_M OR (T1.Depth_M IS NULL AND T2.Depth_M IS NULL)))"
+        Try
+            Using cts As New CancellationTokenSourceEx(Cancellation)
+                Dim n1 As Long = CLng(Await Project.DB.ExecuteScalarAsync(Missing(Table1, Table2), cts.Token))
+                Dim n2 As Long = CLng(Await Project.DB.ExecuteScalarAsync(Missing(Table2, Table1), cts.Token))
+                prog.Report(Nothing)
+                MessageBox.Show(If(n1 = 0 AndAlso n2 = 0, $"{Table1} and {Table2} hold the same records.",
+                                   $"{n1:N0} records of {Table1} are not in {Table2}.{vbCrLf}{n2:N0} records of {Table2} are not in {Table1}."),
+                                "Compare Tables", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Using
+            Return True
+        Catch ex As Exception
+            prog.Report(Nothing)
+            ErrorMsg($"Unable to compare {Table1} and {Table2}.", ex, Project)
+            Return False
+        End Try
+    End Function
+
     ''' <summary>Zips the files of a folder (and its subfolders) into an archive file, as the archive commands save their exports.</summary>
     Friend Async Function ArchiveFolderContents(ZipFile As String, FolderName As String, prog As IProgress(Of clsProgress), ct As Threading.CancellationToken) As Task(Of Boolean)
         prog?.Report(New clsProgress($"Saving to zip file {ZipFile}", False))

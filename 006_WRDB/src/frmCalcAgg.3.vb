@@ -83,7 +83,7 @@ Partial Public Class frmCalcAgg
 
     Private Sub frmCalcAgg_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
 
-        SaveFormSettings("WRDB6", Me)
+        SaveControlValues("WRDB6", Me)
 
         ' Only the dates or number that belong to the chosen aggregation period are saved.
         ' Aggregation indexes 1 to 3 use udNumber.

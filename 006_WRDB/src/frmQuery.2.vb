@@ -277,7 +277,7 @@ Partial Public Class frmQuery
 
             Await modWRDB.MainForm.CheckGisData(Prog)
 
-            Using GisForm = New Gis.frmGIS(ActiveProject, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.View, modWRDB.MainWRDB.WRDBStationTypes, TestNull(Project.GisBasemapStations, Project.GISBasemap), clsApplicationSettings.enumGisOutputOption.None)
+            Using GisForm = New Gis.frmGIS(ActiveProject, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.View, modWRDB.MainWRDB.WRDBStationTypes, TestNull(Project.GisBasemapStations, Project.GISBasemap), clsApplicationSettings.enumGisOutputOption.Pnts)
                 If GisForm.ShowDialog(Me) = DialogResult.OK Then
                     List = GisForm.SelectedStations
                 End If
@@ -301,8 +301,8 @@ Partial Public Class frmQuery
 
     ' ----------------------------------------------------------------------------
     Private Async Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        ' The second argument is True whenever the option is anything other than DisplayAll.
-        Await modWRDB.MainForm.SaveQueryAsync(BuildSQL, cboOption.SelectedIndex <> clsApplicationSettings.enumSelectOption.DisplayAll)
+        ' The query spans several tables when it selects from all open browsers.
+        Await modWRDB.MainForm.SaveQueryAsync(BuildSQL, cboOption.SelectedIndex = clsApplicationSettings.enumSelectOption.SelectAllCreate)
     End Sub
 
 End Class

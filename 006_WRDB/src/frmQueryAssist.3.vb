@@ -25,7 +25,7 @@ Partial Public Class frmQueryAssist
       Dim iStations As New List(Of String)
       Await modWRDB.MainForm.CheckGisData(Prog)
 
-      Dim iform As New Gis.frmGIS(modWRDB.ActiveProject, modWRDB.ActiveTableName, Data.clsProject.SelectedData, Gis.frmGIS.enumMode.ViewOnly, modWRDB.MainWRDB.WRDBStationTypes, Data.modCommon.TestNull(Project.GisBasemapStations, Project.GISBasemap), Data.clsApplicationSettings.enumGisOutputOption.None)
+      Dim iform As New Gis.frmGIS(modWRDB.ActiveProject, modWRDB.ActiveTableName, Data.clsProject.SelectedData, Gis.frmGIS.enumMode.ViewOnly, modWRDB.MainWRDB.WRDBStationTypes, Data.modCommon.TestNull(Project.GisBasemapStations, Project.GISBasemap), Data.clsApplicationSettings.enumGisOutputOption.Pnts)
       ' If the map is cancelled the list stays empty, and nothing is added.
       If iform.ShowDialog(Me) = DialogResult.OK Then iStations = iform.SelectedStations
       iform.Dispose() : iform = Nothing

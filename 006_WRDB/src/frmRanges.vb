@@ -432,7 +432,7 @@ Public Class frmRanges
         Await MainForm.CheckGisData(mProg)
 
         Try
-            Using frm As New Gis.frmGIS(ActiveProject, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.Selection, MainWRDB.WRDBStationTypes, CStr(TestNull(Project.GisBasemapStations, Project.GISBasemap)), clsApplicationSettings.enumGisOutputOption.DataDisplay)
+            Using frm As New Gis.frmGIS(ActiveProject, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.Selection, MainWRDB.WRDBStationTypes, CStr(TestNull(Project.GisBasemapStations, Project.GISBasemap)), clsApplicationSettings.enumGisOutputOption.Pnts)
                 If frm.ShowDialog(Me) = DialogResult.OK Then
                     stations = frm.SelectedStations
                 End If

@@ -59,7 +59,7 @@ Partial Public Class frmGraph
     End Sub
 
     ''' <summary>Shows or hides the side panel of series and properties.</summary>
-    Friend Sub ShowGraphControls(Visible As Boolean)
+    Public Sub ShowGraphControls(Visible As Boolean)
         If splitMain.IsCollapsed = Visible Then splitMain.ToggleState()
     End Sub
 

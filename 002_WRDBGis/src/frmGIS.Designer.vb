@@ -161,7 +161,7 @@ Partial Class frmGIS
         Me.lblAggregation = New System.Windows.Forms.Label()
         Me.lblStatistic = New System.Windows.Forms.Label()
         Me.lblVariable = New System.Windows.Forms.Label()
-        Me.ctlMoreCriteria = New WRDB.Gis.ctlMoreCriteria()
+        Me.ctlMoreCriteria = New WRDB.Graph.ctlMoreCriteria()
         Me.mnuMain = New WRDB.Controls.MenuStripEx()
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuFileNew = New System.Windows.Forms.ToolStripMenuItem()

@@ -37,7 +37,13 @@ Public Class UiThread
                 Do Until task.IsCompleted AndAlso ctx.Posted.IsEmpty
                     Windows.Forms.Application.DoEvents()
                     Do While ctx.Posted.TryDequeue(a)
-                        a()
+                        ' An Async Sub handler's exception arrives here; it is reported, as the program's
+                        ' thread handler would, instead of ending the test process.
+                        Try
+                            a()
+                        Catch ex As Exception
+                            Console.WriteLine($"UI thread: {ex}")
+                        End Try
                     Loop
                     Thread.Sleep(10)
                 Loop

@@ -60,7 +60,13 @@ Public Class AIAssistantTests
             Loop
             Assert.NotNull(box)
             ' the user pastes the prompt into the provider's page, copies the answer and clicks OK
-            Dim copied = GetClipboardTextSafe().Result
+            ' Under Xvfb the X selection can take a moment to reach another thread
+            Dim copied = ""
+            For i = 1 To 40
+                copied = GetClipboardTextSafe().Result
+                If copied <> "" Then Exit For
+                Threading.Thread.Sleep(250)
+            Next
             SetClipboardTextSafe("# count the records" & vbCrLf & "print(1)").Wait()
             box.Invoke(Sub() box.DialogResult = Windows.Forms.DialogResult.OK)
             Dim reply = UiThread.Wait(task)

@@ -196,7 +196,7 @@ Partial Public Class frmSupport
                                   Gis.frmGIS.enumMode.DatasetAndStations,
                                   MainWRDB.WRDBStationTypes,
                                   TestNull(Project.GisBasemapStations, Project.GISBasemap),
-                                  clsApplicationSettings.enumGisOutputOption.Map), Me)
+                                  clsApplicationSettings.enumGisOutputOption.Pnts), Me)
 
         Catch ex As Exception
             frmError.ErrorMsg("", ex, Nothing)

@@ -42,7 +42,7 @@ Public Class UiThread
                         Try
                             a()
                         Catch ex As Exception
-                            Console.WriteLine($"UI thread: {ex}")
+                            Console.WriteLine($"UI thread: {ex.GetType().Name}: {ex.Message}")
                         End Try
                     Loop
                     Thread.Sleep(10)

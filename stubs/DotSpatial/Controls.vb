@@ -959,7 +959,8 @@ Namespace DotSpatial.Controls
             e.Graphics.Clear(BackColor)
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             If Not _extent.IsEmpty Then
-                For Each l In Layers.Reverse
+                ' Layer 0 is the bottom one, as in DotSpatial: layers are drawn in their order.
+                For Each l In Layers
                     DrawLayer(e.Graphics, l)
                 Next
                 For Each l In GetAllLayers.OfType(Of FeatureLayer)
@@ -979,7 +980,7 @@ Namespace DotSpatial.Controls
             If layer Is Nothing OrElse Not layer.IsVisible Then Return
             Select Case True
                 Case TypeOf layer Is IMapGroup
-                    For Each l In CType(layer, IMapGroup).Layers.Reverse
+                    For Each l In CType(layer, IMapGroup).Layers
                         DrawLayer(g, l)
                     Next
                 Case TypeOf layer Is FeatureLayer : DrawFeatures(g, CType(layer, FeatureLayer))

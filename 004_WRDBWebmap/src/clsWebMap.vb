@@ -24,8 +24,18 @@ Public Class clsWebMap
     Private _ServiceProviderName As String = "None"
     Private RefreshCount As Integer
 
-    ''' <summary>Opacity of the basemap, 1 to 100 (100 is fully opaque).</summary>
-    Public Property Opacity As Short = 100
+    Private _Opacity As Short = 100
+
+    ''' <summary>Opacity of the basemap, 1 to 100 (100 is fully opaque); a change redraws it.</summary>
+    Public Property Opacity As Short
+        Get
+            Return _Opacity
+        End Get
+        Set(value As Short)
+            _Opacity = value
+            Dim t = Refresh()
+        End Set
+    End Property
 
     ''' <param name="map">Map control to draw under, or Nothing to use only the provider list.</param>
     Public Sub New(map As Map)

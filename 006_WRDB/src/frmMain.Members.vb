@@ -213,7 +213,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' The query of a menu selection: every record of the active table (SelectActiveCreate) or of all
-    ''' open Working and Master tables (SelectAllCreate), with an optional WHERE clause.
+    ''' open Working and Master tables (SelectAllCreate), with the clause that follows "FROM table Dta"
+    ''' (" WHERE ...", or joins and a WHERE clause, as the query forms build it).
     ''' </summary>
     Friend Function SelectBuildQuery(SelectOption As clsApplicationSettings.enumSelectOption, WhereClause As String) As String
         Dim Tables As New List(Of String)
@@ -224,7 +225,7 @@ Partial Public Class frmMain
             Next
         End If
         If Tables.Count = 0 AndAlso ActiveTableName() <> "" Then Tables.Add(ActiveTableName)
-        Dim Where As String = If(String.IsNullOrWhiteSpace(WhereClause), "", $" WHERE {WhereClause}")
+        Dim Where As String = If(String.IsNullOrWhiteSpace(WhereClause), "", " " & WhereClause.Trim)
         Return String.Join(" UNION ", From t In Tables Select $"SELECT {Project.DataFields("")} FROM {Project.FullTableName(t)} Dta{Where}")
     End Function
 

@@ -33,7 +33,7 @@ Partial Public Class frmQuery
                 (txtQCode, "QCode", frmQueryAssist.enumAssist.QCode, btnQCode), (txtLCode, "LCode", frmQueryAssist.enumAssist.Validate, btnLCode),
                 (txtSCode, "SCode", frmQueryAssist.enumAssist.Validate, btnSCode), (txtValidated, "Validated", frmQueryAssist.enumAssist.StringValue, btnValidated),
                 (txtTrackID, "Track_ID", frmQueryAssist.enumAssist.RealValue, btnTrackID), (txtOwner, "Owner", frmQueryAssist.enumAssist.StringValue, btnOwner),
-                (txtCreateUpdate, "CreateUpdate", frmQueryAssist.enumAssist.DateTimeValue, btnCreateUpdate), (txtAgency, "Agency", frmQueryAssist.enumAssist.Agency, btnAgency),
+                (txtCreateUpdate, "Create_Update", frmQueryAssist.enumAssist.DateTimeValue, btnCreateUpdate), (txtAgency, "Agency", frmQueryAssist.enumAssist.Agency, btnAgency),
                 (txtPQual, "PQual", frmQueryAssist.enumAssist.StringValue, btnPQual), (txtUnits, "Units", frmQueryAssist.enumAssist.Validate, btnUnits),
                 (txtSampleID, "Sample_ID", frmQueryAssist.enumAssist.StringValue, btnSampleID), (txtSampleType, "Sample_Type", frmQueryAssist.enumAssist.Validate, btnSampleType),
                 (txtTestType, "Test_Type", frmQueryAssist.enumAssist.Validate, btnTestType), (txtComment, "Comment", frmQueryAssist.enumAssist.StringValue, btnComment),
@@ -51,7 +51,7 @@ Partial Public Class frmQuery
             ElseIf c.Assist = frmQueryAssist.enumAssist.RealValue AndAlso IsNumeric(s) Then
                 s = "= " & Val(s).ToString(Globalization.CultureInfo.InvariantCulture)
             End If
-            Where.Add($"Dta.{c.Field} {s}")
+            Where.Add(If(s.ToUpper.Contains(" OR "), $"(Dta.{c.Field} {s})", $"Dta.{c.Field} {s}"))
         Next
         Dim sWhere As String = If(Where.Count = 0, "", " WHERE " & String.Join(" AND ", Where))
         If IsBrowserFilter Then Return sWhere

@@ -133,6 +133,8 @@ Partial Public Class frmQueryAssist
               End If
             End If
 
+            ' the grid makes its columns from the DataSource only once its panel shows (Mono), before they are set up below
+            pnlSupport.Visible = True
             ' This section ensures the fields in the selection database is populated and shows accurate record counts
             dgSupport.DataSource = .DataSet.Tables(sTable)
             lblAvailableValues.Text = lblAvailableValues.Text.Replace(":", " (" & (dgSupport.RowCount - 1) & " records)")

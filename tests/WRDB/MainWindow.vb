@@ -33,6 +33,7 @@ Public NotInheritable Class MainWindow
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
+        Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls     ' clsWRDB.ShowMainForm sets it: other tests' threads get it back
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -69,11 +70,16 @@ Public NotInheritable Class MainWindow
                 Catch ex As Exception
                     err = If(err, ex)
                 Finally
+                    ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                        Left.Dispose()
+                    Next
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
                     Marshal.Dispose()
+                    Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)

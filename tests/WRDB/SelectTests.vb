@@ -1,0 +1,135 @@
+Imports WRDB.Data
+Imports Xunit
+
+' The Select menu's jobs from the main window: records of the active table picked into the selected-data view
+' and shown in the Selected browser.
+Public Class SelectTests
+
+    ''' <summary>Support tables and a Working table Data1 of six records (two stations, two PCodes), opened in a browser.</summary>
+    Friend Shared Async Function OpenDataTable(f As frmMain) As Task
+        With modWRDB.Project
+            Assert.True(.CreateAllSupportTables())
+            Assert.True(.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+            For Each r In {("S1", "2020-01-01 10:00:00", "00300", 8.1), ("S1", "2020-02-01 10:00:00", "00300", 7.5), ("S1", "2020-03-01 10:00:00", "00010", 12.0),
+                           ("S2", "2020-01-01 11:00:00", "00300", 6.0), ("S2", "2020-02-01 11:00:00", "00010", 15.5), ("S2", "2020-03-01 11:00:00", "00010", 18.0)}
+                .DB.ExecuteNonQuery($"INSERT INTO {.FullTableName("Data1")} (Station_ID, Date_Time, PCode, Result) VALUES ('{r.Item1}', '{r.Item2}', '{r.Item3}', {r.Item4})")
+            Next
+            For Each sta In {"S1", "S2", "S3"}
+                .DB.ExecuteNonQuery($"INSERT INTO {.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID, Station_Name) VALUES ('{sta}', 'Station {sta}')")
+            Next
+            .UpdateTrackingRecord("Data1", HasBeenUpdated:=True)
+        End With
+        Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
+    End Function
+
+    ''' <summary>The Selected browser's record count, once it shows.</summary>
+    Friend Shared Async Function SelectedRows() As Task(Of Integer)
+        Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+        Return CInt(modWRDB.Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {modWRDB.Project.DB.FullTableName(clsProject.SelectedView)}"))
+    End Function
+
+    ''' <summary>Text typed in a box of the query form, then the box left (its Validated handlers run).</summary>
+    Private Shared Sub Type(txt As TextBox, s As String)
+        txt.Text = s
+        GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(txt, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Select > Advanced Query: the form opened from the menu, its boxes typed in.</summary>
+    Private Shared Async Function OpenQuery(f As frmMain) As Task(Of frmQuery)
+        Await OpenDataTable(f)
+        MainWindow.Click(f.mnuSelectAdv)
+        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmQuery)() IsNot Nothing)
+        Dim q = MainWindow.OpenForm(Of frmQuery)()
+        Assert.Equal("ALL", q.txtStationID.Text)
+        Return q
+    End Function
+
+    ''' <summary>The advanced query form turns typed lists, wildcards and numbers into the SQL of the selection, and Execute selects the records.</summary>
+    <Fact>
+    Public Sub AdvancedQuery_BuildsTheSQLOfItsCriteriaAndSelects()
+        MainWindow.Run("SelAdv", Async Function(f As frmMain)
+                                     Dim q = Await OpenQuery(f)
+                                     Type(q.txtStationID, "s1, s2")
+                                     Assert.Equal("IN ('S1', 'S2')", q.txtStationID.Text)
+                                     Type(q.txtPCode, "003*")
+                                     Assert.Equal("LIKE '003%'", q.txtPCode.Text)
+                                     Type(q.txtResult, "> 7")
+                                     Dim SQL = q.BuildSQL()
+                                     Assert.EndsWith($"FROM {modWRDB.Project.FullTableName("Data1")} Dta WHERE Dta.Station_ID IN ('S1', 'S2') AND Dta.PCode LIKE '003%' AND Dta.Result > 7", SQL)
+                                     Type(q.txtPCode, "")
+                                     Assert.Equal("ALL", q.txtPCode.Text)
+                                     q.cboOption.SelectedIndex = 0
+                                     q.btnExecute.PerformClick()
+                                     Assert.Equal(5, Await SelectedRows())
+                                 End Function)
+    End Sub
+
+    ''' <summary>The query assistant's options (value range, list, month and year, null, support-table picks) give the criterion put in the query form's box.</summary>
+    <Fact>
+    Public Sub QueryAssist_OptionsBuildTheirCriterion()
+        MainWindow.Run("SelAssist", Async Function(f As frmMain)
+                                        Dim q = Await OpenQuery(f)
+                                        ' the assistant opened by a box's button (a modal dialog): once its panel shows, act fills it and OK closes it
+                                        Dim Failed As Exception = Nothing
+                                        Dim Assist = Function(btn As Button, box As TextBox, act As Action(Of frmQueryAssist)) As String
+                                                         MainWindow.Answer(Of frmQueryAssist)(Async Sub(a)
+                                                                                                  Await MainWindow.Until(Function() a.pnlSupport.Visible OrElse a.pnlValues.Visible)
+                                                                                                  Try
+                                                                                                      act(a)
+                                                                                                  Catch ex As Exception
+                                                                                                      Failed = ex
+                                                                                                  End Try
+                                                                                                  If a.pnlSupport.Visible Then a.btnOK.PerformClick() Else a.btnOK2.PerformClick()
+                                                                                              End Sub)
+                                                         btn.PerformClick()
+                                                         If Failed IsNot Nothing Then Throw New Exception(Failed.Message, Failed)
+                                                         Return box.Text
+                                                     End Function
+                                        Assert.Equal("BETWEEN 7 AND 9", Assist(q.btnResult, q.txtResult, Sub(a)
+                                                                                                                   a.optRange.Checked = True
+                                                                                                                   a.txt1.Text = "7" : a.txt2.Text = "9"
+                                                                                                               End Sub))
+                                        Assert.Equal("NOT BETWEEN 1 AND 2", Assist(q.btnResult, q.txtResult, Sub(a)
+                                                                                                                       a.optNotRange.Checked = True
+                                                                                                                       a.txt1.Text = "1" : a.txt2.Text = "2"
+                                                                                                                   End Sub))
+                                        q.chkMore.Checked = True    ' the other fields' boxes
+                                        Assert.Equal("IN (1, 2.5)", Assist(q.btnDepthM, q.txtDepthM, Sub(a)
+                                                                                                               a.optList.Checked = True
+                                                                                                               a.txt1.Text = "1; 2.5"
+                                                                                                           End Sub))
+                                        Dim db = modWRDB.Project.DB
+                                        Assert.Equal($"BETWEEN {db.SQLDateTime(#2/1/2020#)} AND {db.SQLDateTime(#2/29/2020 23:59:59#)}", Assist(q.btnDateTime, q.txtDateTime, Sub(a)
+                                                                                                                                                                                  a.optMonthYear.Checked = True
+                                                                                                                                                                                  a.txt1.Text = "2" : a.txt2.Text = "2020"
+                                                                                                                                                                              End Sub))
+                                        Assert.Equal("IS NULL", Assist(q.btnComment, q.txtComment, Sub(a) a.optNullStr.Checked = True))
+                                        Assert.Equal("LIKE 'ab%c_'", Assist(q.btnOwner, q.txtOwner, Sub(a)
+                                                                                                              a.optWildcardStr.Checked = True
+                                                                                                              a.txt1.Text = "ab*c?"
+                                                                                                          End Sub))
+                                        ' a support list: the values picked from the Stations table
+                                        ' a support list: the stations picked in the Stations table's grid
+                                        Assert.Equal("IN ('S1', 'S2')", Assist(q.btnStationID, q.txtStationID, Sub(a)
+                                                                                                                   For Each row As DataGridViewRow In a.dgSupport.Rows
+                                                                                                                       row.Selected = {"S1", "S2"}.Contains(row.Cells("Station_ID").FormattedValue)
+                                                                                                                   Next
+                                                                                                                   a.btnAdd.PerformClick()
+                                                                                                               End Sub))
+                                        q.txtResult.Text = "ALL" : q.txtDepthM.Text = "ALL" : q.txtComment.Text = "ALL" : q.txtOwner.Text = "ALL"
+                                        q.btnExecute.PerformClick()
+                                        Assert.Equal(2, Await SelectedRows())
+                                    End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SelectAll_PutsEveryRecordInTheSelectedView()
+        MainWindow.Run("SelAll", Async Function(f As frmMain)
+                                     Await OpenDataTable(f)
+                                     MainWindow.AnswerMessage(DialogResult.OK)
+                                     MainWindow.Click(f.mnuSelectAll)
+                                     Assert.Equal(6, Await SelectedRows())
+                                 End Function)
+    End Sub
+
+End Class

@@ -12,7 +12,7 @@ Public Class ApplicationSettings
         Get
             ' The value is cached once it is non-blank, so a blank stored key is re-read on each
             ' call. Only the first three letters are kept, upper-cased: "abcd" becomes "ABC".
-            If _UserName = "" Then _UserName = Strings.Left(GetKey(enumKey.UserName, ""), 3).ToUpper
+            If _UserName = "" Then _UserName = Strings.Left(GetKey(enumKey.UserName, GetLoginName()), 3).ToUpper
             Return _UserName
         End Get
         Set(value As String)

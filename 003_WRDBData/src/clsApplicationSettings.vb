@@ -213,9 +213,9 @@ Public Class clsApplicationSettings
     Public Property UserName() As String
         Get
             ' The stored initials are cut to three characters and upper-cased, so "abcd" becomes
-            ' "ABC". The result is cached, but an empty stored value means the registry is read
-            ' again on every call.
-            If _UserName = "" Then _UserName = Left(GetKey(modSettings.enumKey.UserName, ""), 3).ToUpper
+            ' "ABC"; with none stored, the login name's (as frmPrefs says). The result is cached,
+            ' but an empty value means the registry is read again on every call.
+            If _UserName = "" Then _UserName = Left(GetKey(modSettings.enumKey.UserName, GetLoginName()), 3).ToUpper
             Return _UserName
         End Get
         Set(value As String)

@@ -9,8 +9,11 @@ Module modWRDBClient
     Public Sub Main()
 
         ' Without this provider, legacy code pages are unavailable through Encoding.GetEncoding on
-        ' .NET and requesting them throws.
+        ' .NET and requesting them throws. The .NET Framework has them built in (under Mono the
+        ' provider's system code page lookup calls Windows and throws).
+#If Not NETFRAMEWORK Then
         System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
+#End If
 
         ' These settings must be applied before any window is created.
         ' SetCompatibleTextRenderingDefault throws if one already exists.

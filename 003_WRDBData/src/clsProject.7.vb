@@ -152,8 +152,8 @@ Partial Public Class clsProject
 		'Loop through the working table type enumeration and create 
 		'tables of that type in the project. Exit if we have an 
 		'error returned from the create table function
-		For TableType As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Validation
-			' Covers every enum value from Stations through Validation inclusive, so it relies on
+		For TableType As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Tracking
+			' Covers every enum value from Stations through Tracking inclusive (Criteria, Journal and Tracking too), so it relies on
 			' their numeric order. Existing tables are left untouched.
 			If Await TableExistsAsync(TableType) = False Then
 				If Await CreateTableAsync(TableType) = "" Then Return False

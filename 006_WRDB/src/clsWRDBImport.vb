@@ -125,6 +125,7 @@ Public Class clsWRDBImport
     Private ReadOnly PCodeLimits As New Dictionary(Of String, (Min As Double, Max As Double))(System.StringComparer.OrdinalIgnoreCase)
     Private ReadOnly NewCodes As New Dictionary(Of enumTables, SortedDictionary(Of String, String))
     Private _WRDBDataSource As clsImportDataSource
+    Private FileAsked As Boolean
 
     Public Sub New(PrintDoc As PrintDocument, Project As clsProject)
         Me.PrintDoc = PrintDoc
@@ -257,6 +258,15 @@ Public Class clsWRDBImport
     Public Async Function SetDataSourceAsync(prog As IProgress(Of clsProgress), ct As CancellationToken) As Task(Of Boolean)
         prog?.Report(New clsProgress($"Opening {Path.GetFileName(ImportFilename)}..."))
         If _WRDBDataSource IsNot Nothing Then _WRDBDataSource.Dispose() : _WRDBDataSource = Nothing
+        ' No file given (Import Data File, Import into a Support table): the user picks it, once per import.
+        If ImportFilename = "" AndAlso Not FileAsked Then
+            FileAsked = True
+            Using dlg As New OpenFileDialog With {.Title = "Select File(s) to Import", .Multiselect = True, .CheckFileExists = True,
+                                                  .Filter = "Text Files (*.txt;*.csv;*.tab;*.prn)|*.txt;*.csv;*.tab;*.prn|All Files (*.*)|*.*"}
+                If dlg.ShowDialog() <> DialogResult.OK Then Return False
+                ImportFilename = String.Join(";", dlg.FileNames)
+            End Using
+        End If
         Dim FileName As String = ImportFiles.FirstOrDefault
         If FileName Is Nothing OrElse Not File.Exists(FileName) Then Return False
 

@@ -104,6 +104,20 @@ Public NotInheritable Class MainWindow
         End SyncLock
     End Sub
 
+    ''' <summary>The next file dialog (Open or Save) is answered with FileName (and the file type FilterIndex, 1-based) and OK.</summary>
+    Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
+                         Sub(f)
+                             ' as the user types the name and clicks Open/Save
+                             Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
+                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
+                             GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
+                         End Sub))
+        End SyncLock
+    End Sub
+
     ''' <summary>Waits (letting the UI thread run) until condition holds; fails after Seconds.</summary>
     Public Shared Async Function Until(condition As Func(Of Boolean), Optional Seconds As Integer = 60) As Task
         Dim Limit = Date.Now.AddSeconds(Seconds)

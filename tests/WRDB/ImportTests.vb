@@ -25,22 +25,6 @@ Public Class ImportTests
         Return p
     End Function
 
-    ''' <summary>Runs an async job on an STA thread with a message loop, as on the main window's thread.</summary>
-    Private Shared Sub RunOnUiThread(body As Func(Of Task))
-        Dim err As Exception = Nothing
-        Dim t As New Thread(Sub()
-                                SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-                                Dim job As Task = body()
-                                job.ContinueWith(Sub(j) Application.ExitThread(), TaskScheduler.FromCurrentSynchronizationContext)
-                                Application.Run()
-                                If job.Exception IsNot Nothing Then err = job.Exception.InnerException
-                            End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        t.Join()
-        If err IsNot Nothing Then Throw New Exception(err.Message, err)
-    End Sub
-
     Private Shared Sub Cleanup(fn As String)
         Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
         For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
@@ -49,46 +33,52 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub ImportFile_AppendsATabDelimitedFileToTheWorkingTable_AndListsNewStations()
-        Dim fn As String = TempFile(".sdb"), txt As String = TempFile(".txt")
+    Public Sub ImportFile_FromTheMenu_AppendsATabDelimitedFileToTheWorkingTable_AndNewStations()
+        Dim txt As String = TempFile(".txt")
         File.WriteAllLines(txt, {"Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result",
                                  "ST1" & vbTab & "2020-05-01 08:00" & vbTab & "DO" & vbTab & "7.5",
                                  "ST1" & vbTab & "2020-05-01 08:00" & vbTab & "TEMP" & vbTab & "21.25",
                                  "st2" & vbTab & "2020-05-02 09:30" & vbTab & "do" & vbTab & "6"})
+        Dim Mapping As String() = Nothing
         Try
-            RunOnUiThread(Async Function()
-            Using Project As clsProject = NewProject(fn)
-                Dim prog As New Progress(Of clsProgress)
-                Using import As New clsWRDBImport(Nothing, Project)
-                    ' as frmMain.InitializeImportAsync does
-                    import.SetValidList(clsWRDBImport.enumTables.tStationTable, Project.DB.GetRecordList("Stations", "Station_ID"))
-                    import.SetValidList(clsWRDBImport.enumTables.tPCodeTable, Project.DB.GetRecordList("PCodes", "PCode"))
-                    import.ImportFilename = txt
-                    import.SkipPreview = True
-                    Assert.True(Await import.SetDataSourceAsync(prog, CancellationToken.None))
-                    Assert.True(Await import.ShowPreview(Nothing, prog, CancellationToken.None))
-                    Assert.Equal(3, import.NumRecordsImported)
-                    Assert.True(Await Project.ImportTableAsync("Data1", import.DataTable, True, False, prog, CancellationToken.None))
+            MainWindow.Run("Import", Async Function(f As frmMain)
+                                         Dim p = modWRDB.Project
+                                         Assert.True(p.CreateAllSupportTables())
+                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                         p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST1', 'Station 1')")
+                                         p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, Anal_Name) VALUES ('DO', 'Dissolved oxygen')")
+                                         p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, Anal_Name) VALUES ('TEMP', 'Temperature')")
+                                         Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
 
-                    ' the station missing from the Stations table is offered to frmMain.ImportSupport
-                    Dim Stations As String() = File.ReadAllLines(Path.Combine(import.TempPath.Path, "Stations.txt"))
-                    Assert.Equal(2, Stations.Length)
-                    Assert.StartsWith("ST2" & vbTab, Stations(1))
-                    Assert.Single(File.ReadAllLines(Path.Combine(import.TempPath.Path, "PCodes.txt")))
-                End Using
+                                         ' Edit > Import > Import Data File: the file, then the preview (Continue once it shows the file)
+                                         MainWindow.AnswerMessage(DialogResult.OK)                  ' create the missing Criteria, Journal and Tracking tables
+                                         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())  ' ... they were created
+                                         MainWindow.AnswerFile(txt)
+                                         MainWindow.Answer(Of frmPreviewData)(Async Sub(d)
+                                                                                  Await MainWindow.Until(Function() d.dgvHeader.Rows.Count > 0)
+                                                                                  Mapping = d.dgvHeader.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+                                                                                  d.btnContinue.PerformClick()
+                                                                              End Sub)
+                                         MainWindow.Answer(Of frmProgress)(Sub(d) d.Close())        ' the import log (ST2 is no station yet)
+                                         MainWindow.AnswerMessage(DialogResult.No)                  ' support records: append new ones only
+                                         MainWindow.Click(f.mnuImportFile)
+                                         ' done when the job's background task ends
+                                         Await MainWindow.Until(Function() Not f.Cancellation.IsTaskRunning AndAlso p.GetRecordCount("Stations") = 2)
 
-                Dim recs = Project.DB.GetRecordList("SELECT Station_ID, PCode, Result, Date_Time FROM Data1 ORDER BY Station_ID, PCode")
-                Assert.Equal(3, recs.Count)
-                Assert.Equal({"ST1", "DO"}, {CStr(recs(0)(0)), CStr(recs(0)(1))})
-                Assert.Equal(7.5, CDbl(recs(0)(2)), 4)
-                Assert.Equal(21.25, CDbl(recs(1)(2)), 4)
-                Assert.Equal({"ST2", "DO"}, {CStr(recs(2)(0)), CStr(recs(2)(1))})
-                Assert.Equal(New Date(2020, 5, 2, 9, 30, 0), CDate(recs(2)(3)))
-            End Using
-                          End Function)
+                                         Dim recs = p.DB.GetRecordList("SELECT Station_ID, PCode, Result, Date_Time FROM Data1 ORDER BY Station_ID, PCode")
+                                         Assert.Equal(3, recs.Count)
+                                         Assert.Equal({"ST1", "DO"}, {CStr(recs(0)(0)), CStr(recs(0)(1))})
+                                         Assert.Equal(7.5, CDbl(recs(0)(2)), 4)
+                                         Assert.Equal(21.25, CDbl(recs(1)(2)), 4)
+                                         Assert.Equal({"ST2", "DO"}, {CStr(recs(2)(0)), CStr(recs(2)(1))})
+                                         Assert.Equal(New Date(2020, 5, 2, 9, 30, 0), CDate(recs(2)(3)))
+                                         Assert.Equal(3, p.GetRecordCount("Data1"))
+                                         Assert.Equal("Station 1", CStr(p.DB.GetRecordList("SELECT Station_Name FROM Stations WHERE Station_ID='ST1'")(0)(0)))
+                                     End Function)
+            Assert.Equal({"STATION_ID", "DATE_TIME", "PCODE", "RESULT"}, Mapping.Select(Function(m) m.ToUpper))
+            Assert.Contains(MainWindow.Messages, Function(m) m.Contains("Support"))
         Finally
             File.Delete(txt)
-            Cleanup(fn)
         End Try
     End Sub
 

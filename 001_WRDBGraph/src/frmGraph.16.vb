@@ -488,6 +488,44 @@ Partial Public Class frmGraph
         If TableForm IsNot Nothing AndAlso Not TableForm.IsDisposed Then TableForm.SetGraphTab(ActiveGraphTab)
     End Sub
 
+    ''' <summary>Save Movie: the animation is stepped from start to end and each snapshot of the graph becomes a frame of the movie file.</summary>
+    Private Async Sub mnuFileMovie_Click(sender As Object, e As EventArgs) Handles mnuFileMovie.Click
+        Try
+            If ActiveGraphTab() Is Nothing OrElse Not CheckAnimationBMDSeries() Then Exit Sub
+            Using dlg As New SaveFileDialog With {.Filter = "AVI Files (*.avi)|*.avi|MP4 Files (*.mp4)|*.mp4|M4V Files (*.m4v)|*.m4v|WebM Files (*.webm)|*.webm|ASF Files (*.asf)|*.asf", .DefaultExt = ".avi", .Title = "Save Movie"}
+                If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Await SaveMovie(dlg.FileName)
+            End Using
+        Catch ex As Exception
+            frmError.ErrorMsg("", ex, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Makes movie FileName of the active graph's animation, one frame per time step, played at the animation's speed.</summary>
+    Friend Async Function SaveMovie(FileName As String) As Task
+        tbAnimPauseClick()
+        ResetAnimation()
+        Using cts As New CancellationTokenSourceEx(Cancellation), TempPath As New clsTempPath
+            Dim Frames As String = IO.Path.Combine(TempPath.Path, "Frames")
+            Using Maker As New clsMovieMaker(Frames, New Progress(Of Integer)(Sub(p) WriteProgress("Making movie...", p, True)), cts.Token)
+                Dim Frame As Integer = 0
+                trkAnim.Value = trkAnim.Minimum
+                Do
+                    Await trkAnim_ValueChanged()
+                    Using bmp As Image = ActiveGraphTab.Zed.MasterPane.GetImage
+                        bmp.Save(IO.Path.Combine(Frames, $"frame{Frame:00000}.png"), Imaging.ImageFormat.Png)
+                    End Using
+                    Frame += 1
+                    WriteProgress($"Saving movie frame {Frame}...", True)
+                    If trkAnim.Value >= trkAnim.Maximum OrElse cts.Token.IsCancellationRequested Then Exit Do
+                    trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
+                Loop
+                Await Maker.CreateVideoFromImages(FileName, 1000 / AnimTimer.Interval)
+            End Using
+        End Using
+        WriteProgress()
+    End Function
+
 #End Region
 
 End Class

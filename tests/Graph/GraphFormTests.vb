@@ -20,12 +20,7 @@ Public Class GraphFormTests
                              Application.DoEvents()
                              Dim fs As frmSeries = GraphForm.OwnedForms.OfType(Of frmSeries).Single
                              Assert.Equal(2, fs.lstFiles.Items.Count)
-                             ' Pumped here rather than awaited: under Mono a timer's continuation may not come back to this thread.
-                             Dim until As Date = Now.AddSeconds(10)
-                             Do While fs.lstPCodes.Items.Count < 2 AndAlso Now < until
-                                 Application.DoEvents()
-                                 Threading.Thread.Sleep(10)
-                             Loop
+                             GraphJobTests.PumpUntil(Function() fs.lstPCodes.Items.Count >= 2)
                              Assert.Equal({"ST1 - Upper", "ST2 - Lower", "ST3"}, fs.lstStations.Items.Cast(Of String).ToArray)
                              Assert.Equal({"DO", "TEMP"}, fs.lstPCodes.Items.Cast(Of String).ToArray)
                              fs.Close()

@@ -19,7 +19,11 @@ Public Class GraphJobTests
         Dim err As Exception = Nothing
         Dim t As New Thread(Sub()
                                 Try
-                                    SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+                                    ' Awaits come back to this thread through a context it pumps (Mono's own WinForms context
+                                    ' posts to the thread that first made a control, maybe an earlier test's, now ended).
+                                    WindowsFormsSynchronizationContext.AutoInstall = False
+                                    Dim ctx As New QueueContext
+                                    SynchronizationContext.SetSynchronizationContext(ctx)
                                     ' A message box or error dialog would wait for a user: it is noted and closed.
                                     Dim dialogs As New List(Of String)
                                     Dim watch As New System.Windows.Forms.Timer With {.Interval = 300}
@@ -34,6 +38,7 @@ Public Class GraphJobTests
                                     Dim limit As Date = Now.AddSeconds(60)
                                     Do Until tsk.IsCompleted OrElse Now > limit
                                         Application.DoEvents()
+                                        ctx.Run()
                                         Thread.Sleep(5)
                                     Loop
                                     If Not tsk.IsCompleted Then Throw New TimeoutException("The graph job did not end. Dialogs shown: " & String.Join(vbCrLf, dialogs))
@@ -48,6 +53,7 @@ Public Class GraphJobTests
                                     Next
                                     GraphForm = Nothing
                                     ExpertMode = False
+                                    WindowsFormsSynchronizationContext.AutoInstall = True
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
@@ -55,6 +61,24 @@ Public Class GraphJobTests
         t.Join()
         If err IsNot Nothing Then Throw New Exception(err.ToString, err)
     End Sub
+
+    Private Class QueueContext
+        Inherits SynchronizationContext
+
+        Private ReadOnly Posted As New Concurrent.ConcurrentQueue(Of Action)
+
+        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+            Posted.Enqueue(Sub() d(state))
+        End Sub
+
+        Friend Sub Run()
+            Dim a As Action = Nothing
+            Do While Posted.TryDequeue(a)
+                a()
+            Loop
+        End Sub
+
+    End Class
 
     Private Shared Function AllText(c As Control) As String
         Return String.Join(" | ", c.Controls.Cast(Of Control).Select(Function(x) (x.Text & " " & AllText(x)).Trim).Where(Function(t) t <> ""))
@@ -266,6 +290,7 @@ Public Class GraphJobTests
         Dim limit As Date = Now.AddSeconds(10)
         Do Until Done() OrElse Now > limit
             Application.DoEvents()
+            TryCast(SynchronizationContext.Current, QueueContext)?.Run()
             Thread.Sleep(10)
         Loop
     End Sub

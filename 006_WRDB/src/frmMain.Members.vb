@@ -574,6 +574,19 @@ Partial Public Class frmMain
                                                               $"MIN(Dta.Result) AS Min_Result, AVG(Dta.Result) AS Avg_Result, MAX(Dta.Result) AS Max_Result FROM {Sel} Dta GROUP BY {g} ORDER BY {g}", cts.Token)
                 End If
 
+                ' SQLite leaves computed columns (MIN of a date...) untyped: they take the type of their values, as the report table is saved typed
+                If dt.Columns.Cast(Of DataColumn).Any(Function(c) c.DataType Is GetType(Object)) Then
+                    Dim Typed As DataTable = dt.Clone
+                    For Each c As DataColumn In Typed.Columns
+                        If c.DataType IsNot GetType(Object) Then Continue For
+                        Dim v As Object = dt.Rows.Cast(Of DataRow).Select(Function(r) r(c.Ordinal)).FirstOrDefault(Function(o) Not IsDBNull(o))
+                        c.DataType = If(v Is Nothing, GetType(String), If(TypeOf v Is String AndAlso IsDate(v), GetType(Date), v.GetType))
+                    Next
+                    For Each r As DataRow In dt.Rows
+                        Typed.ImportRow(r)
+                    Next
+                    dt = Typed
+                End If
                 prog.Report(New clsProgress("Saving report data..."))
                 If Not Await Project.DB.SaveTableAsync(clsProject.RptData, dt, prog, cts.Token) Then Return False
                 prog.Report(Nothing)

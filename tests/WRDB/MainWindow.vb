@@ -34,6 +34,7 @@ Public NotInheritable Class MainWindow
         End SyncLock
         Dim err As Exception = Nothing
         Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls     ' clsWRDB.ShowMainForm sets it: other tests' threads get it back
+        Dim OpenBefore = Application.OpenForms.Cast(Of Form).ToList
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -71,7 +72,7 @@ Public NotInheritable Class MainWindow
                     err = If(err, ex)
                 Finally
                     ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
-                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Except(OpenBefore).ToList
                         Left.Dispose()
                     Next
                     RemoveHandler Application.Idle, onIdle

@@ -64,9 +64,16 @@ Partial Public Class frmMain
             AIType = clsAIAssistant.enumAIType.PythonMap
             Suffix = "py"
           Case enumSavedItems.Export
-            Throw New NotSupportedException
+            Prompt = "Enter the desired export name:"
+            dlgTitle = "Create Saved Export"
+            AIType = clsAIAssistant.enumAIType.Export
+            Suffix = "exp"
           Case enumSavedItems.View
-            Throw New NotSupportedException
+            ' a view is a saved SELECT of the project's tables
+            Prompt = "Enter the desired database view name:"
+            dlgTitle = "Create Saved View"
+            AIType = clsAIAssistant.enumAIType.SavedQuery
+            Suffix = "sql"
           Case Else
             Throw New InvalidEnumArgumentException
         End Select
@@ -284,7 +291,7 @@ Partial Public Class frmMain
                   StartProcess("Notepad.exe", $"""{SavedItemName}""")
                 End Using
               Case enumSavedItems.View
-                mnuViewCreate.PerformClick()
+                mnuViewCreate_Click(mnuViewCreate, EventArgs.Empty)
               Case enumSavedItems.Export
                 Using uExport As New frmSQLReport
                   ' The export dialog is the report form relabelled. Replace changes every

@@ -10,7 +10,7 @@ Partial Public Class frmBrowser
 
             ' Selected data shows the saved SELECT statement below the grid, so the grid is
             ' shortened to end above the text box, keeping the same gap as above the grid.
-            If MyTableType = clsProject.enumTableTypes.Working Then
+            If MyTableType = clsProject.enumTableTypes.Selected Then
                 Text = "Opening selected data table..."
                 MyFileName = MyTableName
                 txtSQLString.Visible = True
@@ -263,7 +263,7 @@ Partial Public Class frmBrowser
                 .ResumeLayout(True)
 
                 ' Centralize the form
-                If MyTableType = clsProject.enumTableTypes.Working AndAlso mnuOptionsShowExtended.Checked Then
+                If MyTableType = clsProject.enumTableTypes.Selected AndAlso mnuOptionsShowExtended.Checked Then
                 Else
                     ' Width is row headers, visible columns, scroll bar, margins on both sides and
                     ' 5 pixels; e.g. 41 + 600 + 17 + 2 × 6 + 5 = 675. Height is half the main
@@ -277,7 +277,7 @@ Partial Public Class frmBrowser
             RefreshDisplay()
 
             ' Show the number of records in the file that were just loaded.
-            If MyTableType <> clsProject.enumTableTypes.Working Then MainForm.StatusText.Text =
+            If MyTableType <> clsProject.enumTableTypes.Selected Then MainForm.StatusText.Text =
                  String.Format("{0:N0} records from {1} are displayed", MyRecordCount, MyFileName)
 
             MainForm.EnableBrowserMenus()

@@ -5,6 +5,8 @@ Partial Public Class frmBrowser
 
     ''' <summary>The value of the last cell edit the virtual grid pushed (written back in CellValidated).</summary>
     Private PushedCell As (Row As Integer, Col As Integer, Value As Object) = (-1, -1, Nothing)
+    ''' <summary>The cell last validated.</summary>
+    Private ValidatedCell As (Row As Integer, Col As Integer) = (-1, -1)
 
     ''' <summary>
     ''' Result cells take the significant figures of the row's PCode (dictSigFigs, from the PCodes
@@ -22,6 +24,8 @@ Partial Public Class frmBrowser
 
     Private Sub dgBrowser_CellValuePushed(sender As Object, e As DataGridViewCellValueEventArgs) Handles dgBrowser.CellValuePushed
         PushedCell = (e.RowIndex, e.ColumnIndex, e.Value)
+        ' Mono raises CellValidated before CellValuePushed: the edit of a cell already validated is written now
+        If ValidatedCell.Equals((e.RowIndex, e.ColumnIndex)) Then dgBrowser_CellValidated(sender, New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
     End Sub
 
     ''' <summary>
@@ -29,6 +33,7 @@ Partial Public Class frmBrowser
     ''' the cached pages so that the grid shows the record as stored.
     ''' </summary>
     Private Async Sub dgBrowser_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles dgBrowser.CellValidated
+        ValidatedCell = (e.RowIndex, e.ColumnIndex)
         If Not AllowEditing OrElse PushedCell.Row <> e.RowIndex OrElse PushedCell.Col <> e.ColumnIndex OrElse Not dgBrowser.Columns.Contains("RecID") Then Exit Sub
         Dim Value As Object = If(PushedCell.Value, DBNull.Value)
         PushedCell = (-1, -1, Nothing)

@@ -63,7 +63,7 @@ Partial Public Class frmMain
             Case mnuEditCount.Name
                 ' A browser showing a Data table counts clsProject.SelectedData rather than the
                 ' table name. Any other active window counts the active table.
-                If (ActiveMdiChild IsNot Nothing AndAlso TypeOf ActiveMdiChild Is frmBrowser AndAlso DirectCast(ActiveMdiChild, frmBrowser).TableType = clsProject.enumTableTypes.Working) Then Await EditCountRecords(clsProject.SelectedData, prog) Else Await EditCountRecords(ActiveTableName, prog)
+                If (ActiveMdiChild IsNot Nothing AndAlso TypeOf ActiveMdiChild Is frmBrowser AndAlso DirectCast(ActiveMdiChild, frmBrowser).TableType = clsProject.enumTableTypes.Selected) Then Await EditCountRecords(clsProject.SelectedData, prog) Else Await EditCountRecords(ActiveTableName, prog)
             Case mnuEditDataEntry.Name, tbEditDataEntry.Name
                 Await EditDataEntry(prog)
             Case mnuEditDelete.Name, tbEditDelete.Name

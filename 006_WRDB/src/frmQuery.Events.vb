@@ -54,7 +54,7 @@ Partial Public Class frmQuery
             Where.Add($"Dta.{c.Field} {s}")
         Next
         Dim sWhere As String = If(Where.Count = 0, "", " WHERE " & String.Join(" AND ", Where))
-        If IsBrowserFilter Then Return sWhere
+        If IsBrowserFilter Then Return $"SELECT * FROM {MyFullTableName} Dta{sWhere}"
         Return MainForm.SelectBuildQuery(cboOption.SelectedIndex, sWhere)
     End Function
 

@@ -124,6 +124,9 @@ Public NotInheritable Class MainWindow
             If Not f.Visible OrElse Answered.Contains(f) Then Continue For
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
+            ' an information note (frmInfoMsg) is recorded and closed as a message box is
+            Dim IsInfo As Boolean = TypeOf f Is WRDB.Controls.frmInfoMsg
+            If IsInfo Then Messages.Add("InfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
@@ -134,7 +137,7 @@ Public NotInheritable Class MainWindow
             If a.Act IsNot Nothing Then
                 Answered.Add(f)
                 a.Act(f)
-            ElseIf IsMessage OrElse IsError Then
+            ElseIf IsMessage OrElse IsError OrElse IsInfo Then
                 Answered.Add(f)
                 f.DialogResult = DialogResult.Cancel
                 If Not f.Modal Then f.Close()

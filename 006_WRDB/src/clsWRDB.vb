@@ -91,6 +91,7 @@ Public Class clsWRDB
 			' Creating frmMain installs the Windows Forms context on this thread, so it is read
 			' only after construction.
 			.SynchContext = CType(SynchronizationContext.Current, WindowsFormsSynchronizationContext)
+			Updates = New Controls.clsUpdates("WRDB", "http://www.wrdb.example", .prog)
 
 			Application.EnableVisualStyles()
 			Control.CheckForIllegalCrossThreadCalls = True

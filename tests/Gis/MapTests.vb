@@ -37,6 +37,8 @@ Public Class MapTests
         Dim dialogs As New List(Of String)
         Dim t As New Thread(Sub()
                                 Dim restore = PostContinuationsHere()
+                                ' the window's progress reports (a Progress made with the window) come back to this thread
+                                SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
                                 Dim watch As New System.Windows.Forms.Timer With {.Interval = 500}
                                 AddHandler watch.Tick, Sub()
                                                            For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso TypeOf x IsNot frmGIS).ToList

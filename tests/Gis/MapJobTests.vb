@@ -1,0 +1,69 @@
+Imports System.IO
+Imports DotSpatial.Controls
+Imports DotSpatial.Data
+Imports NetTopologySuite.Geometries
+Imports DotSpatial.Symbology
+Imports WRDB.Data
+Imports WRDB.Gis
+Imports Xunit
+
+''' <summary>The main window's map jobs (Maps menu, File > Display Tools) open the map window with its layers.</summary>
+Public Class MapJobTests
+
+    ''' <summary>Support tables and three stations with coordinates; the first two have data in Working table W1.</summary>
+    Private Shared Sub AddStationsAndData()
+        With modWRDB.Project
+            Assert.True(.CreateAllSupportTables())
+            Assert.True(.CreateTable(clsProject.enumTableTypes.Working, "W1"))
+            For Each s In {("S1", 33.7, -84.4), ("S2", 33.9, -84.1), ("S3", 34.2, -83.8)}
+                .DB.ExecuteNonQuery($"INSERT INTO {.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID, Station_Name, Station_Type, Latitude, Longitude) VALUES ('{s.Item1}', 'Station {s.Item1}', 'Stream', {s.Item2}, {s.Item3})")
+            Next
+            For Each d In {("S1", 5.0), ("S1", 7.0), ("S2", 9.0)}
+                .DB.ExecuteNonQuery($"INSERT INTO {.FullTableName("W1")} (Station_ID, Date_Time, PCode, Result) VALUES ('{d.Item1}', '2020-01-0{CInt(d.Item2)} 12:00:00', 'TEMP', {d.Item2})")
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The map jobs first fetch "GIS Files.zip" from the update repository (Preferences > Update Repository): here an empty
+    ''' local folder, so the program offers to browse for the file and the harness declines (no network wait).
+    ''' </summary>
+    Private Shared Sub SetGisRepository()
+        Dim Repo = Path.Combine(Path.GetTempPath, $"wrdbrepo_{Guid.NewGuid:N}")
+        Directory.CreateDirectory(Repo)
+        ' a path without "/" is a folder to the program (Windows form; MONO_IOMAP maps it)
+        clsApplicationSettings.SetKey(modSettings.enumKey.RepositoryLocation, Repo.Replace("/", "\"))
+        clsApplicationSettings.SetKey(modSettings.enumKey.RepositoryCheck, "False")
+    End Sub
+
+    ''' <summary>The map window once its start has finished (frmGIS_Shown activates select/pan, then enables its menus).</summary>
+    Private Shared Async Function MapShown() As Task(Of frmGIS)
+        Dim Started = Function(g As frmGIS) g IsNot Nothing AndAlso g.GISMap.MapFunctions.OfType(Of MapFunctionSelectPan).Any AndAlso g.mnuMain.Enabled
+        Await MainWindow.Until(Function() Started(MainWindow.OpenForm(Of frmGIS)()), 20)
+        Return MainWindow.OpenForm(Of frmGIS)()
+    End Function
+
+    Private Shared Function LayerNames(gis As frmGIS) As List(Of String)
+        Return gis.GISMap.Layers.Select(Function(l) l.LegendText).ToList
+    End Function
+
+    <Fact>
+    Public Sub EmptyMap_And_StationsMap_OpenTheMapWindow()
+        SetGisRepository()
+        MainWindow.Run("MapStations", Async Function(f As frmMain)
+                                          AddStationsAndData()
+                                          MainWindow.Click(f.mnuGISEmpty)
+                                          Dim gis = Await MapShown()
+                                          Assert.Empty(gis.GISMap.Layers)
+                                          gis.Close()
+                                          Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGIS)() Is Nothing, 20)
+
+                                          MainWindow.Click(f.mnuGISStations)
+                                          gis = Await MapShown()
+                                          Dim lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
+                                          Assert.Equal(3, lyr.DataSet.Features.Count)
+                                          gis.Close()
+                                      End Function)
+    End Sub
+
+End Class

@@ -619,7 +619,7 @@ Public Class clsAIAssistant
     Public Function DefaultSystemPromptFixed(Optional reportExtension As String = "") As String
 
         Dim sys As New StringBuilder
-        Dim templateFile As String = ""
+        Dim templateFile As String = Me.templatefile
         Select Case Me.AIType
 
             Case enumAIType.Chat
@@ -1264,7 +1264,7 @@ Public Class clsAIAssistant
         End Try
 
         ' Store file paths for later extraction after code generation
-        Dim templateFile = ""
+        Dim templateFile = If(AIType = enumAIType.ReportBuilder, Me.templatefile, "")
 
         ' Create prompts for the AI
         Dim sys As New StringBuilder

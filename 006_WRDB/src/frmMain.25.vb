@@ -42,7 +42,7 @@ Partial Public Class frmMain
             For intDir As Integer = 1 To 2
                 ' Private folder is tried first, then shared, so a private query shadows a shared
                 ' one of the same name. A null folder falls back to WRDBPath().
-                Dim strFolder As Object = TestNull(Choose(intDir, Project.PrivateDir(clsAIAssistant.enumAIType.None), Project.SharedDir(clsAIAssistant.enumAIType.None)), WRDBPath())
+                Dim strFolder As Object = TestNull(Choose(intDir, Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), Project.SharedDir(clsAIAssistant.enumAIType.SavedQuery)), WRDBPath())
                 Dim strFile As String = $"{strFolder}\{SavedName}.sql"
                 If My.Computer.FileSystem.FileExists(strFile) Then
                     Dim reader As New StreamReader(strFile, System.Text.Encoding.UTF8)

@@ -29,6 +29,7 @@ Public Class Replier
         If request.StartsWith("Here are the results from executing the SQL query") Then Return DescribeResults(request)
         If system.Contains("Analyze this error text") Then Return DescribeError(request)
         If system.Contains("Create a Python script") Then Return PythonScript(system, request, schema)
+        If system.Contains("RDL XML expert") Then Return RdlReport(system, request, schema, conversation)
         Return SqlQuery(system, request, schema)
     End Function
 
@@ -109,6 +110,28 @@ Public Class Replier
         sb.AppendLine(sql)
         sb.AppendLine("```")
         Return sb.ToString
+    End Function
+
+    ''' <summary>
+    ''' The attached report template with its query and field list replaced: the template's fields plus
+    ''' those named in the request, selected from the chosen table (the template's report items stay).
+    ''' </summary>
+    Private Shared Function RdlReport(system As String, request As String, schema As DataSet, conversation As List(Of KeyValuePair(Of String, String))) As String
+        Dim mark = "Template file '"
+        Dim attached = conversation.Select(Function(m) m.Value).FirstOrDefault(Function(t) t.Contains(mark))
+        If attached Is Nothing Then Return "No report template came with the request, so I cannot write the report."
+        Dim rdl = attached.Substring(attached.IndexOf("<?xml", attached.IndexOf(mark), StringComparison.Ordinal)).Trim
+        Dim tbl = If(schema Is Nothing OrElse schema.Tables.Count = 0, Nothing, PickTable(system, request, schema))
+        If tbl Is Nothing Then Return "No database schema came with the request, so I cannot write the report."
+        Dim fields = Regex.Matches(rdl, "<DataField>([^<]+)</DataField>").Cast(Of Match).Select(Function(m) m.Groups(1).Value).ToList
+        For Each col As DataColumn In tbl.Columns
+            If Regex.IsMatch(request, NamePattern(col.ColumnName), RegexOptions.IgnoreCase) AndAlso Not fields.Contains(col.ColumnName, StringComparer.OrdinalIgnoreCase) Then fields.Add(col.ColumnName)
+        Next
+        fields = fields.Where(Function(f) tbl.Columns.Contains(f)).ToList
+        Dim fieldXml = String.Join("", fields.Select(Function(f) $"{vbLf}        <Field Name=""{f}"">{vbLf}          <DataField>{f}</DataField>{vbLf}        </Field>"))
+        rdl = Regex.Replace(rdl, "<Fields>.*?</Fields>", $"<Fields>{fieldXml}{vbLf}      </Fields>", RegexOptions.Singleline)
+        rdl = Regex.Replace(rdl, "<CommandText>.*?</CommandText>", $"<CommandText>SELECT {String.Join(", ", fields)} FROM {tbl.TableName}</CommandText>", RegexOptions.Singleline)
+        Return "```xml" & vbLf & rdl & vbLf & "```" & vbLf
     End Function
 
     Private Shared Function FirstLine(text As String) As String

@@ -112,8 +112,13 @@ Public Class AIProject
         Assert.True(Project.CreateTempProject(clsDB.enumDBType.SQLite, FileName))
         Project.SchemaVersion = clsProject.enumSchemaVersion.WRDB_8
         Assert.True(Project.DB.CreateDatabase(""))
-        Assert.True(Project.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-        Dim tbl As New clsWRDBTable(Project, "Data1")
+        AddData1(Project)
+    End Sub
+
+    ''' <summary>A working table Data1 with three records in project p.</summary>
+    Public Shared Sub AddData1(p As clsProject)
+        Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+        Dim tbl As New clsWRDBTable(p, "Data1")
         Assert.True(tbl.InsertRecord(New clsDataRecord("B1", New Date(2020, 5, 1, 10, 0, 0), "TEMP", 12.5F)))
         Assert.True(tbl.InsertRecord(New clsDataRecord("B1", New Date(2020, 5, 1, 10, 0, 0), "DO", 7.1F)))
         Assert.True(tbl.InsertRecord(New clsDataRecord("B2", New Date(2020, 5, 2, 10, 0, 0), "TEMP", 14.0F)))
@@ -140,11 +145,16 @@ Public Class AIServerCollection
     Implements ICollectionFixture(Of AIServerFixture)
 End Class
 
-''' <summary>Runs the stand-in on a free port and sets the AIEndpoint setting to it for the tests' time.</summary>
+''' <summary>
+''' Runs the stand-in (AIServer.exe) on a free port and sets the AIEndpoint setting to it for the tests' time.
+''' It runs as a process of its own, as for the program: in this process Sub Main (and WRDBGis) register the
+''' code-pages encoding provider, whose default code page calls a Windows API, and Mono's HttpListener asks
+''' for that code page when it reads its first request (the request thread died and the client waited).
+''' </summary>
 Public Class AIServerFixture
     Implements IDisposable
 
-    Private ReadOnly Server As New AIServer.Server
+    Private ReadOnly Server As Process
     Private ReadOnly PriorEndpoint As String = clsApplicationSettings.GetKey("Settings", "AIEndpoint", "")
 
     Public Sub New()
@@ -152,12 +162,24 @@ Public Class AIServerFixture
         l.Start()
         Dim port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
         l.Stop()
-        Server.Start(port)
+        Dim exe = Path.Combine(Path.GetDirectoryName(GetType(AIServer.Server).Assembly.Location), "AIServer.exe")
+        Server = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" {port}") With {.UseShellExecute = False})
+        For i = 1 To 100
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
         clsApplicationSettings.SetKey("Settings", "AIEndpoint", $"http://127.0.0.1:{port}/v1")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Stop()
+        Server.Kill()
+        Server.WaitForExit()
+        Server.Dispose()
         clsApplicationSettings.SetKey("Settings", "AIEndpoint", PriorEndpoint)
     End Sub
 End Class

@@ -32,6 +32,11 @@ Public NotInheritable Class MainWindow
             Answered.Clear()
             Messages.Clear()
         End SyncLock
+        ' Sub Main registers the code-pages encoding provider, whose default code page calls a Windows API that Mono lacks;
+        ' Mono's HttpListener asks for that code page in a type initializer when it reads its first request, so a stand-in
+        ' server run in this process after this test would die on its request thread: that initializer runs first here.
+        Dim UriBuilder = GetType(Net.HttpListener).Assembly.GetType("System.Net.HttpListenerRequestUriBuilder")
+        If UriBuilder IsNot Nothing Then Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(UriBuilder.TypeHandle)
         Dim err As Exception = Nothing
         Dim th As New Thread(
             Sub()
@@ -101,6 +106,17 @@ Public NotInheritable Class MainWindow
     Public Shared Sub AnswerMessage(result As DialogResult)
         SyncLock Answers
             Answers.Add((Function(f) f.GetType.Name = "MessageBoxForm", Sub(f) f.DialogResult = result))
+        End SyncLock
+    End Sub
+
+    ''' <summary>The next InputBox titled Title (a plain Form under Mono) is answered with Text and OK.</summary>
+    Public Shared Sub AnswerInputBox(Title As String, Text As String)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType Is GetType(Form) AndAlso f.Text = Title,
+                         Sub(f)
+                             f.Controls.OfType(Of TextBox).Single.Text = Text
+                             f.DialogResult = DialogResult.OK
+                         End Sub))
         End SyncLock
     End Sub
 

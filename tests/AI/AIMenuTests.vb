@@ -1,0 +1,95 @@
+Imports System.IO
+Imports Xunit
+Imports WRDB.Data
+
+''' <summary>
+''' The main window's AI menu run from the click, with the AI settings (provider, model, key and the
+''' AIEndpoint setting) pointing at the local stand-in.
+''' </summary>
+<Collection("AIServer")>
+Public Class AIMenuTests
+
+    Public Sub New(fx As AIServerFixture)
+    End Sub
+
+    ''' <summary>Runs body in the main window with the provider set as the user sets it (the registry keys Sub Main reads).</summary>
+    Private Shared Sub RunWithProvider(ProjectName As String, Provider As clsAIAssistant.enumProvider, body As Func(Of frmMain, Task))
+        Dim Keys = {modSettings.enumKey.AIProvider, modSettings.enumKey.AIModelName, modSettings.enumKey.AIAPIKey}
+        Dim Prior = Keys.Select(Function(k) clsApplicationSettings.GetKey(k, "")).ToArray
+        clsApplicationSettings.SetKey(modSettings.enumKey.AIProvider, Provider.ToString)
+        clsApplicationSettings.SetKey(modSettings.enumKey.AIModelName, "stand-in")
+        clsApplicationSettings.SetKey(modSettings.enumKey.AIAPIKey, "local-key")
+        Try
+            MainWindow.Run(ProjectName, body)
+        Finally
+            For i = 0 To Keys.Length - 1
+                clsApplicationSettings.SetKey(Keys(i), Prior(i))
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>Support tables and a working table Data1 with three records in the open project.</summary>
+    Private Shared Sub AddData()
+        Assert.True(modWRDB.Project.CreateAllSupportTables())
+        AIProject.AddData1(modWRDB.Project)
+    End Sub
+
+    <Fact>
+    Public Sub ChatWithAI_WritesAQueryRunsItAndAnswers()
+        RunWithProvider("AIChat", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                AddData()
+                Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                MainWindow.Click(f.mnuAIChat)
+                Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of frmAIAssistant)()?.tblMain.Visible, False))
+                Dim chat = MainWindow.OpenForm(Of frmAIAssistant)()
+                chat.txtInstructions.Text = "How many records are in Data1?"
+                chat.btnGenerate.PerformClick()
+                Await MainWindow.Until(Function() chat.lblStatus.Text = "AI Chat response completed." OrElse chat.lblStatus.Text = "Error occurred.", 30)
+                Dim output = chat.htmlOutput.Text
+                chat.Close()
+                Assert.Contains("SELECT COUNT(*) AS Record_Count FROM Data1", output)
+                Assert.Contains("The answer is 3", output)
+                Dim ChatFile = Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.Chat), "AIChat.sql")
+                Assert.Equal("SELECT COUNT(*) AS Record_Count FROM Data1", File.ReadAllText(ChatFile).Trim)
+            End Function)
+    End Sub
+
+    ''' <summary>AI › Saved SQL Query: the name asked, the query written by the AI saved in Saved Queries, then run from Select › Saved SQL Queries.</summary>
+    <Fact>
+    Public Sub CreateSavedQueryWithAI_SavesTheQueryThatThenSelectsFromTheProject()
+        RunWithProvider("AISaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                AddData()
+                Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                MainWindow.AnswerInputBox("Create Saved SQL Query", "B1 temperature")
+                ' the assistant is a modal dialog: the click returns once it is closed
+                Dim Status As String = ""
+                MainWindow.Answer(Of frmAIAssistant)(
+                    Async Sub(d)
+                        Await MainWindow.Until(Function() d.tblMain.Visible, 30)
+                        d.txtInstructions.Text = "Select all records with a Station ID of B1 and PCode of TEMP"
+                        d.btnGenerate.PerformClick()
+                        Await MainWindow.Until(Function() d.lblStatus.Text.StartsWith("Requested file created") OrElse d.lblStatus.Text = "Error occurred.", 30)
+                        Status = d.lblStatus.Text
+                        d.Close()
+                    End Sub)
+                MainWindow.Click(f.mnuAISaved)
+                Assert.Equal("Requested file created: B1 temperature.sql.", Status)
+                Dim Saved = Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), "B1 temperature.sql")
+                Assert.Contains("SELECT * FROM Data1 WHERE Station_ID = 'B1' AND PCode = 'TEMP'", File.ReadAllText(Saved))
+
+                ' the saved query runs against the project from its menu
+                f.mnuSelectSaved.ShowDropDown()
+                Dim item = f.mnuSelectSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "B1 temperature")
+                f.mnuSelectSaved.HideDropDown()
+                MainWindow.Click(item)
+                Await MainWindow.Until(Function() modWRDB.ActiveBrowser IsNot Nothing AndAlso modWRDB.ActiveBrowser.TableType = clsProject.enumTableTypes.Selected, 30)
+                Dim dt As New DataTable
+                Assert.True(modWRDB.Project.DB.CreateDataTable(dt, $"SELECT * FROM {clsProject.SelectedData}"))
+                Assert.Equal(1, dt.Rows.Count)
+                Assert.Equal(12.5, CDbl(dt.Rows(0)("Result")), 3)
+            End Function)
+    End Sub
+
+End Class

@@ -302,6 +302,8 @@ Public Class frmAIAssistant
             WarningMsg($"An error occurred when generating AI output: {ex.Message}", "", Nothing, False, "WRDB Warning")
         Finally
             Extensions_Form.EnableFormInteraction(Me)
+            ' Dictation stays off where Load found no speech recognizer
+            Me.chkDictate.Enabled = speechRecognizer IsNot Nothing
             Application.UseWaitCursor = False
             Me.txtInstructions.Clear()
             Me.txtInstructions.Focus()

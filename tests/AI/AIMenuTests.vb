@@ -47,6 +47,8 @@ Public Class AIMenuTests
                 chat.btnGenerate.PerformClick()
                 Await MainWindow.Until(Function() chat.lblStatus.Text = "AI Chat response completed." OrElse chat.lblStatus.Text = "Error occurred.", 30)
                 Dim output = chat.htmlOutput.Text
+                ' no speech recognizer here: dictation stays off after the answer re-enables the form
+                Assert.False(chat.chkDictate.Enabled)
                 chat.Close()
                 Assert.Contains("SELECT COUNT(*) AS Record_Count FROM Data1", output)
                 Assert.Contains("The answer is 3", output)

@@ -124,6 +124,17 @@ Public NotInheritable Class MainWindow
         End SyncLock
     End Sub
 
+    ''' <summary>The next InputBox titled Title (a plain Form under Mono) is answered with Text and OK.</summary>
+    Public Shared Sub AnswerInputBox(Title As String, Text As String)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType Is GetType(Form) AndAlso f.Text = Title,
+                         Sub(f)
+                             f.Controls.OfType(Of TextBox).Single.Text = Text
+                             f.DialogResult = DialogResult.OK
+                         End Sub))
+        End SyncLock
+    End Sub
+
     ''' <summary>Waits (letting the UI thread run) until condition holds; fails after Seconds.</summary>
     Public Shared Async Function Until(condition As Func(Of Boolean), Optional Seconds As Integer = 60) As Task
         Dim Limit = Date.Now.AddSeconds(Seconds)

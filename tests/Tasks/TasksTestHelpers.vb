@@ -113,6 +113,9 @@ Namespace Tasks
             End If
             Dim done As New TaskCompletionSource(Of Boolean)
             Jobs.Add(Sub()
+                         ' Other tests' threads may have turned WinForms' own context back on in between
+                         WindowsFormsSynchronizationContext.AutoInstall = False
+                         SynchronizationContext.SetSynchronizationContext(UiContext)
                          Dim running As Task
                          Try
                              running = Job()

@@ -45,7 +45,8 @@ Public Class AIMenuTests
                 Dim chat = MainWindow.OpenForm(Of frmAIAssistant)()
                 chat.txtInstructions.Text = "How many records are in Data1?"
                 chat.btnGenerate.PerformClick()
-                Await MainWindow.Until(Function() chat.lblStatus.Text = "AI Chat response completed." OrElse chat.lblStatus.Text = "Error occurred.", 30)
+                ' the status is shown (through DoEvents) inside the click's handler: the handler's end empties the instructions
+                Await MainWindow.Until(Function() chat.txtInstructions.Text = "" AndAlso (chat.lblStatus.Text = "AI Chat response completed." OrElse chat.lblStatus.Text = "Error occurred."), 30)
                 Dim output = chat.htmlOutput.Text
                 ' no speech recognizer here: dictation stays off after the answer re-enables the form
                 Assert.False(chat.chkDictate.Enabled)
@@ -72,7 +73,7 @@ Public Class AIMenuTests
                         Await MainWindow.Until(Function() d.tblMain.Visible, 30)
                         d.txtInstructions.Text = "Select all records with a Station ID of B1 and PCode of TEMP"
                         d.btnGenerate.PerformClick()
-                        Await MainWindow.Until(Function() d.lblStatus.Text.StartsWith("Requested file created") OrElse d.lblStatus.Text = "Error occurred.", 30)
+                        Await MainWindow.Until(Function() d.txtInstructions.Text = "" AndAlso (d.lblStatus.Text.StartsWith("Requested file created") OrElse d.lblStatus.Text = "Error occurred."), 30)
                         Status = d.lblStatus.Text
                         d.Close()
                     End Sub)
@@ -91,6 +92,30 @@ Public Class AIMenuTests
                 Assert.True(modWRDB.Project.DB.CreateDataTable(dt, $"SELECT * FROM {clsProject.SelectedData}"))
                 Assert.Equal(1, dt.Rows.Count)
                 Assert.Equal(12.5, CDbl(dt.Rows(0)("Result")), 3)
+            End Function)
+    End Sub
+
+    ''' <summary>AI › AI SQL Query: the AI writes a SELECT on the browser's table, shown for checking, and Execute selects its records.</summary>
+    <Fact>
+    Public Sub AISqlQuery_GeneratesTheSelectAndExecutesIt()
+        RunWithProvider("AIQuery", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                AddData()
+                Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                MainWindow.Click(f.mnuAIQuery)
+                Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmAIQuery)() IsNot Nothing, 30)
+                Dim q = MainWindow.OpenForm(Of frmAIQuery)()
+                q.txtInstructions.Text = "Select all records with a Station ID of B1 and PCode of TEMP"
+                q.btnGenerate.PerformClick()
+                Await MainWindow.Until(Function() q.btnExecute.Enabled AndAlso q.btnGenerate.Enabled, 30)
+                Assert.Equal("SELECT * FROM [Data1] WHERE Station_ID = 'B1' AND PCode = 'TEMP'", q.txtSQL.Text)
+                MainWindow.AnswerMessage(DialogResult.OK)
+                q.btnExecute.PerformClick()
+                Await MainWindow.Until(Function() modWRDB.ActiveBrowser IsNot Nothing AndAlso modWRDB.ActiveBrowser.TableType = clsProject.enumTableTypes.Selected, 30)
+                Dim dt As New DataTable
+                Assert.True(modWRDB.Project.DB.CreateDataTable(dt, $"SELECT * FROM {clsProject.SelectedData}"))
+                Assert.Equal(1, dt.Rows.Count)
+                If Not q.IsDisposed Then q.Close()
             End Function)
     End Sub
 

@@ -12,15 +12,23 @@ Public Class AIMenuTests
     Public Sub New(fx As AIServerFixture)
     End Sub
 
-    ''' <summary>Runs body in the main window with the provider set as the user sets it (the registry keys Sub Main reads).</summary>
-    Private Shared Sub RunWithProvider(ProjectName As String, Provider As clsAIAssistant.enumProvider, body As Func(Of frmMain, Task))
+    ''' <summary>
+    ''' Runs body in the main window with the provider set as the user sets it (the registry keys Sub Main reads),
+    ''' once the project has its support tables and a working table Data1 of three records, open in a browser.
+    ''' </summary>
+    Private Shared Sub RunOnData1(ProjectName As String, Provider As clsAIAssistant.enumProvider, body As Func(Of frmMain, Task))
         Dim Keys = {modSettings.enumKey.AIProvider, modSettings.enumKey.AIModelName, modSettings.enumKey.AIAPIKey}
         Dim Prior = Keys.Select(Function(k) clsApplicationSettings.GetKey(k, "")).ToArray
         clsApplicationSettings.SetKey(modSettings.enumKey.AIProvider, Provider.ToString)
         clsApplicationSettings.SetKey(modSettings.enumKey.AIModelName, "stand-in")
         clsApplicationSettings.SetKey(modSettings.enumKey.AIAPIKey, "local-key")
         Try
-            MainWindow.Run(ProjectName, body)
+            MainWindow.Run(ProjectName, Async Function(f As frmMain)
+                                            Assert.True(modWRDB.Project.CreateAllSupportTables())
+                                            AIProject.AddData1(modWRDB.Project)
+                                            Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                            Await body(f)
+                                        End Function)
         Finally
             For i = 0 To Keys.Length - 1
                 clsApplicationSettings.SetKey(Keys(i), Prior(i))
@@ -28,18 +36,10 @@ Public Class AIMenuTests
         End Try
     End Sub
 
-    ''' <summary>Support tables and a working table Data1 with three records in the open project.</summary>
-    Private Shared Sub AddData()
-        Assert.True(modWRDB.Project.CreateAllSupportTables())
-        AIProject.AddData1(modWRDB.Project)
-    End Sub
-
     <Fact>
     Public Sub ChatWithAI_WritesAQueryRunsItAndAnswers()
-        RunWithProvider("AIChat", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+        RunOnData1("AIChat", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
             Async Function(f As frmMain)
-                AddData()
-                Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
                 MainWindow.Click(f.mnuAIChat)
                 Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of frmAIAssistant)()?.tblMain.Visible, False))
                 Dim chat = MainWindow.OpenForm(Of frmAIAssistant)()
@@ -61,10 +61,8 @@ Public Class AIMenuTests
     ''' <summary>AI › Saved SQL Query: the name asked, the query written by the AI saved in Saved Queries, then run from Select › Saved SQL Queries.</summary>
     <Fact>
     Public Sub CreateSavedQueryWithAI_SavesTheQueryThatThenSelectsFromTheProject()
-        RunWithProvider("AISaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+        RunOnData1("AISaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
             Async Function(f As frmMain)
-                AddData()
-                Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
                 MainWindow.AnswerInputBox("Create Saved SQL Query", "B1 temperature")
                 ' the assistant is a modal dialog: the click returns once it is closed
                 Dim Status As String = ""
@@ -98,10 +96,8 @@ Public Class AIMenuTests
     ''' <summary>AI › AI SQL Query: the AI writes a SELECT on the browser's table, shown for checking, and Execute selects its records.</summary>
     <Fact>
     Public Sub AISqlQuery_GeneratesTheSelectAndExecutesIt()
-        RunWithProvider("AIQuery", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+        RunOnData1("AIQuery", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
             Async Function(f As frmMain)
-                AddData()
-                Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
                 MainWindow.Click(f.mnuAIQuery)
                 Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmAIQuery)() IsNot Nothing, 30)
                 Dim q = MainWindow.OpenForm(Of frmAIQuery)()

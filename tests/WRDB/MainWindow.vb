@@ -32,12 +32,8 @@ Public NotInheritable Class MainWindow
             Answered.Clear()
             Messages.Clear()
         End SyncLock
-        ' Sub Main registers the code-pages encoding provider, whose default code page calls a Windows API that Mono lacks;
-        ' Mono's HttpListener asks for that code page in a type initializer when it reads its first request, so a stand-in
-        ' server run in this process after this test would die on its request thread: that initializer runs first here.
-        Dim UriBuilder = GetType(Net.HttpListener).Assembly.GetType("System.Net.HttpListenerRequestUriBuilder")
-        If UriBuilder IsNot Nothing Then Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(UriBuilder.TypeHandle)
         Dim err As Exception = Nothing
+        Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls     ' clsWRDB.ShowMainForm sets it: other tests' threads get it back
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -74,11 +70,16 @@ Public NotInheritable Class MainWindow
                 Catch ex As Exception
                     err = If(err, ex)
                 Finally
+                    ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                        Left.Dispose()
+                    Next
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
                     Marshal.Dispose()
+                    Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
@@ -106,6 +107,20 @@ Public NotInheritable Class MainWindow
     Public Shared Sub AnswerMessage(result As DialogResult)
         SyncLock Answers
             Answers.Add((Function(f) f.GetType.Name = "MessageBoxForm", Sub(f) f.DialogResult = result))
+        End SyncLock
+    End Sub
+
+    ''' <summary>The next file dialog (Open or Save) is answered with FileName (and the file type FilterIndex, 1-based) and OK.</summary>
+    Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
+                         Sub(f)
+                             ' as the user types the name and clicks Open/Save
+                             Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
+                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
+                             GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
+                         End Sub))
         End SyncLock
     End Sub
 
@@ -140,6 +155,9 @@ Public NotInheritable Class MainWindow
             If Not f.Visible OrElse Answered.Contains(f) Then Continue For
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
+            ' an information note (frmInfoMsg) is recorded and closed as a message box is
+            Dim IsInfo As Boolean = TypeOf f Is WRDB.Controls.frmInfoMsg
+            If IsInfo Then Messages.Add("InfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
@@ -150,7 +168,7 @@ Public NotInheritable Class MainWindow
             If a.Act IsNot Nothing Then
                 Answered.Add(f)
                 a.Act(f)
-            ElseIf IsMessage OrElse IsError Then
+            ElseIf IsMessage OrElse IsError OrElse IsInfo Then
                 Answered.Add(f)
                 f.DialogResult = DialogResult.Cancel
                 If Not f.Modal Then f.Close()

@@ -147,9 +147,8 @@ End Class
 
 ''' <summary>
 ''' Runs the stand-in (AIServer.exe) on a free port and sets the AIEndpoint setting to it for the tests' time.
-''' It runs as a process of its own, as for the program: in this process Sub Main (and WRDBGis) register the
-''' code-pages encoding provider, whose default code page calls a Windows API, and Mono's HttpListener asks
-''' for that code page when it reads its first request (the request thread died and the client waited).
+''' It runs as a process of its own, as for the program (whose Sub Main changes process-wide state, such as the
+''' registered encodings, that an in-process server would share).
 ''' </summary>
 Public Class AIServerFixture
     Implements IDisposable

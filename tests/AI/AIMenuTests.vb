@@ -36,6 +36,25 @@ Public Class AIMenuTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Answers the next AI assistant (a modal dialog: the click that opens it returns once it is closed): once loaded it
+    ''' generates from Instructions, and when the click's handler has ended (it empties the instructions) it closes;
+    ''' the task gives the status it showed.
+    ''' </summary>
+    Private Shared Function AnswerAssistant(Instructions As String) As Task(Of String)
+        Dim Done As New TaskCompletionSource(Of String)(TaskCreationOptions.RunContinuationsAsynchronously)
+        MainWindow.Answer(Of frmAIAssistant)(
+            Async Sub(d)
+                Await MainWindow.Until(Function() d.tblMain.Visible, 30)
+                d.txtInstructions.Text = Instructions
+                d.btnGenerate.PerformClick()
+                Await MainWindow.Until(Function() d.txtInstructions.Text = "" AndAlso (d.lblStatus.Text.StartsWith("Requested file created") OrElse d.lblStatus.Text = "Error occurred."), 30)
+                Done.SetResult(d.lblStatus.Text)
+                d.Close()
+            End Sub)
+        Return Done.Task
+    End Function
+
     <Fact>
     Public Sub ChatWithAI_WritesAQueryRunsItAndAnswers()
         RunOnData1("AIChat", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
@@ -64,19 +83,9 @@ Public Class AIMenuTests
         RunOnData1("AISaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
             Async Function(f As frmMain)
                 MainWindow.AnswerInputBox("Create Saved SQL Query", "B1 temperature")
-                ' the assistant is a modal dialog: the click returns once it is closed
-                Dim Status As String = ""
-                MainWindow.Answer(Of frmAIAssistant)(
-                    Async Sub(d)
-                        Await MainWindow.Until(Function() d.tblMain.Visible, 30)
-                        d.txtInstructions.Text = "Select all records with a Station ID of B1 and PCode of TEMP"
-                        d.btnGenerate.PerformClick()
-                        Await MainWindow.Until(Function() d.txtInstructions.Text = "" AndAlso (d.lblStatus.Text.StartsWith("Requested file created") OrElse d.lblStatus.Text = "Error occurred."), 30)
-                        Status = d.lblStatus.Text
-                        d.Close()
-                    End Sub)
+                Dim Status = AnswerAssistant("Select all records with a Station ID of B1 and PCode of TEMP")
                 MainWindow.Click(f.mnuAISaved)
-                Assert.Equal("Requested file created: B1 temperature.sql.", Status)
+                Assert.Equal("Requested file created: B1 temperature.sql.", Await Status)
                 Dim Saved = Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), "B1 temperature.sql")
                 Assert.Contains("SELECT * FROM Data1 WHERE Station_ID = 'B1' AND PCode = 'TEMP'", File.ReadAllText(Saved))
 
@@ -112,6 +121,30 @@ Public Class AIMenuTests
                 Assert.True(modWRDB.Project.DB.CreateDataTable(dt, $"SELECT * FROM {clsProject.SelectedData}"))
                 Assert.Equal(1, dt.Rows.Count)
                 If Not q.IsDisposed Then q.Close()
+            End Function)
+    End Sub
+
+    ''' <summary>
+    ''' AI › Saved SQL Report, Report Builder, Python Report: the selection confirmed where the item needs it, the name
+    ''' asked, and the AI's code saved as the item's file in its folder (the RB report from the template sent with
+    ''' the prompt, its query and fields replaced).
+    ''' </summary>
+    <Theory>
+    <InlineData("mnuAIReport", "Create Saved SQL Report", clsAIAssistant.enumAIType.SQLReport, "rpt", "SELECT Station_ID, PCode, Result FROM {Selected}")>
+    <InlineData("mnuAIReportBuilder", "Create Report Builder Report", clsAIAssistant.enumAIType.ReportBuilder, "rdl", "<CommandText>SELECT Station_ID, PCode, Result FROM {Selected}</CommandText>")>
+    <InlineData("mnuAIPython", "Create Saved Python Report", clsAIAssistant.enumAIType.PythonReport, "py", "con = sqlite3.connect(ctl['Database File'])")>
+    Public Sub CreateReportWithAI_SavesTheGeneratedReport(Item As String, Title As String, AIType As clsAIAssistant.enumAIType, Suffix As String, Expected As String)
+        RunOnData1("AIReport", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                ' the selection is confirmed (all data when none is current)
+                MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.btnSelectAll.PerformClick())
+                MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) DirectCast(d.Controls.Find("btn1", True).Single, Button).PerformClick())
+                MainWindow.AnswerInputBox(Title, "Summary")
+                Dim Status = AnswerAssistant("A table of Station_ID, PCode and Result")
+                MainWindow.Click(f.mnuAI.DropDownItems(Item))
+                Assert.Equal($"Requested file created: Summary.{Suffix}.", Await Status)
+                Dim Saved = File.ReadAllText(Path.Combine(modWRDB.Project.PrivateDir(AIType), "Summary." & Suffix))
+                Assert.Contains(Expected.Replace("{Selected}", clsProject.SelectedData), Saved)
             End Function)
     End Sub
 

@@ -48,7 +48,7 @@ Public Class AIMenuTests
                 Await MainWindow.Until(Function() d.tblMain.Visible, 30)
                 d.txtInstructions.Text = Instructions
                 d.btnGenerate.PerformClick()
-                Await MainWindow.Until(Function() d.txtInstructions.Text = "" AndAlso (d.lblStatus.Text.StartsWith("Requested file created") OrElse d.lblStatus.Text = "Error occurred."), 30)
+                Await MainWindow.Until(Function() d.txtInstructions.Text = "", 30)
                 Done.SetResult(d.lblStatus.Text)
                 d.Close()
             End Sub)
@@ -145,6 +145,27 @@ Public Class AIMenuTests
                 Assert.Equal($"Requested file created: Summary.{Suffix}.", Await Status)
                 Dim Saved = File.ReadAllText(Path.Combine(modWRDB.Project.PrivateDir(AIType), "Summary." & Suffix))
                 Assert.Contains(Expected.Replace("{Selected}", clsProject.SelectedData), Saved)
+            End Function)
+    End Sub
+
+    ''' <summary>
+    ''' AI › Import Using AI: the AI writes a Python script that fetches the data as tab-delimited text for the table it
+    ''' names; the script is saved and run (with the control file naming the project's database) and its file counted.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportWithAI_SavesAndRunsTheScriptThatWritesTheImportFile()
+        RunOnData1("AIImport", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                MainWindow.AnswerInputBox("Create Saved Import", "Copy")
+                Dim Status = AnswerAssistant("Fetch the records of Data1")
+                MainWindow.Click(f.mnuAIImport)
+                Assert.Equal("AI Chat response completed.", Await Status)
+                Dim Script = Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.Import), "Copy.py")
+                Assert.Contains("sqlite3.connect(ctl['Database File'])", File.ReadAllText(Script))
+                Dim Lines = File.ReadAllLines(Path.ChangeExtension(Script, "txt"))
+                Assert.Equal(4, Lines.Length)
+                Assert.StartsWith("RecID" & vbTab & "Station_ID", Lines(0))
+                Assert.Matches("A total of \d+ records were imported to Data1\.", File.ReadAllText(Path.ChangeExtension(Script, "md")))
             End Function)
     End Sub
 

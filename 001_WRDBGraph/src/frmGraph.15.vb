@@ -112,7 +112,9 @@ Partial Public Class frmGraph
         HelpProvider1.SetShowHelp(g, True)
 
         With NewTab
-            ' Selecting the new page first makes ActiveGraphTab refer to it below.
+            ' Selecting the new page first makes ActiveGraphTab refer to it below. A page inserted at the
+            ' selected index leaves Mono showing the page selected before: the selection moves off and back.
+            If TabGraph.SelectedIndex = TabGraph.TabCount - 2 Then TabGraph.SelectedIndex = TabGraph.TabCount - 1
             TabGraph.SelectedIndex = TabGraph.TabCount - 2
             .ImageIndex = 0
 

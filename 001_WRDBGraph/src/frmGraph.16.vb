@@ -505,25 +505,28 @@ Partial Public Class frmGraph
     Friend Async Function SaveMovie(FileName As String) As Task
         tbAnimPauseClick()
         ResetAnimation()
-        Using cts As New CancellationTokenSourceEx(Cancellation), TempPath As New clsTempPath
-            Dim Frames As String = IO.Path.Combine(TempPath.Path, "Frames")
-            Using Maker As New clsMovieMaker(Frames, New Progress(Of Integer)(Sub(p) WriteProgress("Making movie...", p, True)), cts.Token)
-                Dim Frame As Integer = 0
-                trkAnim.Value = trkAnim.Minimum
-                Do
-                    Await trkAnim_ValueChanged()
-                    Using bmp As Image = ActiveGraphTab.Zed.MasterPane.GetImage
-                        bmp.Save(IO.Path.Combine(Frames, $"frame{Frame:00000}.png"), Imaging.ImageFormat.Png)
-                    End Using
-                    Frame += 1
-                    WriteProgress($"Saving movie frame {Frame}...", True)
-                    If trkAnim.Value >= trkAnim.Maximum OrElse cts.Token.IsCancellationRequested Then Exit Do
-                    trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
-                Loop
-                Await Maker.CreateVideoFromImages(FileName, 1000 / AnimTimer.Interval)
+        Try
+            Using cts As New CancellationTokenSourceEx(Cancellation), TempPath As New clsTempPath
+                Dim Frames As String = IO.Path.Combine(TempPath.Path, "Frames")
+                Using Maker As New clsMovieMaker(Frames, New Progress(Of Integer)(Sub(p) WriteProgress("Making movie...", p, True)), cts.Token)
+                    Dim Frame As Integer = 0
+                    trkAnim.Value = trkAnim.Minimum
+                    Do
+                        Await trkAnim_ValueChanged()
+                        Using bmp As Image = ActiveGraphTab.Zed.MasterPane.GetImage
+                            bmp.Save(IO.Path.Combine(Frames, $"frame{Frame:00000}.png"), Imaging.ImageFormat.Png)
+                        End Using
+                        Frame += 1
+                        WriteProgress($"Saving movie frame {Frame}...", True)
+                        If trkAnim.Value >= trkAnim.Maximum OrElse cts.Token.IsCancellationRequested Then Exit Do
+                        trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
+                    Loop
+                    Await Maker.CreateVideoFromImages(FileName, 1000 / AnimTimer.Interval)
+                End Using
             End Using
-        End Using
-        WriteProgress()
+        Finally
+            WriteProgress()
+        End Try
     End Function
 
 #End Region

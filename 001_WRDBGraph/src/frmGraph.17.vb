@@ -29,8 +29,6 @@ Partial Public Class frmGraph
         StatusText.Text = CStr(progress.Text)
         StatusCancel.Visible = progress.CanCancel
         statusMain.Refresh()
-        ' Lets the status bar take a click on Cancel while the caller works.
-        Application.DoEvents()
     End Sub
 
     Friend Sub WriteProgress()

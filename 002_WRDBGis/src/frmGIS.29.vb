@@ -459,25 +459,28 @@ Partial Public Class frmGIS
         End Try
     End Sub
 
-    ''' <summary>Saves each animation step as a numbered PNG picture of the map in a folder.</summary>
+    ''' <summary>Saves a movie of the animation: each step's picture of the map is a frame, made into the movie by the graph part's movie maker.</summary>
     Private Async Sub mnuFileMovie_Click(sender As Object, e As EventArgs) Handles mnuFileMovie.Click, tbAnimMovie.Click
         Try
-            Using dlg As New FolderBrowserDialog With {.Description = "Folder for the movie frames (PNG)"}
+            Using dlg As New SaveFileDialog With {.Filter = "AVI Files (*.avi)|*.avi|MP4 Files (*.mp4)|*.mp4|M4V Files (*.m4v)|*.m4v|WebM Files (*.webm)|*.webm|ASF Files (*.asf)|*.asf", .DefaultExt = ".avi", .Title = "Save Movie"}
                 If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
                 PauseAnim()
                 Dim frame = 0
-                trkAnim.Value = trkAnim.Minimum
-                Do
-                    Await ChangeTrackbarValue()
-                    Await AwaitRendering()
-                    Using bmp = Crop(MapSnapshot(False))
-                        bmp.Save(Path.Combine(dlg.SelectedPath, $"frame{frame:00000}.png"), Imaging.ImageFormat.Png)
-                    End Using
-                    frame += 1
-                    If trkAnim.Value >= trkAnim.Maximum Then Exit Do
-                    trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
-                Loop
-                WriteProgress($"{frame} frames saved.")
+                Using TempPath As New clsTempPath, Maker As New Graph.clsMovieMaker(Path.Combine(TempPath.Path, "Frames"), Nothing, CancellationToken.None)
+                    trkAnim.Value = trkAnim.Minimum
+                    Do
+                        Await ChangeTrackbarValue()
+                        Await AwaitRendering()
+                        Using bmp = Crop(MapSnapshot(False))
+                            bmp.Save(Path.Combine(TempPath.Path, "Frames", $"frame{frame:00000}.png"), Imaging.ImageFormat.Png)
+                        End Using
+                        frame += 1
+                        If trkAnim.Value >= trkAnim.Maximum Then Exit Do
+                        trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
+                    Loop
+                    Await Maker.CreateVideoFromImages(dlg.FileName, 1000 / AnimTimer.Interval)
+                End Using
+                WriteProgress($"{frame} frames saved in {Path.GetFileName(dlg.FileName)}.")
             End Using
         Catch ex As Exception
             frmError.ErrorMsg("", ex, Nothing)

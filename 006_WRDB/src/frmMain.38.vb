@@ -56,7 +56,7 @@ Partial Public Class frmMain
                 p.CreateTableTemplates() 'Needed for table upgrade
                 ' Clears the progress display before the modal prompt.
                 prog?.Report(Nothing)
-                If WarningMsg("The following Support tables were not found in the database:\n\n" & ArrayToCSV(ListOfMissingSupportTables).Replace(",", ", ") & "\n\nDo you want WRDB to create these empty Support tables?\n\nIf you later want to borrow Support information from another Project or import data from another source, you can select an option from the File | File Management menu.", "", Nothing, False, "WRDB Warning") = DialogResult.Yes Then
+                If WarningMsg("The following Support tables were not found in the database:\n\n" & ArrayToCSV(ListOfMissingSupportTables).Replace(",", ", ") & "\n\nDo you want WRDB to create these empty Support tables?\n\nIf you later want to borrow Support information from another Project or import data from another source, you can select an option from the File | File Management menu.", "", Nothing, False, "WRDB Warning") = DialogResult.OK Then
                     ' Supervisor Enabled
                     If Not Await SupervisorEnabled() Then Return False
 

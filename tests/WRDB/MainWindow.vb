@@ -13,7 +13,7 @@ Public NotInheritable Class MainWindow
     Private Shared ReadOnly Answers As New List(Of (Match As Func(Of Form, Boolean), Act As Action(Of Form)))
     Private Shared ReadOnly Answered As New HashSet(Of Form)
 
-    ''' <summary>The messages (MessageBox and frmError texts) that the program showed during the run.</summary>
+    ''' <summary>The messages (MessageBox and frmError texts, frmInfoMsg captions) that the program showed during the run.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
 
     ''' <summary>
@@ -118,12 +118,14 @@ Public NotInheritable Class MainWindow
         Return Application.OpenForms.OfType(Of T).FirstOrDefault
     End Function
 
-    ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes and error forms are recorded (unanswered ones closed).</summary>
+    ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes, error forms and info messages are recorded (unanswered ones closed; info messages with OK).</summary>
     Private Shared Sub AnswerDialogs()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Visible OrElse Answered.Contains(f) Then Continue For
+            If Not f.Visible OrElse Not f.Enabled OrElse Answered.Contains(f) Then Continue For ' a form under a modal dialog waits for it to close
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
+            Dim IsInfo As Boolean = TypeOf f Is WRDB.Controls.frmInfoMsg
+            If IsInfo Then Messages.Add("frmInfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
@@ -133,10 +135,11 @@ Public NotInheritable Class MainWindow
             End SyncLock
             If a.Act IsNot Nothing Then
                 Answered.Add(f)
-                a.Act(f)
-            ElseIf IsMessage OrElse IsError Then
+                ' posted, so the timer (which Mono doesn't fire again inside its own Tick) answers the dialogs that the act opens
+                f.BeginInvoke(a.Act, f)
+            ElseIf IsMessage OrElse IsError OrElse IsInfo Then
                 Answered.Add(f)
-                f.DialogResult = DialogResult.Cancel
+                f.DialogResult = If(IsInfo, DialogResult.OK, DialogResult.Cancel)
                 If Not f.Modal Then f.Close()
             End If
         Next

@@ -9,6 +9,18 @@ Partial Public Class frmPrefs
         Return clsDB.GetDataProvider(SelectedDatabaseType(), txtDataSource.Text.Trim, txtDatabaseName.Text.Trim, txtUserName.Text.Trim, txtPswd.Text, CInt(Val(txtTimeout.Text)))
     End Function
 
+    ''' <summary>The edited project takes the database of the fields when they changed or it has none (a new SQLite file is created), and the schema version chosen.</summary>
+    Private Sub UseDatabaseFromFields()
+        If DatabaseHasChanged OrElse Project.DB Is Nothing Then
+            Project.DB = DatabaseFromFields()
+            ProjectMustClose = True
+        End If
+        If Project.DB.DatabaseType = clsDB.enumDBType.SQLite AndAlso Not IO.File.Exists(Project.DB.DataSource) Then Project.DB.CreateDatabase(Project.DB.DatabaseName)
+        'a new database gets its Settings table here (as clsProject.Initialize does), so saving doesn't report it missing
+        If Not Project.TableExists(clsProject.enumTableTypes.Settings, "") Then Project.CreateTable(clsProject.enumTableTypes.Settings, "")
+        If cboSchemaVersion.Enabled AndAlso cboSchemaVersion.SelectedIndex > 0 Then Project.SchemaVersion = CType(cboSchemaVersion.SelectedIndex - 1, clsProject.enumSchemaVersion)
+    End Sub
+
     ''' <summary>
     ''' Copies the fields into the edited project, creates a missing SQLite database file, saves the
     ''' preferences (workspace file and the project's Settings table) and reopens a project whose
@@ -21,14 +33,7 @@ Partial Public Class frmPrefs
                     WarningMsg("Please select the database type (data provider) for this project.", "", Nothing, False, "WRDB Warning")
                     Exit Sub
                 End If
-                If DatabaseHasChanged OrElse Project.DB Is Nothing Then
-                    Project.DB = DatabaseFromFields()
-                    ProjectMustClose = True
-                End If
-                If Project.DB.DatabaseType = clsDB.enumDBType.SQLite AndAlso Not IO.File.Exists(Project.DB.DataSource) Then Project.DB.CreateDatabase(Project.DB.DatabaseName)
-                'a new database gets its Settings table here (as clsProject.Initialize does), so saving doesn't report it missing
-                If Not Project.TableExists(clsProject.enumTableTypes.Settings, "") Then Project.CreateTable(clsProject.enumTableTypes.Settings, "")
-                If cboSchemaVersion.Enabled AndAlso cboSchemaVersion.SelectedIndex > 0 Then Project.SchemaVersion = CType(cboSchemaVersion.SelectedIndex - 1, clsProject.enumSchemaVersion)
+                UseDatabaseFromFields()
                 If cboMasterTable.Text.Trim <> "" AndAlso Not cboMasterTable.Text.StartsWith("-") Then Project.MasterTableName = cboMasterTable.Text.Trim
             End If
             If tabMain.TabPages.Contains(tpSecurity) Then
@@ -76,7 +81,9 @@ Partial Public Class frmPrefs
 
     ''' <summary>Creates a new, empty Master table under a name the user gives and makes it the project's Master table.</summary>
     Private Async Sub btnCreateMaster_Click(sender As Object, e As EventArgs) Handles btnCreateMaster.Click
-        If Project.DB Is Nothing Then Exit Sub
+        'a new project's database is the one its fields name
+        If cboDatabaseType.SelectedIndex = -1 Then Exit Sub
+        UseDatabaseFromFields()
         Dim TableName As String = Strings.Left(InputBox("Enter the name of the new Master table:", "Create Master Table", "Master"), cboMasterTable.MaxLength).Trim
         If TableName = "" Then Exit Sub
         TableName = Await Project.CreateTableAsync(clsProject.enumTableTypes.Master, TableName)

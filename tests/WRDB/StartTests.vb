@@ -24,4 +24,62 @@ Public Class StartTests
         Assert.Contains(Views, Function(v) v.Equals(Other, StringComparison.OrdinalIgnoreCase))
     End Sub
 
+    <Fact>
+    Public Sub FileNewProject_OnSQLite_MakesItsTablesAndOpensIt()
+        MainWindow.Run("First", Async Function(f As frmMain)
+                                    Dim DbFile As String = IO.Path.Combine(modSettings.ApplicationSettings.WorkspacePath, "Made.sqlite")
+                                    MainWindow.Answer(Of frmCreateProject)(Sub(d)
+                                                                               d.txtProjectName.Text = "Made"
+                                                                               d.OK_Button.PerformClick()
+                                                                           End Sub)
+                                    MainWindow.Answer(Of frmPrefs)(Async Sub(d)
+                                                                       d.cboDatabaseType.Text = "SQLite"
+                                                                       d.txtDataSource.Text = DbFile
+                                                                       ' Create... asks the Master table's name (InputBox)
+                                                                       MainWindow.Answer(Of Form)(Sub(i)
+                                                                                                      i.Controls.OfType(Of TextBox).Single.Text = "Master"
+                                                                                                      i.DialogResult = DialogResult.OK
+                                                                                                  End Sub)
+                                                                       d.btnCreateMaster.PerformClick()
+                                                                       Await MainWindow.Until(Function() d.cboMasterTable.Text = "Master")
+                                                                       d.btnOK.PerformClick()
+                                                                   End Sub)
+                                    MainWindow.AnswerMessage(DialogResult.Yes)   ' no Working table yet: make one
+                                    MainWindow.Answer(Of frmTracking)(Sub(d) d.btnOK.PerformClick())
+                                    MainWindow.Click(f.mnuFileNewProject)
+                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
+                                    Assert.Equal("Made", modWRDB.Project.Name)
+                                    Assert.Contains("Made", f.Text)
+                                    Assert.True(f.mnuFileOpenMaster.Enabled)
+                                    Assert.True(IO.File.Exists(DbFile))
+                                    Assert.Equal({"Working1"}, modWRDB.Project.GetTableList(clsProject.enumTableTypes.Working).ToArray)
+                                    Assert.Equal("Master", modWRDB.Project.MasterTableName)
+                                    Assert.True(modWRDB.Project.DB.TableExists("Master"))
+                                End Function)
+    End Sub
+
+    <Fact>
+    Public Sub FileOpenWorking_ListsTheTables_AndOpensOneInTheGrid()
+        MainWindow.Run("Open", Async Function(f As frmMain)
+                                   Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                   Dim p = modWRDB.Project
+                                   Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Working1"))
+                                   Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Working2"))
+                                   p.DB.ExecuteNonQuery($"INSERT INTO Working2 (Station_ID, Date_Time, PCode, Result, Owner) VALUES ('ST1', '2020-01-01 00:00:00', 'DO', 7.5, '{modSettings.ApplicationSettings.UserName}')")
+                                   p.DB.ExecuteNonQuery($"INSERT INTO Working2 (Station_ID, Date_Time, PCode, Result, Owner) VALUES ('ST1', '2020-01-02 00:00:00', 'DO', 8.1, '{modSettings.ApplicationSettings.UserName}')")
+                                   Dim Listed As String() = Nothing
+                                   MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                     Listed = d.lstTables.Items.Cast(Of String).ToArray
+                                                                     d.lstTables.ClearSelected()
+                                                                     d.lstTables.SelectedItem = "Working2"
+                                                                     d.btnOK.PerformClick()
+                                                                 End Sub)
+                                   MainWindow.Click(f.mnuFileOpenWorking)
+                                   Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)()?.dgBrowser.RowCount >= 2)
+                                   Assert.Equal({"Working1", "Working2"}, Listed)
+                                   Assert.Equal("Working2", modWRDB.ActiveTableName())
+                                   Assert.True(f.mnuEdit.Enabled)
+                               End Function)
+    End Sub
+
 End Class

@@ -11,7 +11,7 @@ Imports Xunit
 Public Class MapJobTests
 
     ''' <summary>Support tables and three stations with coordinates; the first two have data in Working table W1.</summary>
-    Private Shared Sub AddStationsAndData()
+    Friend Shared Sub AddStationsAndData()
         With modWRDB.Project
             Assert.True(.CreateAllSupportTables())
             Assert.True(.CreateTable(clsProject.enumTableTypes.Working, "W1"))
@@ -28,7 +28,7 @@ Public Class MapJobTests
     ''' The map jobs first fetch "GIS Files.zip" from the update repository (Preferences > Update Repository): here an empty
     ''' local folder, so the program offers to browse for the file and the harness declines (no network wait).
     ''' </summary>
-    Private Shared Sub SetGisRepository()
+    Friend Shared Sub SetGisRepository()
         Dim Repo = Path.Combine(Path.GetTempPath, $"wrdbrepo_{Guid.NewGuid:N}")
         Directory.CreateDirectory(Repo)
         ' a path without "/" is a folder to the program (Windows form; MONO_IOMAP maps it)
@@ -64,6 +64,33 @@ Public Class MapJobTests
                                           Assert.Equal(3, lyr.DataSet.Features.Count)
                                           gis.Close()
                                       End Function)
+    End Sub
+
+    ''' <summary>Opens Working table W1 (File > Open Working) and selects all its records (Select > All), as a user does before mapping data.</summary>
+    Friend Shared Async Function OpenAndSelectAll(f As frmMain) As Task
+        MainWindow.Answer(Of frmOpen)(Sub(d)
+                                          d.lstTables.SelectedItem = "W1"
+                                          d.btnOK.PerformClick()
+                                      End Sub)
+        MainWindow.Click(f.mnuFileOpenWorking)
+        Await MainWindow.Until(Function() modWRDB.ActiveTableName() = "W1", 20)
+        MainWindow.Click(f.mnuSelectAll)
+        Await MainWindow.Until(Function() CInt(clsApplicationSettings.GetKey(modSettings.enumKey.ActiveTableSelectCount, "0")) = 3, 20)
+    End Function
+
+    <Fact>
+    Public Sub MapOfSelectedData_ShowsThePointsOfTheStationsWithData()
+        SetGisRepository()
+        MainWindow.Run("MapData", Async Function(f As frmMain)
+                                      AddStationsAndData()
+                                      Await OpenAndSelectAll(f)
+                                      MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())   ' Confirm Selection: continue
+                                      MainWindow.Click(f.mnuGISPnts)
+                                      Dim gis = Await MapShown()
+                                      Dim lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
+                                      Assert.Equal({"S1", "S2"}, lyr.DataSet.Features.Select(Function(x) CStr(x.DataRow("Station_ID"))).OrderBy(Function(x) x))
+                                      gis.Close()
+                                  End Function)
     End Sub
 
 End Class

@@ -33,6 +33,8 @@ Public NotInheritable Class MainWindow
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
+        ' Sub Main turns the cross-thread check on for the whole process: it is put back after the run
+        Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -74,6 +76,7 @@ Public NotInheritable Class MainWindow
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
                     Marshal.Dispose()
+                    Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)

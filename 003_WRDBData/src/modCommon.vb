@@ -358,6 +358,9 @@ Public Module modCommon
 
     ''' <summary>Opens a file, folder or URL in its default program (or runs a program with arguments).</summary>
     Public Sub StartProcess(FileName As String, Optional Arguments As String = Nothing)
+        ' a program beside WRDB is found first, as Windows looks in the program's folder first (Mono looks only in the current folder and PATH)
+        Dim Beside As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, FileName)
+        If Not Path.IsPathRooted(FileName) AndAlso File.Exists(Beside) Then FileName = Beside
         Dim psi As New ProcessStartInfo(FileName) With {.UseShellExecute = True}
         If Not String.IsNullOrEmpty(Arguments) Then psi.Arguments = Arguments
         Process.Start(psi)

@@ -81,6 +81,8 @@ Public NotInheritable Class MainWindow
                     InvokeControl.SetValue(Nothing, Previous)
                     Marshal.Dispose()
                     Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
+                    ' a menu this run dropped down keeps Mono's keyboard capture: the next thread's menus would touch it
+                    GetType(Application).GetField("keyboard_capture", BindingFlags.Static Or BindingFlags.NonPublic)?.SetValue(Nothing, Nothing)
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
@@ -147,7 +149,7 @@ Public NotInheritable Class MainWindow
 
     ''' <summary>The open form (child window or dialog) of type T, or Nothing.</summary>
     Public Shared Function OpenForm(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).FirstOrDefault
+        Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) Not x.InvokeRequired)    ' not one that another test left on its thread
     End Function
 
     ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes, error forms and info messages are recorded (unanswered ones closed; info messages with OK).</summary>

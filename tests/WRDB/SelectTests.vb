@@ -28,6 +28,15 @@ Public Class SelectTests
         Return CInt(modWRDB.Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {modWRDB.Project.DB.FullTableName(clsProject.SelectedView)}"))
     End Function
 
+    ''' <summary>The selected view's record count, -1 while it is being made again.</summary>
+    Private Shared Function SelectedCount() As Integer
+        Try
+            Return CInt(modWRDB.Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {modWRDB.Project.DB.FullTableName(clsProject.SelectedView)}"))
+        Catch ex As Exception
+            Return -1
+        End Try
+    End Function
+
     ''' <summary>Text typed in a box of the query form, then the box left (its Validated handlers run).</summary>
     Private Shared Sub Type(txt As TextBox, s As String)
         txt.Text = s
@@ -130,6 +139,38 @@ Public Class SelectTests
                                      MainWindow.Click(f.mnuSelectAll)
                                      Assert.Equal(6, Await SelectedRows())
                                  End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Select > Saved SQL Queries > Save Previous Query writes the last selection's query (a .sql file with its description);
+    ''' the menu then lists it, and its item selects those records again on the active table.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedQuery_SavedFromThePreviousQuery_IsListedAndRunsFromItsMenuItem()
+        MainWindow.Run("SelSaved", Async Function(f As frmMain)
+                                       Dim q = Await OpenQuery(f)
+                                       Type(q.txtStationID, "S1")
+                                       q.btnExecute.PerformClick()
+                                       Assert.Equal(3, Await SelectedRows())
+                                       q.Close()
+                                       Dim SavedFile = IO.Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), "Station S1.sql")
+                                       MainWindow.AnswerFile(SavedFile)
+                                       MainWindow.AnswerInputBox("Save Query", "Records of S1")
+                                       MainWindow.Click(f.mnuSelectCreate)
+                                       Await MainWindow.Until(Function() IO.File.Exists(SavedFile) AndAlso IO.File.ReadAllText(SavedFile).Contains("'S1'"))
+                                       Assert.StartsWith("/* Records of S1 Created:", IO.File.ReadAllText(SavedFile))
+                                       Await f.OpenDataTableAsync("Data1", Nothing)     ' Data1's window brought to the front again
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       MainWindow.Click(f.mnuSelectAll)
+                                       Await MainWindow.Until(Function() SelectedCount() = 6)
+                                       Await f.OpenDataTableAsync("Data1", Nothing)
+                                       f.mnuSelectSaved.ShowDropDown()
+                                       Dim item = f.mnuSelectSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Station S1")
+                                       f.mnuSelectSaved.HideDropDown()
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       MainWindow.Click(item)
+                                       Await MainWindow.Until(Function() SelectedCount() = 3)
+                                   End Function)
     End Sub
 
 End Class

@@ -167,7 +167,11 @@ Partial Public Class frmMain
 
     Private Sub mnuRptPowerBI_Click(sender As Object, e As EventArgs) Handles mnuRptPowerBI.Click
         'Power BI reads the project's saved views (Save > Views) from the database
-        StartProcess("PBIDesktop.exe")
+        Try
+            StartProcess("PBIDesktop.exe")
+        Catch ex As ComponentModel.Win32Exception
+            WarningMsg("Power BI Desktop (PBIDesktop.exe) is not installed on this computer, so it cannot be launched.")
+        End Try
     End Sub
 
 #End Region

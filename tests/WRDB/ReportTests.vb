@@ -33,4 +33,31 @@ Public Class ReportTests
                                  End Function)
     End Sub
 
+
+    ''' <summary>Save > Saved Views > Create: a view of the selection saved in the database, listed under Saved Views, opens in the table viewer.</summary>
+    <Fact>
+    Public Sub SavedView_CreatedFromTheSelection_IsListedAndOpens()
+        MainWindow.Run("RptView", Async Function(f As frmMain)
+                                      Await SelectAllData(f)
+                                      Assert.True(modWRDB.Project.CreateTable(clsProject.enumTableTypes.Criteria))    ' the view reads the criteria
+                                      Await f.OpenDataTableAsync("Data1", Nothing)
+                                      MainWindow.AnswerInputBox("Create Saved View", "DemoView")
+                                      MainWindow.AnswerInputBox("Save View", "All records of Data1")
+                                      MainWindow.Click(f.mnuViewCreate)
+                                      Await MainWindow.Until(Function() modWRDB.Project.DB.GetViewList().Any(Function(n) n.Equals(clsProject.DataPrefix & "DemoView", StringComparison.OrdinalIgnoreCase)))
+                                      f.mnuSaveView.ShowDropDown()
+                                      Dim item = f.mnuSaveView.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text.Equals("DemoView", StringComparison.OrdinalIgnoreCase))
+                                      f.mnuSaveView.HideDropDown()
+                                      ' the viewer is a dialog: its rows are counted as it shows, then it is closed
+                                      Dim Rows As Integer = -1
+                                      MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(v)
+                                                                                             Rows = CType(v.dgTable.DataSource, DataTable).Rows.Count
+                                                                                             v.Close()
+                                                                                         End Sub)
+                                      MainWindow.Click(item)
+                                      Await MainWindow.Until(Function() Rows <> -1)
+                                      Assert.Equal(6, Rows)
+                                  End Function)
+    End Sub
+
 End Class

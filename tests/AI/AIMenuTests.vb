@@ -169,4 +169,55 @@ Public Class AIMenuTests
             End Function)
     End Sub
 
+    ''' <summary>AI › Configure: the preferences open on the AI Provider setting; the provider chosen there is saved with OK.</summary>
+    <Fact>
+    Public Sub Configure_OpensPreferencesOnTheAIProviderAndSavesTheChoice()
+        Dim Shown As String = "", Saved As String = ""
+        RunOnData1("AIConfig", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                MainWindow.Answer(Of frmPrefs)(
+                    Async Sub(d)
+                        Await MainWindow.Until(Function() d.pgAppOptions.SelectedGridItem?.Label = "AI Provider", 30)
+                        Dim Item = d.pgAppOptions.SelectedGridItem
+                        Shown = Item.Label
+                        Item.PropertyDescriptor.SetValue(d.pgAppOptions.SelectedObject, clsAIAssistant.enumProvider.Anthropic_Claude)
+                        d.btnOK.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIConfig)
+                Saved = clsApplicationSettings.GetKey(modSettings.enumKey.AIProvider, "")
+                Await Task.Yield()
+            End Function)
+        Assert.Equal("AI Provider", Shown)
+        Assert.Equal("Anthropic_Claude", Saved)
+    End Sub
+
+    ''' <summary>AI › Edit Prompts: the prompt edited for a type is saved as that type's system prompt; Reset brings back its default.</summary>
+    <Fact>
+    Public Sub EditPrompts_SavesTheEditedPromptAndResetRestoresTheDefault()
+        Dim Edited As String = "", Reset As String = ""
+        RunOnData1("AIPrompts", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                MainWindow.Answer(Of frmAIConfig)(
+                    Sub(d)
+                        d.cboAssistantType.SelectedItem = clsAIAssistant.enumAIType.SavedQuery.ToString
+                        d.txtSystemPrompts.Text = "- Always sort by Date_Time."
+                        d.btnClose.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIPrompts)
+                Edited = clsApplicationSettings.GetKey("AI Prompts", clsAIAssistant.enumAIType.SavedQuery.ToString, "")
+                MainWindow.Answer(Of frmAIConfig)(
+                    Sub(d)
+                        d.cboAssistantType.SelectedItem = clsAIAssistant.enumAIType.SavedQuery.ToString
+                        d.btnResetPrompts.PerformClick()
+                        d.btnClose.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIPrompts)
+                Reset = ApplicationSettings.AISystemPrompts(clsAIAssistant.enumAIType.SavedQuery)
+                Await Task.Yield()
+            End Function)
+        Assert.Equal("- Always sort by Date_Time.", Edited)
+        Assert.Contains("Include text surrounded in brackets", Reset)
+    End Sub
+
 End Class

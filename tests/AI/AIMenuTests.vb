@@ -90,9 +90,9 @@ Public Class AIMenuTests
                 Assert.Contains("SELECT * FROM Data1 WHERE Station_ID = 'B1' AND PCode = 'TEMP'", File.ReadAllText(Saved))
 
                 ' the saved query runs against the project from its menu
-                f.mnuSelectSaved.ShowDropDown()
+                ' the menu fills as it opens (its DropDownOpening handler; showing it reaches other tests' tool strips under Mono)
+                GetType(frmMain).GetMethod("mnuSaved_DropDownOpening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.mnuSelectSaved, EventArgs.Empty})
                 Dim item = f.mnuSelectSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "B1 temperature")
-                f.mnuSelectSaved.HideDropDown()
                 MainWindow.Click(item)
                 Await MainWindow.Until(Function() modWRDB.ActiveBrowser IsNot Nothing AndAlso modWRDB.ActiveBrowser.TableType = clsProject.enumTableTypes.Selected, 30)
                 Dim dt As New DataTable

@@ -100,6 +100,7 @@ Partial Public Class frmGraph
 
                 SaveSetting("WRDB6", Me.Name, "GroupDir", Path.GetDirectoryName(GroupFileName))
                 mru.AddFile(GroupFileName)
+                mru.SaveToRegistry()
                 SaveSetting("WRDB6", "General", "LastOpenDir", Path.GetDirectoryName(file))
             Else
                 SaveSetting("WRDB6", "General", "LastOpenDir", Path.GetDirectoryName(file))

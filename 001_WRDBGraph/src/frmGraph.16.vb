@@ -124,7 +124,7 @@ Partial Public Class frmGraph
             GroupFileName = dlg.FileName
         End Using
         Dim ok As Boolean = SaveSettings(GroupFileName, False, False)
-        If ok Then mru?.AddFile(GroupFileName) : ResetTitleBar()
+        If ok Then mru?.AddFile(GroupFileName) : mru?.SaveToRegistry() : ResetTitleBar()
         Return ok
     End Function
 
@@ -518,6 +518,8 @@ Partial Public Class frmGraph
                         End Using
                         Frame += 1
                         WriteProgress($"Saving movie frame {Frame}...", True)
+                        ' The window repaints and takes a click on Cancel between frames.
+                        Await Task.Yield()
                         If trkAnim.Value >= trkAnim.Maximum OrElse cts.Token.IsCancellationRequested Then Exit Do
                         trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
                     Loop

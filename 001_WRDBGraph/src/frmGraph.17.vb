@@ -314,7 +314,8 @@ Partial Public Class frmGraph
             Dim dist As Integer = GetSetting("WRDB6", Name, "splitMainDistance", "0")
             If dist > 0 Then splitMain.SplitterDistance = dist
             If GetSetting("WRDB6", Name, "splitMainCollapsed", "False") AndAlso Not splitMain.IsCollapsed Then splitMain.ToggleState()
-            mru = New clsMruStripMenu(mnuFileRecent, AddressOf OnMruFile, "Software\WRDB6\WRDB Graph\MRU", 9)
+            ' One list with the main window's Graphs > Open Graph, kept in the registry as it changes.
+            mru = New clsMruStripMenu(mnuFileRecent, AddressOf OnMruFile, "Software\VB and VBA Program Settings\WRDB6\Graphs", 9)
             AnimTimer.Interval = AnimationInterval(3)
             ' Page setup and printing work on the active layout, so a new graph has one: each tab on a page of its own.
             If Not Layouts.ContainsKey(ActiveLayoutName) Then Layouts.Add(ActiveLayoutName, New clsLayout(ActiveLayoutName) With {.NumRows = 1, .NumCols = 1, .AutoAssign = True})

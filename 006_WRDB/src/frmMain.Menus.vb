@@ -102,8 +102,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Async Sub mnuGraphOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGraphOpen.DropDownItemClicked
-        If e.ClickedItem.Text = "" Then Exit Sub
-        If Await ShowGraph(e.ClickedItem.Text) Then mruMenuGraph.AddFile(e.ClickedItem.Text)
+        ' The recent list's items show "&1 name" and keep the file name in their Tag.
+        Dim FileName As String = CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text))
+        If FileName = "" Then Exit Sub
+        If Await ShowGraph(FileName) Then mruMenuGraph.AddFile(FileName) : mruMenuGraph.SaveToRegistry()
+    End Sub
+
+    ''' <summary>The recent graph list is the graph window's too: it is read again as the Graphs menu opens.</summary>
+    Private Sub mnuGraph_DropDownOpening(sender As Object, e As EventArgs) Handles mnuGraph.DropDownOpening
+        mruMenuGraph?.LoadFromRegistry()
     End Sub
 
     Private Async Sub mnuGISOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGISOpen.DropDownItemClicked

@@ -69,7 +69,6 @@ Partial Public Class frmMain
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         mruMenuProj?.SaveToRegistry()
         If Project IsNot Nothing Then mruMenuTable?.SaveToRegistry(MRUREGISTRY & "\" & Project.Name)
-        mruMenuGraph?.SaveToRegistry()
         mruMenuGIS?.SaveToRegistry()
         SaveWindowPos("WRDB6", Me)
         ScriptDirWatcher?.Dispose()

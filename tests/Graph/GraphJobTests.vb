@@ -17,10 +17,12 @@ Public Class GraphJobTests
     ''' <summary>Runs Job on an STA thread, pumping messages until its task ends.</summary>
     Friend Shared Sub RunSta(Job As Func(Of Task))
         Dim err As Exception = Nothing
+        Dim AutoInstall As Boolean = True
         Dim t As New Thread(Sub()
                                 Try
                                     ' Awaits come back to this thread through a context it pumps (Mono's own WinForms context
                                     ' posts to the thread that first made a control, maybe an earlier test's, now ended).
+                                    AutoInstall = WindowsFormsSynchronizationContext.AutoInstall
                                     WindowsFormsSynchronizationContext.AutoInstall = False
                                     Dim ctx As New QueueContext
                                     SynchronizationContext.SetSynchronizationContext(ctx)
@@ -53,7 +55,7 @@ Public Class GraphJobTests
                                     Next
                                     GraphForm = Nothing
                                     ExpertMode = False
-                                    WindowsFormsSynchronizationContext.AutoInstall = True
+                                    WindowsFormsSynchronizationContext.AutoInstall = AutoInstall
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)

@@ -13,7 +13,7 @@ Public NotInheritable Class MainWindow
     Private Shared ReadOnly Answers As New List(Of (Match As Func(Of Form, Boolean), Act As Action(Of Form)))
     Private Shared ReadOnly Answered As New HashSet(Of Form)
 
-    ''' <summary>The messages (MessageBox and frmError texts) that the program showed during the run.</summary>
+    ''' <summary>The messages (MessageBox and frmError texts, frmInfoMsg captions) that the program showed during the run.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
 
     ''' <summary>
@@ -33,6 +33,7 @@ Public NotInheritable Class MainWindow
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
+        Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls     ' clsWRDB.ShowMainForm sets it: other tests' threads get it back
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -69,11 +70,16 @@ Public NotInheritable Class MainWindow
                 Catch ex As Exception
                     err = If(err, ex)
                 Finally
+                    ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                        Left.Dispose()
+                    Next
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
                     Marshal.Dispose()
+                    Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
@@ -104,6 +110,31 @@ Public NotInheritable Class MainWindow
         End SyncLock
     End Sub
 
+    ''' <summary>The next file dialog (Open or Save) is answered with FileName (and the file type FilterIndex, 1-based) and OK.</summary>
+    Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
+                         Sub(f)
+                             ' as the user types the name and clicks Open/Save
+                             Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
+                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
+                             GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
+                         End Sub))
+        End SyncLock
+    End Sub
+
+    ''' <summary>The next InputBox titled Title (a plain Form under Mono) is answered with Text and OK.</summary>
+    Public Shared Sub AnswerInputBox(Title As String, Text As String)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType Is GetType(Form) AndAlso f.Text = Title,
+                         Sub(f)
+                             f.Controls.OfType(Of TextBox).Single.Text = Text
+                             f.DialogResult = DialogResult.OK
+                         End Sub))
+        End SyncLock
+    End Sub
+
     ''' <summary>Waits (letting the UI thread run) until condition holds; fails after Seconds.</summary>
     Public Shared Async Function Until(condition As Func(Of Boolean), Optional Seconds As Integer = 60) As Task
         Dim Limit = Date.Now.AddSeconds(Seconds)
@@ -118,12 +149,14 @@ Public NotInheritable Class MainWindow
         Return Application.OpenForms.OfType(Of T).FirstOrDefault
     End Function
 
-    ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes and error forms are recorded (unanswered ones closed).</summary>
+    ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes, error forms and info messages are recorded (unanswered ones closed; info messages with OK).</summary>
     Private Shared Sub AnswerDialogs()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Visible OrElse Answered.Contains(f) Then Continue For
+            If Not f.Visible OrElse Not f.Enabled OrElse Answered.Contains(f) Then Continue For ' a form under a modal dialog waits for it to close
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
+            Dim IsInfo As Boolean = TypeOf f Is WRDB.Controls.frmInfoMsg
+            If IsInfo Then Messages.Add("frmInfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
@@ -133,10 +166,11 @@ Public NotInheritable Class MainWindow
             End SyncLock
             If a.Act IsNot Nothing Then
                 Answered.Add(f)
-                a.Act(f)
-            ElseIf IsMessage OrElse IsError Then
+                ' posted, so the timer (which Mono doesn't fire again inside its own Tick) answers the dialogs that the act opens
+                f.BeginInvoke(a.Act, f)
+            ElseIf IsMessage OrElse IsError OrElse IsInfo Then
                 Answered.Add(f)
-                f.DialogResult = DialogResult.Cancel
+                f.DialogResult = If(IsInfo, DialogResult.OK, DialogResult.Cancel)
                 If Not f.Modal Then f.Close()
             End If
         Next

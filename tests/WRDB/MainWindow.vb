@@ -46,10 +46,14 @@ Public NotInheritable Class MainWindow
                 InvokeControl.SetValue(Nothing, Marshal)
                 Dim ctx As New WindowsFormsSynchronizationContext
                 SynchronizationContext.SetSynchronizationContext(ctx)
-                Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub() AnswerDialogs()
-                tmr.Start()
                 Dim started As Boolean = False
+                Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         AnswerDialogs()
+                                         ' a handler pumping its own DoEvents when the window closed may have taken the loop's quit message
+                                         If started AndAlso modWRDB.MainForm IsNot Nothing AndAlso modWRDB.MainForm.IsDisposed Then Application.ExitThread()
+                                     End Sub
+                tmr.Start()
                 Dim onIdle As EventHandler =
                     Sub()
                         If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible Then Exit Sub
@@ -64,6 +68,9 @@ Public NotInheritable Class MainWindow
                                  End Sub, Nothing)
                     End Sub
                 AddHandler Application.Idle, onIdle
+                ' Mono keeps the menu strip that has the keyboard in a static: one left by another thread would be touched from this one
+                Dim KeyboardCapture = GetType(Application).GetField("keyboard_capture", BindingFlags.Static Or BindingFlags.NonPublic)
+                KeyboardCapture?.SetValue(Nothing, Nothing)
                 Try
                     modWRDB.MainForm = Nothing
                     modWRDBClient.Main()
@@ -74,11 +81,30 @@ Public NotInheritable Class MainWindow
                     For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
                         Left.Dispose()
                     Next
+                    ' so do the other windows this thread made (menu drop-downs...): X events of a window whose thread has
+                    ' ended reach the next test's thread, where Sub Main's cross-thread check refuses them
+                    Dim HwndType = GetType(Control).Assembly.GetType("System.Windows.Forms.Hwnd")
+                    Dim Windows = TryCast(HwndType?.GetField("windows", BindingFlags.Static Or BindingFlags.NonPublic)?.GetValue(Nothing), Hashtable)
+                    If Windows IsNot Nothing Then
+                        Dim Mine As New List(Of Control)
+                        SyncLock Windows
+                            For Each hw In Windows.Values
+                                Dim q = HwndType.GetField("queue", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(hw)
+                                If q Is Nothing OrElse q.GetType.GetProperty("Thread").GetValue(q) IsNot Thread.CurrentThread Then Continue For
+                                Dim c = Control.FromHandle(CType(HwndType.GetProperty("Handle").GetValue(hw), IntPtr))
+                                If c IsNot Nothing AndAlso c IsNot Marshal AndAlso Not Mine.Contains(c) Then Mine.Add(c)
+                            Next
+                        End SyncLock
+                        For Each c In Mine
+                            Try : c.Dispose() : Catch : End Try
+                        Next
+                    End If
+                    KeyboardCapture?.SetValue(Nothing, Nothing)
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
-                    Marshal.Dispose()
+                    ' Marshal stays: an await that ends after this thread would post to it (a post to a dead thread is dropped)
                     Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}

@@ -365,7 +365,8 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
       If _TableName.StartsWith(DataPrefix, StringComparison.OrdinalIgnoreCase) Then Return enumTableTypes.HiddenData
       If _TableName.Equals(TableName(enumTableTypes.Settings), StringComparison.OrdinalIgnoreCase) Then Return enumTableTypes.Settings
     End If
-    For t As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Validation
+    'the Support tables, with Criteria, Journal and Tracking (Settings is above)
+    For t As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Tracking
       If _TableName.Equals(TableName(t), StringComparison.OrdinalIgnoreCase) Then Return t
       If _TableName.Equals(clsProject.TempPrefix & TableName(t), StringComparison.OrdinalIgnoreCase) Then Return t
     Next

@@ -34,6 +34,12 @@ Partial Public Class frmPrefs
                     Exit Sub
                 End If
                 UseDatabaseFromFields()
+                'a new database gets the Support tables that CheckSupportTablesExistAsync looks for (Tracking and Journal too, which creating tables needs)
+                If ProjectMustClose Then
+                    For t As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Settings
+                        If Not Project.TableExists(t, "") AndAlso Not Project.CreateTable(t) Then WarningMsg($"Unable to create the {t} table of this project.", "", Project.DB.LastException, False, "WRDB Warning") : Exit For
+                    Next
+                End If
                 If cboMasterTable.Text.Trim <> "" AndAlso Not cboMasterTable.Text.StartsWith("-") Then Project.MasterTableName = cboMasterTable.Text.Trim
             End If
             If tabMain.TabPages.Contains(tpSecurity) Then

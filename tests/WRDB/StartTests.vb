@@ -55,6 +55,8 @@ Public Class StartTests
                                     Assert.Equal({"Working1"}, modWRDB.Project.GetTableList(clsProject.enumTableTypes.Working).ToArray)
                                     Assert.Equal("Master", modWRDB.Project.MasterTableName)
                                     Assert.True(modWRDB.Project.DB.TableExists("Master"))
+                                    Assert.True(modWRDB.Project.TableExists(clsProject.enumTableTypes.Tracking, ""), String.Join(",", modWRDB.Project.DB.GetTableList()))
+                                    Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
                                 End Function)
     End Sub
 

@@ -33,6 +33,7 @@ Public NotInheritable Class MainWindow
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
+        Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls     ' clsWRDB.ShowMainForm sets it: other tests' threads get it back
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -69,11 +70,16 @@ Public NotInheritable Class MainWindow
                 Catch ex As Exception
                     err = If(err, ex)
                 Finally
+                    ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                        Left.Dispose()
+                    Next
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
                     Marshal.Dispose()
+                    Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
@@ -101,6 +107,31 @@ Public NotInheritable Class MainWindow
     Public Shared Sub AnswerMessage(result As DialogResult)
         SyncLock Answers
             Answers.Add((Function(f) f.GetType.Name = "MessageBoxForm", Sub(f) f.DialogResult = result))
+        End SyncLock
+    End Sub
+
+    ''' <summary>The next file dialog (Open or Save) is answered with FileName (and the file type FilterIndex, 1-based) and OK.</summary>
+    Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
+                         Sub(f)
+                             ' as the user types the name and clicks Open/Save
+                             Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
+                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
+                             GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
+                         End Sub))
+        End SyncLock
+    End Sub
+
+    ''' <summary>The next InputBox titled Title (a plain Form under Mono) is answered with Text and OK.</summary>
+    Public Shared Sub AnswerInputBox(Title As String, Text As String)
+        SyncLock Answers
+            Answers.Add((Function(f) f.GetType Is GetType(Form) AndAlso f.Text = Title,
+                         Sub(f)
+                             f.Controls.OfType(Of TextBox).Single.Text = Text
+                             f.DialogResult = DialogResult.OK
+                         End Sub))
         End SyncLock
     End Sub
 

@@ -90,9 +90,9 @@ Public Class AIMenuTests
                 Assert.Contains("SELECT * FROM Data1 WHERE Station_ID = 'B1' AND PCode = 'TEMP'", File.ReadAllText(Saved))
 
                 ' the saved query runs against the project from its menu
-                f.mnuSelectSaved.ShowDropDown()
+                ' the menu fills as it opens (its DropDownOpening handler; showing it reaches other tests' tool strips under Mono)
+                GetType(frmMain).GetMethod("mnuSaved_DropDownOpening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.mnuSelectSaved, EventArgs.Empty})
                 Dim item = f.mnuSelectSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "B1 temperature")
-                f.mnuSelectSaved.HideDropDown()
                 MainWindow.Click(item)
                 Await MainWindow.Until(Function() modWRDB.ActiveBrowser IsNot Nothing AndAlso modWRDB.ActiveBrowser.TableType = clsProject.enumTableTypes.Selected, 30)
                 Dim dt As New DataTable
@@ -167,6 +167,57 @@ Public Class AIMenuTests
                 Assert.StartsWith("RecID" & vbTab & "Station_ID", Lines(0))
                 Assert.Matches("A total of \d+ records were imported to Data1\.", File.ReadAllText(Path.ChangeExtension(Script, "md")))
             End Function)
+    End Sub
+
+    ''' <summary>AI › Configure: the preferences open on the AI Provider setting; the provider chosen there is saved with OK.</summary>
+    <Fact>
+    Public Sub Configure_OpensPreferencesOnTheAIProviderAndSavesTheChoice()
+        Dim Shown As String = "", Saved As String = ""
+        RunOnData1("AIConfig", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                MainWindow.Answer(Of frmPrefs)(
+                    Async Sub(d)
+                        Await MainWindow.Until(Function() d.pgAppOptions.SelectedGridItem?.Label = "AI Provider", 30)
+                        Dim Item = d.pgAppOptions.SelectedGridItem
+                        Shown = Item.Label
+                        Item.PropertyDescriptor.SetValue(d.pgAppOptions.SelectedObject, clsAIAssistant.enumProvider.Anthropic_Claude)
+                        d.btnOK.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIConfig)
+                Saved = clsApplicationSettings.GetKey(modSettings.enumKey.AIProvider, "")
+                Await Task.Yield()
+            End Function)
+        Assert.Equal("AI Provider", Shown)
+        Assert.Equal("Anthropic_Claude", Saved)
+    End Sub
+
+    ''' <summary>AI › Edit Prompts: the prompt edited for a type is saved as that type's system prompt; Reset brings back its default.</summary>
+    <Fact>
+    Public Sub EditPrompts_SavesTheEditedPromptAndResetRestoresTheDefault()
+        Dim Edited As String = "", Reset As String = ""
+        RunOnData1("AIPrompts", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+            Async Function(f As frmMain)
+                MainWindow.Answer(Of frmAIConfig)(
+                    Sub(d)
+                        d.cboAssistantType.SelectedItem = clsAIAssistant.enumAIType.SavedQuery.ToString
+                        d.txtSystemPrompts.Text = "- Always sort by Date_Time."
+                        d.btnClose.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIPrompts)
+                Edited = clsApplicationSettings.GetKey("AI Prompts", clsAIAssistant.enumAIType.SavedQuery.ToString, "")
+                MainWindow.Answer(Of frmAIConfig)(
+                    Sub(d)
+                        d.cboAssistantType.SelectedItem = clsAIAssistant.enumAIType.SavedQuery.ToString
+                        d.btnResetPrompts.PerformClick()
+                        d.btnClose.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIPrompts)
+                Reset = ApplicationSettings.AISystemPrompts(clsAIAssistant.enumAIType.SavedQuery)
+                Await Task.Yield()
+            End Function)
+        Assert.Equal("- Always sort by Date_Time.", Edited)
+        Assert.Contains("Include text surrounded in brackets", Reset)
     End Sub
 
 End Class

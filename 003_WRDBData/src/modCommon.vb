@@ -360,6 +360,10 @@ Public Module modCommon
     Public Sub StartProcess(FileName As String, Optional Arguments As String = Nothing)
         Dim psi As New ProcessStartInfo(FileName) With {.UseShellExecute = True}
         If Not String.IsNullOrEmpty(Arguments) Then psi.Arguments = Arguments
+        ' Mono's shell execute opens no document or URL on Linux: the desktop's opener (xdg-open) does what the Windows shell does.
+        If Environment.OSVersion.Platform = PlatformID.Unix AndAlso String.IsNullOrEmpty(Arguments) AndAlso Not FileName.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then
+            psi = New ProcessStartInfo("xdg-open", $"""{FileName}""") With {.UseShellExecute = False}
+        End If
         Process.Start(psi)
     End Sub
 

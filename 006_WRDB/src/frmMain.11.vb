@@ -79,10 +79,6 @@ Partial Public Class frmMain
 
                                    If theEntry Is Nothing Then Exit Do
 
-                                   ' Only entries whose file name ends in .bmd are extracted. All
-                                   ' other entries are skipped and do not count toward fileNum.
-                                   If Not Path.GetFileName(theEntry.Name) Like "*.bmd" Then Continue Do
-
                                    ' The entry's folder path is dropped, so every file lands
                                    ' directly in FolderName. A later entry with the same file name
                                    ' overwrites an earlier one, because File.Create truncates an

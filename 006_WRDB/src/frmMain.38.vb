@@ -157,7 +157,7 @@ Partial Public Class frmMain
                     WarningMsg($"The structure of table {TableName} is version {.GetSchemaVersion(TableName, .GetTableType(TableName))} and is not consistent with this Project's WRDB schema version ({ .SchemaVersion.ToFmt()}).\n\n{ErrorMsg}.", "", Nothing, False, "WRDB Warning")
                     ' OrElse means a user who is not logged in never sees the upgrade prompt and
                     ' goes straight to the refusal message.
-                    If Not .IsLoggedIn OrElse WarningMsg("Do you want to change the table schema to force it to match that of the Project?\n\nThe original data in the table may be truncated if you revert to an older schema version. It is strongly recommended that you back up the table before continuing.", "", Nothing, False, "WRDB Warning") <> DialogResult.Yes Then
+                    If Not .IsLoggedIn OrElse WarningMsg("Do you want to change the table schema to force it to match that of the Project?\n\nThe original data in the table may be truncated if you revert to an older schema version. It is strongly recommended that you back up the table before continuing.", "", Nothing, False, "WRDB Warning") <> DialogResult.OK Then
                         WarningMsg("Please notify the Project Supervisor of this warning message or login as Supervisor and then reopen the table to be allowed to fix the table's schema.", "", Nothing, False, "WRDB Warning")
                         Return False
                     End If

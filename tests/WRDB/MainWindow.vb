@@ -23,6 +23,7 @@ Public NotInheritable Class MainWindow
     ''' </summary>
     Public Shared Sub Run(ProjectName As String, body As Func(Of frmMain, Task), Optional Seconds As Integer = 60)
         ProjectTests.NewWorkspaceProject(ProjectName)
+        DesktopOpener()
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowStartup, "False")
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowGettingStarted, "False")
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowNewProject, "False")
@@ -90,6 +91,27 @@ Public NotInheritable Class MainWindow
         Assert.True(Errors.Count = 0, String.Join(" | ", Errors))
     End Sub
 
+    Private Shared ReadOnly OpenedLog As String = IO.Path.Combine(IO.Path.GetTempPath, $"wrdbtest_opened_{Guid.NewGuid:N}.txt")
+
+    ''' <summary>
+    ''' The files and URLs the program handed to their associated program during the run (StartProcess). Mono opens them
+    ''' through the desktop's xdg-open, which this machine lacks: a stand-in on the PATH notes them instead.
+    ''' </summary>
+    Public Shared Function Opened() As String()
+        Return If(IO.File.Exists(OpenedLog), IO.File.ReadAllLines(OpenedLog), {})
+    End Function
+
+    Private Shared Sub DesktopOpener()
+        IO.File.Delete(OpenedLog)
+        Dim Folder As String = IO.Path.ChangeExtension(OpenedLog, Nothing)
+        If IO.Directory.Exists(Folder) Then Return
+        IO.Directory.CreateDirectory(Folder)
+        Dim Script As String = IO.Path.Combine(Folder, "xdg-open")
+        IO.File.WriteAllText(Script, $"#!/bin/sh{vbLf}echo ""$1"" >> '{OpenedLog}'{vbLf}")
+        Process.Start(New ProcessStartInfo("chmod", $"+x ""{Script}""") With {.UseShellExecute = False}).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Folder & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
     ''' <summary>Clicks a menu or toolbar item as the mouse does: its Click, then its strip's ItemClicked and its owner's DropDownItemClicked.</summary>
     Public Shared Sub Click(item As ToolStripItem)
         Assert.True(item.Enabled, $"{item.Name} is disabled")
@@ -114,10 +136,17 @@ Public NotInheritable Class MainWindow
     Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
         SyncLock Answers
             Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
-                         Sub(f)
-                             ' as the user types the name and clicks Open/Save
+                         Async Sub(f)
+                             ' as the user types the name and clicks Open/Save, once the folder is listed (Mono's lister
+                             ' thread fails when the dialog closes under it)
                              Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
-                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             Dim NonPublic = BindingFlags.Instance Or BindingFlags.NonPublic
+                             Dim vfs = GetType(Control).Assembly.GetType("System.Windows.Forms.MWFFileView").GetField("vfs", NonPublic).GetValue(GetType(FileDialog).GetField("mwfFileView", NonPublic).GetValue(dlg))
+                             Dim Lister = vfs.GetType.GetField("worker", NonPublic)
+                             Dim Listed = Function() Until(Function() Not If(CType(Lister.GetValue(vfs), Thread)?.IsAlive, False))
+                             Await Listed()
+                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             Await Listed()      ' the folder is listed again for the file type
                              DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
                              GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
                          End Sub))

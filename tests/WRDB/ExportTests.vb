@@ -1,0 +1,121 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports OfficeOpenXml
+Imports WRDB.Data
+Imports Xunit
+
+' Save > Export and File > Project Management > Backup/Restore, run from the main window's menus on a SQLite project.
+Public Class ExportTests
+
+    Private Shared Function TempFile(Extension As String) As String
+        Return Path.Combine(Path.GetTempPath, $"wrdbexport_{Guid.NewGuid:N}{Extension}")
+    End Function
+
+    ''' <summary>The support tables, stations ST1 and ST2, PCodes DO and TEMP, and a Working table Data1 of three records, open in a browser.</summary>
+    Friend Shared Async Function OpenData1(f As frmMain) As Task(Of clsProject)
+        Dim p = modWRDB.Project
+        Assert.True(Await p.CreateAllSupportTablesAsync())
+        Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+        p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST1', 'Station 1')")
+        p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST2', 'Station 2')")
+        p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, Anal_Name) VALUES ('DO', 'Dissolved oxygen')")
+        p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, Anal_Name) VALUES ('TEMP', 'Temperature')")
+        Dim txt As String = TempFile(".txt")
+        File.WriteAllLines(txt, {"Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result",
+                                 "ST1" & vbTab & "2020-05-01 08:00:00" & vbTab & "DO" & vbTab & "7.5",
+                                 "ST1" & vbTab & "2020-05-01 08:00:00" & vbTab & "TEMP" & vbTab & "21.25",
+                                 "ST2" & vbTab & "2020-05-02 09:30:00" & vbTab & "DO" & vbTab & "6"})
+        Assert.True(Await p.ImportTableAsync("Data1", txt, True, False, f.prog, CancellationToken.None))
+        File.Delete(txt)
+        Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+        Return p
+    End Function
+
+    ''' <summary>Waits until the job started by a menu click has ended (its background task is gone) and condition holds.</summary>
+    Friend Shared Function JobDone(f As frmMain, condition As Func(Of Boolean)) As Task
+        Return MainWindow.Until(Function() Not f.Cancellation.IsTaskRunning AndAlso condition())
+    End Function
+
+    <Fact>
+    Public Sub ExportFile_TheSelectedDataToTabText_AndToXlsx()
+        Dim txt As String = TempFile(".txt"), xlsx As String = TempFile(".xlsx")
+        Try
+            MainWindow.Run("Export", Async Function(f As frmMain)
+                                         Dim p = Await OpenData1(f)
+                                         clsApplicationSettings.SetKey(modSettings.enumKey.PriorSelectSQL, "")      ' no selection left by an earlier run
+                                         ' Save > Export > Data File, nothing selected yet: all data of the active table, tab-delimited
+                                         MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                         MainWindow.AnswerFile(txt, 1)
+                                         MainWindow.Click(f.mnuExportFile)
+                                         Await JobDone(f, Function() File.Exists(txt))
+                                         ' again as an Excel workbook, from the table's window (the selection is current now)
+                                         Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) DirectCast(d.Controls.Find("btn1", True)(0), Button).PerformClick())   ' Continue using these query results
+                                         MainWindow.AnswerFile(xlsx, 3)
+                                         MainWindow.Click(f.mnuExportFile)
+                                         Await JobDone(f, Function() File.Exists(xlsx))
+                                     End Function)
+
+            Dim lines As String() = File.ReadAllLines(txt)
+            Dim head As List(Of String) = lines(0).Split(vbTab).Select(Function(h) h.Trim(""""c).ToUpper).ToList
+            Dim recs = lines.Skip(1).Select(Function(l) l.Split(vbTab).Select(Function(v) v.Trim(""""c)).ToArray).OrderBy(Function(r) r(head.IndexOf("STATION_ID")) & r(head.IndexOf("PCODE"))).ToList
+            Assert.Equal(3, recs.Count)
+            Assert.Equal({"ST1", "DO", "7.5"}, {recs(0)(head.IndexOf("STATION_ID")), recs(0)(head.IndexOf("PCODE")), recs(0)(head.IndexOf("RESULT"))})
+            Assert.Equal({"ST2", "DO", "6"}, {recs(2)(head.IndexOf("STATION_ID")), recs(2)(head.IndexOf("PCODE")), recs(2)(head.IndexOf("RESULT"))})
+
+            Assert.Equal({xlsx}, MainWindow.Opened)      ' the workbook is opened with its program
+            Using pkg As New ExcelPackage(New FileInfo(xlsx))
+                Dim ws = pkg.Workbook.Worksheets(1)
+                Dim cols = Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) CStr(ws.Cells(1, c).Value).ToUpper).ToList
+                Assert.Equal(4, ws.Dimension.End.Row)
+                Dim rows = Enumerable.Range(2, 3).Select(Function(r) (S:=CStr(ws.Cells(r, cols.IndexOf("STATION_ID") + 1).Value), P:=CStr(ws.Cells(r, cols.IndexOf("PCODE") + 1).Value), V:=CDbl(ws.Cells(r, cols.IndexOf("RESULT") + 1).Value))).OrderBy(Function(r) r.S & r.P).ToList
+                Assert.Equal(("ST1", "TEMP", 21.25), rows(1))
+                Assert.Equal(6.0, rows(2).V)
+            End Using
+        Finally
+            File.Delete(txt)
+            File.Delete(xlsx)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Backup_TheActiveTableToAZip_ThenRestore_BringsItBack()
+        Dim zip As String = TempFile(".zip")
+        Dim Entries As List(Of String) = Nothing
+        Try
+            MainWindow.Run("Backup", Async Function(f As frmMain)
+                                         Dim p = Await OpenData1(f)
+                                         ' Project Management > Backup: the active table, then drop it from the database
+                                         MainWindow.Answer(Of frmArchive)(Sub(d) GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(d.lnkTable, {New LinkLabelLinkClickedEventArgs(d.lnkTable.Links(0))}))
+                                         MainWindow.AnswerFile(zip)
+                                         MainWindow.AnswerMessage(DialogResult.OK)
+                                         MainWindow.Click(f.mnuMgmtProjectBackup)
+                                         Await JobDone(f, Function() Not p.DB.TableExists("Data1"))
+                                         Using z As New ICSharpCode.SharpZipLib.Zip.ZipFile(zip)
+                                             Entries = z.Cast(Of ICSharpCode.SharpZipLib.Zip.ZipEntry).Select(Function(e) e.Name).ToList
+                                         End Using
+
+                                         ' Project Management > Restore: all tables of the archive; support tables that exist are appended to
+                                         MainWindow.AnswerFile(zip)
+                                         MainWindow.AnswerMessage(DialogResult.OK)      ' restore all the archive's tables
+                                         MainWindow.AnswerMessage(DialogResult.OK)      ' though its schema is seen as older
+                                         MainWindow.Answer(Of frmArchiveRestore)(Sub(d)
+                                                                                     d.chkApplyToAll.Checked = True
+                                                                                     d.btnAppend.PerformClick()
+                                                                                 End Sub)
+                                         MainWindow.Click(f.mnuMgmtProjectRestore)
+                                         Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("have been restored")))
+
+                                         Assert.Equal(3, p.GetRecordCount("Data1"))
+                                         Assert.Equal(7.5, CDbl(p.DB.GetRecordList("SELECT Result FROM Data1 WHERE Station_ID='ST1' AND PCode='DO'")(0)(0)), 4)
+                                         Assert.Equal(2, p.GetRecordCount("Stations"))
+                                     End Function)
+            Assert.Contains("Data1.txt", Entries)
+            Assert.Contains("Stations.txt", Entries)
+        Finally
+            File.Delete(zip)
+        End Try
+    End Sub
+
+End Class

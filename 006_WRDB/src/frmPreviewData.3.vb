@@ -79,10 +79,10 @@ Partial Friend Class frmPreviewData
         End With
     End Sub
 
-    ''' <summary>The code of a pick list's item ("CODE - Description"), or "" for (Create New) and blanks.</summary>
+    ''' <summary>The code of a pick list's item ("CODE - Description", the dash between no-break spaces), or "" for (Create New), &lt;Null&gt; and blanks.</summary>
     Private Shared Function CodeOf(cbo As ComboBox) As String
-        Dim s As String = cbo.Text.Trim
-        If s.StartsWith("(") Then Return ""
+        Dim s As String = cbo.Text.Trim.Replace(NBSP, " "c)
+        If s.StartsWith("(") OrElse s.StartsWith("<Null>") Then Return ""
         Dim i As Integer = s.IndexOf(" - ")
         Return If(i = -1, s, s.Substring(0, i)).Trim
     End Function
@@ -183,8 +183,9 @@ Partial Friend Class frmPreviewData
                 For i As Integer = 0 To 1
                     WRDBImport.CCodes(i) = "" : WRDBImport.Multipliers(i) = "1" : WRDBImport.ConversionGroups(i) = "(None)" : WRDBImport.Filters(i) = "" : WRDBImport.Depths(i) = Double.NaN
                 Next
-            ElseIf Not Await ReadHeaderAsync() Then
-                WarningMsg("The header of the import file could not be read; check the delimiters and the file's layout.")
+            Else
+                ShowHeader()     ' ReadHeaderAsync first reads the form's settings (delimiters, headings) back into the import
+                If Not Await ReadHeaderAsync() Then WarningMsg("The header of the import file could not be read; check the delimiters and the file's layout.")
             End If
             ShowHeader()
         Catch ex As Exception

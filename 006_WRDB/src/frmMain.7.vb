@@ -97,8 +97,9 @@ Partial Public Class frmMain
                 .Title = "Select Archive"
             }
             ' Cancelling here returns before menus are disabled or the directory is saved.
-            If Dlg.ShowDialog(Me) = DialogResult.Cancel Then Return False
+            If Dlg.ShowDialog(Me) = DialogResult.Cancel Then Dlg.Dispose() : Return False
             temp = Dlg.FileName
+            Dlg.Dispose()
             Dlg = Nothing
 
             EnableMenus(False)

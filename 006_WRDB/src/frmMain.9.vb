@@ -18,7 +18,8 @@ Partial Public Class frmMain
 
                 Try
                     'Get the backup file to restore form
-                    With New OpenFileDialog
+                    Using dlgArchive As New OpenFileDialog
+                    With dlgArchive
                         .AddExtension = True
                         .CheckFileExists = True
                         .DefaultExt = ".zip"
@@ -31,6 +32,7 @@ Partial Public Class frmMain
                         FileName = .FileName
 
                     End With
+                    End Using
 
                     If Not Await CheckSupportTablesExistAsync(prog) _
                         OrElse Not Await CheckSupportTableSchemasAsync(prog) Then Return False

@@ -80,6 +80,21 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub ProjectStatus_ListsEachTableWithItsRecordCount()
+        Dim Text As String = Nothing
+        MainWindow.Run("Status", Async Function(f As frmMain)
+                                     Await OpenData1(f)
+                                     ' Project Management > Project Status: an HTML report, opened in the browser
+                                     MainWindow.Click(f.mnuMgmtProjectStatus)
+                                     Await JobDone(f, Function() MainWindow.Opened.Any)
+                                     Text = System.Text.RegularExpressions.Regex.Replace(File.ReadAllText(MainWindow.Opened.Single), "<[^>]+>|&nbsp;", " ")
+                                 End Function)
+        Assert.Matches("Stations\s+2\s", Text)
+        Assert.Matches("Pcodes\s+2\s", Text)
+        Assert.Matches("Working Tables:\s+Data1\s+3\s", Text)
+    End Sub
+
+    <Fact>
     Public Sub Backup_TheActiveTableToAZip_ThenRestore_BringsItBack()
         Dim zip As String = TempFile(".zip")
         Dim Entries As List(Of String) = Nothing

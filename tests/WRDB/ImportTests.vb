@@ -83,6 +83,32 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub SupportImport_FromProjectManagement_AddsTheFilesStations()
+        Dim txt As String = TempFile(".txt")
+        File.WriteAllLines(txt, {"Station_ID" & vbTab & "Comment", "st7" & vbTab & "new", "ST8" & vbTab & "new", "ST7" & vbTab & "again"})
+        Try
+            MainWindow.Run("SupportImport", Async Function(f As frmMain)
+                                                Dim p = modWRDB.Project
+                                                Assert.True(Await p.CreateAllSupportTablesAsync())
+                                                p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST8', 'Eight')")
+                                                ' Project Management > Import Support Table: the file, its preview, then append new records only
+                                                MainWindow.AnswerFile(txt)
+                                                MainWindow.Answer(Of frmPreviewData)(Async Sub(d)
+                                                                                         Await MainWindow.Until(Function() d.dgvHeader.Rows.Count > 0)
+                                                                                         d.btnContinue.PerformClick()
+                                                                                     End Sub)
+                                                MainWindow.AnswerMessage(DialogResult.No)
+                                                MainWindow.Click(f.mnuMgmtSupportImport)
+                                                Await ExportTests.JobDone(f, Function() p.GetRecordCount("Stations") = 2)
+                                                Assert.Equal({"ST7", "ST8"}, p.DB.GetRecordList("Stations", "Station_ID").OrderBy(Function(s) s).ToArray)
+                                                Assert.Equal("Eight", CStr(p.DB.GetRecordList("SELECT Station_Name FROM Stations WHERE Station_ID='ST8'")(0)(0)))
+                                            End Function)
+        Finally
+            File.Delete(txt)
+        End Try
+    End Sub
+
+    <Fact>
     Public Async Function Convert_AppliesConversionGroupsMultipliersRemarksFiltersAndDefaults() As Task
         Dim fn As String = TempFile(".sdb"), txt As String = TempFile(".txt")
         ' a wide file: one PCode per column, the station and codes from the header's defaults

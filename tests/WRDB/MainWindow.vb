@@ -72,7 +72,8 @@ Public NotInheritable Class MainWindow
                     err = If(err, ex)
                 Finally
                     ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
-                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                    ' and so do the answered dialogs that the program closed without disposing (Mono keeps their hidden X windows)
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Concat(Answered).Distinct.Where(Function(x) Not x.IsDisposed AndAlso Not x.InvokeRequired).ToList
                         Left.Dispose()
                     Next
                     RemoveHandler Application.Idle, onIdle
@@ -143,7 +144,7 @@ Public NotInheritable Class MainWindow
                              Dim NonPublic = BindingFlags.Instance Or BindingFlags.NonPublic
                              Dim vfs = GetType(Control).Assembly.GetType("System.Windows.Forms.MWFFileView").GetField("vfs", NonPublic).GetValue(GetType(FileDialog).GetField("mwfFileView", NonPublic).GetValue(dlg))
                              Dim Lister = vfs.GetType.GetField("worker", NonPublic)
-                             Dim Listed = Function() Until(Function() Not If(CType(Lister.GetValue(vfs), Thread)?.IsAlive, False))
+                             Dim Listed = Function() Until(Function() Lister.GetValue(vfs) IsNot Nothing AndAlso Not CType(Lister.GetValue(vfs), Thread).IsAlive)
                              Await Listed()
                              If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
                              Await Listed()      ' the folder is listed again for the file type

@@ -10,13 +10,14 @@ Partial Public Class frmBrowser
     ''' </summary>
     Public Sub New(TableName As String, TableType As clsProject.enumTableTypes, SelectedProject As clsProject, prog As IProgress(Of clsProgress), SQL As String)
         Me.New()
-        MyTableName = TableName
+        ' The selected-records browser (no table name given) shows the selection's view.
+        MyTableName = If(TableName = "" AndAlso TableType = clsProject.enumTableTypes.Selected, clsProject.SelectedData, TableName)
         MyTableFile = TableName
         MyTableType = TableType
         MyProject = SelectedProject
         Me.Prog = prog
         SqlString = If(SQL, "")
-        MyTableIsView = MyProject.DB.ViewExists(TableName)
+        MyTableIsView = MyProject.DB.ViewExists(MyTableName)
         IsLoading = True
         dgvBrowser = New DGVEditor(dgBrowser)
     End Sub
@@ -146,7 +147,8 @@ Partial Public Class frmBrowser
     End Sub
 
     Private Sub frmBrowser_Activated(sender As Object, e As EventArgs) Handles Me.Activated
-        ActiveBrowser = Me
+        ' The selected-records browser shows the selection of the active table; it never becomes that table.
+        If MyTableType <> clsProject.enumTableTypes.Selected Then ActiveBrowser = Me
         MainForm?.EnableBrowserMenus()
     End Sub
 

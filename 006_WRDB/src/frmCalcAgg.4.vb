@@ -171,10 +171,10 @@ ORDER BY
 
                     'Representative record (to compare depth and width against)...
                     Dim RecRep As clsDataRecord = Kvp.Value(0)
-                    ' Stored as Double, so a Nothing value becomes 0. Every later record's depth
-                    ' and LEW are compared with these values for the mismatch warning.
-                    Dim RecRepDepthM As Double = TestNull(RecRep.DepthM, Nothing)
-                    Dim RecRepLEWPct As Double = TestNull(RecRep.LEWPct, Nothing)
+                    ' Every later record's depth and LEW are compared with these values for the
+                    ' mismatch warning (a missing value is clsDataRecord.MinValue in both).
+                    Dim RecRepDepthM As Double = RecRep.DepthM
+                    Dim RecRepLEWPct As Double = RecRep.LEWPct
 
                     'Remember the station IDs to be appended to the stations table...
                     If cboSummaryField.SelectedIndex > 0 AndAlso chkAppendStations.Checked AndAlso AppendStationIDs.Contains(RecRep.StationID) = False Then AppendStationIDs.Add(RecRep.StationID)
@@ -360,7 +360,7 @@ ORDER BY
                                 Case enumAggregate.Week : Curr = Curr.AddDays(7)
                                 Case enumAggregate.Month : Curr = Curr.AddMonths(1)
                                 Case enumAggregate.CalendarYear, enumAggregate.ClimaticYear, enumAggregate.WaterYear, enumAggregate.SeasonAnnual : Curr = Curr.AddYears(1)
-                                Case enumAggregate.Growing : Curr = New Date(Curr.Year, cboMonth2.SelectedIndex + 1, cboDay1.SelectedIndex + 1)
+                                Case enumAggregate.Growing : Curr = New Date(Curr.Year, cboMonth2.SelectedIndex + 1, cboDay2.SelectedIndex + 1)
                                 Case enumAggregate.Season : Curr = Curr.AddMonths(3)
                             End Select
 

@@ -1,0 +1,166 @@
+Imports System.Reflection
+Imports System.Threading
+Imports WRDB.Data
+Imports Xunit
+
+' Edit > Calculate: the calculation forms on known values, as frmMain.mnuCalc_Click and
+' mnuCalcMissing_Click open them.
+Public Class CalcTests
+
+    ''' <summary>Support tables, Working table Data with the rows given (station, date, PCode, result), PCodes and CCodes used below; then Data is opened as File > Open Working does.</summary>
+    Private Shared Async Function OpenDataAsync(f As frmMain, ParamArray Rows As (Sta As String, Dt As String, PCode As String, Result As Double)()) As Task
+        With Project
+            Assert.True(.CreateAllSupportTables())
+            Assert.True(.CreateTable(clsProject.enumTableTypes.Journal, ""))
+            Assert.True(.CreateTable(clsProject.enumTableTypes.Working, "Data"))
+            .DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST1', 'Station 1')")
+            For Each pc In {"DO", "TEMP", "CHLA", "FLOW", "DOAVG", "TSI", "Q7"}
+                .DB.ExecuteNonQuery($"INSERT INTO PCodes (PCode, Anal_Name) VALUES ('{pc}', '{pc} name')")
+            Next
+            .DB.ExecuteNonQuery("INSERT INTO CCodes (CCode, CCode_Name) VALUES ('CALC', 'Calculated')")
+            Using t As clsWRDBTable = Await clsWRDBTable.CreateAsync(Project, "Data")
+                t.BeginTransaction()
+                For Each r In Rows
+                    Assert.True(Await t.InsertRecordAsync(New clsDataRecord(r.Sta, CDate(r.Dt), r.PCode, r.Result, "")))
+                Next
+                Await t.CloseAsync(clsWRDBTable.enumEndTransaction.Commit, True)
+            End Using
+            .UpdateTrackingRecord("Data", .GetRecordCount("Data", ""), True, Integer.MinValue)
+        End With
+        Assert.True(Await f.OpenDataTableAsync("Data", f.prog))
+    End Function
+
+    ''' <summary>The rows of Data that fit Where, as (date, result), in date order.</summary>
+    Private Shared Function Results(Where As String) As List(Of (Dt As Date, Result As Double))
+        Return Project.DB.GetRecordList($"SELECT Date_Time, Result FROM Data WHERE {Where} ORDER BY Date_Time").Select(Function(r) (CDate(r(0)), CDbl(r(1)))).ToList
+    End Function
+
+    ''' <summary>Selects the first item of cbo whose text starts with Text.</summary>
+    Private Shared Sub Pick(cbo As ComboBox, Text As String)
+        Dim i = cbo.Items.Cast(Of Object).ToList.FindIndex(Function(o) cbo.GetItemText(o).StartsWith(Text))
+        Assert.True(i >= 0, $"{cbo.Name}: no item {Text} in {String.Join(", ", cbo.Items.Cast(Of Object).Select(Function(o) cbo.GetItemText(o)))}")
+        cbo.SelectedIndex = i
+    End Sub
+
+    ''' <summary>
+    ''' Calculate > Aggregate from the main window's menu on a Working table of hourly DO values: the
+    ''' selection is confirmed (all records), and daily means are appended at the start of each day.
+    ''' </summary>
+    <Fact>
+    Public Sub Aggregate_FromTheCalcMenu_AppendsDailyMeans()
+        MainWindow.Run("CalcAgg", Async Function(f As frmMain)
+                                      Await OpenDataAsync(f, ("ST1", "2020-05-01 06:00", "DO", 6), ("ST1", "2020-05-01 12:00", "DO", 8), ("ST1", "2020-05-01 18:00", "DO", 10),
+                                                          ("ST1", "2020-05-02 06:00", "DO", 5), ("ST1", "2020-05-02 12:00", "DO", 7))
+                                      MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                      MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                      MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
+                                                                           Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
+                                                                           Pick(d.cboAggregation, "Daily")
+                                                                           Pick(d.cboOperation, "Mean")
+                                                                           Pick(d.cboAssignedDateTime, "Beginning")
+                                                                           Pick(d.cboCCodeOut, "CALC")
+                                                                           d.cboSummaryField.SelectedIndex = 0
+                                                                           Pick(d.cboTableName, "(Current Table)")
+                                                                           MainWindow.AnswerMessage(DialogResult.OK)
+                                                                           d.btnCalc.PerformClick()
+                                                                       End Sub)
+                                      MainWindow.Click(f.mnuCalcAgg)
+                                      Await MainWindow.Until(Function() Results("PCode='DO'").Count = 7 AndAlso MainWindow.OpenForm(Of frmCalcAgg)() Is Nothing)
+                                      Assert.Equal({(#2020-05-01#, 8.0), (#2020-05-02#, 6.0)}, Results("CCode='CALC'").ToArray)
+                                  End Function)
+    End Sub
+
+    ''' <summary>The value form.Calculate gives for Values (frmCalcCoincident's per-record formula).</summary>
+    Private Shared Function Calculate(form As frmCalcCoincident, ParamArray Values As Double()) As Double
+        Return CDbl(GetType(frmCalcCoincident).GetMethod("Calculate", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {Values}))
+    End Function
+
+    ''' <summary>DO saturation from the APHA 4500-O equation that clsDataYSI.DoSat names (table values 14.621, 9.092, 8.263, 7.559 mg/L in fresh water), and the three results of frmCalcDO.</summary>
+    <Fact>
+    Public Sub DOSaturation_MatchesTheStandardTable_AndGivesPercentAndDeficit()
+        For Each tv In {(0.0, 14.621), (20.0, 9.092), (25.0, 8.263), (30.0, 7.559)}
+            Assert.Equal(tv.Item2, clsDataYSI.DoSat(tv.Item1, 0), 3)
+        Next
+        Assert.Equal(7.457, clsDataYSI.DoSat(25, 18.0655), 3)      ' chlorinity 10 ppt
+        Using f As New frmCalcDO(New Progress(Of clsProgress))
+            Dim cboResult = CType(GetType(frmCalcDO).GetField("cboResult", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+            cboResult.SelectedIndex = 0
+            Assert.Equal(9.092, Calculate(f, 20, Double.NaN, Double.NaN), 3)
+            cboResult.SelectedIndex = 1
+            Assert.Equal(80.0, Calculate(f, 20, 0.8 * 9.0924, Double.NaN), 2)
+            cboResult.SelectedIndex = 2
+            Assert.Equal(2.0, Calculate(f, 20, 9.0924 - 2, 0), 2)
+        End Using
+    End Sub
+
+    ''' <summary>Loads: 2 mg/L at 100 cfs is 2 × 100 × 5.394 = 1078.8 lb/day (1 mg/L × 1 cfs = 28.317 L/s × 86400 s = 5.394 lb/day).</summary>
+    <Fact>
+    Public Sub Load_IsConcentrationTimesFlowTimesTheUnitFactor()
+        Using f As New frmCalcLoad(New Progress(Of clsProgress))
+            Assert.Equal(1078.8, Calculate(f, 2, 100), 6)
+            Assert.Equal(28.3168 * 86400 / 453592.37, 5.394, 3)
+        End Using
+    End Sub
+
+    ''' <summary>LSI = pH − pHs: pH 7.5 at 25 °C, TDS 320, Ca hardness 150 and alkalinity 120 mg/L CaCO3 give pHs 7.684, LSI −0.184.</summary>
+    <Fact>
+    Public Sub LSI_OfAKnownWater_AndNoValueWithoutPositiveInputs()
+        Using f As New frmCalcLSI(New Progress(Of clsProgress))
+            Assert.Equal(-0.184, Calculate(f, 7.5, 25, 320, 150, 120), 3)
+            Assert.True(Double.IsNaN(Calculate(f, 7.5, 25, 0, 150, 120)))
+        End Using
+    End Sub
+
+    ''' <summary>WQI: the weighted mean of the ratings of the variables given: DO at 100 % (rating 99, weight 0.17) and pH 7 (88, 0.11) give 94.68.</summary>
+    <Fact>
+    Public Sub WQI_WeighsTheRatingsOfTheVariablesGiven()
+        Using f As New frmCalcWQI(New Progress(Of clsProgress))
+            Dim n = Double.NaN
+            Assert.Equal((0.17 * 99 + 0.11 * 88) / 0.28, Calculate(f, 100, n, 7, n, n, n, n, n, n), 6)
+            Assert.Equal(99.0, Calculate(f, 100, n, n, n, n, n, n, n, n), 6)
+            Assert.True(Double.IsNaN(Calculate(f, n, n, n, n, n, n, n, n, n)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Calculate > Annual (Low Flow) Series from the menu on three calendar years of daily flows at one
+    ''' station, 100 cfs except ten days of 20, 30 and 40 cfs: the 7-day annual minima 20, 30 and 40
+    ''' (dated at the first centred window inside each dip) are appended, and the graph of the series gives
+    ''' the 7Q10 of the fitted normal distribution, 30 − 1.2816 × 10 = 17.18.
+    ''' </summary>
+    <Fact>
+    Public Sub LowFlow_FromTheCalcMenu_AppendsThe7DayAnnualMinima_AndGraphsThe7Q10()
+        Dim Rows As New List(Of (Sta As String, Dt As String, PCode As String, Result As Double))
+        For d = #2001-01-01# To #2003-12-31#
+            Dim Dip = d.Month = d.Year - 1994 AndAlso d.Day <= 10    ' July 2001, August 2002, September 2003
+            Rows.Add(("ST1", d.ToString("yyyy-MM-dd"), "FLOW", If(Dip, 20 + 10 * (d.Year - 2001), 100)))
+        Next
+        MainWindow.Run("CalcFlow", Async Function(f As frmMain)
+                                       Await OpenDataAsync(f, Rows.ToArray)
+                                       MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                       MainWindow.Answer(Of frmCalcFlow)(Async Sub(d)
+                                                                             Await MainWindow.Until(Function() d.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
+                                                                             Pick(d.cboPCodeIn, "FLOW")
+                                                                             Pick(d.cboCCodeIn, "<Null>")
+                                                                             Pick(d.cboPCodeOut, "Q7")
+                                                                             Pick(d.cboCCodeOut, "CALC")
+                                                                             Pick(d.cboNumDays, "7")
+                                                                             Pick(d.cboExtractFor, "Calendar")
+                                                                             Pick(d.cboExtractType, "Minima")
+                                                                             d.cboMissingValues.SelectedIndex = 0
+                                                                             Pick(d.cboTableName, "(Current Table)")
+                                                                             d.btnCalc.PerformClick()
+                                                                             Await MainWindow.Until(Function() d.dgAnnual.Rows.Count = 3)
+                                                                             MainWindow.AnswerMessage(DialogResult.OK)
+                                                                             d.btnCalc.PerformClick()
+                                                                         End Sub)
+                                       MainWindow.Click(f.mnuCalcFlow)
+                                       Await MainWindow.Until(Function() WRDB.Graph.modGraph.GraphForm IsNot Nothing AndAlso WRDB.Graph.modGraph.GraphForm.ActiveGraphTab(-1)?.GraphOptions.NoteText.Contains("7Q10") = True)
+                                       Assert.Equal({(#2001-07-04#, 20.0), (#2002-08-04#, 30.0), (#2003-09-04#, 40.0)}, Results("PCode='Q7'").ToArray)
+                                       Dim Note As String = WRDB.Graph.modGraph.GraphForm.ActiveGraphTab(-1).GraphOptions.NoteText
+                                       Assert.Contains("Computed 7Q10 = 17.18", Note)
+                                       WRDB.Graph.modGraph.GraphForm.Close()
+                                   End Function, 120)
+    End Sub
+
+End Class

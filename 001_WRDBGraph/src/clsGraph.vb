@@ -120,7 +120,11 @@ Public Class clsGraph
         End Try
     End Function
 
-    ''' <summary>Adds a probability series with a fitted distribution line; Title is shown as the graph note.</summary>
+    ''' <summary>
+    ''' Adds a probability series with a fitted distribution line; Title is shown as the graph note,
+    ''' followed by the fitted value at plotting probability 0.9 (the 10-year extreme of an annual
+    ''' series, the "Q10" the title of a low-flow analysis ends with).
+    ''' </summary>
     Public Async Function AddSeries(Station As String, PCode As String, ProbOption As enumProbOption, ProbFit As enumProbFit, Title As String) As Task(Of Boolean)
         If Not Await AddOne(_Table, Station, PCode) Then Return False
         Dim s As clsSeries = Tab.Series.Last
@@ -131,8 +135,14 @@ Public Class clsGraph
         Dim fit As New LineItem(s.Label, New PointPairList, Color.Red, SymbolType.None, 1)
         Dim notes As String = ""
         frmSeries.ComputeProbFit(ProbFit, ProbOption, s.ZedCurve, fit, notes)
+        ' The same fit drawn at 0.9 only: the series' values placed at that probability.
+        Dim at10 As New LineItem("", New PointPairList, Color.Red, SymbolType.None, 1), fit10 As New LineItem("", New PointPairList, Color.Red, SymbolType.None, 1)
+        For i As Integer = 0 To s.ZedCurve.NPts - 1
+            at10.AddPoint(0.9, s.ZedCurve.Points(i).Y)
+        Next
+        frmSeries.ComputeProbFit(ProbFit, ProbOption, at10, fit10, "")
         Tab.AddSeries(s, fit, notes, False)
-        Tab.GraphOptions.NoteText = Title & notes
+        Tab.GraphOptions.NoteText = Title & If(fit10.NPts > 0, $"{fit10.Points(0).Y:N2}{vbNewLine}", "") & notes
         Refresh()
         Return True
     End Function

@@ -146,7 +146,7 @@ Partial Public MustInherit Class clsDB
                 ErrorMsg = String.Format("{0}: Unexpected field: {1}", TableName, s)
                 Return False
             Else
-                Dim drSch = Schema_Columns.Select($"Table_Name='{TableName}' AND (Column_Name='{s}' OR Column_Name='{RemoveBrackets(s)}')")
+                Dim drSch = Schema_Columns.Select($"Table_Name='{RemoveBrackets(TableName)}' AND (Column_Name='{s}' OR Column_Name='{RemoveBrackets(s)}')")
                 ' DataColumnCollection falls back to a case-insensitive match, so the upper-cased
                 ' name finds the template column. String lengths must match exactly.
                 If dtTemplate.Columns(RemoveBrackets(s)).DataType Is GetType(String) Then

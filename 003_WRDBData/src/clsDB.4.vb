@@ -24,7 +24,7 @@ Partial Public MustInherit Class clsDB
 
     Public Overridable Function IsColumnPrimaryKey(TableName As String, ColumnName As String) As Boolean
         If GetColumnList(TableName).Contains(ColumnName.ToUpper) Then
-            Return CBool(Schema_Columns.Select(String.Format("Table_Name='{0}' AND Column_Name='{1}'", TableName, ColumnName)).First()("Primary_Key"))
+            Return CBool(Schema_Columns.Select(String.Format("Table_Name='{0}' AND Column_Name='{1}'", RemoveBrackets(TableName), ColumnName)).First()("Primary_Key"))
         End If
 
         Return False

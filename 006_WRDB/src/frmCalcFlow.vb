@@ -474,7 +474,8 @@ Public Class frmCalcFlow
 
                     For Each dgv As DGVEditor In {dgvDaily, dgvDeleted, dgvMissing, dgvAnnual, dgvPlotting}
                         dgv.RenumberRows()
-                        dgv.DataGridView.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders)
+                        ' Mono sizes the row headers of an empty grid below its minimum width and throws.
+                        If dgv.DataGridView.RowCount > 0 Then dgv.DataGridView.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders)
                     Next
                     Await WRDBTable.CloseAsync(clsWRDBTable.enumEndTransaction.Commit, True, TokenSource.Token)
                     With Me

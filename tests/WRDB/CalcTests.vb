@@ -27,6 +27,7 @@ Public Class CalcTests
             End Using
             .UpdateTrackingRecord("Data", .GetRecordCount("Data", ""), True, Integer.MinValue)
         End With
+        ApplicationSettings.SetKey(modSettings.enumKey.PriorSelectSQL, "")     ' nothing selected yet in this new project
         Assert.True(Await f.OpenDataTableAsync("Data", f.prog))
     End Function
 
@@ -131,7 +132,8 @@ Public Class CalcTests
     <Fact>
     Public Sub LowFlow_FromTheCalcMenu_AppendsThe7DayAnnualMinima_AndGraphsThe7Q10()
         Dim Rows As New List(Of (Sta As String, Dt As String, PCode As String, Result As Double))
-        For d = #2001-01-01# To #2003-12-31#
+        For i = 0 To (#2003-12-31# - #2001-01-01#).Days
+            Dim d = #2001-01-01#.AddDays(i)
             Dim Dip = d.Month = d.Year - 1994 AndAlso d.Day <= 10    ' July 2001, August 2002, September 2003
             Rows.Add(("ST1", d.ToString("yyyy-MM-dd"), "FLOW", If(Dip, 20 + 10 * (d.Year - 2001), 100)))
         Next

@@ -108,9 +108,11 @@ Partial Public Class frmMain
 
     Private Async Sub mnuGISOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGISOpen.DropDownItemClicked
         If e.ClickedItem.Text = "" Then Exit Sub
+        ' A recent-list item shows a numbered, shortened path; its Tag holds the file.
+        Dim GisFile As String = CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text))
         Await CheckGisData(prog)
-        Extensions_Forms.ShowEx(New Gis.frmGIS(e.ClickedItem.Text), Me)
-        mruMenuGIS.AddFile(e.ClickedItem.Text)
+        Extensions_Forms.ShowEx(New Gis.frmGIS(GisFile), Me)
+        mruMenuGIS.AddFile(GisFile)
     End Sub
 
     ''' <summary>Shows what the user can do next with the project just opened.</summary>

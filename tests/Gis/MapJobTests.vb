@@ -43,29 +43,6 @@ Public Class MapJobTests
         Return MainWindow.OpenForm(Of frmGIS)()
     End Function
 
-    Private Shared Function LayerNames(gis As frmGIS) As List(Of String)
-        Return gis.GISMap.Layers.Select(Function(l) l.LegendText).ToList
-    End Function
-
-    <Fact>
-    Public Sub EmptyMap_And_StationsMap_OpenTheMapWindow()
-        SetGisRepository()
-        MainWindow.Run("MapStations", Async Function(f As frmMain)
-                                          AddStationsAndData()
-                                          MainWindow.Click(f.mnuGISEmpty)
-                                          Dim gis = Await MapShown()
-                                          Assert.Empty(gis.GISMap.Layers)
-                                          gis.Close()
-                                          Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGIS)() Is Nothing, 20)
-
-                                          MainWindow.Click(f.mnuGISStations)
-                                          gis = Await MapShown()
-                                          Dim lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
-                                          Assert.Equal(3, lyr.DataSet.Features.Count)
-                                          gis.Close()
-                                      End Function)
-    End Sub
-
     ''' <summary>Opens Working table W1 (File > Open Working) and selects all its records (Select > All), as a user does before mapping data.</summary>
     Friend Shared Async Function OpenAndSelectAll(f As frmMain) As Task
         MainWindow.Answer(Of frmOpen)(Sub(d)
@@ -78,19 +55,61 @@ Public Class MapJobTests
         Await MainWindow.Until(Function() CInt(clsApplicationSettings.GetKey(modSettings.enumKey.ActiveTableSelectCount, "0")) = 3, 20)
     End Function
 
+    ''' <summary>Closes the map window and waits until it is gone.</summary>
+    Private Shared Async Function CloseMap(gis As frmGIS) As Task
+        gis.Close()
+        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGIS)() Is Nothing, 20)
+    End Function
+
+    ''' <summary>
+    ''' The map jobs one after another in one run of the main window: Maps > Empty Map, Maps > Show Stations, File > Display
+    ''' Tools > Animate Data Files, Maps > Open Map > (recent map), and Maps > Points on the selected data.
+    ''' </summary>
     <Fact>
-    Public Sub MapOfSelectedData_ShowsThePointsOfTheStationsWithData()
+    Public Sub MapJobs_OpenTheMapWindowWithTheirLayers()
         SetGisRepository()
-        MainWindow.Run("MapData", Async Function(f As frmMain)
+        Dim Dir = MapTests.TempDir()
+        Dim Shp = MapTests.WriteSquares(Dir)
+        Dim GisFile = Path.Combine(Dir, "Squares.gis")
+        File.WriteAllLines(GisFile, {"[Settings]", "NumLayers=1", "", "[Layer_0]", "LegendText=Squares", "Visible=True", $"ShapeFile={Shp}", "ShapeFileRelative=squares.shp"})
+        MainWindow.Run("MapJobs", Async Function(f As frmMain)
                                       AddStationsAndData()
+
+                                      MainWindow.Click(f.mnuGISEmpty)
+                                      Dim gis = Await MapShown()
+                                      Assert.Empty(gis.GISMap.Layers)
+                                      Await CloseMap(gis)
+
+                                      ' all stations with coordinates
+                                      MainWindow.Click(f.mnuGISStations)
+                                      gis = Await MapShown()
+                                      Dim lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
+                                      Assert.Equal(3, lyr.DataSet.Features.Count)
+                                      Await CloseMap(gis)
+
+                                      MainWindow.Click(f.mnuFileGISAnimate)
+                                      gis = Await MapShown()
+                                      Assert.Equal(frmGIS.enumMode.Animate, gis.Mode)
+                                      Assert.True(gis.tbDataTable.Available)
+                                      Await CloseMap(gis)
+
+                                      ' a map on the recent list
+                                      f.mruMenuGIS.AddFile(GisFile)
+                                      MainWindow.Click(f.mnuGISOpen.DropDownItems.Cast(Of ToolStripItem).First(Function(i) GisFile.Equals(i.Tag)))
+                                      gis = Await MapShown()
+                                      lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "Squares"), FeatureLayer)
+                                      Assert.Equal(3, lyr.DataSet.Features.Count)
+                                      Await CloseMap(gis)
+
+                                      ' the selected data as points: the stations that have data
                                       Await OpenAndSelectAll(f)
                                       MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())   ' Confirm Selection: continue
                                       MainWindow.Click(f.mnuGISPnts)
-                                      Dim gis = Await MapShown()
-                                      Dim lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
+                                      gis = Await MapShown()
+                                      lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
                                       Assert.Equal({"S1", "S2"}, lyr.DataSet.Features.Select(Function(x) CStr(x.DataRow("Station_ID"))).OrderBy(Function(x) x))
-                                      gis.Close()
-                                  End Function)
+                                      Await CloseMap(gis)
+                                  End Function, 120)
     End Sub
 
 End Class

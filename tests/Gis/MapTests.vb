@@ -84,14 +84,14 @@ Public Class MapTests
         Return m.Invoke(gis, args)
     End Function
 
-    Private Shared Function TempDir() As String
+    Friend Shared Function TempDir() As String
         Dim d = Path.Combine(Path.GetTempPath, "wrdbgis_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(d)
         Return d
     End Function
 
     ''' <summary>Three 1 x 1 squares with IDs A, B, C at x = 0, 2 and 4.</summary>
-    Private Shared Function WriteSquares(dir As String) As String
+    Friend Shared Function WriteSquares(dir As String) As String
         Dim fs As New PolygonShapefile
         fs.DataTable.Columns.Add("ID", GetType(String))
         Dim gf = NetTopologySuite.NtsGeometryServices.Instance.CreateGeometryFactory

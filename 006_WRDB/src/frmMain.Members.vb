@@ -213,7 +213,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' The query of a menu selection: every record of the active table (SelectActiveCreate) or of all
-    ''' open Working and Master tables (SelectAllCreate), with an optional WHERE clause.
+    ''' open Working and Master tables (SelectAllCreate), with the clause that follows "FROM table Dta"
+    ''' (" WHERE ...", or joins and a WHERE clause, as the query forms build it).
     ''' </summary>
     Friend Function SelectBuildQuery(SelectOption As clsApplicationSettings.enumSelectOption, WhereClause As String) As String
         Dim Tables As New List(Of String)
@@ -224,7 +225,7 @@ Partial Public Class frmMain
             Next
         End If
         If Tables.Count = 0 AndAlso ActiveTableName() <> "" Then Tables.Add(ActiveTableName)
-        Dim Where As String = If(String.IsNullOrWhiteSpace(WhereClause), "", $" WHERE {WhereClause}")
+        Dim Where As String = If(String.IsNullOrWhiteSpace(WhereClause), "", " " & WhereClause.Trim)
         Return String.Join(" UNION ", From t In Tables Select $"SELECT {Project.DataFields("")} FROM {Project.FullTableName(t)} Dta{Where}")
     End Function
 
@@ -573,6 +574,19 @@ Partial Public Class frmMain
                                                               $"MIN(Dta.Result) AS Min_Result, AVG(Dta.Result) AS Avg_Result, MAX(Dta.Result) AS Max_Result FROM {Sel} Dta GROUP BY {g} ORDER BY {g}", cts.Token)
                 End If
 
+                ' SQLite leaves computed columns (MIN of a date...) untyped: they take the type of their values, as the report table is saved typed
+                If dt.Columns.Cast(Of DataColumn).Any(Function(c) c.DataType Is GetType(Object)) Then
+                    Dim Typed As DataTable = dt.Clone
+                    For Each c As DataColumn In Typed.Columns
+                        If c.DataType IsNot GetType(Object) Then Continue For
+                        Dim v As Object = dt.Rows.Cast(Of DataRow).Select(Function(r) r(c.Ordinal)).FirstOrDefault(Function(o) Not IsDBNull(o))
+                        c.DataType = If(v Is Nothing, GetType(String), If(TypeOf v Is String AndAlso IsDate(v), GetType(Date), v.GetType))
+                    Next
+                    For Each r As DataRow In dt.Rows
+                        Typed.ImportRow(r)
+                    Next
+                    dt = Typed
+                End If
                 prog.Report(New clsProgress("Saving report data..."))
                 If Not Await Project.DB.SaveTableAsync(clsProject.RptData, dt, prog, cts.Token) Then Return False
                 prog.Report(Nothing)

@@ -50,6 +50,14 @@ Public Class frmJournal
     Public Shared Sub AddJournalEntry(Project As clsProject, TableName As String, EntryType As enumJournalEntry, Optional RecordCount As Integer = 0,
                                       Optional Description As String = "", Optional Source As String = "", Optional UserInit As String = "",
                                       Optional TimeStamp As Date = Nothing, Optional Silent As Boolean = False)
+        ' a miscellaneous entry is the user's own note (Add Journal Entry...): its description is asked here
+        If EntryType = enumJournalEntry.Misc AndAlso Description = "" AndAlso Not Silent Then
+            Using frm As New frmJournal
+                frm.txtDescription.Text = JournalDescription
+                If frm.ShowDialog() <> DialogResult.OK OrElse frm.txtDescription.Text.Trim = "" Then Exit Sub
+                Description = frm.txtDescription.Text.Trim
+            End Using
+        End If
         Try
             Dim db As clsDB = Project.DB
             Dim Values As New Dictionary(Of String, Object) From {

@@ -10,8 +10,9 @@ Partial Public Class frmBrowser
     ''' </summary>
     Public Sub New(TableName As String, TableType As clsProject.enumTableTypes, SelectedProject As clsProject, prog As IProgress(Of clsProgress), SQL As String)
         Me.New()
-        MyTableName = TableName
-        MyTableFile = TableName
+        ' the selected-data browser (Select | Display Selected Data) is opened with no table name: it shows the selected data
+        MyTableName = If(TableName = "" AndAlso TableType = clsProject.enumTableTypes.Selected, clsProject.SelectedData, TableName)
+        MyTableFile = MyTableName
         MyTableType = TableType
         MyProject = SelectedProject
         Me.Prog = prog
@@ -146,7 +147,8 @@ Partial Public Class frmBrowser
     End Sub
 
     Private Sub frmBrowser_Activated(sender As Object, e As EventArgs) Handles Me.Activated
-        ActiveBrowser = Me
+        ' the selected-data browser views the active table's selection: the active table stays the one selected from
+        If MyTableType <> clsProject.enumTableTypes.Selected Then ActiveBrowser = Me
         MainForm?.EnableBrowserMenus()
     End Sub
 

@@ -184,7 +184,7 @@ Partial Public Class frmMain
                     If TypeOf kvp.Value Is frmBrowser Then
                         Dim Browser As frmBrowser = kvp.Value
 
-                        If Browser.TableType = enumTableTypes.Working Then
+                        If Browser.TableType = enumTableTypes.Selected Then
                             RecordCount = Await Browser.GetRecordCountAsync()
                             Exit For
                         End If
@@ -203,7 +203,7 @@ Partial Public Class frmMain
             Else
                 Dim ExtraText As String = ""
 
-                If Project.GetTableType(TableName) = enumTableTypes.Working Then
+                If Project.GetTableType(TableName) = enumTableTypes.Selected Then
                     MessageBox.Show($"The previous query selected a total of {RecordCount:N0} record(s).{ExtraText}".ToFmt(), "Display Record Count", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show($"The current browser's table ({TableName}) contains a total of {RecordCount:N0} record(s).{ExtraText}".ToFmt(), "Display Record Count", MessageBoxButtons.OK, MessageBoxIcon.Information)

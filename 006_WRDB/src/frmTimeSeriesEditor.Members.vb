@@ -137,11 +137,15 @@ Partial Public Class frmTimeSeriesEditor
         Next
         RefreshGraph()
         RefreshNumSelected()
+        ' Update follows Apply's preview (a pending Update makes an action change reset the selection)
+        btnUpdate.Enabled = False
     End Sub
 
     Private Sub txtOutlier_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtOutlierMin.KeyPress, txtOutlierMax.KeyPress
         If Not (Char.IsDigit(e.KeyChar) OrElse Char.IsControl(e.KeyChar) OrElse "-eE".Contains(e.KeyChar) OrElse
                 e.KeyChar = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) Then e.Handled = True
+        ' Enter selects the outliers of the limits typed
+        If e.KeyChar = vbCr AndAlso PendingAction = enumAction.DeleteOutliers Then RefreshOutliers() : e.Handled = True
     End Sub
 
     ''' <summary>The number of points the previewed action changes, deletes or adds.</summary>
@@ -430,10 +434,10 @@ Partial Public Class frmTimeSeriesEditor
                         Next
                     End If
                 End If
-                Await tbl.CloseAsync()
+                Await tbl.CloseAsync(clsWRDBTable.enumEndTransaction.Commit)
                 frmJournal.AddJournalEntry(Project, TableName, frmJournal.enumJournalEntry.Edit, NumChanged, $"Time Series Editor: {cboAction.Text} ({cboMonStationID.Text}, {cboMonPCode.Text})", "", "", Nothing, False)
             End Using
-            Await RefreshAllFormsAsync(Nothing)
+            Await RefreshAllFormsAsync(MainForm.prog)
             btnReset.PerformClick()
             Await GetMonDataAsync()
             RefreshGraph()

@@ -4,12 +4,15 @@ Imports Xunit
 ' The browser grid and the Edit menu's browser jobs (wrdb-jobs.md A.3, 17-49), run from the main window.
 Public Class BrowserTests
 
-    ''' <summary>A project with its support tables and a Working table W1 holding rows (Station, PCode, Date, Result).</summary>
+    ''' <summary>A project with its support tables and a Working table W1 holding rows (Station, PCode, Date, Result) of the user.</summary>
     Friend Shared Sub MakeWorking(ParamArray Rows() As (Sta As String, PCode As String, D As Date, Result As Double))
         Project.CreateAllSupportTables()
+        For Each t In {clsProject.enumTableTypes.Criteria, clsProject.enumTableTypes.Journal, clsProject.enumTableTypes.Tracking}
+            Project.CreateTable(t, "")
+        Next
         Project.CreateTable(clsProject.enumTableTypes.Working, "W1")
         For Each r In Rows
-            Project.DB.ExecuteNonQuery($"INSERT INTO W1 (Station_ID, PCode, Date_Time, Result) VALUES ('{r.Sta}','{r.PCode}','{r.D:yyyy-MM-dd HH:mm:ss}',{r.Result})")
+            Project.DB.ExecuteNonQuery($"INSERT INTO W1 (Station_ID, PCode, Date_Time, Result, Owner) VALUES ('{r.Sta}','{r.PCode}','{r.D:yyyy-MM-dd HH:mm:ss}',{r.Result},'{ApplicationSettings.UserName}')")
         Next
     End Sub
 
@@ -36,7 +39,7 @@ Public Class BrowserTests
                                  End Function)
     End Sub
 
-    Private Shared Function Count(Optional Where As String = "", Optional Table As String = "W1") As Integer
+    Friend Shared Function Count(Optional Where As String = "", Optional Table As String = "W1") As Integer
         Return CInt(Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {Table}{If(Where = "", "", " WHERE " & Where)}"))
     End Function
 
@@ -126,7 +129,7 @@ Public Class BrowserTests
                                      Await MainWindow.Until(Function() b.dgBrowser.RowCount = 2, 20)
                                      Assert.Equal(1, Count("Station_ID='S2' AND Result=8.5"))
                                      MainWindow.Click(f.mnuEditCount)
-                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("2")), 20)
+                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("(W1) contains a total of 2 record")), 20)
                                  End Function)
     End Sub
 

@@ -120,7 +120,10 @@ Public NotInheritable Class MainWindow
 
     ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes and error forms are recorded (unanswered ones closed).</summary>
     Private Shared Sub AnswerDialogs()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        Dim Forms = Application.OpenForms.Cast(Of Form).ToList
+        ' a dialog is answered once no message box or note (shown by its Load, say) is open above it
+        Dim MessageUp = Forms.Any(Function(x) x.Visible AndAlso (x.GetType.Name = "MessageBoxForm" OrElse TypeOf x Is WRDB.Controls.frmInfoMsg))
+        For Each f As Form In Forms
             If Not f.Visible OrElse Answered.Contains(f) Then Continue For
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
@@ -129,6 +132,7 @@ Public NotInheritable Class MainWindow
             If IsInfo Then Messages.Add("InfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
+            If MessageUp AndAlso Not (IsMessage OrElse IsError OrElse IsInfo) Then Continue For
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
             SyncLock Answers
                 a = Answers.FirstOrDefault(Function(x) x.Match(f))

@@ -1,0 +1,125 @@
+Imports WRDB.Data
+Imports Xunit
+
+' The Edit menu's record jobs on the active Working table (wrdb-jobs.md A.3, 39-49), run from the main window.
+Public Class EditRecordsTests
+
+    Private Shared Function Count(Where As String, Optional Table As String = "W1") As Integer
+        Return BrowserTests.Count(Where, Table)
+    End Function
+
+    Private Shared Sub SetCell(d As frmChangeRecords, Field As String, Column As String, Value As String)
+        Dim dt = DirectCast(d.dgv.DataSource, DataTable)
+        dt.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Field_Name")).Equals(Field, StringComparison.OrdinalIgnoreCase))(Column) = Value
+    End Sub
+
+    ''' <summary>Change Selected Records and Delete Selected Records, with criteria entered in frmChangeRecords (jobs 39, 41).</summary>
+    <Fact>
+    Public Sub ChangeAndDelete_TouchOnlyTheRecordsOfTheCriteria()
+        MainWindow.Run("Change", Async Function(f As frmMain)
+                                     BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5), ("S3", "P1", #2020-01-03#, 3.5))
+                                     Dim b = Await BrowserTests.OpenW1(f)
+                                     ' the dialog is modal: its answer applies the criteria, waits for the records, then closes it
+                                     MainWindow.Answer(Of frmChangeRecords)(Sub(d) d.BeginInvoke(Async Sub()
+                                                                                                     d.optNewSelection.Checked = True
+                                                                                                     SetCell(d, "PCode", "Where", "= 'P1'")
+                                                                                                     SetCell(d, "Result", "New_Value", "Result * 10")
+                                                                                                     MainWindow.AnswerMessage(DialogResult.Yes)
+                                                                                                     d.btnOK.PerformClick()
+                                                                                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("2 records were changed")), 20)
+                                                                                                     d.Close()
+                                                                                                 End Sub))
+                                     MainWindow.Click(f.mnuEditChange)
+                                     Assert.Equal(1, Count("Result = 35"))
+                                     Assert.Equal(1, Count("Result = 15"))
+                                     Assert.Equal(1, Count("Result = 2.5"))
+                                     MainWindow.Answer(Of frmChangeRecords)(Sub(d) d.BeginInvoke(Async Sub()
+                                                                                                     d.optNewSelection.Checked = True
+                                                                                                     SetCell(d, "Station_ID", "Where", "= 'S2'")
+                                                                                                     MainWindow.AnswerMessage(DialogResult.Yes)
+                                                                                                     d.btnOK.PerformClick()
+                                                                                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("1 records were deleted")), 20)
+                                                                                                     d.Close()
+                                                                                                 End Sub))
+                                     MainWindow.Click(f.mnuEditDelete)
+                                     Assert.Equal(0, Count("Station_ID = 'S2'"))
+                                     Assert.Equal(2, Count("1=1"))
+                                     Await MainWindow.Until(Function() b.dgBrowser.RowCount = 2, 20)
+                                 End Function)
+    End Sub
+
+    ''' <summary>Convert Records through a conversion group, Search in Tables, Check Tables, Edit Table Info and Add Journal Entry (jobs 42, 44-47).</summary>
+    <Fact>
+    Public Sub ConvertSearchCheckInfoJournal_RunOnTheActiveTable()
+        MainWindow.Run("Convert", Async Function(f As frmMain)
+                                      BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "p1", #2020-01-02#, 2.5), ("S3", "P2", #2020-01-03#, 3.5))
+                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.ConvGrp)} (ConvGroup, ConvFrom, ConvTo) VALUES ('G1','P1','PX')")
+                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID) VALUES ('S1')")
+                                      Dim b = Await BrowserTests.OpenW1(f)
+                                      ' Convert Records: PCode through G1 (matched without regard to case)
+                                      MainWindow.Answer(Of frmConvertRecords)(Sub(d)
+                                                                                  Dim cbo = d.Controls.OfType(Of ComboBox).ToList
+                                                                                  cbo(1).SelectedItem = cbo(1).Items.Cast(Of String).First(Function(x) x.Equals("PCode", StringComparison.OrdinalIgnoreCase))
+                                                                                  cbo(0).SelectedItem = "G1"
+                                                                                  d.BeginInvoke(Sub() d.AcceptButton.PerformClick())
+                                                                              End Sub)
+                                      MainWindow.Click(f.mnuEditConvert)
+                                      Await MainWindow.Until(Function() Count("PCode = 'PX'") = 2, 20)
+                                      Assert.Equal(1, Count("PCode = 'P2'"))
+                                      ' Search in Tables
+                                      MainWindow.Click(f.mnuEditSearch)
+                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSearchTables)() IsNot Nothing, 20)
+                                      Dim srch = MainWindow.OpenForm(Of frmSearchTables)()
+                                      Dim boxes = srch.Controls.OfType(Of TextBox).ToList
+                                      boxes(0).Text = "PX" : boxes(1).Text = ""
+                                      srch.AcceptButton.PerformClick()
+                                      Dim lst = srch.Controls.OfType(Of ListBox).First
+                                      Await MainWindow.Until(Function() lst.Items.Count > 0, 20)
+                                      Assert.Equal("W1: 2 records", lst.Items(0).ToString)
+                                      srch.Close()
+                                      ' Check Tables: stations S2 and S3 are missing from the Stations table
+                                      MainWindow.Click(f.mnuEditCheck)
+                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmCheckTables)() IsNot Nothing, 20)
+                                      Dim chk = MainWindow.OpenForm(Of frmCheckTables)()
+                                      chk.btnCheck.PerformClick()
+                                      Await MainWindow.Until(Function() chk.dgResults.Visible, 20)
+                                      Dim Missing = chk.dgResults.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(2).Value).Equals("Station_ID", StringComparison.OrdinalIgnoreCase)).Select(Function(r) CStr(r.Cells(3).Value)).OrderBy(Function(x) x).ToList
+                                      Assert.Equal({"S2", "S3"}, Missing)
+                                      chk.Close()
+                                      ' Edit Table Info
+                                      MainWindow.Answer(Of frmTracking)(Sub(d)
+                                                                            d.txtDescription.Text = "Lake stations"
+                                                                            d.BeginInvoke(Sub() d.btnOK.PerformClick())
+                                                                        End Sub)
+                                      MainWindow.Click(f.mnuEditInfo)
+                                      Await MainWindow.Until(Function() CStr(Project.DB.ExecuteScalar($"SELECT Description FROM {Project.FullTableName(clsProject.enumTableTypes.Tracking)} WHERE Temp_DB_Name='W1'")) = "Lake stations", 20)
+                                      ' Add Journal Entry: the user's note
+                                      MainWindow.Answer(Of WRDB.Tasks.frmJournal)(Sub(d)
+                                                                           d.txtDescription.Text = "Checked by hand"
+                                                                           d.DialogResult = DialogResult.OK
+                                                                       End Sub)
+                                      MainWindow.Click(f.mnuEditJournal)
+                                      Await MainWindow.Until(Function() Count("Description = 'Checked by hand' AND Entry_Type = 'Misc' AND Table_Name = 'W1'", Project.FullTableName(clsProject.enumTableTypes.Journal)) = 1, 20)
+                                  End Function)
+    End Sub
+
+    ''' <summary>Validate Records then Transfer to Master Table (jobs 48, 49); tbEditValidate reaches the same routine.</summary>
+    <Fact>
+    Public Sub ValidateThenTransfer_CopiesTheValidatedRecordsToMaster()
+        MainWindow.Run("Validate", Async Function(f As frmMain)
+                                       BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5))
+                                       Project.CreateTable(clsProject.enumTableTypes.Master, "M1")
+                                       Project.MasterTableList.Add("M1") : Project.MasterTableName = "M1"
+                                       Dim b = Await BrowserTests.OpenW1(f)
+                                       MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       MainWindow.Click(f.tbEditValidate)
+                                       Await MainWindow.Until(Function() Count("Validated = 1") = 2, 20)
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       MainWindow.Click(f.mnuEditTransfer)
+                                       Await MainWindow.Until(Function() Count("1=1", "M1") = 2, 20)
+                                       Assert.Equal(1, Count("Station_ID = 'S2' AND Result = 2.5", "M1"))
+                                   End Function)
+    End Sub
+
+End Class

@@ -1,0 +1,52 @@
+Imports WRDB.Data
+Imports Xunit
+
+' Edit > Edit as Time Series (job 43): frmTimeSeriesEditor on the selected records of a Working table.
+Public Class TimeSeriesEditorTests
+
+    Private Shared Function Count(Where As String) As Integer
+        Return CInt(Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM W1 WHERE {Where}"))
+    End Function
+
+    ''' <summary>An hourly series with one outlier (100 at 05:00) and a three-hour gap (10:00 to 13:00): Delete Outliers removes it, Interpolate Missing Values fills the gap on the line.</summary>
+    <Fact>
+    Public Sub TimeSeriesEditor_DeletesAnOutlierAndInterpolatesAGap()
+        MainWindow.Run("TSEdit", Async Function(f As frmMain)
+                                     Dim Rows As New List(Of (String, String, Date, Double))
+                                     For h = 0 To 15
+                                         If h >= 11 AndAlso h <= 12 Then Continue For
+                                         Rows.Add(("S1", "P1", #2020-01-01#.AddHours(h), If(h = 5, 100, h)))
+                                     Next
+                                     BrowserTests.MakeWorking(Rows.ToArray)
+                                     Await BrowserTests.OpenW1(f)
+                                     MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                     MainWindow.Click(f.mnuEditTimeSeries)
+                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmTimeSeriesEditor)() IsNot Nothing, 20)
+                                     Dim ts = MainWindow.OpenForm(Of frmTimeSeriesEditor)()
+                                     Await MainWindow.Until(Function() ts.cboMonPCode.Text = "P1" AndAlso Not ts.lblRefreshing.Visible, 20)
+                                     ' Delete Outliers between 0 and 50, permanently
+                                     ts.txtOutlierMin.Text = "0" : ts.txtOutlierMax.Text = "50"
+                                     ts.cboAction.SelectedIndex = 1
+                                     ts.chkPermanentlyDeleteAdjust.Checked = True
+                                     ts.btnApply.PerformClick()
+                                     Await MainWindow.Until(Function() ts.lblNumSelected.Text.EndsWith("Adjusted") AndAlso ts.btnUpdate.Enabled, 20)
+                                     ts.btnUpdate.PerformClick()
+                                     Await MainWindow.Until(Function() Count("Result=100") = 0 AndAlso Not ts.btnUpdate.Enabled, 20)
+                                     Assert.Equal(13, Count("1=1"))
+                                     ' Interpolate Missing Values over gaps longer than 1 hour
+                                     ts.cboAction.SelectedIndex = 5
+                                     Assert.Equal("1", ts.txtOutlierMin.Text)
+                                     MainWindow.Click(ts.tbSelectAll)
+                                     ts.btnApply.PerformClick()
+                                     Await MainWindow.Until(Function() ts.lblNumSelected.Text.EndsWith("Adjusted") AndAlso ts.btnUpdate.Enabled, 20)
+                                     ts.btnUpdate.PerformClick()
+                                     ' 05:00 (deleted) is filled too: from 4 to 6, and 11:00, 12:00 from 10 to 13
+                                     Await MainWindow.Until(Function() Count("1=1") = 16, 20)
+                                     Assert.Equal(1, Count("Result=5"))
+                                     Assert.Equal(1, Count("Result=11"))
+                                     Assert.Equal(1, Count("Result=12"))
+                                     ts.Close()
+                                 End Function)
+    End Sub
+
+End Class

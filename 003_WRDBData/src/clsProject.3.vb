@@ -301,8 +301,8 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
       If GetTableType(TableName) = enumTableTypes.Working Then GetTableListAll.Add(TableName)
     Next
     ' Working tables come first, then the others grouped in type order from Master to
-    ' Validation.
-    For t As enumTableTypes = enumTableTypes.Master To enumTableTypes.Validation
+    ' Tracking.
+    For t As enumTableTypes = enumTableTypes.Master To enumTableTypes.Tracking
       For Each TableName As String In DB.GetTableViewList
         If GetTableType(TableName) = t And Not GetTableListAll.Contains(TableName) Then GetTableListAll.Add(TableName)
       Next
@@ -365,7 +365,7 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
       If _TableName.StartsWith(DataPrefix, StringComparison.OrdinalIgnoreCase) Then Return enumTableTypes.HiddenData
       If _TableName.Equals(TableName(enumTableTypes.Settings), StringComparison.OrdinalIgnoreCase) Then Return enumTableTypes.Settings
     End If
-    For t As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Validation
+    For t As enumTableTypes = enumTableTypes.Stations To enumTableTypes.Tracking
       If _TableName.Equals(TableName(t), StringComparison.OrdinalIgnoreCase) Then Return t
       If _TableName.Equals(clsProject.TempPrefix & TableName(t), StringComparison.OrdinalIgnoreCase) Then Return t
     Next

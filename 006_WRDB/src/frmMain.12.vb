@@ -27,7 +27,7 @@ Partial Public Class frmMain
                 $"SELECT 
     COUNT(*) 
 FROM 
-    {Project.FullTableName(clsProject.enumTableTypes.Working)} Dta 
+    {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta 
 LEFT OUTER JOIN PCodes ON Dta.PCode=PCodes.PCode
 WHERE 
     {WhereClause} 
@@ -62,7 +62,7 @@ WHERE
             Dim SQLCriteria As String =
                 $"SELECT Dta.Station_ID,Dta.PCode,Dta.Date_Time,Dta.RCode,Dta.Result 
 FROM
-    {Project.FullTableName(clsProject.enumTableTypes.Working)} Dta
+    {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta
 WHERE
     {WhereClause}"
 

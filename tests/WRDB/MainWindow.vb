@@ -12,6 +12,7 @@ Public NotInheritable Class MainWindow
 
     Private Shared ReadOnly Answers As New List(Of (Match As Func(Of Form, Boolean), Act As Action(Of Form)))
     Private Shared ReadOnly Answered As New HashSet(Of Form)
+    Private Shared ReadOnly Seen As New HashSet(Of Form)
 
     ''' <summary>The messages (MessageBox and frmError texts) that the program showed during the run.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
@@ -30,6 +31,7 @@ Public NotInheritable Class MainWindow
         SyncLock Answers
             Answers.Clear()
             Answered.Clear()
+            Seen.Clear()
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
@@ -125,6 +127,8 @@ Public NotInheritable Class MainWindow
         Dim MessageUp = Forms.Any(Function(x) x.Visible AndAlso (x.GetType.Name = "MessageBoxForm" OrElse TypeOf x Is WRDB.Controls.frmInfoMsg))
         For Each f As Form In Forms
             If Not f.Visible OrElse Answered.Contains(f) Then Continue For
+            ' a form is answered from the tick after the one that first saw it shown (its modal loop has begun)
+            If Seen.Add(f) Then Continue For
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
             ' an information note (frmInfoMsg) is recorded and closed as a message box is

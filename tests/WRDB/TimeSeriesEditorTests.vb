@@ -20,6 +20,8 @@ Public Class TimeSeriesEditorTests
                                      BrowserTests.MakeWorking(Rows.ToArray)
                                      Await BrowserTests.OpenW1(f)
                                      MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                     ' (or, when an earlier selection of W1 is still current, its confirmation: continue)
+                                     MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) d.BeginInvoke(Sub() d.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).OfType(Of Button).First(Function(x) x.Text.StartsWith("Continue")).PerformClick()))
                                      MainWindow.Click(f.mnuEditTimeSeries)
                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmTimeSeriesEditor)() IsNot Nothing, 20)
                                      Dim ts = MainWindow.OpenForm(Of frmTimeSeriesEditor)()

@@ -10,9 +10,9 @@ Partial Public Class frmBrowser
     ''' </summary>
     Public Sub New(TableName As String, TableType As clsProject.enumTableTypes, SelectedProject As clsProject, prog As IProgress(Of clsProgress), SQL As String)
         Me.New()
-        ' The selected-records browser (no table name given) shows the selection's view.
+        ' the selected-data browser (Select | Display Selected Data) is opened with no table name: it shows the selected data
         MyTableName = If(TableName = "" AndAlso TableType = clsProject.enumTableTypes.Selected, clsProject.SelectedData, TableName)
-        MyTableFile = TableName
+        MyTableFile = MyTableName
         MyTableType = TableType
         MyProject = SelectedProject
         Me.Prog = prog
@@ -147,7 +147,7 @@ Partial Public Class frmBrowser
     End Sub
 
     Private Sub frmBrowser_Activated(sender As Object, e As EventArgs) Handles Me.Activated
-        ' The selected-records browser shows the selection of the active table; it never becomes that table.
+        ' the selected-data browser views the active table's selection: the active table stays the one selected from
         If MyTableType <> clsProject.enumTableTypes.Selected Then ActiveBrowser = Me
         MainForm?.EnableBrowserMenus()
     End Sub

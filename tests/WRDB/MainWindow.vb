@@ -12,6 +12,7 @@ Public NotInheritable Class MainWindow
 
     Private Shared ReadOnly Answers As New List(Of (Match As Func(Of Form, Boolean), Act As Action(Of Form)))
     Private Shared ReadOnly Answered As New HashSet(Of Form)
+    Private Shared ReadOnly Seen As New HashSet(Of Form)
 
     ''' <summary>The messages (MessageBox and frmError texts, frmInfoMsg captions) that the program showed during the run.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
@@ -31,6 +32,7 @@ Public NotInheritable Class MainWindow
         SyncLock Answers
             Answers.Clear()
             Answered.Clear()
+            Seen.Clear()
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
@@ -207,14 +209,20 @@ Public NotInheritable Class MainWindow
 
     ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes, error forms and info messages are recorded (unanswered ones closed; info messages with OK).</summary>
     Private Shared Sub AnswerDialogs()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        Dim Forms = Application.OpenForms.Cast(Of Form).ToList
+        ' a dialog is answered once no message box or note (shown by its Load, say) is open above it
+        Dim MessageUp = Forms.Any(Function(x) x.Visible AndAlso (x.GetType.Name = "MessageBoxForm" OrElse TypeOf x Is WRDB.Controls.frmInfoMsg))
+        For Each f As Form In Forms
             If Not f.Visible OrElse Not f.Enabled OrElse Answered.Contains(f) Then Continue For ' a form under a modal dialog waits for it to close
+            ' a form is answered from the tick after the one that first saw it shown (its modal loop has begun)
+            If Seen.Add(f) Then Continue For
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
             Dim IsInfo As Boolean = TypeOf f Is WRDB.Controls.frmInfoMsg
             If IsInfo Then Messages.Add("frmInfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
+            If MessageUp AndAlso Not (IsMessage OrElse IsError OrElse IsInfo) Then Continue For
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
             SyncLock Answers
                 a = Answers.FirstOrDefault(Function(x) x.Match(f))

@@ -37,6 +37,7 @@ Public NotInheritable Class MainWindow
         End SyncLock
         Dim err As Exception = Nothing
         Dim CrossThreadCheck As Boolean = Control.CheckForIllegalCrossThreadCalls     ' clsWRDB.ShowMainForm sets it: other tests' threads get it back
+        Dim OpenBefore = Application.OpenForms.Cast(Of Form).ToList
         Dim th As New Thread(
             Sub()
                 ' Mono's Windows Forms context posts to one control, made by the first thread that needed it (an
@@ -82,7 +83,7 @@ Public NotInheritable Class MainWindow
                 Finally
                     ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
                     ' and so do the answered dialogs that the program closed without disposing (Mono keeps their hidden X windows)
-                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Concat(Answered).Distinct.Where(Function(x) Not x.IsDisposed AndAlso Not x.InvokeRequired).ToList
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Except(OpenBefore).Concat(Answered).Distinct.Where(Function(x) Not x.IsDisposed AndAlso Not x.InvokeRequired).ToList
                         Left.Dispose()
                     Next
                     ' so do the other windows this thread made (menu drop-downs...): X events of a window whose thread has
@@ -204,7 +205,7 @@ Public NotInheritable Class MainWindow
 
     ''' <summary>The open form (child window or dialog) of type T, or Nothing.</summary>
     Public Shared Function OpenForm(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).FirstOrDefault
+        Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) Not x.InvokeRequired)    ' not one that another test left on its thread
     End Function
 
     ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes, error forms and info messages are recorded (unanswered ones closed; info messages with OK).</summary>

@@ -165,4 +165,39 @@ Public Class CalcTests
                                    End Function, 120)
     End Sub
 
+    ''' <summary>Calculate > New Data from the menu, one PCode and the equation # * 1.8 + 32: temperatures of 20 and 25 °C become 68 and 77 °F.</summary>
+    <Fact>
+    Public Sub NewData_FromTheCalcMenu_AppendsTheEquationOfEachValue()
+        MainWindow.Run("CalcNew", Async Function(f As frmMain)
+                                      Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "TEMP", 20), ("ST1", "2020-05-02 08:00", "TEMP", 25))
+                                      MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                      MainWindow.Answer(Of frmCalcNew)(Async Sub(d)
+                                                                           Await MainWindow.Until(Function() d.Enabled AndAlso d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
+                                                                           d.cboCalcType.SelectedIndex = 0
+                                                                           Pick(d.cboPCodeIn, "TEMP")
+                                                                           Pick(d.cboPCodeOut, "Q7")
+                                                                           Pick(d.cboCCodeOut, "CALC")
+                                                                           Pick(d.cboTableName, "(Current Table)")
+                                                                           d.txtEquation.Text = "# * 1.8 + 32"
+                                                                           MainWindow.AnswerMessage(DialogResult.OK)
+                                                                           d.btnCalc.PerformClick()
+                                                                       End Sub)
+                                      MainWindow.Click(f.mnuCalcNew)
+                                      Await MainWindow.Until(Function() Results("PCode='Q7'").Count = 2 AndAlso MainWindow.OpenForm(Of frmCalcNew)() Is Nothing)
+                                      Assert.Equal({(#2020-05-01 08:00#, 68.0), (#2020-05-02 08:00#, 77.0)}, Results("PCode='Q7'").ToArray)
+                                  End Function)
+    End Sub
+
+    ''' <summary>Calculate > BMWP builds its crosstab with SQL Server's PIVOT: on a SQLite project it says so and closes without adding records.</summary>
+    <Fact>
+    Public Sub BMWP_OnASQLiteProject_WarnsAndCloses()
+        MainWindow.Run("CalcBMWP", Async Function(f As frmMain)
+                                       Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "DO", 7))
+                                       MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                       MainWindow.Click(f.mnuCalcBMWP)
+                                       Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("only work with SQL Server")) AndAlso MainWindow.OpenForm(Of frmCalcBMWP)() Is Nothing)
+                                       Assert.Single(Results("1=1"))
+                                   End Function)
+    End Sub
+
 End Class

@@ -207,6 +207,8 @@ Partial Public Class frmMain
         If TableName = "" Then Return ""
         Dim PriorTable As String = ApplicationSettings.GetKey(modSettings.enumKey.Data_Fields_Name, "")
         If ApplicationSettings.GetKey(modSettings.enumKey.PriorSelectSQL, "") = "" OrElse PriorTable = "" Then Return $"No records have been selected from table {TableName} yet."
+        ' the settings outlive the project: a selection made in another project's database is none here
+        If Not Project.DB.ViewExists(clsProject.SelectedData) AndAlso Not Project.DB.TableExists(clsProject.SelectedData) Then Return $"No records have been selected from table {TableName} yet."
         If Not PriorTable.Equals(Project.FullTableName(TableName), StringComparison.OrdinalIgnoreCase) Then Return $"The selected records came from table {PriorTable}, not from the active table {TableName}."
         Return ""
     End Function

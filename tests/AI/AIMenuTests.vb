@@ -94,7 +94,7 @@ Public Class AIMenuTests
                 GetType(frmMain).GetMethod("mnuSaved_DropDownOpening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.mnuSelectSaved, EventArgs.Empty})
                 Dim item = f.mnuSelectSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "B1 temperature")
                 MainWindow.Click(item)
-                Await MainWindow.Until(Function() modWRDB.ActiveBrowser IsNot Nothing AndAlso modWRDB.ActiveBrowser.TableType = clsProject.enumTableTypes.Selected, 30)
+                Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected), 30)
                 Dim dt As New DataTable
                 Assert.True(modWRDB.Project.DB.CreateDataTable(dt, $"SELECT * FROM {clsProject.SelectedData}"))
                 Assert.Equal(1, dt.Rows.Count)
@@ -116,7 +116,7 @@ Public Class AIMenuTests
                 Assert.Equal("SELECT * FROM [Data1] WHERE Station_ID = 'B1' AND PCode = 'TEMP'", q.txtSQL.Text)
                 MainWindow.AnswerMessage(DialogResult.OK)
                 q.btnExecute.PerformClick()
-                Await MainWindow.Until(Function() modWRDB.ActiveBrowser IsNot Nothing AndAlso modWRDB.ActiveBrowser.TableType = clsProject.enumTableTypes.Selected, 30)
+                Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected), 30)
                 Dim dt As New DataTable
                 Assert.True(modWRDB.Project.DB.CreateDataTable(dt, $"SELECT * FROM {clsProject.SelectedData}"))
                 Assert.Equal(1, dt.Rows.Count)

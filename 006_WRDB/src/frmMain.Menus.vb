@@ -34,7 +34,7 @@ Partial Public Class frmMain
         Next
         For Each mnu As ToolStripItem In {mnuGraph, mnuGIS, mnuAI, mnuFilePrefs, mnuFileNewWorking, mnuFileOpenWorking, mnuFileOpenMaster,
                                           mnuFileOpenSupport, mnuFileOpenAlternate, mnuFileOpenExternal, mnuFileMgmt, mnuFileUser, mnuFileExplore,
-                                          mnuFileRecentTables}
+                                          mnuFileRecentTables, mnuFileLogin}
             mnu.Enabled = HasProject
         Next
         For Each item As ToolStripItem In tbMain.Items
@@ -102,15 +102,24 @@ Partial Public Class frmMain
     End Sub
 
     Private Async Sub mnuGraphOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGraphOpen.DropDownItemClicked
-        If e.ClickedItem.Text = "" Then Exit Sub
-        If Await ShowGraph(e.ClickedItem.Text) Then mruMenuGraph.AddFile(e.ClickedItem.Text)
+        ' The recent list's items show "&1 name" and keep the file name in their Tag.
+        Dim FileName As String = CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text))
+        If FileName = "" Then Exit Sub
+        If Await ShowGraph(FileName) Then mruMenuGraph.AddFile(FileName) : mruMenuGraph.SaveToRegistry()
+    End Sub
+
+    ''' <summary>The recent graph list is the graph window's too: it is read again as the Graphs menu opens.</summary>
+    Private Sub mnuGraph_DropDownOpening(sender As Object, e As EventArgs) Handles mnuGraph.DropDownOpening
+        mruMenuGraph?.LoadFromRegistry()
     End Sub
 
     Private Async Sub mnuGISOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGISOpen.DropDownItemClicked
         If e.ClickedItem.Text = "" Then Exit Sub
+        ' A recent-list item shows a numbered, shortened path; its Tag holds the file.
+        Dim GisFile As String = CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text))
         Await CheckGisData(prog)
-        Extensions_Forms.ShowEx(New Gis.frmGIS(e.ClickedItem.Text), Me)
-        mruMenuGIS.AddFile(e.ClickedItem.Text)
+        Extensions_Forms.ShowEx(New Gis.frmGIS(GisFile), Me)
+        mruMenuGIS.AddFile(GisFile)
     End Sub
 
     ''' <summary>Shows what the user can do next with the project just opened.</summary>

@@ -12,6 +12,7 @@ Public NotInheritable Class MainWindow
 
     Private Shared ReadOnly Answers As New List(Of (Match As Func(Of Form, Boolean), Act As Action(Of Form)))
     Private Shared ReadOnly Answered As New HashSet(Of Form)
+    Private Shared ReadOnly Seen As New HashSet(Of Form)
 
     ''' <summary>The messages (MessageBox and frmError texts, frmInfoMsg captions) that the program showed during the run.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
@@ -23,6 +24,7 @@ Public NotInheritable Class MainWindow
     ''' </summary>
     Public Shared Sub Run(ProjectName As String, body As Func(Of frmMain, Task), Optional Seconds As Integer = 60)
         ProjectTests.NewWorkspaceProject(ProjectName)
+        DesktopOpener()
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowStartup, "False")
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowGettingStarted, "False")
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowNewProject, "False")
@@ -30,6 +32,7 @@ Public NotInheritable Class MainWindow
         SyncLock Answers
             Answers.Clear()
             Answered.Clear()
+            Seen.Clear()
             Messages.Clear()
         End SyncLock
         Dim err As Exception = Nothing
@@ -47,10 +50,14 @@ Public NotInheritable Class MainWindow
                 InvokeControl.SetValue(Nothing, Marshal)
                 Dim ctx As New WindowsFormsSynchronizationContext
                 SynchronizationContext.SetSynchronizationContext(ctx)
-                Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub() AnswerDialogs()
-                tmr.Start()
                 Dim started As Boolean = False
+                Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         AnswerDialogs()
+                                         ' a handler pumping its own DoEvents when the window closed may have taken the loop's quit message
+                                         If started AndAlso modWRDB.MainForm IsNot Nothing AndAlso modWRDB.MainForm.IsDisposed Then Application.ExitThread()
+                                     End Sub
+                tmr.Start()
                 Dim onIdle As EventHandler =
                     Sub()
                         If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible Then Exit Sub
@@ -65,6 +72,9 @@ Public NotInheritable Class MainWindow
                                  End Sub, Nothing)
                     End Sub
                 AddHandler Application.Idle, onIdle
+                ' Mono keeps the menu strip that has the keyboard in a static: one left by another thread would be touched from this one
+                Dim KeyboardCapture = GetType(Application).GetField("keyboard_capture", BindingFlags.Static Or BindingFlags.NonPublic)
+                KeyboardCapture?.SetValue(Nothing, Nothing)
                 Try
                     modWRDB.MainForm = Nothing
                     modWRDBClient.Main()
@@ -72,17 +82,35 @@ Public NotInheritable Class MainWindow
                     err = If(err, ex)
                 Finally
                     ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
-                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Except(OpenBefore).ToList
+                    ' and so do the answered dialogs that the program closed without disposing (Mono keeps their hidden X windows)
+                    For Each Left As Form In Application.OpenForms.Cast(Of Form).Except(OpenBefore).Concat(Answered).Distinct.Where(Function(x) Not x.IsDisposed AndAlso Not x.InvokeRequired).ToList
                         Left.Dispose()
                     Next
+                    ' so do the other windows this thread made (menu drop-downs...): X events of a window whose thread has
+                    ' ended reach the next test's thread, where Sub Main's cross-thread check refuses them
+                    Dim HwndType = GetType(Control).Assembly.GetType("System.Windows.Forms.Hwnd")
+                    Dim Windows = TryCast(HwndType?.GetField("windows", BindingFlags.Static Or BindingFlags.NonPublic)?.GetValue(Nothing), Hashtable)
+                    If Windows IsNot Nothing Then
+                        Dim Mine As New List(Of Control)
+                        SyncLock Windows
+                            For Each hw In Windows.Values
+                                Dim q = HwndType.GetField("queue", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(hw)
+                                If q Is Nothing OrElse q.GetType.GetProperty("Thread").GetValue(q) IsNot Thread.CurrentThread Then Continue For
+                                Dim c = Control.FromHandle(CType(HwndType.GetProperty("Handle").GetValue(hw), IntPtr))
+                                If c IsNot Nothing AndAlso c IsNot Marshal AndAlso Not Mine.Contains(c) Then Mine.Add(c)
+                            Next
+                        End SyncLock
+                        For Each c In Mine
+                            Try : c.Dispose() : Catch : End Try
+                        Next
+                    End If
+                    KeyboardCapture?.SetValue(Nothing, Nothing)
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
                     InvokeControl.SetValue(Nothing, Previous)
-                    Marshal.Dispose()
+                    ' Marshal stays: an await that ends after this thread would post to it (a post to a dead thread is dropped)
                     Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
-                    ' a menu this run dropped down keeps Mono's keyboard capture: the next thread's menus would touch it
-                    GetType(Application).GetField("keyboard_capture", BindingFlags.Static Or BindingFlags.NonPublic)?.SetValue(Nothing, Nothing)
                 End Try
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
@@ -91,6 +119,27 @@ Public NotInheritable Class MainWindow
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
         Dim Errors = Messages.Where(Function(m) m.StartsWith("frmError:")).ToList
         Assert.True(Errors.Count = 0, String.Join(" | ", Errors))
+    End Sub
+
+    Private Shared ReadOnly OpenedLog As String = IO.Path.Combine(IO.Path.GetTempPath, $"wrdbtest_opened_{Guid.NewGuid:N}.txt")
+
+    ''' <summary>
+    ''' The files and URLs the program handed to their associated program during the run (StartProcess). Mono opens them
+    ''' through the desktop's xdg-open, which this machine lacks: a stand-in on the PATH notes them instead.
+    ''' </summary>
+    Public Shared Function Opened() As String()
+        Return If(IO.File.Exists(OpenedLog), IO.File.ReadAllLines(OpenedLog), {})
+    End Function
+
+    Private Shared Sub DesktopOpener()
+        IO.File.Delete(OpenedLog)
+        Dim Folder As String = IO.Path.ChangeExtension(OpenedLog, Nothing)
+        If IO.Directory.Exists(Folder) Then Return
+        IO.Directory.CreateDirectory(Folder)
+        Dim Script As String = IO.Path.Combine(Folder, "xdg-open")
+        IO.File.WriteAllText(Script, $"#!/bin/sh{vbLf}echo ""$1"" >> '{OpenedLog}'{vbLf}")
+        Process.Start(New ProcessStartInfo("chmod", $"+x ""{Script}""") With {.UseShellExecute = False}).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Folder & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
     ''' <summary>Clicks a menu or toolbar item as the mouse does: its Click, then its strip's ItemClicked and its owner's DropDownItemClicked.</summary>
@@ -117,10 +166,17 @@ Public NotInheritable Class MainWindow
     Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
         SyncLock Answers
             Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
-                         Sub(f)
-                             ' as the user types the name and clicks Open/Save
+                         Async Sub(f)
+                             ' as the user types the name and clicks Open/Save, once the folder is listed (Mono's lister
+                             ' thread fails when the dialog closes under it)
                              Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
-                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             Dim NonPublic = BindingFlags.Instance Or BindingFlags.NonPublic
+                             Dim vfs = GetType(Control).Assembly.GetType("System.Windows.Forms.MWFFileView").GetField("vfs", NonPublic).GetValue(GetType(FileDialog).GetField("mwfFileView", NonPublic).GetValue(dlg))
+                             Dim Lister = vfs.GetType.GetField("worker", NonPublic)
+                             Dim Listed = Function() Until(Function() Lister.GetValue(vfs) IsNot Nothing AndAlso Not CType(Lister.GetValue(vfs), Thread).IsAlive)
+                             Await Listed()
+                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+                             Await Listed()      ' the folder is listed again for the file type
                              DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
                              GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
                          End Sub))
@@ -154,14 +210,20 @@ Public NotInheritable Class MainWindow
 
     ''' <summary>Hands each newly shown dialog to the first answer that fits it; message boxes, error forms and info messages are recorded (unanswered ones closed; info messages with OK).</summary>
     Private Shared Sub AnswerDialogs()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        Dim Forms = Application.OpenForms.Cast(Of Form).ToList
+        ' a dialog is answered once no message box or note (shown by its Load, say) is open above it
+        Dim MessageUp = Forms.Any(Function(x) x.Visible AndAlso (x.GetType.Name = "MessageBoxForm" OrElse TypeOf x Is WRDB.Controls.frmInfoMsg))
+        For Each f As Form In Forms
             If Not f.Visible OrElse Not f.Enabled OrElse Answered.Contains(f) Then Continue For ' a form under a modal dialog waits for it to close
+            ' a form is answered from the tick after the one that first saw it shown (its modal loop has begun)
+            If Seen.Add(f) Then Continue For
             Dim IsMessage As Boolean = f.GetType.Name = "MessageBoxForm"
             Dim IsError As Boolean = TypeOf f Is WRDB.Controls.frmError
             Dim IsInfo As Boolean = TypeOf f Is WRDB.Controls.frmInfoMsg
             If IsInfo Then Messages.Add("frmInfoMsg: " & f.Text)
             If IsMessage Then Messages.Add("MessageBox: " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
             If IsError Then Messages.Add("frmError: " & String.Join(" ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text)))
+            If MessageUp AndAlso Not (IsMessage OrElse IsError OrElse IsInfo) Then Continue For
             Dim a As (Match As Func(Of Form, Boolean), Act As Action(Of Form))
             SyncLock Answers
                 a = Answers.FirstOrDefault(Function(x) x.Match(f))

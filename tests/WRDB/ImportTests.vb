@@ -109,6 +109,25 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub DownloadData_FromTheImportMenu_OpensTheDownloadWindow_AndCancelImportsNothing()
+        Dim Shown As Boolean = False
+        MainWindow.Run("Download", Async Function(f As frmMain)
+                                       Dim p = modWRDB.Project
+                                       Assert.True(Await p.CreateAllSupportTablesAsync())
+                                       Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                       Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                       MainWindow.Answer(Of Download.frmDownload)(Sub(d)
+                                                                                      Shown = True
+                                                                                      d.DialogResult = DialogResult.Cancel
+                                                                                  End Sub)
+                                       MainWindow.Click(f.mnuImportDown)
+                                       Await ExportTests.JobDone(f, Function() Shown)
+                                       Assert.Equal(0, p.GetRecordCount("Data1"))
+                                   End Function)
+        Assert.True(Shown)
+    End Sub
+
+    <Fact>
     Public Async Function Convert_AppliesConversionGroupsMultipliersRemarksFiltersAndDefaults() As Task
         Dim fn As String = TempFile(".sdb"), txt As String = TempFile(".txt")
         ' a wide file: one PCode per column, the station and codes from the header's defaults

@@ -487,7 +487,7 @@ Partial Public Class frmMain
         Using cts As New CancellationTokenSourceEx(Cancellation)
             For Each TableName As String In Tables
                 prog.Report(New clsProgress($"Changing the structure of {TableName}..."))
-                If Not Await Project.DB.ChangeTableSchemaAsync(TableName, Project.GetTableTemplate(TableName), prog, cts.Token) Then
+                If Not Await Project.DB.ChangeTableSchemaAsync(TableName, Project.GetTableTemplate(TableName, Version), prog, cts.Token) Then
                     prog.Report(Nothing)
                     WarningMsg($"Unable to change the structure of table {TableName} to schema {Version.ToFmt}.")
                     Return False

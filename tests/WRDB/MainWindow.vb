@@ -46,7 +46,6 @@ Public NotInheritable Class MainWindow
                 Marshal.CreateControl()
                 Dim h = Marshal.Handle
                 Dim InvokeControl = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.Static Or BindingFlags.NonPublic)
-                Dim Previous = InvokeControl.GetValue(Nothing)
                 InvokeControl.SetValue(Nothing, Marshal)
                 Dim ctx As New WindowsFormsSynchronizationContext
                 SynchronizationContext.SetSynchronizationContext(ctx)
@@ -108,8 +107,8 @@ Public NotInheritable Class MainWindow
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()
-                    InvokeControl.SetValue(Nothing, Previous)
-                    ' Marshal stays: an await that ends after this thread would post to it (a post to a dead thread is dropped)
+                    ' Marshal stays, and stays the context's: an await that ends after this thread posts to it (a post to a
+                    ' dead thread is dropped; to a control without a window it would end the process)
                     Control.CheckForIllegalCrossThreadCalls = CrossThreadCheck
                 End Try
             End Sub) With {.IsBackground = True}

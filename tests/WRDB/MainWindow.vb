@@ -53,8 +53,13 @@ Public NotInheritable Class MainWindow
                 Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
                 AddHandler tmr.Tick, Sub()
                                          AnswerDialogs()
-                                         ' a handler pumping its own DoEvents when the window closed may have taken the loop's quit message
-                                         If started AndAlso modWRDB.MainForm IsNot Nothing AndAlso modWRDB.MainForm.IsDisposed Then Application.ExitThread()
+                                         ' the window is closed, but Mono may have posted the loop's quit to another thread's window: it is
+                                         ' posted again, to this thread's
+                                         If started AndAlso modWRDB.MainForm IsNot Nothing AndAlso modWRDB.MainForm.IsDisposed Then
+                                             Dim Forms = GetType(Control).Assembly
+                                             Forms.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.Static Or BindingFlags.NonPublic, Nothing, {GetType(IntPtr), Forms.GetType("System.Windows.Forms.Msg"), GetType(IntPtr), GetType(IntPtr)}, Nothing).
+                                                 Invoke(Nothing, {Marshal.Handle, [Enum].ToObject(Forms.GetType("System.Windows.Forms.Msg"), &H12), IntPtr.Zero, IntPtr.Zero})
+                                         End If
                                      End Sub
                 tmr.Start()
                 Dim onIdle As EventHandler =

@@ -133,10 +133,7 @@ Public Class AIProject
             .AIAPIKey = Saved(2)
         End With
         Project.Dispose()
-        Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-        For Each f In Directory.GetFiles(Path.GetDirectoryName(FileName), Path.GetFileName(FileName) & "*")
-            File.Delete(f)
-        Next
+        GraphJobTests.DeleteProject(FileName)
     End Sub
 End Class
 

@@ -31,10 +31,7 @@ Public Class DataTests
                 Assert.Equal(New Date(2020, 1, 2, 10, 30, 0), CDate(recs(0).DateTime))
             End Using
         Finally
-            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
-                File.Delete(f)
-            Next
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Sub
 
@@ -46,10 +43,7 @@ Public Class DataTests
             Assert.Equal(CInt(clsDB.enumExecuteErrors.CantCreateTable), db.ExecuteNonQuery("CREATE TABLEX Broken (A INT)"))
             Assert.NotNull(db.LastException)
         Finally
-            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
-                File.Delete(f)
-            Next
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Sub
 

@@ -218,10 +218,7 @@ Public Class DownloadTests
                 Assert.Equal({"ST1|2020-03-04 10:30|DO|7.5|"}, Download(wp, #1/1/2020#, #12/31/2020#, {"ST1"}, {"DO"}))
             End Using
         Finally
-            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
-                File.Delete(f)
-            Next
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Sub
 

@@ -251,10 +251,7 @@ Public Class MapTests
                 Assert.Equal({"S1", "S2"}, picked)
             End Using
         Finally
-            Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-            For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
-                File.Delete(f)
-            Next
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Sub
 

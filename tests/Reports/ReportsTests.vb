@@ -27,13 +27,6 @@ Public Class ReportsTests
         Return Project
     End Function
 
-    Private Shared Sub DeleteProject(fn As String)
-        Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-        For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
-            File.Delete(f)
-        Next
-    End Sub
-
     Private Shared Function Rows(dt As DataTable) As String()
         Return dt.Rows.Cast(Of DataRow).Select(Function(r) $"{r("Station_ID")} {CDbl(r("Result"))}").ToArray()
     End Function
@@ -87,7 +80,7 @@ Public Class ReportsTests
                 Assert.Equal({"ST3 4"}, Rows(info.GetData("Results", report.GetParameters(), Project)))
             End Using
         Finally
-            DeleteProject(fn)
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Sub
 
@@ -117,7 +110,7 @@ Public Class ReportsTests
                 Assert.Equal("Station results", info.ReportParameters(3).Value)
             End Using
         Finally
-            DeleteProject(fn)
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Sub
 
@@ -144,7 +137,7 @@ Public Class ReportsTests
                 frm.Close()
             End Using
         Finally
-            DeleteProject(fn)
+            GraphJobTests.DeleteProject(fn)
             Directory.Delete(dir, True)
         End Try
     End Sub

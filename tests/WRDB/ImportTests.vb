@@ -25,13 +25,6 @@ Public Class ImportTests
         Return p
     End Function
 
-    Private Shared Sub Cleanup(fn As String)
-        Global.System.Data.SQLite.SQLiteConnection.ClearAllPools()
-        For Each f In Directory.GetFiles(Path.GetDirectoryName(fn), Path.GetFileName(fn) & "*")
-            File.Delete(f)
-        Next
-    End Sub
-
     <Fact>
     Public Sub ImportFile_FromTheMenu_AppendsATabDelimitedFileToTheWorkingTable_AndNewStations()
         Dim txt As String = TempFile(".txt")
@@ -166,7 +159,7 @@ Public Class ImportTests
             End Using
         Finally
             File.Delete(txt)
-            Cleanup(fn)
+            GraphJobTests.DeleteProject(fn)
         End Try
     End Function
 

@@ -283,11 +283,11 @@ Public Class frmMacro
                 End If
 
                 ' Each line in the macro list is in this format frmName::cntlName==value
-                Dim arr = strMacro.Split("::")
+                Dim arr = strMacro.Split({"::"}, StringSplitOptions.None)
                 If arr.Length <> 2 Then Exit Sub
                 Dim frmName = arr(0)
                 Dim valu = arr(1)
-                Dim arr1 = valu.Split("==")
+                Dim arr1 = valu.Split({"=="}, StringSplitOptions.None)
                 If arr1.Length <> 2 Then Exit Sub
                 Dim cntlName = arr1(0)
                 Dim cntlValue = arr1(1)
@@ -335,7 +335,7 @@ Public Class frmMacro
                 ElseIf TypeOf ctrl Is ToolStrip Then
                     Dim ts As ToolStrip = CType(ctrl, ToolStrip)
                     ' In this case, the cntlValue is the name of the toolStripItem to be clicked
-                    Dim item = ts.Items.Find(cntlValue, True)                   ' Use the control name to find the item; this accommodates differences between tool-bar and menu names
+                    Dim item = FindItems(ts.Items, cntlValue)                   ' Use the control name to find the item; this accommodates differences between tool-bar and menu names
                     If item.Length > 0 AndAlso TypeOf item(0) Is ToolStripItem Then
                         CType(item(0), ToolStripItem).PerformClick()
                         Application.DoEvents()
@@ -357,6 +357,11 @@ Public Class frmMacro
         End Try
 
     End Sub
+
+    ''' <summary>The items named ItemName in Items and their drop-downs, as Items.Find(ItemName, True) gives them (Mono's Find searches no drop-down).</summary>
+    Private Function FindItems(Items As ToolStripItemCollection, ItemName As String) As ToolStripItem()
+        Return Items.Find(ItemName, False).Concat(Items.OfType(Of ToolStripDropDownItem).SelectMany(Function(d) FindItems(d.DropDownItems, ItemName))).ToArray
+    End Function
 
     ''' <summary>
     ''' This routine receives a reference to a control inside of the current form. If that control contains a value, it stores that value in the current macro list.

@@ -42,7 +42,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub mnuSaved_DropDownOpening(sender As Object, e As EventArgs) Handles mnuSelectSaved.DropDownOpening, mnuRptSaved.DropDownOpening, mnuRptRB.DropDownOpening,
                                                                                  mnuRptPython.DropDownOpening, mnuGraphSaved.DropDownOpening, mnuSavedMaps.DropDownOpening,
-                                                                                 mnuExportSaved.DropDownOpening, mnuImportSaved.DropDownOpening, mnuSaveView.DropDownOpening
+                                                                                 mnuExportSaved.DropDownOpening, mnuImportSaved.DropDownOpening, mnuSaveView.DropDownOpening, mnuMacro.DropDownOpening
         If Project Is Nothing Then Exit Sub
         Dim mnu As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
         With mnu.DropDownItems
@@ -58,6 +58,7 @@ Partial Public Class frmMain
 
     Private Function SavedItemNames(mnu As ToolStripMenuItem) As List(Of String)
         Dim Names As New List(Of String)
+        If mnu Is mnuMacro Then Return Directory.GetFiles(WRDBPath(), "*.macro").OrderBy(Function(s) s).Select(Function(s) Path.GetFileNameWithoutExtension(s)).ToList
         If mnu Is mnuSaveView Then
             For Each ViewName As String In Project.DB.GetViewList()
                 If ViewName.StartsWith(clsProject.DataPrefix, StringComparison.OrdinalIgnoreCase) Then Names.Add(ViewName.Substring(clsProject.DataPrefix.Length))
@@ -87,8 +88,9 @@ Partial Public Class frmMain
 
     Private Async Sub mnuSaved_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuSelectSaved.DropDownItemClicked, mnuRptSaved.DropDownItemClicked, mnuRptRB.DropDownItemClicked,
                                                                                                            mnuRptPython.DropDownItemClicked, mnuGraphSaved.DropDownItemClicked, mnuSavedMaps.DropDownItemClicked,
-                                                                                                           mnuExportSaved.DropDownItemClicked, mnuImportSaved.DropDownItemClicked, mnuSaveView.DropDownItemClicked
+                                                                                                           mnuExportSaved.DropDownItemClicked, mnuImportSaved.DropDownItemClicked, mnuSaveView.DropDownItemClicked, mnuMacro.DropDownItemClicked
         If Not "Saved".Equals(e.ClickedItem.Tag) Then Exit Sub
+        If sender Is mnuMacro Then SavedMacroClicked(e.ClickedItem.Text.Replace("&&", "&")) : Exit Sub   ' its playback clicks items of mnuMain
         mnuMain.Hide()
         Select Case True
             Case sender Is mnuSelectSaved : SavedSelectClicked(e.ClickedItem, e)
@@ -131,9 +133,17 @@ Partial Public Class frmMain
         MacroForm.Activate()
     End Sub
 
+    ''' <summary>A saved macro (WRDBPath()\name.macro) is loaded in the recorder window and played from its start.</summary>
+    Private Sub SavedMacroClicked(MacroName As String)
+        mnuMacroRecord_Click(mnuMacroRecord, EventArgs.Empty)
+        MacroForm.lstMacro.Items.Clear()
+        MacroForm.lstMacro.Items.AddRange(File.ReadAllLines(Path.Combine(WRDBPath(), MacroName & ".macro")).Where(Function(s) s.Trim <> "").ToArray)
+        MacroForm.btnPlay.PerformClick()
+    End Sub
+
     ''' <summary>
-    ''' While a macro is recorded, the main window's commands are recorded as "frmMain::item==Click"
-    ''' (frmMain is not hooked by ShowEx); playback finds the item by name in the menus and toolbar.
+    ''' While a macro is recorded, the main window's commands are recorded as "frmMain::strip==item"
+    ''' (frmMain is not hooked by ShowEx); playback finds the item by name in that menu or toolbar.
     ''' </summary>
     Private Sub RecordMainItem(sender As Object, e As ToolStripItemClickedEventArgs) Handles tbMain.ItemClicked, mnuFile.DropDownItemClicked, mnuEdit.DropDownItemClicked,
                                                                                            mnuEditBrowser.DropDownItemClicked, mnuEditImport.DropDownItemClicked, mnuCalc.DropDownItemClicked,
@@ -146,7 +156,7 @@ Partial Public Class frmMain
         Dim Item As ToolStripItem = e.ClickedItem
         If TypeOf Item Is ToolStripDropDownItem AndAlso DirectCast(Item, ToolStripDropDownItem).DropDownItems.Count > 0 Then Exit Sub
         If TypeOf Item Is ToolStripSeparator OrElse TypeOf Item Is ToolStripComboBox OrElse Item Is tbMacroRecord OrElse Item Is mnuMacroRecord Then Exit Sub
-        MacroForm.lstMacro.Items.Add($"{Name}::{Item.Name}==Click")
+        MacroForm.lstMacro.Items.Add($"{Name}::{If(sender Is tbMain, tbMain, mnuMain).Name}=={Item.Name}")
     End Sub
 
     Private Sub mnuCustomize_Click(sender As Object, e As EventArgs) Handles mnuCustomize.Click

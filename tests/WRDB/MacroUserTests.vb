@@ -1,0 +1,80 @@
+Imports WRDB.Data
+Imports Xunit
+
+' Macros, user messages, the Window menu, toolbar and status bar, and the Help menu of the main window (wrdb-jobs.md A.3, 109-131).
+Public Class MacroUserTests
+
+    ''' <summary>Macros › Record: a command and its dialog are recorded, saved as a .macro file, and played again from the Macros menu (jobs 109, 110).</summary>
+    <Fact>
+    Public Sub Macro_RecordedOpenTable_IsSavedAndPlayedFromTheMacrosMenu()
+        MainWindow.Run("Macro", Async Function(f As frmMain)
+                                    BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                    MainWindow.Click(f.mnuMacroRecord)
+                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmMacro)() IsNot Nothing)
+                                    Dim m = MainWindow.OpenForm(Of frmMacro)()
+                                    Assert.Equal(frmMacro.enumMode.Recording, m.Mode)
+                                    MainWindow.Answer(Of frmOpen)(Sub(d) d.btnOK.PerformClick())
+                                    MainWindow.Click(f.mnuFileOpenWorking)
+                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
+                                    Assert.Equal({"frmMain::mnuMain==mnuFileOpenWorking", "frmOpen::btnOK==Click"}, m.lstMacro.Items.Cast(Of String))
+                                    Dim MacroFile = IO.Path.Combine(WRDBPath(), "Open W1.macro")
+                                    MainWindow.AnswerFile(MacroFile)
+                                    m.btnSave.PerformClick()
+                                    Await MainWindow.Until(Function() IO.File.Exists(MacroFile))
+                                    m.btnClose.PerformClick()
+                                    MainWindow.Click(f.mnuWindowCloseAll)
+                                    Assert.Null(MainWindow.OpenForm(Of frmBrowser)())
+                                    f.mnuMacro.ShowDropDown()
+                                    Dim item = f.mnuMacro.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Open W1")
+                                    f.mnuMacro.HideDropDown()
+                                    MainWindow.Click(item)
+                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
+                                    Assert.Equal("W1", MainWindow.OpenForm(Of frmBrowser)().TableName)
+                                End Function)
+    End Sub
+
+    ''' <summary>File › User Management: shared project set, a message sent and checked, the users' report, Clear All and Disable (jobs 119-122).</summary>
+    <Fact>
+    Public Sub UserMessages_SentToOneself_AreShownOnceThenClearedAndDisabled()
+        MainWindow.Run("Users", Async Function(f As frmMain)
+                                    MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
+                                    MainWindow.Click(f.mnuUserProject)
+                                    Await MainWindow.Until(Function() clsConnections.SharedProjectName = "Users")
+                                    Assert.True(f.MessageTimerEnabled)
+                                    MainWindow.AnswerInputBox("Send Message", GetLoginName())
+                                    MainWindow.AnswerInputBox("Send Message", "Meeting at noon")
+                                    MainWindow.Click(f.mnuUserMsg)
+                                    MainWindow.Click(f.mnuUserCheck)
+                                    MainWindow.Click(f.mnuUserCheck)
+                                    Await MainWindow.Until(Function() MainWindow.Messages.Count >= 2)
+                                    Assert.Contains("Meeting at noon", MainWindow.Messages(0))
+                                    Assert.Contains("There are no new messages.", MainWindow.Messages(1))
+                                    ' the project opened again (File › Open Project) marks its user active
+                                    MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
+                                    MainWindow.Click(f.mnuFileOpenProject)
+                                    Dim Rows As Integer = -1
+                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
+                                                                             Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(0).Value) = GetLoginName() AndAlso CStr(r.Cells(1).Value) = "Active")
+                                                                             d.Close()
+                                                                         End Sub)
+                                    MainWindow.Click(f.mnuUserReport)
+                                    Await MainWindow.Until(Function() Rows >= 0)
+                                    Assert.Equal(1, Rows)
+                                    MainWindow.AnswerMessage(DialogResult.OK)
+                                    MainWindow.Click(f.mnuUserClear)
+                                    Rows = -1
+                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
+                                                                             Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+                                                                             d.Close()
+                                                                         End Sub)
+                                    MainWindow.Click(f.mnuUserReport)
+                                    Await MainWindow.Until(Function() Rows >= 0)
+                                    Assert.Equal(0, Rows)
+                                    MainWindow.AnswerMessage(DialogResult.OK)
+                                    MainWindow.Click(f.mnuUserDisable)
+                                    Assert.Equal("", clsConnections.SharedProjectName)
+                                    Assert.False(f.MessageTimerEnabled)
+                                End Function)
+    End Sub
+
+End Class

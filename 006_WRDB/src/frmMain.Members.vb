@@ -543,6 +543,33 @@ Partial Public Class frmMain
                         Title = "Screen by Lab Test Limits"
                         Await Project.DB.CreateDataTableAsync(dt, $"SELECT Dta.Station_ID, Dta.Date_Time, Dta.PCode, Dta.Result, PCodes.Min_Limit, PCodes.Max_Limit FROM {Sel} Dta, {Project.FullTableName(clsProject.enumTableTypes.PCodes)} PCodes " &
                                                                  "WHERE Dta.PCode=PCodes.PCode AND (Dta.Result<PCodes.Min_Limit OR Dta.Result>PCodes.Max_Limit) ORDER BY Dta.Station_ID, Dta.PCode, Dta.Date_Time", cts.Token)
+                    Case enumReportType.ScreenOutliers
+                        Title = "Screen by Statistical Outliers"
+                        Await Project.DB.CreateDataTableAsync(dt, $"SELECT Dta.Station_ID, Dta.Date_Time, Dta.PCode, Dta.Result FROM {Sel} Dta WHERE Dta.Result IS NOT NULL ORDER BY Dta.Station_ID, Dta.PCode, Dta.Date_Time", cts.Token)
+                        dt.Columns.Add("Lower_Fence", GetType(Double)) : dt.Columns.Add("Upper_Fence", GetType(Double))
+                        ' each station's parameter has its own limits; the values inside them leave the report
+                        For Each g In dt.Rows.Cast(Of DataRow).GroupBy(Function(r) (r("Station_ID").ToString, r("PCode").ToString)).ToList
+                            Dim o = FindOutliers(g.Select(Function(r) CDbl(r("Result"))).ToList)
+                            For i As Integer = 0 To g.Count - 1
+                                If o.Outlier(i) Then g(i)("Lower_Fence") = o.LFence : g(i)("Upper_Fence") = o.UFence Else g(i).Delete()
+                            Next
+                        Next
+                        dt.AcceptChanges()
+                    Case enumReportType.SumCompStats
+                        ' the two data sets are the selected data's two Station/PCode/CCode combinations
+                        Dim Sets As New DataTable
+                        Await Project.DB.CreateDataTableAsync(Sets, $"SELECT Dta.Station_ID, Dta.PCode, Dta.CCode, MIN(Dta.Date_Time) AS MinDate, MAX(Dta.Date_Time) AS MaxDate FROM {Sel} Dta GROUP BY Dta.Station_ID, Dta.PCode, Dta.CCode ORDER BY Dta.Station_ID, Dta.PCode, Dta.CCode", cts.Token)
+                        If Sets.Rows.Count <> 2 Then
+                            WarningMsg($"Comparative Statistics compares two data sets: select the records of two Station ID/PCode/CCode combinations (the selected data has {Sets.Rows.Count}).")
+                            Return False
+                        End If
+                        Dim h As New clsHTMLBuilder("Comparative Statistics"), s1 = Sets.Rows(0), s2 = Sets.Rows(1)
+                        If Not PerformAnalysis(h, True, enumConsolidate.StationID, clsProject.SelectedData, s1("Station_ID").ToString, s1("PCode").ToString, TestNull(s1("CCode"), "(All)"), CDate(s1("MinDate")).Date, CDate(s1("MaxDate")).Date,
+                                               clsProject.SelectedData, s2("Station_ID").ToString, s2("PCode").ToString, TestNull(s2("CCode"), "(All)"), CDate(s2("MinDate")).Date, CDate(s2("MaxDate")).Date) Then Return False
+                        Dim FileName As String = IO.Path.Combine(clsProject.TempPathRoot, "Comparative_Statistics.htm")
+                        h.Save(FileName)
+                        StartProcess(FileName)
+                        Return True
                     Case enumReportType.SumStats
                         Dim r = Await ShowReportStats(dt, False, False, "", prog, progAll)
                         If r.dtRpt Is Nothing Then Return False

@@ -114,7 +114,7 @@ Module modCompareStats
           ReDim Data(Row)
         End If
 
-        Dim dr As DbDataReader = modWRDB.Project.DB.ExecuteReader($"SELECT Date_Time,Result,Min_Limit,Dta.RCode,NonDetect_PCode,NonDetect_Result,Detect_Mult,Det_Limit from {modWRDB.Project.FullTableName(TableName)} Dta, {modWRDB.Project.FullTableName(clsProject.enumTableTypes.PCodes)} PCodes, {modWRDB.Project.FullTableName(clsProject.enumTableTypes.RCodes)} RCodes WHERE Dta.PCode=PCodes.PCode AND (Dta.RCode=RCodes.RCode OR Dta.RCode IS NULL) AND Station_ID IN ({sStations}) AND Dta.PCode='{Replace(PCode, "'", "''")}' {IIf(CCode = "(All)", "", $"AND CCode='{Replace(CCode, "'", "''")}'")} AND Date_Time BETWEEN {modWRDB.Project.DB.SQLDateTime(MinDate)} AND {modWRDB.Project.DB.SQLDateTime(MaxDate)} ORDER BY Date_Time", con)
+        Dim dr As DbDataReader = modWRDB.Project.DB.ExecuteReader($"SELECT Date_Time,Result,Min_Limit,Dta.RCode,NonDetect_PCode,NonDetect_Result,Detect_Mult,Det_Limit from ({modWRDB.Project.FullTableName(TableName)} Dta LEFT JOIN {modWRDB.Project.FullTableName(clsProject.enumTableTypes.RCodes)} RCodes ON Dta.RCode=RCodes.RCode) INNER JOIN {modWRDB.Project.FullTableName(clsProject.enumTableTypes.PCodes)} PCodes ON Dta.PCode=PCodes.PCode WHERE Station_ID IN ({sStations}) AND Dta.PCode='{Replace(PCode, "'", "''")}' {IIf(CCode = "(All)", "", $"AND CCode='{Replace(CCode, "'", "''")}'")} AND Date_Time BETWEEN {modWRDB.Project.DB.SQLDateTime(MinDate)} AND {modWRDB.Project.DB.SQLDateTime(MaxDate)} ORDER BY Date_Time", con)
         Dim Value As New DataType
         Dim Sample As Integer = 1
         ' Exactly Row records are read, the count returned by the query above.
@@ -594,6 +594,23 @@ Module modCompareStats
       End If
     Next
     Return False
+  End Function
+
+  ''' <summary>
+  ''' The statistical outliers of one set of results, as AcquireData finds them: the values outside the
+  ''' log-space fences (Q25 - 1.5 IQR, Q75 + 1.5 IQR), found again without the outliers until no new one
+  ''' appears. Returns each value's flag (in the given order) and the last fences in result units.
+  ''' </summary>
+  Friend Function FindOutliers(Values As IList(Of Double)) As (Outlier As Boolean(), LFence As Double, UFence As Double)
+    Dim Data(Values.Count) As DataType
+    For i As Integer = 1 To Values.Count
+      Data(i).Value = Values(i - 1)
+    Next
+    Dim LogStats As New StatType
+    Do
+      CalcStats(Data, LogStats, True)
+    Loop While NewOutlierFound(Data, LogStats)
+    Return ((From d In Data.Skip(1) Select d.Outlier).ToArray, Math.Exp(LogStats.LFence), Math.Exp(LogStats.UFence))
   End Function
 
   Friend Enum enumConsolidate

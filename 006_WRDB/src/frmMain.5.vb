@@ -74,7 +74,7 @@ Partial Public Class frmMain
 
 	Private Async Sub tbOpen_DropDownItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tbFileOpenWorking.DropDownItemClicked, tbFileOpenMaster.DropDownItemClicked, mnuFileRecentTables.DropDownItemClicked
 		'will attempt to open a "working" data table, with passed form option
-		If Await OpenDataTableAsync(e.ClickedItem.Text, prog, Nothing, "") Then AddMruTable()
+		If Await OpenDataTableAsync(CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text)), prog, Nothing, "") Then AddMruTable()
 	End Sub
 	'perform tasks that require a form to get user login info
 	Private Async Function FileLogin() As Task(Of Boolean)

@@ -93,10 +93,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuFileRecentProjects_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuFileRecentProjects.DropDownItemClicked
-        If SetProject(e.ClickedItem.Text, False, True) Then
+        ' The recent list's items show "&1 name" and keep the project name in their Tag.
+        Dim ProjectName As String = CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text))
+        If SetProject(ProjectName, False, True) Then
             AddMruProject()
         Else
-            mruMenuProj.RemoveFile(e.ClickedItem.Text)
+            mruMenuProj.RemoveFile(ProjectName)
             mruMenuProj.SaveToRegistry()
         End If
     End Sub

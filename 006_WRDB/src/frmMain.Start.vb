@@ -49,7 +49,7 @@ Partial Public Class frmMain
             End Using
         Else
             Dim DefaultProject As String = ApplicationSettings.GetKey(modSettings.enumKey.LastProjectName, "")
-            If clsConnections.GetProjectList.ContainsKey(DefaultProject) Then SetProject(DefaultProject, False, True)
+            If clsConnections.GetProjectList.ContainsKey(DefaultProject) AndAlso SetProject(DefaultProject, False, True) Then AddMruProject()
         End If
 
         If ApplicationSettings.ShowGettingStarted Then Call New frmGettingStarted().ShowEx(Me)

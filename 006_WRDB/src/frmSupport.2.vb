@@ -43,7 +43,7 @@ Partial Class frmSupport
         If Data.modCommon.WarningMsg("This will check all Support tables and make sure that there are no missing support records. " & _
                         "For example, it is possible to change Stations records such that their Station Types do not exist in the StationTypes validation table. " & _
                         "All such omissions will be reported and you will have the opportunity to append missing records." & vbCrLf & vbCrLf & _
-                        "Do you want to continue?") = System.Windows.Forms.DialogResult.Yes Then
+                        "Do you want to continue?") = System.Windows.Forms.DialogResult.OK Then
             Dim mods As Integer = 0
             ' This assumes the support tables form one contiguous run in the enum, from Stations
             ' to Tracking, and that each DataSet table is named after its enum value.
@@ -54,7 +54,7 @@ Partial Class frmSupport
             ' The prompt appears only when there are pending changes. If the user declines to
             ' save, the check still runs; only a failed save stops it.
             If mods > 0 AndAlso _
-                Data.modCommon.WarningMsg(String.Format("You have made changes to {0} rows in one or more of these Support tables. Do you want to write these changes to the database?", mods)) = System.Windows.Forms.DialogResult.Yes AndAlso _
+                Data.modCommon.WarningMsg(String.Format("You have made changes to {0} rows in one or more of these Support tables. Do you want to write these changes to the database?", mods)) = System.Windows.Forms.DialogResult.OK AndAlso _
                 Not UpdateTables() Then Return
             CheckRecords()
         End If

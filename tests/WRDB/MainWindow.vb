@@ -187,6 +187,18 @@ Public NotInheritable Class MainWindow
         End SyncLock
     End Sub
 
+    ''' <summary>The next folder dialog (FolderBrowserDialog) is answered with Folder and OK.</summary>
+    Public Shared Sub AnswerFolder(Folder As String)
+        Dim Owner = Function(f As Form) TryCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f), FolderBrowserDialog)
+        SyncLock Answers
+            Answers.Add((Function(f) Owner(f) IsNot Nothing,
+                         Sub(f)
+                             Owner(f).SelectedPath = Folder
+                             f.DialogResult = DialogResult.OK
+                         End Sub))
+        End SyncLock
+    End Sub
+
     ''' <summary>The next InputBox titled Title (a plain Form under Mono) is answered with Text and OK.</summary>
     Public Shared Sub AnswerInputBox(Title As String, Text As String)
         SyncLock Answers

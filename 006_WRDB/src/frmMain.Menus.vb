@@ -29,7 +29,7 @@ Partial Public Class frmMain
         Dim HasProject As Boolean = Project IsNot Nothing
         Dim HasBrowser As Boolean = HasProject AndAlso ActiveBrowser IsNot Nothing AndAlso Not ActiveBrowser.IsDisposed
 
-        For Each mnu As ToolStripItem In {mnuEdit, mnuSelect, mnuReport, mnuSave}
+        For Each mnu As ToolStripItem In {mnuEdit, mnuSelect, mnuReport, mnuSave, mnuFilePrint}
             mnu.Enabled = HasBrowser
         Next
         For Each mnu As ToolStripItem In {mnuGraph, mnuGIS, mnuAI, mnuFilePrefs, mnuFileNewWorking, mnuFileOpenWorking, mnuFileOpenMaster,
@@ -229,16 +229,16 @@ Partial Public Class frmMain
         Return True
     End Function
 
-    Private PrintDoc As New Printing.PrintDocument
-
-    ''' <summary>Prints the active browser's grid through the grid's own Print command.</summary>
+    ''' <summary>Prints the active browser's grid (after a preview) on the page that Page Setup set, as the grid's own Print command does.</summary>
     Friend Sub FilePrint()
-        Dim mnu As ContextMenuStrip = ActiveBrowser?.dgBrowser.ContextMenuStrip
-        If mnu IsNot Nothing AndAlso mnu.Items.ContainsKey("Print") Then mnu.Items("Print").PerformClick()
+        If ActiveBrowser Is Nothing OrElse ActiveBrowser.IsDisposed Then Exit Sub
+        With New DGVPrinter(ActiveBrowser.dgBrowser, PrintDoc) With {.Title = Project.Name, .Footer = Now.ToString("MMMM d, yyyy")}
+            .PrintDataGridView(True)
+        End With
     End Sub
 
     Friend Sub FilePrintSetup()
-        Using dlg As New PrintDialog With {.Document = PrintDoc, .UseEXDialog = True}
+        Using dlg As New PageSetupDialog With {.Document = PrintDoc}
             dlg.ShowDialog(Me)
         End Using
     End Sub

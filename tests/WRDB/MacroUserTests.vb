@@ -77,4 +77,56 @@ Public Class MacroUserTests
                                 End Function)
     End Sub
 
+    ''' <summary>Window menu (tile, cascade, arrange, close, close all), Customize Toolbar, the status bar's Cancel and Page Setup (jobs 123-125, 22).</summary>
+    <Fact>
+    Public Sub WindowToolbarCancelPrint_ActOnTheMainWindow()
+        MainWindow.Run("Windows", Async Function(f As frmMain)
+                                      BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                      Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
+                                      Await f.OpenDataTableAsync("W1", f.prog)
+                                      Await f.OpenDataTableAsync("W2", f.prog)
+                                      Dim Kids = Function() f.MdiChildren.OrderBy(Function(c) c.Text).ToArray
+                                      MainWindow.Click(f.mnuWindowTileVert)
+                                      Assert.Equal(Kids()(0).Top, Kids()(1).Top)
+                                      Assert.NotEqual(Kids()(0).Left, Kids()(1).Left)
+                                      MainWindow.Click(f.mnuWindowTileHoriz)
+                                      Assert.Equal(Kids()(0).Left, Kids()(1).Left)
+                                      Assert.NotEqual(Kids()(0).Top, Kids()(1).Top)
+                                      MainWindow.Click(f.mnuWindowCascade)
+                                      Assert.NotEqual(Kids()(0).Top, Kids()(1).Top)
+                                      Assert.NotEqual(Kids()(0).Left, Kids()(1).Left)
+                                      MainWindow.Click(f.mnuWindowArrange)
+                                      ' Page Setup: its dialog, or (with no printer installed, as here) the printing system's message
+                                      Dim SetupShown As String = Nothing
+                                      MainWindow.Answer(Of Form)(Sub(d)
+                                                                     SetupShown = d.Text
+                                                                     d.DialogResult = DialogResult.Cancel
+                                                                 End Sub)
+                                      MainWindow.Click(f.mnuFilePrintSetup)
+                                      Await MainWindow.Until(Function() SetupShown IsNot Nothing)
+                                      Assert.True(f.mnuFilePrint.Enabled)
+                                      MainWindow.Click(f.mnuWindowClose1)
+                                      Assert.Single(f.MdiChildren)
+                                      MainWindow.Click(f.mnuWindowCloseAll)
+                                      Assert.Empty(f.MdiChildren)
+                                      ' Customize Toolbar: an item unticked leaves the toolbar, ticked again comes back
+                                      For Each Show In {False, True}
+                                          MainWindow.Answer(Of WRDB.Controls.frmToolbar)(Sub(d)
+                                                                                             DirectCast(d.Controls.Find("lstToolbarButtons", True)(0), CheckedListBox).SetItemChecked(f.tbMain.Items.IndexOf(f.tbHelpContents), Show)
+                                                                                             DirectCast(d.Controls.Find("btnClose", True)(0), Button).PerformClick()
+                                                                                         End Sub)
+                                          MainWindow.Click(f.mnuCustomize)
+                                          Assert.Equal(Show, f.tbHelpContents.Available)
+                                      Next
+                                      ' Cancel on the status bar cancels the running task
+                                      Using cts As New CancellationTokenSourceEx(f.Cancellation)
+                                          f.WriteProgress("Counting...", True)
+                                          Assert.True(f.StatusCancel.Visible)
+                                          MainWindow.Click(f.StatusCancel)
+                                          Assert.True(cts.IsCancellationRequested)
+                                          Assert.False(f.StatusCancel.Visible)
+                                      End Using
+                                  End Function)
+    End Sub
+
 End Class

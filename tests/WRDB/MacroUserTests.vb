@@ -4,7 +4,7 @@ Imports Xunit
 ' Macros, user messages, the Window menu, toolbar and status bar, and the Help menu of the main window (wrdb-jobs.md A.3, 109-131).
 Public Class MacroUserTests
 
-    ''' <summary>Macros › Record: a command and its dialog are recorded, saved as a .macro file, and played again from the Macros menu (jobs 109, 110).</summary>
+    ''' <summary>Macros › Record: a command and its dialog are recorded, saved as a .macro file, and played again from the Macros menu, then deleted (jobs 109, 110).</summary>
     <Fact>
     Public Sub Macro_RecordedOpenTable_IsSavedAndPlayedFromTheMacrosMenu()
         MainWindow.Run("Macro", Async Function(f As frmMain)
@@ -30,6 +30,13 @@ Public Class MacroUserTests
                                     MainWindow.Click(item)
                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
                                     Assert.Equal("W1", MainWindow.OpenForm(Of frmBrowser)().TableName)
+                                    ' Macros › Delete
+                                    MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
+                                                                                      d.lstItems.SelectedItem = "Open W1"
+                                                                                      d.DialogResult = DialogResult.OK
+                                                                                  End Sub)
+                                    MainWindow.Click(f.mnuMacroDelete)
+                                    Await MainWindow.Until(Function() Not IO.File.Exists(MacroFile))
                                 End Function)
     End Sub
 
@@ -127,6 +134,49 @@ Public Class MacroUserTests
                                           Assert.False(f.StatusCancel.Visible)
                                       End Using
                                   End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Help: the manual and Ask Using AI (no manual ships: the program's message), What's This, the outside documents, web site,
+    ''' e-mail, Register and Version History (handed to the system's opener), Technical Support, Check for Updates (from an
+    ''' update folder of this machine, as the preferences allow), About (jobs 108a, 126-131).
+    ''' </summary>
+    <Fact>
+    Public Sub HelpMenu_EachItemReachesItsDocumentOrMessage()
+        Dim UpdateDir As String = IO.Path.Combine(IO.Path.GetTempPath, $"wrdbupdates_{Guid.NewGuid:N}")
+        IO.Directory.CreateDirectory(UpdateDir)
+        MainWindow.Run("Help", Async Function(f As frmMain)
+                                   MainWindow.Click(f.mnuHelpContents)
+                                   MainWindow.Click(f.mnuHelpAI)
+                                   Assert.Contains("The help file for this topic (Contents) was not found", MainWindow.Messages(0))
+                                   Assert.Contains("The help file for this topic (AI) was not found", MainWindow.Messages(1))
+                                   MainWindow.Click(f.mnuHelpWhatsThis)
+                                   Assert.True(f.HelpButton AndAlso f.mnuHelpWhatsThis.Checked AndAlso Not f.MaximizeBox)
+                                   MainWindow.Click(f.mnuHelpWhatsThis)
+                                   Assert.False(f.HelpButton OrElse f.mnuHelpWhatsThis.Checked)
+                                   For Each Item In {f.mnuHelpReportBuilder, f.mnuHelpPowerBI, f.mnuHelpWeb, f.mnuHelpEMail, f.mnuHelpRegister, f.mnuHelpVersion}
+                                       MainWindow.Click(Item)
+                                   Next
+                                   Await MainWindow.Until(Function() MainWindow.Opened.Length = 6)
+                                   Assert.Contains("mailto:", MainWindow.Opened.First(Function(s) s.StartsWith("mailto:")))
+                                   Assert.EndsWith("Version History.txt", MainWindow.Opened.Single(Function(s) s.Contains("Help")))
+                                   Assert.Equal(2, MainWindow.Opened.Count(Function(s) s = "http://www.wrdb.example"))
+                                   MainWindow.Click(f.mnuHelpTechSupport)
+                                   Assert.StartsWith("MessageBox: Technical Support:", MainWindow.Messages(2))
+                                   Dim Repository As String = ApplicationSettings.RepositoryLocation
+                                   ApplicationSettings.RepositoryLocation = UpdateDir.Replace("/", "\")     ' a folder as the preferences write it (a "/" stands for a web address)
+                                   MainWindow.Click(f.mnuHelpUpdates)
+                                   Await MainWindow.Until(Function() MainWindow.Messages.Count = 4)
+                                   ApplicationSettings.RepositoryLocation = Repository
+                                   Assert.Contains("No updates are available for this version", MainWindow.Messages(3))
+                                   Dim About As String = Nothing
+                                   MainWindow.Answer(Of frmAbout)(Sub(d)
+                                                                      About = String.Join(" ", d.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                                                      d.Close()
+                                                                  End Sub)
+                                   MainWindow.Click(f.mnuHelpAbout)
+                                   Assert.Contains($"Version {GetType(frmMain).Assembly.GetName.Version}", About)
+                               End Function)
     End Sub
 
 End Class

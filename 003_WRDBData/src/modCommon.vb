@@ -148,14 +148,14 @@ Public Module modCommon
 
     End Function
 
-    ''' <summary>SQL text laid out for reading: with MultiLine, each main clause starts a new line.</summary>
+    ''' <summary>SQL text laid out for reading: with MultiLine, each main clause starts a new line, kept after a space (callers look for " WHERE ").</summary>
     Public Function FormatSQL(SQLString As String, MultiLine As Boolean) As String
 
         If String.IsNullOrEmpty(SQLString) Then Return ""
         Dim s As String = Text.RegularExpressions.Regex.Replace(SQLString.Trim, "\s+", " ")
         If MultiLine Then
             For Each kw As String In {"FROM", "WHERE", "GROUP BY", "HAVING", "ORDER BY", "UNION", "INNER JOIN", "LEFT JOIN", "RIGHT JOIN", "VALUES", "SET"}
-                s = Text.RegularExpressions.Regex.Replace(s, "\s+(" & kw.Replace(" ", "\s+") & ")\b", vbCrLf & "$1", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                s = Text.RegularExpressions.Regex.Replace(s, "\s+(" & kw.Replace(" ", "\s+") & ")\b", vbCrLf & " $1", Text.RegularExpressions.RegexOptions.IgnoreCase)
             Next
         End If
         Return s

@@ -188,8 +188,10 @@ Partial Public Class frmMain
     End Function
 
     Public Async Function CheckDataTableSchemaAsync(TableName As String, SelectedProject As clsProject, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
-        ' The data table exists in the passed project file. The table is assumed to be WRDB formed -- we need to check the schema.
+        ' A data table missing from the passed project file is created. One that exists is assumed to be WRDB formed -- we need to check the schema.
         With If(SelectedProject, Project)
+
+            If Not .DB.TableExists(TableName) Then Return .CreateTable(TableName)
 
             If .BypassSchemaChecks Then Return True
 

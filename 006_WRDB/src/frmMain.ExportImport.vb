@@ -206,7 +206,7 @@ ORDER BY
             ' Only the text from " WHERE " onward is reused, with the "Dta." prefix removed
             ' because the DELETE has no table alias. Without a WHERE, the DELETE below has no
             ' filter and removes every row of the active table.
-            Dim sr = FormatSQL(ApplicationSettings.GetKey(modSettings.enumKey.strStationRestriction, "").Replace("Dta.", ""), True)
+            Dim sr = FormatSQL(ApplicationSettings.GetKey(modSettings.enumKey.LastQuerySQL, "").Replace("Dta.", ""), True)
             If sr.ToUpper.Contains(" WHERE ") Then
                 delSQL1 = sr.Substring(sr.ToUpper.IndexOf(" WHERE "))
             End If

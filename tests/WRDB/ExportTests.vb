@@ -133,4 +133,144 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ''' <summary>OpenData1, then all its records selected (Select > Use All Data).</summary>
+    Private Shared Async Function SelectData1(f As frmMain) As Task(Of clsProject)
+        Dim p = Await OpenData1(f)
+        MainWindow.AnswerMessage(DialogResult.OK)
+        MainWindow.Click(f.mnuSelectAll)
+        Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+        Return p
+    End Function
+
+    ''' <summary>Save > Export > Joined Records: the selected records with the station name from the Stations table, as tab-delimited text.</summary>
+    <Fact>
+    Public Sub ExportJoin_AddsTheCheckedSupportFieldsToEachRecord()
+        Dim txt As String = TempFile(".txt")
+        Try
+            MainWindow.Run("ExpJoin", Async Function(f As frmMain)
+                                          Await SelectData1(f)
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.Answer(Of frmExportJoin)(Sub(d)
+                                                                                  d.tvFields.Nodes("Stations").Nodes(0).Checked = True     ' Station_Name
+                                                                                  d.OK_Button.PerformClick()
+                                                                              End Sub)
+                                          MainWindow.AnswerFile(txt)
+                                          MainWindow.Click(f.mnuExportJoin)
+                                          Await JobDone(f, Function() MainWindow.Opened.Any)
+                                      End Function)
+            Assert.Equal({txt}, MainWindow.Opened)
+            Dim lines As String() = File.ReadAllLines(txt)
+            Dim head As List(Of String) = lines(0).Split(vbTab).ToList
+            Assert.Equal("Station_Name", head.Last)
+            Assert.Equal({"ST1 Station 1", "ST1 Station 1", "ST2 Station 2"}, lines.Skip(1).Select(Function(l) l.Split(vbTab)).Select(Function(r) r(head.IndexOf("Station_ID")) & " " & r.Last).OrderBy(Function(x) x))
+        Finally
+            File.Delete(txt)
+        End Try
+    End Sub
+
+    ''' <summary>Save > Export > Multiple Files: one file a station in a folder a PCode, of its dates (universal format) and results.</summary>
+    <Fact>
+    Public Sub ExportMultipleFiles_WritesOneFilePerStationInAFolderPerPCode()
+        Dim dir As String = TempFile("")
+        Try
+            MainWindow.Run("ExpMult", Async Function(f As frmMain)
+                                          Await SelectData1(f)
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.Answer(Of frmExportMult)(Sub(d)
+                                                                                  d.txtDestFolder.Text = dir
+                                                                                  d.cboFileFormat.SelectedIndex = 3     ' Comma-delimited
+                                                                                  d.cboDateFormat.SelectedIndex = 1     ' Universal
+                                                                                  d.OK_Button.PerformClick()
+                                                                              End Sub)
+                                          MainWindow.Click(f.mnuExportMultFiles)
+                                          Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("Export Multiple")))
+                                      End Function)
+            Assert.Equal({"DO/ST1.csv", "DO/ST2.csv", "TEMP/ST1.csv"}, Directory.GetFiles(dir, "*", SearchOption.AllDirectories).Select(Function(x) x.Substring(dir.Length + 1)).OrderBy(Function(x) x))
+            Assert.Equal({"2020-05-01 08:00:00,7.5"}, File.ReadAllLines(Path.Combine(dir, "DO", "ST1.csv")))
+            Assert.Equal({"2020-05-01 08:00:00,21.25"}, File.ReadAllLines(Path.Combine(dir, "TEMP", "ST1.csv")))
+        Finally
+            If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ''' <summary>Save > Export > LSPC Point Source: the LSPC database is an Access file, whose OleDb provider Mono lacks: the form's own error report says so.</summary>
+    <Fact>
+    Public Sub ExportLSPC_RunsUpToOpeningTheAccessDatabase()
+        Dim mdb As String = TempFile(".mdb")
+        File.WriteAllBytes(mdb, {})
+        Try
+            MainWindow.Run("ExpLSPC", Async Function(f As frmMain)
+                                          Await SelectData1(f)
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.AnswerFile(mdb)
+                                          MainWindow.Answer(Of frmExportLSPC)(Sub(d) d.Close())
+                                          MainWindow.Click(f.mnuExportLSPC)
+                                          Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.StartsWith("frmError:")) AndAlso MainWindow.OpenForm(Of frmExportLSPC)() Is Nothing)
+                                          ' the form, closed without its database, then reports that its grids could not be saved to it
+                                          Assert.Contains("OleDb is not implemented", MainWindow.Messages.First(Function(m) m.StartsWith("frmError:")))
+                                          MainWindow.Messages.RemoveAll(Function(m) m.StartsWith("frmError:") AndAlso (m.Contains("OleDb is not implemented") OrElse m.Contains("Unable to update Access database table")))
+                                      End Function)
+        Finally
+            File.Delete(mdb)
+        End Try
+    End Sub
+
+    ''' <summary>Save > Save to Table into a new Working table, then Save > Move to Table of station ST1's records: they leave the source, the others stay.</summary>
+    <Fact>
+    Public Sub SaveToTable_CopiesTheSelection_MoveToTable_AlsoDeletesItFromTheSource()
+        MainWindow.Run("SaveTbl", Async Function(f As frmMain)
+                                      Dim p = Await SelectData1(f)
+                                      ReportTests.ContinueWithSelection()
+                                      MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                        d.txtTableName.Text = "Data2"
+                                                                        d.btnOK.PerformClick()
+                                                                    End Sub)
+                                      MainWindow.Click(f.mnuSaveTable)
+                                      Await JobDone(f, Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableName = "Data2"))
+                                      Assert.Equal(3, p.GetRecordCount("Data2"))
+
+                                      Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                                      Assert.True(Await f.SelectDataAsync($"SELECT Dta.* FROM {p.FullTableName("Data1")} Dta WHERE Dta.Station_ID = 'ST1'", clsApplicationSettings.enumSelectOption.SelectActiveCreate, True, Nothing, CancellationToken.None))
+                                      Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                                      ReportTests.ContinueWithSelection()
+                                      MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                        d.txtTableName.Text = "Data3"
+                                                                        d.btnOK.PerformClick()
+                                                                    End Sub)
+                                      MainWindow.AnswerMessage(DialogResult.OK)     ' delete them from Data1
+                                      MainWindow.Click(f.mnuSaveMove)
+                                      Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("A total of 2 records have been moved from Data1 to Data3")))
+                                      Assert.Equal(2, p.GetRecordCount("Data3"))
+                                      Assert.Equal({"ST2"}, p.DB.GetRecordList(p.FullTableName("Data1"), "Station_ID"))
+                                  End Function)
+    End Sub
+
+    ''' <summary>Save > Save to Project: the selected records, with the stations and PCodes they use, copied to a new Working table of another project of the workspace.</summary>
+    <Fact>
+    Public Sub SaveToProject_CopiesTheSelectionAndItsSupportRecordsToTheOtherProject()
+        MainWindow.Run("SaveProj", Async Function(f As frmMain)
+                                       Dim p = Await SelectData1(f)
+                                       p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST3', 'Station 3')")    ' used by no record
+                                       ProjectTests.NewWorkspaceProject("Dest", modSettings.ApplicationSettings.WorkspacePath)
+                                       ReportTests.ContinueWithSelection()
+                                       MainWindow.Answer(Of frmProject)(Sub(d)
+                                                                            d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Dest").Selected = True
+                                                                            d.btnOpen.PerformClick()
+                                                                        End Sub)
+                                       Dim Picked As Boolean = False
+                                       MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                         d.txtTableName.Text = "Copied"
+                                                                         d.btnOK.PerformClick()
+                                                                         Picked = True
+                                                                     End Sub)
+                                       MainWindow.Click(f.mnuSaveProject)
+                                       Await JobDone(f, Function() Picked)
+                                   End Function)
+        Using p As New clsProject("Dest", False)
+            Assert.Equal(3, p.GetRecordCount("Copied"))
+            Assert.Equal({"ST1", "ST2"}, p.DB.GetRecordList(p.FullTableName(clsProject.enumTableTypes.Stations), "Station_ID").OrderBy(Function(x) x))
+            Assert.Equal(2, p.GetRecordCount("PCodes"))
+        End Using
+    End Sub
+
 End Class

@@ -7,8 +7,8 @@ Imports Xunit
 Public Class ProjectTests
 
     ''' <summary>A workspace in a new folder with one SQLite project, created as File > New Project does.</summary>
-    Friend Shared Function NewWorkspaceProject(ProjectName As String) As String
-        Dim Folder As String = Path.Combine(Path.GetTempPath, $"wrdbws_{Guid.NewGuid:N}")
+    Friend Shared Function NewWorkspaceProject(ProjectName As String, Optional Folder As String = Nothing) As String
+        Folder = If(Folder, Path.Combine(Path.GetTempPath, $"wrdbws_{Guid.NewGuid:N}"))
         Directory.CreateDirectory(Folder)
         modSettings.ApplicationSettings.SetTempWorkspacePath(Folder)
         clsConnections.ResetProjectList()

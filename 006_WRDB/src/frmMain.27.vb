@@ -114,8 +114,8 @@ Partial Public Class frmMain
         Select Case ItemAction
           Case enumSavedAction.AI
             ' The assistant form gets the chosen name and type, and nothing more happens here
-            ' after it closes.
-            Using uScript As New frmAIAssistant(SavedItemName, AIType)
+            ' after it closes. A saved export is a SQL query of the selected data, written as a SQL report is.
+            Using uScript As New frmAIAssistant(SavedItemName, If(AIType = clsAIAssistant.enumAIType.Export, clsAIAssistant.enumAIType.SQLReport, AIType))
               uScript.ShowDialogEx(Me)
             End Using
             Return

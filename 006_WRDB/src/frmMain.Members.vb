@@ -112,12 +112,14 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Runs a Python script in its own folder, writing what it prints to Script.out and its errors to
-    ''' Script.err; with ShowOutput, the files the script created are then opened with their programs.
+    ''' Script.err; with ShowOutput, the selected data is first written beside it (Selected Data.txt, which report, graph and
+    ''' map scripts read) and the files the script created are then opened with their programs.
     ''' True when the script ended without error.
     ''' </summary>
     Friend Async Function PythonRunScript(Script As String, ShowOutput As Boolean, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
         If Await PythonVersion() = "" Then Return False
         Dim Folder As String = IO.Path.GetDirectoryName(Script)
+        If ShowOutput AndAlso Not Await Project.ExportTableAsync(clsProject.SelectedData, IO.Path.Combine(Folder, "Selected Data.txt"), $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)}", prog, Threading.CancellationToken.None, False) Then Return False
         Dim Before As New HashSet(Of String)(IO.Directory.GetFiles(Folder), System.StringComparer.OrdinalIgnoreCase)
         prog?.Report(New clsProgress($"Running {IO.Path.GetFileName(Script)}..."))
         Try

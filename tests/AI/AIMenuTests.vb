@@ -16,7 +16,7 @@ Public Class AIMenuTests
     ''' Runs body in the main window with the provider set as the user sets it (the registry keys Sub Main reads),
     ''' once the project has its support tables and a working table Data1 of three records, open in a browser.
     ''' </summary>
-    Private Shared Sub RunOnData1(ProjectName As String, Provider As clsAIAssistant.enumProvider, body As Func(Of frmMain, Task))
+    Friend Shared Sub RunOnData1(ProjectName As String, Provider As clsAIAssistant.enumProvider, body As Func(Of frmMain, Task))
         Dim Keys = {modSettings.enumKey.AIProvider, modSettings.enumKey.AIModelName, modSettings.enumKey.AIAPIKey}
         Dim Prior = Keys.Select(Function(k) clsApplicationSettings.GetKey(k, "")).ToArray
         clsApplicationSettings.SetKey(modSettings.enumKey.AIProvider, Provider.ToString)
@@ -41,7 +41,7 @@ Public Class AIMenuTests
     ''' generates from Instructions, and when the click's handler has ended (it empties the instructions) it closes;
     ''' the task gives the status it showed.
     ''' </summary>
-    Private Shared Function AnswerAssistant(Instructions As String) As Task(Of String)
+    Friend Shared Function AnswerAssistant(Instructions As String) As Task(Of String)
         Dim Done As New TaskCompletionSource(Of String)(TaskCreationOptions.RunContinuationsAsynchronously)
         MainWindow.Answer(Of frmAIAssistant)(
             Async Sub(d)

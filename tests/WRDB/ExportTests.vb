@@ -5,8 +5,13 @@ Imports OfficeOpenXml
 Imports WRDB.Data
 Imports Xunit
 
-' Save > Export and File > Project Management > Backup/Restore, run from the main window's menus on a SQLite project.
+' Save > Export and File > Project Management > Backup/Restore, run from the main window's menus on a SQLite project;
+' the saved exports, views and Python graphs and maps (AI through the local stand-in).
+<Collection("AIServer")>
 Public Class ExportTests
+
+    Public Sub New(fx As AIServerFixture)
+    End Sub
 
     Private Shared Function TempFile(Extension As String) As String
         Return Path.Combine(Path.GetTempPath, $"wrdbexport_{Guid.NewGuid:N}{Extension}")
@@ -271,6 +276,107 @@ Public Class ExportTests
             Assert.Equal({"ST1", "ST2"}, p.DB.GetRecordList(p.FullTableName(clsProject.enumTableTypes.Stations), "Station_ID").OrderBy(Function(x) x))
             Assert.Equal(2, p.GetRecordCount("PCodes"))
         End Using
+    End Sub
+
+    ''' <summary>Opens the saved-item menu mnu (its items are listed as it opens) and gives its item ItemName.</summary>
+    Private Shared Function SavedItem(f As frmMain, mnu As ToolStripMenuItem, ItemName As String) As ToolStripItem
+        GetType(frmMain).GetMethod("mnuSaved_DropDownOpening", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {mnu, EventArgs.Empty})
+        Return mnu.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text.Equals(ItemName, StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    ''' <summary>The next list of saved items (to edit or delete) is answered with the item that starts with ItemName.</summary>
+    Private Shared Sub AnswerSavedItem(ItemName As String)
+        MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
+                                                          Dim lst = DirectCast(d.Controls.Find("lstItems", True)(0), ListBox)
+                                                          lst.SelectedIndex = lst.FindString(ItemName)
+                                                          DirectCast(d.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                                      End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Save > Export > Saved Exports: Create (a name and a query of the selected data with a {prompt}), run from its menu
+    ''' item (the prompt answered, its records exported), Edit (opened in Notepad), Delete; Create with AI writes one.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedExport_CreateRunEditDelete_AndCreateWithAI()
+        Dim txt As String = TempFile(".txt")
+        Try
+            AIMenuTests.RunOnData1("ExpSaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+                Async Function(f As frmMain)
+                    MainWindow.AnswerMessage(DialogResult.OK)
+                    MainWindow.Click(f.mnuSelectAll)
+                    Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+                    Dim p = modWRDB.Project
+                    Dim Folder As String = p.PrivateDir(clsAIAssistant.enumAIType.Export), Saved As String = Path.Combine(Folder, "Station results.exp")
+                    MainWindow.Answer(Of frmSQLReport)(Sub(d)
+                                                           d.Controls.OfType(Of TextBox).Single(Function(b) Not b.Multiline).Text = "Station results"
+                                                           d.Controls.OfType(Of TextBox).Single(Function(b) b.Multiline).Text = $"SELECT Station_ID, PCode, Result FROM {p.FullTableName(clsProject.enumTableTypes.Selected)} WHERE Station_ID = '{{Station}}'"
+                                                           d.btnSave.PerformClick()
+                                                       End Sub)
+                    MainWindow.Click(f.mnuExportCreate)
+                    Await MainWindow.Until(Function() File.Exists(Saved))
+
+                    ReportTests.ContinueWithSelection()
+                    MainWindow.AnswerFile(txt, 1)
+                    MainWindow.AnswerInputBox("Saved Query Prompt", "B1")
+                    MainWindow.Click(SavedItem(f, f.mnuExportSaved, "Station results"))
+                    Await JobDone(f, Function() File.Exists(txt))
+                    Assert.Equal({"B1 DO 7.1", "B1 TEMP 12.5"}, File.ReadAllLines(txt).Skip(1).Select(Function(l) String.Join(" ", l.Split(vbTab).Select(Function(v) v.Trim("""")))).OrderBy(Function(l) l))
+
+                    AnswerSavedItem("Station results")
+                    MainWindow.Click(f.mnuExportEdit)
+                    Await MainWindow.Until(Function() MainWindow.Opened.Contains(Saved))
+                    AnswerSavedItem("Station results")
+                    MainWindow.Click(f.mnuExportDelete)
+                    Await MainWindow.Until(Function() Not File.Exists(Saved))
+
+                    MainWindow.AnswerInputBox("Create Saved Export", "B2 export")
+                    Dim Status = AIMenuTests.AnswerAssistant("Select the Station_ID, PCode and Result of records with a Station_ID of B2")
+                    MainWindow.Click(f.mnuExportAI)
+                    Assert.Equal("Requested file created: B2 export.exp.", Await Status)
+                    Assert.Contains("WHERE Station_ID = 'B2'", File.ReadAllText(Path.Combine(Folder, "B2 export.exp")))
+                End Function)
+        Finally
+            File.Delete(txt)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Graphs > Saved Graphs and Maps > Saved Maps: Create writes the Python template (opened in Notepad), which runs on the
+    ''' selected data through the machine's Python and writes its table; Edit opens it again, Delete removes it.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedPythonGraphAndMap_CreatedFromTheTemplate_RunEditedAndDeleted()
+        Dim PriorPath As String = Environment.GetEnvironmentVariable("PATH")
+        ' the machine's Python, which has pandas (not the one first on the PATH)
+        Environment.SetEnvironmentVariable("PATH", String.Join(Path.PathSeparator, {"/usr/bin"}.Concat(PriorPath.Split(Path.PathSeparator).Where(Function(d) Not d.Contains(".pyenv")))))
+        Try
+            MainWindow.Run("PySaved", Async Function(f As frmMain)
+                                          Dim p = Await SelectData1(f)
+                                          For Each kind In {(Saved:=f.mnuGraphSaved, Create:=f.mnuGraphCreate, Edit:=f.mnuGraphEdit, Delete:=f.mnuGraphDelete, Type:=clsAIAssistant.enumAIType.PythonGraph, Title:="Create Saved Python Graph"),
+                                                            (Saved:=f.mnuSavedMaps, Create:=f.mnuMapCreate, Edit:=f.mnuMapEdit, Delete:=f.mnuMapDelete, Type:=clsAIAssistant.enumAIType.PythonMap, Title:="Create Saved Python Map")}
+                                              Dim Script As String = Path.Combine(p.PrivateDir(kind.Type), "Station table.py"), Output As String = Path.ChangeExtension(Script, "txt")
+                                              ReportTests.ContinueWithSelection()
+                                              MainWindow.AnswerInputBox(kind.Title, "Station table")
+                                              MainWindow.Click(kind.Create)
+                                              Await MainWindow.Until(Function() MainWindow.Opened.Contains(Script))
+
+                                              ReportTests.ContinueWithSelection()
+                                              MainWindow.Click(SavedItem(f, kind.Saved, "Station table"))
+                                              Await JobDone(f, Function() MainWindow.Opened.Contains(Output))
+                                              Assert.Matches("ST1\s.*\s21\.25\b", File.ReadAllText(Output))
+
+                                              AnswerSavedItem("Station table")
+                                              MainWindow.Click(kind.Edit)
+                                              Await MainWindow.Until(Function() MainWindow.Opened.Count(Function(o) o = Script) = 2)
+                                              AnswerSavedItem("Station table")
+                                              MainWindow.Click(kind.Delete)
+                                              Await MainWindow.Until(Function() Not File.Exists(Script) AndAlso Not File.Exists(Output))
+                                          Next
+                                      End Function)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", PriorPath)
+        End Try
     End Sub
 
 End Class

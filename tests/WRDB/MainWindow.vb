@@ -129,7 +129,8 @@ Public NotInheritable Class MainWindow
 
     ''' <summary>
     ''' The files and URLs the program handed to their associated program during the run (StartProcess). Mono opens them
-    ''' through the desktop's xdg-open, which this machine lacks: a stand-in on the PATH notes them instead.
+    ''' through the desktop's xdg-open, which this machine lacks: a stand-in on the PATH notes them instead (and so the
+    ''' files given to Notepad).
     ''' </summary>
     Public Shared Function Opened() As String()
         Return If(IO.File.Exists(OpenedLog), IO.File.ReadAllLines(OpenedLog), {})
@@ -142,7 +143,10 @@ Public NotInheritable Class MainWindow
         IO.Directory.CreateDirectory(Folder)
         Dim Script As String = IO.Path.Combine(Folder, "xdg-open")
         IO.File.WriteAllText(Script, $"#!/bin/sh{vbLf}echo ""$1"" >> '{OpenedLog}'{vbLf}")
-        Process.Start(New ProcessStartInfo("chmod", $"+x ""{Script}""") With {.UseShellExecute = False}).WaitForExit()
+        ' so does Notepad (saved items are edited in it), which makes the edit a test puts in WRDBTEST_EDIT (a sed expression)
+        Dim Editor As String = IO.Path.Combine(Folder, "Notepad.exe")
+        IO.File.WriteAllText(Editor, $"#!/bin/sh{vbLf}echo ""$*"" >> '{OpenedLog}'{vbLf}[ -z ""$WRDBTEST_EDIT"" ] || sed -i ""$WRDBTEST_EDIT"" ""$*""{vbLf}")
+        Process.Start(New ProcessStartInfo("chmod", $"+x ""{Script}"" ""{Editor}""") With {.UseShellExecute = False}).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", Folder & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 

@@ -14,7 +14,7 @@ Public Class CalcTests
             Assert.True(.CreateTable(clsProject.enumTableTypes.Journal, ""))
             Assert.True(.CreateTable(clsProject.enumTableTypes.Working, "Data"))
             .DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST1', 'Station 1')")
-            For Each pc In {"DO", "TEMP", "CHLA", "FLOW", "DOAVG", "TSI", "Q7"}
+            For Each pc In {"DO", "TEMP", "CHLA", "FLOW", "DOAVG", "TSI", "Q7", "PH", "TDS", "HARD", "ALK", "TP", "TN", "SECCHI", "PSAT", "LOAD", "WQI", "LSI"}
                 .DB.ExecuteNonQuery($"INSERT INTO PCodes (PCode, Anal_Name) VALUES ('{pc}', '{pc} name')")
             Next
             .DB.ExecuteNonQuery("INSERT INTO CCodes (CCode, CCode_Name) VALUES ('CALC', 'Calculated')")
@@ -163,6 +163,59 @@ Public Class CalcTests
                                        Assert.Contains("Computed 7Q10 = 17.18", Note)
                                        WRDB.Graph.modGraph.GraphForm.Close()
                                    End Function, 120)
+    End Sub
+
+    ''' <summary>
+    ''' Runs a calculation of frmCalcCoincident from its menu item: the inputs (PCodes in InputNames' order, Nothing for
+    ''' "(Not Used)") are chosen, Preview, then Append to the current table under PCodeOut and CCode CALC.
+    ''' </summary>
+    Private Shared Async Function CalcCoincidentAsync(Of T As frmCalcCoincident)(f As frmMain, Item As ToolStripItem, PCodeOut As String, Setup As Action(Of T), ParamArray Inputs As String()) As Task
+        Dim Base = GetType(frmCalcCoincident), NonPublic = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim Ctl = Function(d As T, Name As String) If(Base.GetField(Name, NonPublic)?.GetValue(d), Base.GetProperty(Name, NonPublic).GetValue(d))
+        MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)     ' the first time; then Confirm Selection: continue
+        MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+        MainWindow.Answer(Of T)(Async Sub(d)
+                                    Await MainWindow.Until(Function() d.Enabled AndAlso CType(Ctl(d, "cboCCode"), ComboBox).Items.Count > 1)
+                                    Dim cboInputs = CType(Ctl(d, "cboInputs"), List(Of ComboBox))
+                                    For i = 0 To Inputs.Length - 1
+                                        If Inputs(i) Is Nothing Then cboInputs(i).SelectedIndex = 0 Else Pick(cboInputs(i), Inputs(i) & ChrW(160))
+                                    Next
+                                    Pick(Ctl(d, "cboPCodeOut"), PCodeOut & ChrW(160))
+                                    Pick(Ctl(d, "cboCCode"), "CALC")
+                                    Pick(Ctl(d, "cboTableName"), "(Current Table)")
+                                    Setup?.Invoke(d)
+                                    CType(Ctl(d, "btnPreview"), Button).PerformClick()
+                                    Await MainWindow.Until(Function() CType(Ctl(d, "btnAppend"), Button).Enabled)
+                                    MainWindow.AnswerMessage(DialogResult.OK)
+                                    CType(Ctl(d, "btnAppend"), Button).PerformClick()
+                                End Sub)
+        MainWindow.Click(Item)
+        Await MainWindow.Until(Function() Results($"PCode='{PCodeOut}'").Count > 0 AndAlso MainWindow.OpenForm(Of T)() Is Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Calculate > DO Saturation, Loads, WQI and LSI from the main window's menu on one day of concurrent values
+    ''' (20 °C, DO 8, TP 2 mg/L, 100 cfs, pH 7) and one of a known water (pH 7.5, 25 °C, TDS 320, Ca hardness 150,
+    ''' alkalinity 120): each previews the coincident values and appends its results, percent saturation
+    ''' 8/9.092 = 87.99 %, 1078.8 lb/day, WQI 88 and 92 (the pH ratings), LSI −0.184.
+    ''' </summary>
+    <Fact>
+    Public Sub CoincidentCalcs_FromTheCalcMenu_AppendTheirResults()
+        MainWindow.Run("CalcCoinc", Async Function(f As frmMain)
+                                        Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "TEMP", 20), ("ST1", "2020-05-01 08:00", "DO", 8), ("ST1", "2020-05-01 08:00", "TP", 2),
+                                                            ("ST1", "2020-05-01 08:00", "FLOW", 100), ("ST1", "2020-05-01 08:00", "PH", 7),
+                                                            ("ST1", "2020-05-02 08:00", "PH", 7.5), ("ST1", "2020-05-02 08:00", "TEMP", 25), ("ST1", "2020-05-02 08:00", "TDS", 320),
+                                                            ("ST1", "2020-05-02 08:00", "HARD", 150), ("ST1", "2020-05-02 08:00", "ALK", 120))
+                                        Await CalcCoincidentAsync(Of frmCalcDO)(f, f.mnuCalcDO, "PSAT", Nothing, "TEMP", "DO", Nothing)
+                                        Await CalcCoincidentAsync(Of frmCalcLoad)(f, f.mnuCalcLoad, "LOAD", Nothing, "TP", "FLOW")
+                                        Await CalcCoincidentAsync(Of frmCalcWQI)(f, f.mnuCalcWQI, "WQI", Nothing, Nothing, Nothing, "PH")
+                                        Await CalcCoincidentAsync(Of frmCalcLSI)(f, f.mnuCalcLSI, "LSI", Nothing, "PH", "TEMP", "TDS", "HARD", "ALK")
+                                        Dim Day1 = #2020-05-01 08:00#, Day2 = #2020-05-02 08:00#
+                                        Assert.Equal(87.99, Results("PCode='PSAT' AND CCode='CALC'").Single.Result, 2)
+                                        Assert.Equal({(Day1, 1078.8)}, Results("PCode='LOAD' AND CCode='CALC'").ToArray)
+                                        Assert.Equal({(Day1, 88.0), (Day2, 92.0)}, Results("PCode='WQI' AND CCode='CALC'").ToArray)
+                                        Assert.Equal((Day2, -0.184), Results("PCode='LSI' AND CCode='CALC'").Select(Function(r) (r.Dt, Math.Round(r.Result, 3))).Single)
+                                    End Function, 120)
     End Sub
 
     ''' <summary>Calculate > New Data from the menu, one PCode and the equation # * 1.8 + 32: temperatures of 20 and 25 °C become 68 and 77 °F.</summary>

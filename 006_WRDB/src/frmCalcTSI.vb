@@ -359,6 +359,8 @@ End2:
 
                 End Using
 
+            Else
+                TabPage.SelectedIndex += 1
             End If
 
             GoTo ErrorExit

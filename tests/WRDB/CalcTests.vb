@@ -218,6 +218,38 @@ Public Class CalcTests
                                     End Function, 120)
     End Sub
 
+    ''' <summary>
+    ''' Calculate > TSI from the menu, Florida method: Next shows the coincident chlorophyll, TP and TN (10 µg/L,
+    ''' 0.02 and 0.8 mg/L; TN:TP 40, so the TP index) and Finish appends (49.96 + 46.90) / 2 = 48.4; the day with
+    ''' chlorophyll alone gives none.
+    ''' </summary>
+    <Fact>
+    Public Sub TSI_FromTheCalcMenu_AppendsTheFloridaIndex()
+        MainWindow.Run("CalcTSI", Async Function(f As frmMain)
+                                      Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "CHLA", 10), ("ST1", "2020-05-01 08:00", "TP", 0.02), ("ST1", "2020-05-01 08:00", "TN", 0.8),
+                                                          ("ST1", "2020-05-02 08:00", "CHLA", 10))
+                                      MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                      MainWindow.Answer(Of frmCalcTSI)(Async Sub(d)
+                                                                           Await MainWindow.Until(Function() d.Enabled AndAlso d.cboCCode.Items.Count > 1)
+                                                                           Pick(d.cboMethod, "Florida")
+                                                                           Pick(d.cboChl, "CHLA" & ChrW(160))
+                                                                           d.cboSecchi.SelectedIndex = 0
+                                                                           Pick(d.cboTP, "TP" & ChrW(160))
+                                                                           Pick(d.cboTN, "TN" & ChrW(160))
+                                                                           Pick(d.cboTSI, "TSI" & ChrW(160))
+                                                                           Pick(d.cboCCode, "CALC")
+                                                                           Pick(d.cboTableName, "(Current Table)")
+                                                                           d.btnNext.PerformClick()
+                                                                           Await MainWindow.Until(Function() d.dgRecords.Rows.Count = 1)
+                                                                           MainWindow.AnswerMessage(DialogResult.OK)
+                                                                           d.btnNext.PerformClick()
+                                                                       End Sub)
+                                      MainWindow.Click(f.mnuCalcTSI)
+                                      Await MainWindow.Until(Function() Results("PCode='TSI'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcTSI)() Is Nothing)
+                                      Assert.Equal({(#2020-05-01 08:00#, 48.4)}, Results("PCode='TSI' AND CCode='CALC'").ToArray)
+                                  End Function)
+    End Sub
+
     ''' <summary>Calculate > New Data from the menu, one PCode and the equation # * 1.8 + 32: temperatures of 20 and 25 °C become 68 and 77 °F.</summary>
     <Fact>
     Public Sub NewData_FromTheCalcMenu_AppendsTheEquationOfEachValue()

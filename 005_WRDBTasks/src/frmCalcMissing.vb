@@ -612,14 +612,14 @@ Public Class frmCalcMissing
                     NumAdded = Recs2Add.Count
 
                     ' Without confirmation, the records are added and the out-of-limit records are
-                    ' deleted with no prompt.
+                    ' deleted with no prompt. The prompts are shown on the form's thread, since this runs on a worker.
                     If ConfirmFirst Then
 
                         If NumAdded = 0 Then
 
                             ' If there's no recs, tell them and exit
 
-                            WarningMsg("No data gaps exceeding the Missing Data Threshold were found in the selected data during the specified date range so no interpolated data will be added.\n\nThere were also no extrapolated records computed because the date range did not extend beyond the end of the data or no observed data were found within the date range from which the extrapolation could be computed.", "", Nothing, False, "WRDB Warning")
+                            Invoke(New Func(Of DialogResult)(Function() WarningMsg("No data gaps exceeding the Missing Data Threshold were found in the selected data during the specified date range so no interpolated data will be added.\n\nThere were also no extrapolated records computed because the date range did not extend beyond the end of the data or no observed data were found within the date range from which the extrapolation could be computed.", "", Nothing, False, "WRDB Warning")))
                             ' Returning here skips the commit below.
                             Return False
 
@@ -627,7 +627,7 @@ Public Class frmCalcMissing
 
                             ' If confirmation is required, ask the user to verify
 
-                            If WarningMsg($"You are about to add {NumAdded:N0} interpolated/extrapolated records to table {ActiveTableName} with the assigned QCode of {QCode}.\n\nAre you sure you want to continue?", "", Nothing, False, "WRDB Warning") = DialogResult.Cancel Then
+                            If Invoke(New Func(Of DialogResult)(Function() WarningMsg($"You are about to add {NumAdded:N0} interpolated/extrapolated records to table {ActiveTableName} with the assigned QCode of {QCode}.\n\nAre you sure you want to continue?", "", Nothing, False, "WRDB Warning"))) = DialogResult.Cancel Then
 
                                 Return False
 
@@ -639,7 +639,7 @@ Public Class frmCalcMissing
 
                                 ' Declining here keeps the additions but drops every pending
                                 ' deletion.
-                                If WarningMsg($"You are about to delete {Recs2Del.Count:N0} records from table {ActiveTableName} that were found to have values outside the valid limit range in the PCode table.\n\nAre you sure you want to continue?", "", Nothing, False, "WRDB Warning") = DialogResult.Cancel Then Recs2Del.Clear()
+                                If Invoke(New Func(Of DialogResult)(Function() WarningMsg($"You are about to delete {Recs2Del.Count:N0} records from table {ActiveTableName} that were found to have values outside the valid limit range in the PCode table.\n\nAre you sure you want to continue?", "", Nothing, False, "WRDB Warning"))) = DialogResult.Cancel Then Recs2Del.Clear()
 
                             End If
 

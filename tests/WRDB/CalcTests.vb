@@ -273,6 +273,56 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
+    ''' <summary>Calculate > Synthetic Time Series from the menu with a standard deviation of 0: every 6-hour value from 1 to 2 January 2020 (through the end day) is the mean, 5.</summary>
+    <Fact>
+    Public Sub Synth_FromTheCalcMenu_AppendsTheSeriesAtEachTimeStep()
+        MainWindow.Run("CalcSynth", Async Function(f As frmMain)
+                                        Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "DO", 7))
+                                        MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                        MainWindow.Answer(Of frmCalcSynth)(Async Sub(d)
+                                                                               Await MainWindow.Until(Function() d.cboCCodeOut.Items.Count > 1 AndAlso d.cboTableName.Items.Count > 0)
+                                                                               Pick(d.cboStationID, "ST1")
+                                                                               Pick(d.cboPCodeOut, "Q7")
+                                                                               Pick(d.cboCCodeOut, "CALC")
+                                                                               Pick(d.cboTableName, "(Current Table)")
+                                                                               d.txtMean.Text = "5" : d.txtStdDev.Text = "0" : d.txtLagOne.Text = "0.5" : d.txtTimeStep.Text = "6"
+                                                                               d.dtStart.Value = #2020-01-01# : d.dtEnd.Value = #2020-01-02#
+                                                                               MainWindow.AnswerMessage(DialogResult.OK)
+                                                                               d.btnCalc.PerformClick()
+                                                                           End Sub)
+                                        MainWindow.Click(f.mnuCalcSynth)
+                                        Await MainWindow.Until(Function() Results("PCode='Q7'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcSynth)() Is Nothing)
+                                        Assert.Equal(Enumerable.Range(0, 8).Select(Function(i) (#2020-01-01#.AddHours(6 * i), 5.0)).ToArray, Results("PCode='Q7' AND CCode='CALC' AND Station_ID='ST1'").ToArray)
+                                    End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Calculate > Missing Data from the menu on flows of 2 and 8 three days apart (threshold 60 h, step 24 h,
+    ''' average extrapolation over 24 h, 1-5 May): the gap is filled with 4 and 6, and the last value 8 is carried
+    ''' through the end day (to midnight after it), all with QCode E.
+    ''' </summary>
+    <Fact>
+    Public Sub Missing_FromTheCalcMenu_InterpolatesTheGapAndExtrapolatesToTheEnd()
+        MainWindow.Run("CalcMissing", Async Function(f As frmMain)
+                                          Await OpenDataAsync(f, ("ST1", "2020-05-01", "FLOW", 2), ("ST1", "2020-05-04", "FLOW", 8))
+                                          Project.DB.ExecuteNonQuery("INSERT INTO QCodes (QCode, QCode_Name) VALUES ('E', 'Estimated')")
+                                          MainWindow.AnswerMessage(DialogResult.OK)     ' examine the entire table?
+                                          MainWindow.Answer(Of WRDB.Tasks.frmCalcMissing)(Async Sub(d)
+                                                                                              Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboQCodeOut.Items.Count > 2)
+                                                                                              Pick(d.cboQCodeOut, "E")
+                                                                                              d.cboMethod.SelectedIndex = 0
+                                                                                              d.txtThreshold.Text = "60" : d.txtTimestep.Text = "24" : d.txtExtrapBasis.Text = "24"
+                                                                                              d.chkDelete.Checked = False
+                                                                                              d.dtStart.Value = #2020-05-01# : d.dtEnd.Value = #2020-05-05#
+                                                                                              MainWindow.AnswerMessage(DialogResult.OK)     ' add 4 records?
+                                                                                              d.btnCalc.PerformClick()
+                                                                                          End Sub)
+                                          MainWindow.Click(f.mnuCalcMissing)
+                                          Await MainWindow.Until(Function() Results("QCode='E'").Count > 0 AndAlso MainWindow.OpenForm(Of WRDB.Tasks.frmCalcMissing)() Is Nothing)
+                                          Assert.Equal({(#2020-05-02#, 4.0), (#2020-05-03#, 6.0), (#2020-05-05#, 8.0), (#2020-05-06#, 8.0)}, Results("QCode='E' AND PCode='FLOW'").ToArray)
+                                      End Function)
+    End Sub
+
     ''' <summary>Calculate > BMWP builds its crosstab with SQL Server's PIVOT: on a SQLite project it says so and closes without adding records.</summary>
     <Fact>
     Public Sub BMWP_OnASQLiteProject_WarnsAndCloses()

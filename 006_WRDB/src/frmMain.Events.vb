@@ -201,6 +201,7 @@ Partial Public Class frmMain
             If f.ShowDialogEx(Me) <> DialogResult.OK Then Exit Sub
             SetSharedProject(f.lvwProjects.SelectedItems(0).Text)
         End Using
+        Project?.SaveUserInfo(clsUserInfo.enumStatus.Active)     ' as when a project opens
         MessageTimerEnabled = True
     End Sub
 
@@ -236,7 +237,8 @@ Partial Public Class frmMain
 
     Private Sub mnuUserMsg_Click(sender As Object, e As EventArgs) Handles mnuUserMsg.Click
         If Project Is Nothing Then Exit Sub
-        Dim Recipient As String = InputBox("Enter the user name of the recipient (blank sends to all users):", "Send Message")
+        Dim Recipient As String = InputBox("Enter the user name of the recipient:", "Send Message")
+        If Recipient.Trim = "" Then Exit Sub
         Dim Message As String = InputBox("Enter the message:", "Send Message")
         If Message.Trim = "" Then Exit Sub
         Project.SendMessage(Recipient, clsUserMsg.enumPriority.Standard, Message)

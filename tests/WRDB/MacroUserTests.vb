@@ -40,9 +40,12 @@ Public Class MacroUserTests
                                 End Function)
     End Sub
 
-    ''' <summary>File › User Management: shared project set, a message sent and checked, the users' report, Clear All and Disable (jobs 119-122).</summary>
+    ''' <summary>
+    ''' File › User Management: the shared project set, a message sent to oneself and checked, the users' status report, a role
+    ''' request from the preferences (File › Preferences › Request), Clear All and Disable (jobs 119-122a).
+    ''' </summary>
     <Fact>
-    Public Sub UserMessages_SentToOneself_AreShownOnceThenClearedAndDisabled()
+    Public Sub UserMessages_SentToOneself_AreShownOnce_RoleRequestReachesTheSupervisor()
         MainWindow.Run("Users", Async Function(f As frmMain)
                                     MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
                                     MainWindow.Click(f.mnuUserProject)
@@ -56,27 +59,29 @@ Public Class MacroUserTests
                                     Await MainWindow.Until(Function() MainWindow.Messages.Count >= 2)
                                     Assert.Contains("Meeting at noon", MainWindow.Messages(0))
                                     Assert.Contains("There are no new messages.", MainWindow.Messages(1))
-                                    ' the project opened again (File › Open Project) marks its user active
-                                    MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
-                                    MainWindow.Click(f.mnuFileOpenProject)
-                                    Dim Rows As Integer = -1
-                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
-                                                                             Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(0).Value) = GetLoginName() AndAlso CStr(r.Cells(1).Value) = "Active")
-                                                                             d.Close()
-                                                                         End Sub)
-                                    MainWindow.Click(f.mnuUserReport)
-                                    Await MainWindow.Until(Function() Rows >= 0)
-                                    Assert.Equal(1, Rows)
+                                    Dim Users = Function()
+                                                    Dim Rows As List(Of String) = Nothing
+                                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
+                                                                                                           Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(1).Value} {r.Cells(2).Value}").ToList
+                                                                                                           d.Close()
+                                                                                                       End Sub)
+                                                    MainWindow.Click(f.mnuUserReport)
+                                                    Return Rows
+                                                End Function
+                                    Assert.Equal({$"{GetLoginName()} Active Users"}, Users())
+                                    ' a user without a role on a project with a supervisor password asks the supervisor for one
+                                    Project.Password = "secret"
+                                    Project.SupervisorUserName = "boss"
+                                    MainWindow.Answer(Of frmPrefs)(Sub(d) d.BeginInvoke(Sub()
+                                                                                             d.btnRequestRole.PerformClick()
+                                                                                             d.btnCancel.PerformClick()
+                                                                                         End Sub))
+                                    MainWindow.Click(f.mnuFilePrefs)
+                                    Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("Your request has been sent to the Project Supervisor (boss).")))
+                                    Assert.Equal(1, CInt(Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {Project.FullTableName(clsProject.enumTableTypes.Settings)} WHERE KeyName LIKE 'boss{vbTab}%' AND Setting LIKE '%requests a user role for Project Users.'")))
                                     MainWindow.AnswerMessage(DialogResult.OK)
                                     MainWindow.Click(f.mnuUserClear)
-                                    Rows = -1
-                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
-                                                                             Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
-                                                                             d.Close()
-                                                                         End Sub)
-                                    MainWindow.Click(f.mnuUserReport)
-                                    Await MainWindow.Until(Function() Rows >= 0)
-                                    Assert.Equal(0, Rows)
+                                    Assert.Empty(Users())
                                     MainWindow.AnswerMessage(DialogResult.OK)
                                     MainWindow.Click(f.mnuUserDisable)
                                     Assert.Equal("", clsConnections.SharedProjectName)

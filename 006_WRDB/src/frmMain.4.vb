@@ -48,6 +48,8 @@ Partial Public Class frmMain
                     End If
                 Else
                     Call New clsAIAssistant(savedDir, Project, WRDB.Data.clsProject.SelectedData, Script).SaveControlFile(Project, WRDB.Data.clsProject.SelectedData)
+                    ' the templates (Create) read the selected data from "Selected Data.txt" beside the script
+                    Await Project.ExportTableAsync(WRDB.Data.clsProject.SelectedData, Path.Combine(Path.GetDirectoryName(Script), "Selected Data.txt"), "", prog, Threading.CancellationToken.None)
                     Await Me.PythonRunScript(Script, True, prog)
                 End If
                 ' Non-import scripts report success once they have run, and the shared copy is

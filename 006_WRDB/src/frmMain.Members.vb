@@ -112,13 +112,13 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Runs a Python script in its own folder, writing what it prints to Script.out and its errors to
-    ''' Script.err; with ShowOutput, the files the script created are then opened with their programs.
+    ''' Script.err; with ShowOutput, the files the script created or rewrote are then opened with their programs.
     ''' True when the script ended without error.
     ''' </summary>
     Friend Async Function PythonRunScript(Script As String, ShowOutput As Boolean, prog As IProgress(Of clsProgress)) As Task(Of Boolean)
         If Await PythonVersion() = "" Then Return False
         Dim Folder As String = IO.Path.GetDirectoryName(Script)
-        Dim Before As New HashSet(Of String)(IO.Directory.GetFiles(Folder), System.StringComparer.OrdinalIgnoreCase)
+        Dim Before As Dictionary(Of String, Date) = IO.Directory.GetFiles(Folder).ToDictionary(Function(f) f, Function(f) IO.File.GetLastWriteTimeUtc(f), System.StringComparer.OrdinalIgnoreCase)
         prog?.Report(New clsProgress($"Running {IO.Path.GetFileName(Script)}..."))
         Try
             Using p As Process = Process.Start(New ProcessStartInfo(PythonExe, $"""{Script}""") With {.WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True})
@@ -128,7 +128,7 @@ Partial Public Class frmMain
                 Await Task.Run(Sub() p.WaitForExit())
                 If ShowOutput Then
                     For Each f As String In IO.Directory.GetFiles(Folder)
-                        If Not Before.Contains(f) AndAlso Not {".out", ".err"}.Contains(IO.Path.GetExtension(f).ToLower) Then StartProcess(f, Nothing)
+                        If (Not Before.ContainsKey(f) OrElse IO.File.GetLastWriteTimeUtc(f) > Before(f)) AndAlso Not {".out", ".err"}.Contains(IO.Path.GetExtension(f).ToLower) Then StartProcess(f, Nothing)
                     Next
                 End If
                 Return p.ExitCode = 0

@@ -135,4 +135,132 @@ Public Class ReportTests
                                   End Function)
     End Sub
 
+    ''' <summary>Summarize by > Parameter Statistics: with station details, each PCode's stations and its overall summary, with their counts, excursions and means.</summary>
+    <Fact>
+    Public Sub ParameterStatistics_SummarizesEachParameterByStation()
+        MainWindow.Run("RptStats", Async Function(f As frmMain)
+                                       Await SelectAllData(f)
+                                       AddPCodeLimits()
+                                       ContinueWithSelection()
+                                       MainWindow.Answer(Of frmParamStats)(Sub(d)
+                                                                               d.cboAverages.SelectedIndex = 1        ' overall summary of the raw data
+                                                                               d.chkShowDetails.Checked = True
+                                                                               d.btnOK.PerformClick()
+                                                                           End Sub)
+                                       MainWindow.Click(f.mnuRptStats)
+                                       Assert.Equal({" 00010 3 1 15.167", "S1 00010 1 0 12.000", "S2 00010 2 1 16.750", " 00010 3 1 15.167",
+                                                     " 00300 3 1 7.200", "S1 00300 2 0 7.800", "S2 00300 1 1 6.000", " 00300 3 1 7.200"},
+                                                    (Await ReportRows("Station_ID", "PCode", "Num", "NumExceedances", "Mean")).Select(Function(r) If(r.StartsWith("("), r.Substring(r.IndexOf(")"c) + 1), r)).ToList)
+                                   End Function)
+    End Sub
+
+    ''' <summary>Summarize by > Data Availability: the selection's record count and first and last dates by station and parameter.</summary>
+    <Fact>
+    Public Sub DataAvailability_CountsEachStationsParameters()
+        MainWindow.Run("RptAvail", Async Function(f As frmMain)
+                                       Await SelectAllData(f)
+                                       ContinueWithSelection()
+                                       Dim Rows As List(Of String) = Nothing
+                                       MainWindow.Answer(Of frmReportAvail)(Async Sub(d)
+                                                                                Dim dg = d.Controls.OfType(Of DataGridView).Single
+                                                                                Await MainWindow.Until(Function() dg.DataSource IsNot Nothing)
+                                                                                Rows = (From r As DataRow In CType(dg.DataSource, DataTable).Rows Select $"{r("Station_ID")} {r("PCode")} {r("Num_Records")}").ToList
+                                                                                d.Close()
+                                                                            End Sub)
+                                       MainWindow.Click(f.mnuRptAvail)
+                                       Await MainWindow.Until(Function() Rows IsNot Nothing)
+                                       Assert.Equal({"S1 00010 1", "S1 00300 2", "S2 00010 2", "S2 00300 1"}, Rows)
+                                   End Function)
+    End Sub
+
+    ''' <summary>Reports > Sort by > Station, Parameter, CCode: every selected record, in the report's order.</summary>
+    <Fact>
+    Public Sub SortedListings_ListEveryRecordInTheirOrder()
+        MainWindow.Run("RptSort", Async Function(f As frmMain)
+                                      Await SelectAllData(f)
+                                      For Each c In {(f.mnuRptSortSta, "3 1 2 5 6 4"), (f.mnuRptSortPCode, "3 5 6 1 2 4"), (f.mnuRptSortCCode, "3 1 2 5 6 4")}
+                                          ContinueWithSelection()
+                                          MainWindow.Click(c.Item1)
+                                          Assert.Equal(c.Item2, String.Join(" ", Await ReportRows("RecID")))
+                                          MainWindow.OpenForm(Of frmReport)().Close()
+                                      Next
+                                  End Function)
+    End Sub
+
+    ''' <summary>Reports > Saved SQL Reports: one created (its SQL on the selected data) and viewed, run again from its menu item, then deleted.</summary>
+    <Fact>
+    Public Sub SavedSqlReport_CreatedRunAndDeleted()
+        MainWindow.Run("RptSaved", Async Function(f As frmMain)
+                                       Await SelectAllData(f)
+                                       Dim SQL As String = $"SELECT Station_ID, COUNT(*) AS Num FROM {clsProject.SelectedData} GROUP BY Station_ID ORDER BY Station_ID"
+                                       ContinueWithSelection()
+                                       MainWindow.Answer(Of frmSQLReport)(Sub(d)
+                                                                              For Each t In {("txtName", "Counts"), ("txtSQL", SQL)}
+                                                                                  DirectCast(GetType(frmSQLReport).GetField(t.Item1, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d), TextBox).Text = t.Item2
+                                                                              Next
+                                                                              d.btnSave.PerformClick()
+                                                                          End Sub)
+                                       MainWindow.Click(f.mnuRptCreate)
+                                       Dim ReportFile As String = IO.Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.SQLReport), "Counts.rpt")
+                                       Await MainWindow.Until(Function() IO.File.Exists(ReportFile))
+                                       f.mnuRptSaved.ShowDropDown()
+                                       Dim item = f.mnuRptSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Counts")
+                                       f.mnuRptSaved.HideDropDown()
+                                       ContinueWithSelection()
+                                       MainWindow.Click(item)
+                                       Assert.Equal({"S1 3", "S2 3"}, Await ReportRows("Station_ID", "Num"))
+                                       MainWindow.OpenForm(Of frmReport)().Close()
+                                       MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
+                                                                                         d.lstItems.SelectedIndex = d.lstItems.Items.IndexOf("Counts")
+                                                                                         DirectCast(d.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                                                                     End Sub)
+                                       MainWindow.Click(f.mnuRptDelete)
+                                       Await MainWindow.Until(Function() Not IO.File.Exists(ReportFile))
+                                   End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Reports > Python Reports > Create: the template, written for the name asked, lists the selected data when run from its
+    ''' menu item through Python (the Debian python3 with pandas); each run shows the listing it wrote.
+    ''' </summary>
+    <Fact>
+    Public Sub PythonReport_FromTheTemplate_ListsTheSelectedData()
+        Dim PathBefore = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", "/usr/bin:" & PathBefore)
+        Environment.SetEnvironmentVariable("PYENV_VERSION", "system")     ' pyenv's shims, if any, hand on to /usr/bin's python3
+        Try
+            MainWindow.Run("RptPy", Async Function(f As frmMain)
+                                        Await SelectAllData(f)
+                                        ContinueWithSelection()
+                                        MainWindow.AnswerInputBox("Create Saved Python Report", "Listing")
+                                        MainWindow.Click(f.mnuRptPyCreate)
+                                        Dim Output = IO.Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.PythonReport), "Listing.txt")
+                                        Await MainWindow.Until(Function() IO.File.Exists(IO.Path.ChangeExtension(Output, "py")))
+                                        For Run As Integer = 1 To 2
+                                            f.mnuRptPython.ShowDropDown()
+                                            Dim item = f.mnuRptPython.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Listing")
+                                            f.mnuRptPython.HideDropDown()
+                                            ContinueWithSelection()
+                                            MainWindow.Click(item)
+                                            Await MainWindow.Until(Function() MainWindow.Opened().Count(Function(o) o = Output) = Run)
+                                        Next
+                                        Dim Lines = IO.File.ReadAllLines(Output)
+                                        Assert.Equal(7, Lines.Length)
+                                        Assert.Contains("18.0", Lines(6))
+                                    End Function)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", PathBefore)
+            Environment.SetEnvironmentVariable("PYENV_VERSION", Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Reports > Power BI: Power BI Desktop is a Windows program; where it is missing the program says so.</summary>
+    <Fact>
+    Public Sub PowerBI_WhereNotInstalled_SaysSo()
+        MainWindow.Run("RptPBI", Async Function(f As frmMain)
+                                     MainWindow.Click(f.mnuRptPowerBI)
+                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("Power BI Desktop (PBIDesktop.exe) is not installed")))
+                                 End Function)
+    End Sub
+
 End Class

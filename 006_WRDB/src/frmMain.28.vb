@@ -192,7 +192,7 @@ WHERE
                                Dim SumFld As String = TestNull(dr(0))
 
                                ' loop through stations within group (the selected table's stations having the group's summary value)
-                               Using cn As DbConnection = Project.DB.CreateConnection(), cmd As DbCommand = Project.DB.CreateCommand($"SELECT DISTINCT Dta.Station_ID FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta, {Project.FullTableName(clsProject.enumTableTypes.Stations)} Stations WHERE Dta.Station_ID=Stations.Station_ID{If(doSummary, $" AND Stations.{Field}=@SumFld", "")} ORDER BY Dta.Station_ID", cn)
+                               Using cn As DbConnection = Project.DB.CreateConnection(), cmd As DbCommand = Project.DB.CreateCommand($"SELECT DISTINCT Dta.Station_ID, Stations.Station_Name FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta, {Project.FullTableName(clsProject.enumTableTypes.Stations)} Stations WHERE Dta.Station_ID=Stations.Station_ID{If(doSummary, $" AND Stations.{Field}=@SumFld", "")} ORDER BY Dta.Station_ID", cn)
                                    cn.Open()
                                    Dim pGrp As DbParameter = cmd.CreateParameter() : pGrp.ParameterName = "@SumFld" : pGrp.Value = SumFld : cmd.Parameters.Add(pGrp)
                                    Dim dtSta As New DataTable
@@ -202,20 +202,30 @@ WHERE
                                    While sr.Read
                                        Fld = TestZeroNull(sr("Station_ID"))
                                        ' this version keeps date and time in Date_Time and the LEW in LEW_Pct
-                                       cmd.CommandText = $"SELECT Dta.PCode, Dta.LEW_Pct AS LEW, Dta.Date_Time AS Sample_Date, '' AS Sample_Time, Dta.Result FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta WHERE Dta.Station_ID=@StationID ORDER BY Dta.PCode, Dta.LEW_Pct, Dta.Date_Time"
+                                       cmd.CommandText = $"SELECT Dta.PCode, Dta.LEW_Pct AS LEW, Dta.Date_Time AS Sample_Date, '' AS Sample_Time, Dta.Result, Dta.RCode, Dta.Depth_M, Dta.LCode, {Project.SQLResultUnits()} AS Units FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)} Dta LEFT JOIN {Project.FullTableName(clsProject.enumTableTypes.PCodes)} PCodes ON Dta.PCode=PCodes.PCode WHERE Dta.Station_ID=@StationID ORDER BY Dta.PCode, Dta.LEW_Pct, Dta.Date_Time"
                                        cmd.Parameters.Clear()
                                        Dim p As DbParameter = cmd.CreateParameter() : p.ParameterName = "@StationID" : p.Value = Fld : cmd.Parameters.Add(p)
                                        Dim sr3 = cmd.ExecuteReader()
-                                       ' Loop through all records for Station
-                                       Dim lastPCode As String = "", lastLEW As String = ""
+                                       ' Loop through all records for Station: one report line a PCode (its results that have criteria), then its excursions
+                                       Dim lastPCode As String = Nothing, Values As New List(Of Double), Excursions As New List(Of Object())
+                                       Dim AddPCode = Sub()
+                                                          If Values.Count = 0 Then Return
+                                                          Values.Sort()
+                                                          Dim Median As Double = (Values((Values.Count - 1) \ 2) + Values(Values.Count \ 2)) / 2
+                                                          Dim GeoMean As Object = If(Values.All(Function(v) v > 0), Math.Exp(Values.Average(Function(v) Math.Log(v))), DBNull.Value)
+                                                          dtRpt.Rows.Add(New Object() {SumFld, lastPCode, Fld, sr("Station_Name"), Excursions.Count, Values.Count, 100.0 * Excursions.Count / Values.Count, Values.Average, Median, GeoMean})
+                                                          If showDetails Then
+                                                              For Each x In Excursions
+                                                                  dtRpt.Rows.Add(New Object() {SumFld, lastPCode, Fld, sr("Station_Name"), Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}.Concat(x).ToArray)
+                                                              Next
+                                                          End If
+                                                          Values.Clear() : Excursions.Clear()
+                                                      End Sub
                                        Dim Minimum As Double, Maximum As Double, CritGrp As String = ""
                                        While sr3.Read()
-                                           ' The first record seeds lastPCode and lastLEW. Until
-                                           ' one of them changes, no limit lookup is made.
-                                           If lastPCode = "" Or lastLEW = "" Then
-                                               lastPCode = TestZeroNull(sr3("PCode"))
-                                               lastLEW = TestZeroNull(sr3("LEW"))
-                                           End If
+                                           If lastPCode IsNot Nothing AndAlso TestZeroNull(sr3("PCode")) <> lastPCode Then AddPCode()
+                                           lastPCode = TestZeroNull(sr3("PCode"))
+                                           Dim lastLEW As String = TestZeroNull(sr3("LEW"))
                                            Dim dt As Date = TestDate(sr3("Sample_Date"))
                                            Dim ti As String = TestZeroNull(sr3("Sample_Time"))
                                            If ti <> "" Then
@@ -227,47 +237,22 @@ WHERE
                                                dt = DateSerial(dt.Year, dt.Month, dt.Day) + TimeSerial(tim.Hour, tim.Minute, tim.Second)
                                            End If
 
-                                           Dim val As String = TestZeroNull(sr3("Result"))
+                                           Dim val As Double = TestNull(sr3("Result"), Double.MinValue)
 
-                                           Dim limChanged As Boolean
-                                           ' Limits are looked up only when PCode or LEW differs
-                                           ' from the previous record, so a run of records with
-                                           ' the same pair reuses the previous Minimum and
-                                           ' Maximum. The lookup uses lastPCode with the current
-                                           ' record's date.
-                                           If (TestZeroNull(sr3("PCode")) <> lastPCode) OrElse (lastLEW <> TestZeroNull(sr3("LEW"))) Then
-                                               'Get minimum or maximum from RptCrit or override
-                                               Dim pCodeLew As String = lastPCode
-                                               ' Beach samples use their own criteria key, e.g.
-                                               ' PCode "X" becomes "X.Beach".
-                                               If lastLEW = "Beach" Then pCodeLew &= ".Beach"
-                                               RptCrit.TryGetCriteria(Fld, pCodeLew, dt, "", 0, Minimum, Maximum, CritGrp)
-                                               a = "Value is less than lower limit: "
-                                               ' A Maximum of Double.MaxValue means there is no
-                                               ' upper limit, so the lower limit is fetched
-                                               ' instead. Otherwise Minimum is set to
-                                               ' Double.MinValue. Either way only one direction is
-                                               ' tested per PCode/LEW.
-                                               If Maximum = Double.MaxValue Then
-                                                   ' TryGetCriteria above set Minimum, the lower limit
-                                               Else
-                                                   Minimum = Double.MinValue
-                                                   a = "Value is greater than the upper limit: "
-                                               End If
-                                           End If
-
-                                           ' A NaN Maximum skips the test, and the record is not
-                                           ' counted.
-                                           If (Not Double.IsNaN(Maximum)) AndAlso (
-                                            ((Maximum = Double.MaxValue) AndAlso (val < Minimum)) OrElse
-                                            ((Minimum = Double.MinValue) AndAlso (val > Maximum))) Then
+                                           'Get minimum and maximum from RptCrit or override (each record's own: limits may vary by month)
+                                           Dim pCodeLew As String = lastPCode
+                                           ' Beach samples use their own criteria key, e.g.
+                                           ' PCode "X" becomes "X.Beach".
+                                           If lastLEW = "Beach" Then pCodeLew &= ".Beach"
+                                           ' records without criteria (or not to be used for statistics) are not counted
+                                           If Not RptCrit.TryGetCriteria(Fld, pCodeLew, dt, TestNull(sr3("RCode"), ""), val, Minimum, Maximum, CritGrp) Then Continue While
+                                           Values.Add(val)
+                                           If val < Minimum OrElse val > Maximum Then
                                                nVio += 1
+                                               Excursions.Add({dt, sr3("LEW"), sr3("Depth_M"), sr3("LCode"), val.ToString, sr3("Units"), CritGrp, If(Minimum = Double.MinValue, DBNull.Value, Minimum), If(Maximum = Double.MaxValue, DBNull.Value, Maximum)})
                                            End If
-                                           ' The current record's keys are remembered so the next
-                                           ' record can detect a change.
-                                           lastPCode = TestZeroNull(sr3("PCode"))
-                                           lastLEW = TestZeroNull(sr3("LEW"))
                                        End While
+                                       AddPCode()
                                        sr3.Dispose()
                                    End While
                                    End Using

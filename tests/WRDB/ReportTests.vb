@@ -73,7 +73,7 @@ Public Class ReportTests
         Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmReport)() IsNot Nothing)
         Dim rpt = MainWindow.OpenForm(Of frmReport)()
         Return rpt.dgBrowser.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
-               Select(Function(r) String.Join(" ", From c In Cols Select CStr(r.Cells(c).Value))).ToList
+               Select(Function(r) String.Join(" ", From c In Cols Select If(IsDBNull(r.Cells(c).Value), "", CStr(r.Cells(c).Value)))).ToList
     End Function
 
     ''' <summary>
@@ -260,6 +260,24 @@ Public Class ReportTests
         MainWindow.Run("RptPBI", Async Function(f As frmMain)
                                      MainWindow.Click(f.mnuRptPowerBI)
                                      Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("Power BI Desktop (PBIDesktop.exe) is not installed")))
+                                 End Function)
+    End Sub
+
+    ''' <summary>Summarize by > Parameter Excursions: each station's parameters with their results outside the criteria counted, then listed.</summary>
+    <Fact>
+    Public Sub ParameterExcursions_CountAndListEachStationsExcursions()
+        MainWindow.Run("RptExc", Async Function(f As frmMain)
+                                     Await SelectAllData(f)
+                                     AddPCodeLimits()
+                                     ContinueWithSelection()
+                                     MainWindow.Answer(Of frmScreen)(Sub(d)
+                                                                         d.cboField.Text = "Station_ID"
+                                                                         d.chkShowDetails.Checked = True
+                                                                         d.OK_Button.PerformClick()
+                                                                     End Sub)
+                                     MainWindow.Click(f.mnuRptExcursions)
+                                     Assert.Equal({"S1 00010 0 1 12 ", "S1 00300 0 2 7.8 ", "S2 00010 1 2 16.75 ", "S2 00010   18", "S2 00300 1 1 6 ", "S2 00300   6"},
+                                                  Await ReportRows("Station_ID", "PCode", "Num_Exceed", "Num_Obs", "Mean", "Result"))
                                  End Function)
     End Sub
 

@@ -276,7 +276,7 @@ Public Class ReportTests
                                                                          d.OK_Button.PerformClick()
                                                                      End Sub)
                                      MainWindow.Click(f.mnuRptExcursions)
-                                     Assert.Equal({"S1 00010 0 1 12 ", "S1 00300 0 2 7.8 ", "S2 00010 1 2 16.75 ", "S2 00010   18", "S2 00300 1 1 6 ", "S2 00300   6"},
+                                     Assert.Equal({"S1 00010 0 1 12 ", "S1 00300 0 2 7.8 ", "S2 00010 1 2 16.75 ", "S2 00010    18", "S2 00300 1 1 6 ", "S2 00300    6"},
                                                   Await ReportRows("Station_ID", "PCode", "Num_Exceed", "Num_Obs", "Mean", "Result"))
                                  End Function)
     End Sub

@@ -338,6 +338,9 @@ Partial Public MustInherit Class clsDB
                   CastAs = "TIMESTAMP"
                Case enumDBType.Oracle
                   CastAs = "DATE"
+               Case enumDBType.SQLite
+                  ' SQLite has no date type (a CAST to DATETIME gives a number): its DATETIME function gives the date's text
+                  Return String.Format("DATETIME({0})", FieldName)
                Case Else
                   CastAs = "DATETIME"
             End Select

@@ -144,9 +144,9 @@ Partial Public Class clsProject
         Dim TName As String
 
         Select Case TableType
-            ' Working and master tables use the caller's name after validation; a name that
+            ' Working, master and other data tables (the hidden ones, spatial ones) use the caller's name after validation; a name that
             ' validates to empty returns False without querying.
-            Case enumTableTypes.Working, enumTableTypes.Master
+            Case enumTableTypes.Working, enumTableTypes.Master, enumTableTypes.HiddenData, enumTableTypes.Othr_
                 TName = DB.SQLGetValidTableName(TableName)
                 If TName = "" Then Return False
             ' All other types ignore TableName and use the project's name for that table type.

@@ -196,7 +196,7 @@ Partial Public Class frmMain
                 ' goes in as "" and GetDataAsync supplies it; Nothing means nothing was created.
                 NewTableName = res.Item2
                 If NewTableName Is Nothing Then Return False
-                Await OpenDataTableAsync(NewTableName, prog, Nothing, CDW.ConnectionName & ":" & CDW.TableConnectionName)
+                Await OpenDataTableAsync(NewTableName, prog, Nothing, "")
             End If
 
         End Using

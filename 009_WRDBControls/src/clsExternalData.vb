@@ -917,7 +917,9 @@ Public Class clsExternalData : Implements IDisposable
                             Next
                         Else
                             Try
-                                Using rsData As Common.DbDataReader = Await ActiveDB.ExecuteReaderAsync(Me.BuildSQL(ActiveDB, Tablename), Conn)
+                                Using ExtConn As Common.DbConnection = ActiveDB.CreateConnection
+                                Await ExtConn.OpenAsync() 'the query runs on the external connection itself
+                                Using rsData As Common.DbDataReader = Await ActiveDB.ExecuteReaderAsync(Me.BuildSQL(ActiveDB, Tablename), ExtConn)
                                     If rsData IsNot Nothing Then
                                         Do While Await rsData.ReadAsync()
                                             Dim dr As New clsDataRecord
@@ -949,6 +951,7 @@ Public Class clsExternalData : Implements IDisposable
                                             End If
                                         Loop
                                     End If
+                                End Using
                                 End Using
                             Catch ex As Exception
                                 modCommon.WarningMsg("WRDB was unable to acquire the data from the external database; please verify that the external database and mapped table are available and that security requirements have not changed.",

@@ -163,4 +163,38 @@ Public Class ImportTests
         End Try
     End Function
 
+    <Fact>
+    Public Sub OpenExternal_AMappedTableOfAnotherSQLiteDatabase_IsImportedAndShown()
+        Dim ext As String = TempFile(".sdb")
+        Dim Shown As frmBrowser = Nothing
+        Try
+            Dim db = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, ext)
+            Assert.True(db.CreateDatabase(""))
+            db.ExecuteNonQuery("CREATE TABLE Samples (Site TEXT, Param TEXT, Sampled TEXT, Val REAL)")
+            db.ExecuteNonQuery("INSERT INTO Samples VALUES ('S1', 'DO', '2020-05-01 08:00:00', 7.5), ('S2', 'DO', '2020-05-02 08:00:00', 6.25), ('S1', 'PH', '2020-05-01 08:00:00', 7)")
+            MainWindow.Run("External", Async Function(f As frmMain)
+                                           Dim p = modWRDB.Project
+                                           Assert.True(Await p.CreateAllSupportTablesAsync())
+                                           ' the connection and the table's field mapping, as Manage Connections saves them
+                                           clsConnections.ConnectionInfo("ExtConn") = New clsExternalConnection("ExtConn", clsDB.enumDBType.SQLite, ext, "", "", "")
+                                           Dim Fields As New ArrayList({"Site", "Param", "Sampled", "Val"}.Concat(Enumerable.Repeat("(None)", 16)).ToList)
+                                           clsConnections.TableMappingInfo("ExtConn", "Samples") = New clsTableMapping("Samples", "Samples", False, Fields, New ArrayList, New ArrayList, New ArrayList, New ArrayList({"DO"}), Date.MinValue, Date.MaxValue)
+                                           MainWindow.Answer(Of WRDB.Controls.frmConnect)(Sub(d)
+                                                                                              d.Controls.Find("cboConnectionName", True).OfType(Of ComboBox).Single.Text = "ExtConn"
+                                                                                              d.Controls.Find("cboTables", True).OfType(Of ComboBox).Single.Text = "Samples"
+                                                                                              d.DialogResult = DialogResult.OK
+                                                                                          End Sub)
+                                           MainWindow.Click(f.mnuFileOpenExternal)
+                                           Await ExportTests.JobDone(f, Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
+                                           Shown = MainWindow.OpenForm(Of frmBrowser)()
+                                           Await MainWindow.Until(Function() Shown.dgBrowser.RowCount = 2, 20)
+                                           Dim recs = p.DB.GetRecordList($"SELECT Station_ID, PCode, Result FROM {p.FullTableName(Shown.TableName)} ORDER BY Station_ID")
+                                           Assert.Equal({"S1", "S2"}, recs.Select(Function(r) CStr(r(0))).ToArray)
+                                           Assert.Equal(6.25, CDbl(recs(1)(2)), 4)
+                                       End Function)
+        Finally
+            GraphJobTests.DeleteProject(ext)
+        End Try
+    End Sub
+
 End Class

@@ -118,6 +118,12 @@ Partial Public Class frmMain
             Using uScript As New frmAIAssistant(SavedItemName, If(AIType = clsAIAssistant.enumAIType.Export, clsAIAssistant.enumAIType.SQLReport, AIType))
               uScript.ShowDialogEx(Me)
             End Using
+            ' a saved view's SELECT, once written, is saved in the database as the view (replacing one of that name)
+            If ItemType = enumSavedItems.View AndAlso File.Exists(SavedItemName) Then
+              Dim ViewName As String = clsProject.DataPrefix & Path.GetFileNameWithoutExtension(SavedItemName)
+              Await Project.DB.DropViewAsync(ViewName)
+              Await Project.DB.ExecuteNonQueryAsync($"CREATE VIEW {Project.DB.AddBrackets(ViewName)} AS {File.ReadAllText(SavedItemName)}")
+            End If
             Return
           Case enumSavedAction.Create
             Select Case ItemType

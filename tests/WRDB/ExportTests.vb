@@ -379,4 +379,45 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Save > Saved Views: Edit (the view's definition, changed in Notepad, makes the view again), Delete (drops it); AI
+    ''' writes a view's SELECT from the instructions and saves it as a view.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedView_EditRemakesIt_DeleteDropsIt_AndCreateWithAI()
+        Try
+            AIMenuTests.RunOnData1("ViewSaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+                Async Function(f As frmMain)
+                    Dim p = modWRDB.Project
+                    Assert.True(p.CreateTable(clsProject.enumTableTypes.Criteria))    ' the view reads the criteria
+                    MainWindow.AnswerMessage(DialogResult.OK)
+                    MainWindow.Click(f.mnuSelectAll)
+                    Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+                    Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                    Dim Definition = Function(ViewName As String) CStr(TestNull(p.DB.ExecuteScalar($"SELECT sql FROM sqlite_master WHERE type = 'view' AND name LIKE '{clsProject.DataPrefix}{ViewName}'"), ""))
+                    MainWindow.AnswerInputBox("Create Saved View", "DemoView")
+                    MainWindow.AnswerInputBox("Save View", "All records of Data1")
+                    MainWindow.Click(f.mnuViewCreate)
+                    Await MainWindow.Until(Function() Definition("DemoView").Contains("All records of Data1"))
+
+                    Environment.SetEnvironmentVariable("WRDBTEST_EDIT", "s/All records of Data1/Edited view/")
+                    AnswerSavedItem("Demoview")
+                    MainWindow.Click(f.mnuViewEdit)
+                    Await MainWindow.Until(Function() Definition("DemoView").Contains("Edited view"))
+                    AnswerSavedItem("Demoview")
+                    MainWindow.Click(f.mnuViewDelete)
+                    Await MainWindow.Until(Function() Definition("DemoView") = "")
+
+                    MainWindow.AnswerInputBox("Create Saved View", "B1View")
+                    Dim Status = AIMenuTests.AnswerAssistant("Select all records with a Station_ID of B1")
+                    MainWindow.Click(f.mnuViewAI)
+                    Assert.Equal("Requested file created: B1View.sql.", Await Status)
+                    Await MainWindow.Until(Function() Definition("B1View") <> "")
+                    Assert.Equal(2, CInt(p.DB.ExecuteScalar($"SELECT COUNT(*) FROM {p.DB.AddBrackets(clsProject.DataPrefix & "B1View")}")))
+                End Function)
+        Finally
+            Environment.SetEnvironmentVariable("WRDBTEST_EDIT", Nothing)
+        End Try
+    End Sub
+
 End Class

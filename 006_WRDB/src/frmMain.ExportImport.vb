@@ -171,6 +171,8 @@ ORDER BY
                         End Using
                     Next
                 Next
+                progAll.Report(Nothing)
+                EnableMenus()
                 frmInfoMsg.ShowInfoMsg("Export Multiple", $"All stations and PCodes have been exported to Paradox tables under the directory {frm.txtDestFolder.Text}.")
 
                 frm = Nothing

@@ -138,12 +138,17 @@ Public Class ExportTests
         End Try
     End Sub
 
-    ''' <summary>OpenData1, then all its records selected (Select > Use All Data).</summary>
-    Private Shared Async Function SelectData1(f As frmMain) As Task(Of clsProject)
-        Dim p = Await OpenData1(f)
+    ''' <summary>All records of the active table selected (Select > Use All Data).</summary>
+    Private Shared Async Function SelectAll(f As frmMain) As Task
         MainWindow.AnswerMessage(DialogResult.OK)
         MainWindow.Click(f.mnuSelectAll)
         Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+    End Function
+
+    ''' <summary>OpenData1, then all its records selected.</summary>
+    Private Shared Async Function SelectData1(f As frmMain) As Task(Of clsProject)
+        Dim p = Await OpenData1(f)
+        Await SelectAll(f)
         Return p
     End Function
 
@@ -189,6 +194,7 @@ Public Class ExportTests
                                                                               End Sub)
                                           MainWindow.Click(f.mnuExportMultFiles)
                                           Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("Export Multiple")))
+                                          Assert.True(f.mnuMain.Enabled)     ' the menus come back
                                       End Function)
             Assert.Equal({"DO/ST1.csv", "DO/ST2.csv", "TEMP/ST1.csv"}, Directory.GetFiles(dir, "*", SearchOption.AllDirectories).Select(Function(x) x.Substring(dir.Length + 1)).OrderBy(Function(x) x))
             Assert.Equal({"2020-05-01 08:00:00,7.5"}, File.ReadAllLines(Path.Combine(dir, "DO", "ST1.csv")))
@@ -303,9 +309,7 @@ Public Class ExportTests
         Try
             AIMenuTests.RunOnData1("ExpSaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
                 Async Function(f As frmMain)
-                    MainWindow.AnswerMessage(DialogResult.OK)
-                    MainWindow.Click(f.mnuSelectAll)
-                    Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+                    Await SelectAll(f)
                     Dim p = modWRDB.Project
                     Dim Folder As String = p.PrivateDir(clsAIAssistant.enumAIType.Export), Saved As String = Path.Combine(Folder, "Station results.exp")
                     MainWindow.Answer(Of frmSQLReport)(Sub(d)
@@ -390,9 +394,7 @@ Public Class ExportTests
                 Async Function(f As frmMain)
                     Dim p = modWRDB.Project
                     Assert.True(p.CreateTable(clsProject.enumTableTypes.Criteria))    ' the view reads the criteria
-                    MainWindow.AnswerMessage(DialogResult.OK)
-                    MainWindow.Click(f.mnuSelectAll)
-                    Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+                    Await SelectAll(f)
                     Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
                     Dim Definition = Function(ViewName As String) CStr(TestNull(p.DB.ExecuteScalar($"SELECT sql FROM sqlite_master WHERE type = 'view' AND name LIKE '{clsProject.DataPrefix}{ViewName}'"), ""))
                     MainWindow.AnswerInputBox("Create Saved View", "DemoView")

@@ -152,10 +152,13 @@ Public Class ExportTests
         Return p
     End Function
 
-    ''' <summary>Save > Export > Joined Records: the selected records with the station name from the Stations table, as tab-delimited text.</summary>
+    ''' <summary>
+    ''' Save > Export > Joined Records: the selected records with the station name from the Stations table, as tab-delimited
+    ''' text; grouped by the checked fields, Result is aggregated (Average) and its aggregate added.
+    ''' </summary>
     <Fact>
-    Public Sub ExportJoin_AddsTheCheckedSupportFieldsToEachRecord()
-        Dim txt As String = TempFile(".txt")
+    Public Sub ExportJoin_AddsTheCheckedSupportFieldsToEachRecord_OrGroupsByThem()
+        Dim txt As String = TempFile(".txt"), grouped As String = TempFile(".txt")
         Try
             MainWindow.Run("ExpJoin", Async Function(f As frmMain)
                                           Await SelectData1(f)
@@ -167,14 +170,29 @@ Public Class ExportTests
                                           MainWindow.AnswerFile(txt)
                                           MainWindow.Click(f.mnuExportJoin)
                                           Await JobDone(f, Function() MainWindow.Opened.Any)
+
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.Answer(Of frmExportJoin)(Sub(d)
+                                                                                  For Each n As TreeNode In d.tvFields.Nodes("Data").Nodes
+                                                                                      n.Checked = n.Text = "Station_ID" OrElse n.Text = "Result"
+                                                                                  Next
+                                                                                  d.chkGroup.Checked = True
+                                                                                  d.cboAggregate.SelectedIndex = 2      ' Average
+                                                                                  d.OK_Button.PerformClick()
+                                                                              End Sub)
+                                          MainWindow.AnswerFile(grouped)
+                                          MainWindow.Click(f.mnuExportJoin)
+                                          Await JobDone(f, Function() MainWindow.Opened.Length = 2)
                                       End Function)
-            Assert.Equal({txt}, MainWindow.Opened)
+            Assert.Equal({txt, grouped}, MainWindow.Opened)
             Dim lines As String() = File.ReadAllLines(txt)
             Dim head As List(Of String) = lines(0).Split(vbTab).ToList
             Assert.Equal("Station_Name", head.Last)
             Assert.Equal({"ST1 Station 1", "ST1 Station 1", "ST2 Station 2"}, lines.Skip(1).Select(Function(l) l.Split(vbTab)).Select(Function(r) r(head.IndexOf("Station_ID")) & " " & r.Last).OrderBy(Function(x) x))
+            Assert.Equal({"Station_ID Result Avg_Result", "ST1 14.375 14.375", "ST2 6 6"}, File.ReadAllLines(grouped).Select(Function(l) l.Replace(vbTab, " ")))
         Finally
             File.Delete(txt)
+            File.Delete(grouped)
         End Try
     End Sub
 

@@ -211,7 +211,7 @@ Partial Public Class clsProject
 
         Dim fn As String
         Select Case TableType
-            Case enumTableTypes.Master
+            Case enumTableTypes.Master, enumTableTypes.Working
                 If TableName = "" Then
                     Throw New Exception("The data table name must be specified.")
 

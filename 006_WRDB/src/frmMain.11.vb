@@ -36,6 +36,7 @@ Partial Public Class frmMain
                 Await MgmtChangeSchema(Me.prog)
             Case mnuMgmtProjectCopy.Name
                 Await MgmtProjectCopy(Me.prog, progAll)
+                EnableMenus(True)   ' the copy disables the menus, on every return
             Case mnuMgmtProjectRestore.Name
                 Await MgmtProjectRestore(Me.prog, progAll, False)
             Case mnuMgmtProjectRestoreSelected.Name

@@ -62,6 +62,7 @@ Partial Public Class frmMain
                 For i As Integer = 0 To lstTables.Count - 1
                     ' Views are skipped by the views of the target project, not the source.
                     If (Await ProjectOld.DB.GetViewListAsync).Contains(lstTables(i), System.StringComparer.OrdinalIgnoreCase) Then Continue For
+                    If OtherProject.GetTableType(lstTables(i)) = clsProject.enumTableTypes.HiddenData Then Continue For   ' the database's own tables (Sqlite_Sequence) and temporary ones
 
                     progAll.Report(New clsProgress($"Copying from {sProject};", i, lstTables.Count - 1 <> 0))
                     prog.Report(New clsProgress("Importing " & lstTables(i), CLng(i), CLng(lstTables.Count), True))

@@ -191,4 +191,127 @@ Public Class ProjectTests
                                 End Function)
     End Sub
 
+    ''' <summary>Project Management > Change Schema Version changes every table of the project to the version picked, keeping its records.</summary>
+    <Fact>
+    Public Sub ChangeSchema_ChangesEveryTableToTheVersionPicked()
+        MainWindow.Run("Schema6", Async Function(f As frmMain)
+                                      Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                      Dim p = modWRDB.Project
+                                      Assert.True(p.CreateAllSupportTables())
+                                      Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Working1"))
+                                      p.DB.ExecuteNonQuery("INSERT INTO Working1 (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-01-01 00:00:00', 'DO', 7.5)")
+                                      MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) DirectCast(d.Controls.Find("btn3", True).Single, Button).PerformClick())     ' WRDB 6
+                                      MainWindow.AnswerMessage(DialogResult.OK)
+                                      MainWindow.Click(f.mnuMgmtChangeSchema)
+                                      Await MainWindow.Until(Function() f.StatusText.Text.StartsWith("All tables now"))
+                                  End Function)
+        Using p As New clsProject("Schema6", False)
+            Assert.Equal(clsProject.enumSchemaVersion.WRDB_6, p.SchemaVersion)
+            Assert.Equal(clsProject.enumSchemaVersion.WRDB_6, p.GetSchemaVersion("Stations"))
+            Assert.Equal(1, p.GetRecordCount("Working1", ""))
+        End Using
+    End Sub
+
+    ''' <summary>A source project of the workspace with two stations and a Working table.</summary>
+    Private Shared Sub SourceProject(Name As String)
+        NewWorkspaceProject(Name, modSettings.ApplicationSettings.WorkspacePath)
+        Using p As New clsProject(Name, False)
+            Assert.True(p.CreateAllSupportTables())
+            Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "FromSource"))
+            p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID) VALUES ('S1')")
+            p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID) VALUES ('S2')")
+            p.DB.ExecuteNonQuery("INSERT INTO FromSource (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-01-01 00:00:00', 'DO', 7.5)")
+        End Using
+        clsConnections.ResetProjectList()
+    End Sub
+
+    Private Shared Sub PickProject(Name As String)
+        MainWindow.Answer(Of frmProject)(Sub(d)
+                                             d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = Name).Selected = True
+                                             d.btnOpen.PerformClick()
+                                         End Sub)
+    End Sub
+
+    ''' <summary>Copy Support Tables from Other Project: Yes merges the source's records into the table, No replaces its records with them.</summary>
+    <Fact>
+    Public Sub CopySupportTables_MergesOrReplaces()
+        MainWindow.Run("SupDest", Async Function(f As frmMain)
+                                      Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                      Dim p = modWRDB.Project
+                                      Assert.True(p.CreateAllSupportTables())
+                                      p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID) VALUES ('D1')")
+                                      SourceProject("SupSource")
+                                      Dim Stations = Function() String.Join(",", p.DB.GetRecordList("Stations", "Station_ID").OrderBy(Function(x) x))
+                                      For Each Merge In {True, False}
+                                          PickProject("SupSource")
+                                          MainWindow.Answer(Of frmCopySupport)(Sub(d)
+                                                                                   For i = 0 To d.lstTable.Items.Count - 1
+                                                                                       d.lstTable.SetItemChecked(i, CStr(d.lstTable.Items(i)) = "Stations")
+                                                                                   Next
+                                                                                   d.DialogResult = DialogResult.OK
+                                                                               End Sub)
+                                          MainWindow.AnswerMessage(If(Merge, DialogResult.Yes, DialogResult.No))
+                                          MainWindow.Click(f.mnuMgmtSupportCopy)
+                                          Await MainWindow.Until(Function() Stations() = If(Merge, "D1,S1,S2", "S1,S2"))
+                                          Await MainWindow.Until(Function() f.mnuMain.Enabled)
+                                      Next
+                                  End Function)
+    End Sub
+
+    ''' <summary>Copy All Tables from Other Project refuses the open project and copies every table of another one.</summary>
+    <Fact>
+    Public Sub CopyAllTables_CopiesTheOtherProjectsTables()
+        MainWindow.Run("AllDest", Async Function(f As frmMain)
+                                      Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                      Dim p = modWRDB.Project
+                                      SourceProject("AllSource")
+                                      PickProject("AllDest")
+                                      MainWindow.Click(f.mnuMgmtProjectCopy)
+                                      Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("other than the current one")))
+                                      Await MainWindow.Until(Function() f.mnuMain.Enabled)
+                                      PickProject("AllSource")
+                                      MainWindow.AnswerMessage(DialogResult.OK)
+                                      MainWindow.Click(f.mnuMgmtProjectCopy)
+                                      Await MainWindow.Until(Function() p.DB.TableExists("FromSource") AndAlso f.mnuMain.Enabled)
+                                      Assert.Equal(1, p.GetRecordCount("FromSource", ""))
+                                      Assert.Equal({"S1", "S2"}, p.DB.GetRecordList("Stations", "Station_ID").OrderBy(Function(x) x).ToArray)
+                                  End Function)
+    End Sub
+
+    ''' <summary>The WRDB.Tasks programs this test process started (its children): process id and command line.</summary>
+    Private Shared Function StartedTasks() As List(Of (Id As Integer, Command As String))
+        Dim Found As New List(Of (Id As Integer, Command As String))
+        For Each d In Directory.GetDirectories("/proc")
+            Dim Id As Integer
+            If Not Integer.TryParse(Path.GetFileName(d), Id) Then Continue For
+            Try
+                Dim Command As String = File.ReadAllText(Path.Combine(d, "cmdline")).Replace(ChrW(0), " ").Trim
+                Dim Stat As String = File.ReadAllText(Path.Combine(d, "stat"))
+                Dim Parent As Integer = CInt(Stat.Substring(Stat.LastIndexOf(")"c) + 2).Split(" "c)(1))
+                If Parent = Process.GetCurrentProcess.Id AndAlso Command.Contains("WRDB.Tasks.exe") Then Found.Add((Id, Command))
+            Catch ex As IOException
+            End Try
+        Next
+        Return Found
+    End Function
+
+    ''' <summary>Tasks Dashboard, Schedule Data Imports and Backup's scheduled archive start WRDB.Tasks (beside WRDB) with their argument.</summary>
+    <Fact>
+    Public Sub TasksItems_StartWRDBTasksWithTheirArgument()
+        MainWindow.Run("Tasks", Async Function(f As frmMain)
+                                    Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                    Dim Scheduled = Sub(d As frmArchive) GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.lnkScheduled, {New LinkLabelLinkClickedEventArgs(d.lnkScheduled.Links(0))})
+                                    For Each Job In {(f.mnuMgmtDashboard, "Dashboard"), (f.mnuMgmtScheduleImports, "Import"), (f.mnuMgmtProjectBackup, "Archive")}
+                                        If Job.Item2 = "Archive" Then MainWindow.Answer(Of frmArchive)(Scheduled)
+                                        MainWindow.Click(Job.Item1)
+                                        Await MainWindow.Until(Function() StartedTasks.Count > 0)
+                                        Dim Started = StartedTasks.Single
+                                        Process.GetProcessById(Started.Id).Kill()
+                                        Assert.EndsWith($"{Path.DirectorySeparatorChar}WRDB.Tasks.exe {Job.Item2}", Started.Command)
+                                        Assert.StartsWith(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), Started.Command.Substring(Started.Command.IndexOf(" "c) + 1))
+                                        Await MainWindow.Until(Function() StartedTasks.Count = 0)
+                                    Next
+                                End Function)
+    End Sub
+
 End Class

@@ -212,6 +212,7 @@ Partial Public Class frmMain
         If Not Await CheckSupportTablesExistAsync(prog) Then Return False
         Dim frm As New frmSupport(prog)
         frm.MdiParent = Me
+        frm.ShowInTaskbar = False   ' as its Activated sets it, but before its window exists (Mono loads a recreated window again)
         frm.ShowEx()
         Return True
     End Function

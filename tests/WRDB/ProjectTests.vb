@@ -314,4 +314,23 @@ Public Class ProjectTests
                                 End Function)
     End Sub
 
+    ''' <summary>Support Tables' Check asks to continue (OK) and offers to add the validation records that the support records lack.</summary>
+    <Fact>
+    Public Sub SupportCheck_AddsTheMissingValidationRecords()
+        MainWindow.Run("Check", Async Function(f As frmMain)
+                                    Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                    Dim p = modWRDB.Project
+                                    Assert.True(p.CreateAllSupportTables())
+                                    p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Agency) VALUES ('S1', 'AG9')")
+                                    MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
+                                    MainWindow.Click(f.mnuFileOpenSupport)
+                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
+                                    MainWindow.AnswerMessage(DialogResult.OK)      ' continue?
+                                    MainWindow.AnswerMessage(DialogResult.OK)      ' add AG9 to Agencies?
+                                    MainWindow.OpenForm(Of frmSupport)().btnCheck.PerformClick()
+                                    Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("All validation records updated")))
+                                    Assert.Equal({"AG9"}, p.DB.GetRecordList("Agencies", "Agency").ToArray)
+                                End Function)
+    End Sub
+
 End Class

@@ -26,6 +26,14 @@ Public Class frmStartup
 
         ' Add any initialization after the InitializeComponent() call.
     End Sub
+
+    ''' <summary>
+    ''' Closes the form once an action has disabled it: it is enabled first, as a disabled form ignores closing under Mono.
+    ''' </summary>
+    Private Shadows Sub Close()
+        Me.Enabled = True
+        MyBase.Close()
+    End Sub
 	''' <summary>
 	''' Add all recent projects to startup form list box
 	''' </summary>

@@ -20,17 +20,17 @@ Public NotInheritable Class MainWindow
     ''' <summary>
     ''' Makes a workspace with project ProjectName (see ProjectTests.NewWorkspaceProject), starts the main window with
     ''' it open, runs body on the UI thread, then closes the window as File > Exit does. Any error that reaches the
-    ''' program's exception handler fails the test.
+    ''' program's exception handler fails the test. With ShowStartup the welcome screen opens first: answer it (Answer) before
+    ''' Run; body runs once no dialog is open.
     ''' </summary>
-    Public Shared Sub Run(ProjectName As String, body As Func(Of frmMain, Task), Optional Seconds As Integer = 60)
+    Public Shared Sub Run(ProjectName As String, body As Func(Of frmMain, Task), Optional Seconds As Integer = 60, Optional ShowStartup As Boolean = False)
         ProjectTests.NewWorkspaceProject(ProjectName)
         DesktopOpener()
-        clsApplicationSettings.SetKey(modSettings.enumKey.ShowStartup, "False")
+        clsApplicationSettings.SetKey(modSettings.enumKey.ShowStartup, ShowStartup.ToString)
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowGettingStarted, "False")
         clsApplicationSettings.SetKey(modSettings.enumKey.ShowNewProject, "False")
         clsApplicationSettings.SetKey(modSettings.enumKey.LastProjectName, ProjectName)
         SyncLock Answers
-            Answers.Clear()
             Answered.Clear()
             Seen.Clear()
             Messages.Clear()
@@ -64,7 +64,7 @@ Public NotInheritable Class MainWindow
                 tmr.Start()
                 Dim onIdle As EventHandler =
                     Sub()
-                        If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible Then Exit Sub
+                        If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible OrElse Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal) Then Exit Sub
                         started = True
                         ctx.Post(Async Sub()
                                      Try
@@ -119,7 +119,11 @@ Public NotInheritable Class MainWindow
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
         th.Start()
-        If Not th.Join(Seconds * 1000) Then Throw New TimeoutException($"The main window was still open after {Seconds} s; open forms: {String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name))}; messages: {String.Join(" | ", Messages)}")
+        Dim Ended As Boolean = th.Join(Seconds * 1000)
+        SyncLock Answers
+            Answers.Clear()
+        End SyncLock
+        If Not Ended Then Throw New TimeoutException($"The main window was still open after {Seconds} s; open forms: {String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name))}; messages: {String.Join(" | ", Messages)}")
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
         Dim Errors = Messages.Where(Function(m) m.StartsWith("frmError:")).ToList
         Assert.True(Errors.Count = 0, String.Join(" | ", Errors))

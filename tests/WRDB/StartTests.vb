@@ -84,4 +84,31 @@ Public Class StartTests
                                End Function)
     End Sub
 
+    <Fact>
+    Public Sub Welcome_OpensARecentTableOfTheRecentProject()
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(modWRDB.MRUREGISTRY)
+            k.SetValue("File1", "Welcome")
+        End Using
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(modWRDB.MRUREGISTRY & "\Welcome")
+            k.SetValue("File1", "Working2")
+        End Using
+        Dim Tables As String() = Nothing
+        MainWindow.Answer(Of frmStartup)(Sub(d)
+                                             Using p As New clsProject("Welcome", False)
+                                                 Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Working2"))
+                                                 p.DB.ExecuteNonQuery($"INSERT INTO Working2 (Station_ID, Date_Time, PCode, Result, Owner) VALUES ('ST1', '2020-01-01 00:00:00', 'DO', 7.5, '{modSettings.ApplicationSettings.UserName}')")
+                                             End Using
+                                             Assert.Equal("Welcome", d.lstProjects.Text)
+                                             Tables = d.lstTables.Items.Cast(Of String).ToArray
+                                             d.btnTable.PerformClick()
+                                         End Sub)
+        MainWindow.Run("Welcome", Async Function(f As frmMain)
+                                      ' body starts once the welcome screen has closed
+                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)()?.dgBrowser.RowCount >= 1)
+                                      Assert.Equal({"Working2"}, Tables)
+                                      Assert.Equal("Welcome", modWRDB.Project.Name)
+                                      Assert.Equal("Working2", modWRDB.ActiveTableName())
+                                  End Function, ShowStartup:=True)
+    End Sub
+
 End Class

@@ -356,7 +356,7 @@ Public Class clsWRDBImport
         Using frm As New frmPreviewData(Me, True)
             If frm.ShowDialog(Owner) <> DialogResult.OK Then Return False
         End Using
-        Return ConvertAsync(Nothing, CancellationToken.None).Result
+        Return Convert(Nothing, CancellationToken.None)
     End Function
 
 #End Region

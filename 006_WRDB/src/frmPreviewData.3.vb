@@ -210,7 +210,8 @@ Partial Friend Class frmPreviewData
     Private Sub btnContinue_Click(sender As Object, e As EventArgs) Handles btnContinue.Click
         GetHeaderFromForm()
         If DataEntry Then
-            ' the rows typed in become the import file
+            ' the rows typed in become the import file (the reader of the empty one lets it go first)
+            WRDBImport.WRDBDataSource?.Data.Close()
             Using sw As New StreamWriter(WRDBImport.ImportFilename, False, System.Text.Encoding.UTF8)
                 For Each r As DataGridViewRow In dgvData.Rows
                     If Not r.IsNewRow Then sw.WriteLine(String.Join(vbTab, r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(If(c.Value, "")))))

@@ -128,4 +128,97 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
+    ''' <summary>Show All Owners' Records, Open Master Table, Allow Editing of Master Table and Reset Ownership (jobs 16, 32, 34).</summary>
+    <Fact>
+    Public Sub OwnersAndMaster_ShowAllEditMasterAndResetOwnership()
+        MainWindow.Run("Owners", Async Function(f As frmMain)
+                                     BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5))
+                                     Project.DB.ExecuteNonQuery("INSERT INTO W1 (Station_ID, PCode, Date_Time, Result, Owner) VALUES ('S3','P1','2020-01-03',3.5,'Someone')")
+                                     Project.Password = "pw"     ' (a project with a Supervisor: the user sees only their own records)
+                                     Project.CreateTable(clsProject.enumTableTypes.Master, "M1")
+                                     Project.MasterTableList.Add("M1") : Project.MasterTableName = "M1"
+                                     Project.DB.ExecuteNonQuery("INSERT INTO M1 (Station_ID, PCode, Date_Time, Result) VALUES ('S1','P1','2020-01-01',1.5)")
+                                     Dim b = Await BrowserTests.OpenW1(f)
+                                     Await MainWindow.Until(Function() b.dgBrowser.RowCount = 2, 20)
+                                     MainWindow.Click(f.mnuEditShowAll)
+                                     Await MainWindow.Until(Function() b.dgBrowser.RowCount = 3, 20)
+                                     MainWindow.Click(f.mnuEditShowAll)
+                                     Await MainWindow.Until(Function() b.dgBrowser.RowCount = 2, 20)
+                                     ' Reset Ownership and editing the Master table are the Supervisor's
+                                     MainWindow.Click(f.mnuEditResetOwner)
+                                     Assert.Contains(MainWindow.Messages, Function(x) x.Contains("Only the Project Supervisor may reset"))
+                                     MainWindow.Click(f.mnuFileOpenMaster)
+                                     Dim Master = Function() Application.OpenForms.OfType(Of frmBrowser).FirstOrDefault(Function(x) x.TableName = "M1" AndAlso Not x.IsLoading)
+                                     Await MainWindow.Until(Function() Master() IsNot Nothing, 20)
+                                     Dim m = Master()
+                                     Await MainWindow.Until(Function() m.dgBrowser.RowCount = 1, 20)
+                                     Assert.False(f.mnuEditGrid.Enabled)
+                                     MainWindow.Click(f.mnuEditMaster)
+                                     Assert.False(f.mnuEditMaster.Checked)
+                                     MainWindow.Answer(Of frmLogin)(Sub(d)
+                                                                       d.txtPassword.Text = "pw"
+                                                                       d.DialogResult = DialogResult.OK
+                                                                   End Sub)
+                                     MainWindow.Click(f.mnuFileLogin)
+                                     Await MainWindow.Until(Function() Project.IsLoggedIn, 20)
+                                     MainWindow.Click(f.mnuEditMaster)
+                                     Assert.True(f.mnuEditMaster.Checked)
+                                     Assert.True(f.mnuEditGrid.Enabled)
+                                     m.Close()
+                                     b.Activate()
+                                     MainWindow.AnswerMessage(DialogResult.OK)
+                                     MainWindow.Click(f.mnuEditResetOwner)
+                                     Await MainWindow.Until(Function() Count($"Owner = '{ApplicationSettings.UserName}'") = 3, 20)
+                                 End Function)
+    End Sub
+
+    ''' <summary>Copy Selected Records to the clipboard, then Paste/Import Records from it into another Working table (jobs 37, 38).</summary>
+    <Fact>
+    Public Sub CopyThenPaste_AppendsTheSelectedRecordsToTheActiveTable()
+        MainWindow.Run("CopyPaste", Async Function(f As frmMain)
+                                        BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5), ("S3", "P1", #2020-01-03#, 3.5))
+                                        Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
+                                        Dim b = Await BrowserTests.OpenW1(f)
+                                        MainWindow.AnswerMessage(DialogResult.OK)
+                                        MainWindow.Click(f.mnuSelectAll)
+                                        Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(x) x.TableType = clsProject.enumTableTypes.Selected), 20)
+                                        ' the selection's confirmation: continue
+                                        MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) d.BeginInvoke(Sub() d.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).OfType(Of Button).First(Function(x) x.Text.StartsWith("Continue")).PerformClick()))
+                                        Clipboard.Clear()
+                                        b.Activate()
+                                        MainWindow.Click(f.mnuEditCopy)
+                                        Await MainWindow.Until(Function() Clipboard.ContainsText, 20)
+                                        Dim Lines = Clipboard.GetText.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                                        Assert.Equal(4, Lines.Length)
+                                        Await f.OpenDataTableAsync("W2", f.prog)
+                                        Await MainWindow.Until(Function() f.ActiveMdiChild IsNot b, 20)
+                                        MainWindow.Click(f.mnuEditPaste)
+                                        Await MainWindow.Until(Function() Count("1=1", "W2") = 3, 20)
+                                        Assert.Equal(1, Count("Station_ID = 'S3' AND Result = 3.5", "W2"))
+                                    End Function)
+    End Sub
+
+    ''' <summary>Data Entry Form: the date-times and values typed in the empty grid are appended to the active table with the station and PCode chosen (job 36).</summary>
+    <Fact>
+    Public Sub DataEntry_AppendsTheTypedValues()
+        MainWindow.Run("DataEntry", Async Function(f As frmMain)
+                                        BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                        Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID) VALUES ('S7')")
+                                        Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.PCodes)} (PCode) VALUES ('P7')")
+                                        Dim b = Await BrowserTests.OpenW1(f)
+                                        Dim Pick = Sub(cbo As ComboBox, Code As String) cbo.SelectedItem = cbo.Items.Cast(Of Object).First(Function(x) CStr(x).StartsWith(Code))
+                                        MainWindow.Answer(Of frmPreviewData)(Sub(d) d.BeginInvoke(Async Sub()
+                                                                                                      Await MainWindow.Until(Function() d.dgvData.Columns.Count = 2, 20)
+                                                                                                      Pick(d.cboStationID, "S7") : Pick(d.cboPCode, "P7")
+                                                                                                      d.dgvData.Rows.Add("2021-03-01 08:00", "4.25")
+                                                                                                      d.dgvData.Rows.Add("2021-03-02 08:00", "5.5")
+                                                                                                      d.btnContinue.PerformClick()
+                                                                                                  End Sub))
+                                        MainWindow.Click(f.mnuEditDataEntry)
+                                        Await MainWindow.Until(Function() Count("Station_ID = 'S7' AND PCode = 'P7'") = 2, 20)
+                                        Assert.Equal(#2021-03-02 08:00#, CDate(Project.DB.ExecuteScalar("SELECT Date_Time FROM W1 WHERE Result = 5.5")))
+                                        Await MainWindow.Until(Function() b.dgBrowser.RowCount = 3, 20)
+                                    End Function)
+    End Sub
+
 End Class

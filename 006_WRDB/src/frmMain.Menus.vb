@@ -212,6 +212,7 @@ Partial Public Class frmMain
         If Not Await CheckSupportTablesExistAsync(prog) Then Return False
         Dim frm As New frmSupport(prog)
         frm.MdiParent = Me
+        frm.ShowInTaskbar = False   ' (as its Activated sets it for an MDI child: set once shown, Mono makes the window again and loads the form twice)
         frm.ShowEx()
         Return True
     End Function

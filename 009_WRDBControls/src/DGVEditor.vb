@@ -1670,8 +1670,11 @@ Public Class DGVEditor
                 End With
 
         End Select
+        ' (Mono sizes the columns before it gives the new-record row its cell: that row goes while the column is swapped)
+        Dim AddRows As Boolean = dgv.AllowUserToAddRows : dgv.AllowUserToAddRows = False
         dgv.Columns.RemoveAt(col)
         dgv.Columns.Insert(col, NewColumn)
+        dgv.AllowUserToAddRows = AddRows
 
         ' Choose is 1-based, so the enum value plus 1 selects the value type. The order of these
         ' types must match the order of enumColumnTypes. DateTime is the ninth value and has no

@@ -221,4 +221,34 @@ Public Class EditRecordsTests
                                     End Function)
     End Sub
 
+    ''' <summary>Check Tables' Update adds the missing codes to the Support tables and opens them; an edit there is saved by Apply (jobs 44, 17).</summary>
+    <Fact>
+    Public Sub CheckTablesUpdate_AddsTheMissingStations_AndTheSupportTablesSaveAnEdit()
+        MainWindow.Run("CheckUpd", Async Function(f As frmMain)
+                                       BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P1", #2020-01-02#, 2.5))
+                                       Dim Stations = Project.FullTableName(clsProject.enumTableTypes.Stations)
+                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Stations} (Station_ID) VALUES ('S1')")
+                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.PCodes)} (PCode) VALUES ('P1')")
+                                       Dim b = Await BrowserTests.OpenW1(f)
+                                       MainWindow.Click(f.mnuEditCheck)
+                                       Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmCheckTables)() IsNot Nothing, 20)
+                                       Dim chk = MainWindow.OpenForm(Of frmCheckTables)()
+                                       chk.btnCheck.PerformClick()
+                                       Await MainWindow.Until(Function() chk.dgResults.Visible, 20)
+                                       Assert.Equal(1, chk.dgResults.RowCount)
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       chk.btnUpdate.PerformClick()
+                                       Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing, 20)
+                                       Assert.Equal(1, Count("Station_ID = 'S2'", Stations))
+                                       chk.Close()
+                                       ' the Support tables: the new station is given its name, then Apply saves it
+                                       Dim sup = MainWindow.OpenForm(Of frmSupport)()
+                                       Await MainWindow.Until(Function() sup.dgStations.RowCount >= 2, 20)
+                                       Project.DataSet.Tables("Stations").Rows.Cast(Of DataRow).First(Function(r) CStr(r("Station_ID")) = "S2")("Station_Name") = "Upper Lake"
+                                       sup.btnApply.PerformClick()
+                                       Assert.Equal(1, Count("Station_ID = 'S2' AND Station_Name = 'Upper Lake'", Stations))
+                                       sup.Close()
+                                   End Function)
+    End Sub
+
 End Class

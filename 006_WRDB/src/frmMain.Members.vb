@@ -522,7 +522,7 @@ Partial Public Class frmMain
         If Project Is Nothing Then Return False
         If Not DataOnly AndAlso Not Await ConfirmSelectionAsync() Then Return False
         Dim Sel As String = Project.FullTableName(clsProject.enumTableTypes.Selected)
-        Dim dt As New DataTable, Title As String = ReportName, Cols As String = "", Landscape As Boolean = False, CrossTab As Boolean = False
+        Dim dt As New DataTable, Title As String = ReportName, Cols As String = "", Landscape As Boolean = False, CrossTab As Boolean = False, HighlightEmpty As Boolean = False
         Dim Fields() As String = Nothing
         Using cts As New CancellationTokenSourceEx(Cancellation)
             Try
@@ -536,7 +536,12 @@ Partial Public Class frmMain
                     Case enumReportType.SumDepth : Fields = {"Station_ID", "PCode", "Date_Time", "Depth_M"} : Title = "Summary by Station, Parameter, Date and Depth"
                     Case enumReportType.SumCCodeRCode : Fields = {"CCode", "RCode"} : Title = "Summary by CCode and RCode"
                     Case enumReportType.SumCCodePCode : Fields = {"CCode", "PCode"} : Title = "Summary by CCode and Parameter"
-                    Case enumReportType.SortSta, enumReportType.SortPCode, enumReportType.SortCCode, enumReportType.SortDate
+                    Case enumReportType.SortDate
+                        Dim r = Await ShowReportDateTime(Sel, cts.Token)
+                        If r.dt Is Nothing Then Return False
+                        dt = r.dt : HighlightEmpty = r.HighlightEmpty
+                        Title = "Data Sorted by Date-Time" : Landscape = True : CrossTab = True
+                    Case enumReportType.SortSta, enumReportType.SortPCode, enumReportType.SortCCode
                         Dim Order As String = Choose(ReportType - enumReportType.SortSta + 1, "Station_ID,PCode,Date_Time", "PCode,Station_ID,Date_Time", "CCode,Station_ID,PCode,Date_Time", "Date_Time,Station_ID,PCode")
                         Title = $"Data Sorted by {Order.Split(","c)(0).Replace("_", " ")}"
                         Landscape = True
@@ -621,7 +626,7 @@ Partial Public Class frmMain
                 prog.Report(New clsProgress("Saving report data..."))
                 If Not Await Project.DB.SaveTableAsync(clsProject.RptData, dt, prog, cts.Token) Then Return False
                 prog.Report(Nothing)
-                If Not DataOnly Then Call New frmReport(dt, Title, Cols, Landscape, True, CrossTab, False).ShowEx(Me)
+                If Not DataOnly Then Call New frmReport(dt, Title, Cols, Landscape, True, CrossTab, HighlightEmpty).ShowEx(Me)
                 Return True
             Catch ex As OperationCanceledException
                 Return False
@@ -629,6 +634,69 @@ Partial Public Class frmMain
                 prog.Report(Nothing)
             End Try
         End Using
+    End Function
+
+    ''' <summary>
+    ''' Reports | Sort by | Date-Time: a cross-tab of the selected results as frmDateTime sets it, their dates (as they are,
+    ''' or by day, month or year, with empty rows for the missing periods if asked) down and their stations (or parameters)
+    ''' across; each cell lists the results (after their RCodes if asked) or gives their average, minimum or maximum. With
+    ''' stations across, weighted averages add a column weighting each station's average by its Stations field. A cell
+    ''' holding an excursion of the criteria ends in "*" (the report shows it red).
+    ''' </summary>
+    Private Async Function ShowReportDateTime(Sel As String, ct As Threading.CancellationToken) As Task(Of (dt As DataTable, HighlightEmpty As Boolean))
+        Dim ByStation As Boolean, Agg As String, Show As String, AddRows As Boolean, HighlightEmpty As Boolean, WtdField As String, Crit As clsCriteria = Nothing
+        Using f As New frmDateTime
+            If f.ShowDialogEx(Me) <> DialogResult.OK Then Return (Nothing, False)
+            ByStation = f.optStations.Checked : Agg = f.cboAggregate.Text : Show = f.cboDisplay.Text : AddRows = f.chkAddRows.Checked
+            HighlightEmpty = f.chkHighlightEmpty.Checked : WtdField = f.cboWtdAvgField.Text
+            If f.chkHighlightExcursions.Checked Then Crit = Await clsCriteria.CreateAsync(Project, clsProject.SelectedData, If(f.cboRegGroup.Text.StartsWith("("), "", f.cboRegGroup.Text), ct)
+        End Using
+        Dim Data As New DataTable, Weights As New DataTable
+        Await Project.DB.CreateDataTableAsync(Data, $"SELECT Dta.Station_ID, Dta.PCode, Dta.Date_Time, Dta.RCode, Dta.Result FROM {Sel} Dta WHERE Dta.Result IS NOT NULL ORDER BY Dta.Date_Time", ct)
+        If Show = "Weighted Averages" Then Await Project.DB.CreateDataTableAsync(Weights, $"SELECT Station_ID, {WtdField} FROM {Project.FullTableName(clsProject.enumTableTypes.Stations)} WHERE {WtdField} IS NOT NULL", ct)
+        Dim RowKey As String = If(ByStation, "PCode", "Station_ID"), ColKey As String = If(ByStation, "Station_ID", "PCode")
+        Dim Period = Function(d As Date) If(Agg = "Day", d.Date, If(Agg = "Month", New Date(d.Year, d.Month, 1), If(Agg = "Year", New Date(d.Year, 1, 1), d)))
+        Dim IsExcursion = Function(r As DataRow) As Boolean
+                              Dim v As Double = r("Result"), Min As Double, Max As Double
+                              Return Crit IsNot Nothing AndAlso Crit.TryGetCriteria(r("Station_ID").ToString, r("PCode").ToString, CDate(r("Date_Time")), TestNull(r("RCode"), ""), v, Min, Max) AndAlso (v < Min OrElse v > Max)
+                          End Function
+        Dim dt As New DataTable
+        dt.Columns.Add(RowKey, GetType(String)) : dt.Columns.Add("Date_Time", GetType(Date))
+        For Each c In (From r In Data.AsEnumerable Select Key = r(ColKey).ToString Distinct Order By Key)
+            dt.Columns.Add(c, GetType(String))
+        Next
+        If Show = "Weighted Averages" Then dt.Columns.Add("Weighted_Avg", GetType(String))
+        For Each k In From r In Data.AsEnumerable Group r By Key = r(RowKey).ToString Into Group Order By Key
+            Dim Periods = k.Group.GroupBy(Function(r) Period(CDate(r("Date_Time")))).ToDictionary(Function(g) g.Key)
+            Dim Dates As List(Of Date) = Periods.Keys.OrderBy(Function(d) d).ToList
+            If AddRows AndAlso Agg <> "None" Then
+                Dim Last As Date = Dates.Last : Dates.Clear()
+                Dim d As Date = Periods.Keys.Min
+                Do While d <= Last
+                    Dates.Add(d) : d = If(Agg = "Day", d.AddDays(1), If(Agg = "Month", d.AddMonths(1), d.AddYears(1)))
+                Loop
+            End If
+            For Each d In Dates
+                Dim Row As DataRow = dt.Rows.Add(k.Key, d)
+                If Not Periods.ContainsKey(d) Then Continue For
+                Dim SumW As Double = 0, SumWX As Double = 0
+                For Each c In Periods(d).GroupBy(Function(r) r(ColKey).ToString)
+                    Dim Vals As List(Of Double) = c.Select(Function(r) CDbl(r("Result"))).ToList
+                    Dim Mark As String = If(c.Any(IsExcursion), "*", "")
+                    Select Case Show
+                        Case "Averages", "Weighted Averages" : Row(c.Key) = Vals.Average.ToString("0.###") & Mark
+                        Case "Minima" : Row(c.Key) = Vals.Min.ToString("0.###") & Mark
+                        Case "Maxima" : Row(c.Key) = Vals.Max.ToString("0.###") & Mark
+                        Case Else : Row(c.Key) = String.Join(vbCrLf, From r In c Select If(Show.StartsWith("Prepend"), TestNull(r("RCode"), ""), "") & r("Result").ToString & If(IsExcursion(r), "*", ""))
+                    End Select
+                    For Each w In If(Show = "Weighted Averages", Weights.Select($"Station_ID='{c.Key.Replace("'", "''")}'"), {})
+                        SumW += CDbl(w(1)) : SumWX += CDbl(w(1)) * Vals.Average
+                    Next
+                Next
+                If SumW <> 0 Then Row("Weighted_Avg") = (SumWX / SumW).ToString("0.###")
+            Next
+        Next
+        Return (dt, HighlightEmpty)
     End Function
 
 #End Region

@@ -281,4 +281,31 @@ Public Class ReportTests
                                  End Function)
     End Sub
 
+    ''' <summary>
+    ''' Sort by > Date-Time: the cross-tab that frmDateTime sets, months down and stations across listing the results (an
+    ''' excursion shown red), then years down and parameters across giving their averages.
+    ''' </summary>
+    <Fact>
+    Public Sub DateTimeCrossTab_ListsOrAveragesEachPeriodsResults()
+        MainWindow.Run("RptDate", Async Function(f As frmMain)
+                                      Await SelectAllData(f)
+                                      AddPCodeLimits()
+                                      For Each c In {(True, "Month", "Numeric Lists", New String() {"00010  15.5", "00010 12 18", "00300 8.1 6", "00300 7.5 "}),
+                                                     (False, "Year", "Averages", New String() {"S1 12 7.8", "S2 16.75 6"})}
+                                          ContinueWithSelection()
+                                          MainWindow.Answer(Of frmDateTime)(Sub(d)
+                                                                                d.optStations.Checked = c.Item1 : d.optPCodes.Checked = Not c.Item1
+                                                                                d.cboAggregate.Text = c.Item2 : d.cboDisplay.Text = c.Item3
+                                                                                d.chkAddRows.Checked = False : d.chkHighlightExcursions.Checked = True
+                                                                                d.btnOK.PerformClick()
+                                                                            End Sub)
+                                          MainWindow.Click(f.mnuRptSortDate)
+                                          Assert.Equal(c.Item4, Await ReportRows(If(c.Item1, {"PCode", "S1", "S2"}, {"Station_ID", "00010", "00300"})))
+                                          Dim rpt = MainWindow.OpenForm(Of frmReport)()
+                                          If c.Item1 Then Assert.Equal(Color.Red, rpt.dgBrowser.Rows(1).Cells("S2").Style.ForeColor)
+                                          rpt.Close()
+                                      Next
+                                  End Function)
+    End Sub
+
 End Class

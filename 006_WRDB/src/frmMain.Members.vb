@@ -140,9 +140,26 @@ Partial Public Class frmMain
         End Try
     End Function
 
-    ''' <summary>Import > Open Data File/Table: imports a data file of any of the supported formats into the active table.</summary>
+    ''' <summary>
+    ''' Import > Open Data File/Table: a data file of any of the supported formats is opened as a table: its datasets are
+    ''' mapped onto WRDB fields (clsExternalData's mapping of a data source) and read into the project's external-data
+    ''' table, which a browser then shows (as File > Open External Database Table does for a database table).
+    ''' </summary>
     Friend Async Sub ImportData(prog As IProgress(Of clsProgress))
-        Await ImportFile("", prog)
+        Dim FileName As String
+        Using dlg As New OpenFileDialog With {.Title = "Open Data File", .CheckFileExists = True, .Filter = "All Files (*.*)|*.*"}
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            FileName = dlg.FileName
+        End Using
+        Try
+            Using ext As New clsExternalData(Project.Clone(), clsData.Instantiate(FileName), False)
+                If Not ext.ShowTableMapping(Me) Then Exit Sub
+                Dim res = Await ext.GetDataAsync("", False)
+                If res.Tablename IsNot Nothing Then Await OpenDataTableAsync(res.Tablename, prog, Nothing, "")
+            End Using
+        Catch ex As Exception
+            ErrorMsg($"Unable to open {FileName}.", ex, Project)
+        End Try
     End Sub
 
 #Region " Selection "

@@ -833,6 +833,7 @@ Public Class clsExternalData : Implements IDisposable
                                 'Import data
 
                                 For Each StationID As String In TableMap.alSelectedStations
+                                    Me.ActiveDataSource.Rewind() 'each station reads from the first record (readers that don't select the station's records read them all)
                                     Me.ActiveDataSource.ActiveStationID = StationID
                                     While Me.ActiveDataSource.Read
                                         Try

@@ -111,8 +111,8 @@ Public Class frmTableMapping
             Cursor = Cursors.WaitCursor
             Dim tables As New List(Of String)
             If DataSource IsNot Nothing Then
-                tables.Add("(All)")
-                tables.AddRange(DataSource.TableNames)
+                ' a file of one dataset (no named tables) is its own table
+                If DataSource.TableNames.Count = 0 Then tables.Add(IO.Path.GetFileName(DataSource.FileName)) Else tables.Add("(All)") : tables.AddRange(DataSource.TableNames)
                 lstStations.Items.AddRange(DataSource.StationIDs.Cast(Of Object).ToArray)
                 lstParameters.Items.AddRange(DataSource.PCodes.Cast(Of Object).ToArray)
             Else

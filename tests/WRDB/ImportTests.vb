@@ -197,4 +197,37 @@ Public Class ImportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OpenDataFile_MapsATextFileOntoWRDBFields_AndShowsItAsATable()
+        Dim txt As String = TempFile(".txt")
+        File.WriteAllLines(txt, {"Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result",
+                                 "S1" & vbTab & "2020-05-01 08:00" & vbTab & "DO" & vbTab & "7.5",
+                                 "S2" & vbTab & "2020-05-02 09:30" & vbTab & "DO" & vbTab & "6",
+                                 "S2" & vbTab & "2020-05-03 09:30" & vbTab & "TEMP" & vbTab & "21"})
+        Try
+            MainWindow.Run("OpenData", Async Function(f As frmMain)
+                                           Dim p = modWRDB.Project
+                                           Assert.True(Await p.CreateAllSupportTablesAsync())
+                                           Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                           Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                           ' Edit > Import > Open Data File/Table: the file, then its mapping (the columns of WRDB's names are mapped by name)
+                                           MainWindow.AnswerFile(txt)
+                                           MainWindow.Answer(Of WRDB.Controls.frmTableMapping)(Sub(d) d.AcceptButton.PerformClick())
+                                           MainWindow.Click(f.mnuImportData)
+                                           Dim b As frmBrowser = Nothing
+                                           Await MainWindow.Until(Function()
+                                                                      b = Application.OpenForms.OfType(Of frmBrowser).FirstOrDefault(Function(x) x.TableName = clsProject.ExtData)
+                                                                      Return b IsNot Nothing AndAlso b.dgBrowser.RowCount = 3
+                                                                  End Function, 30)
+                                           Dim recs = p.DB.GetRecordList($"SELECT Station_ID, PCode, Result FROM {p.FullTableName(clsProject.ExtData)} ORDER BY Date_Time")
+                                           Assert.Equal({"S1", "S2", "S2"}, recs.Select(Function(r) CStr(r(0))).ToArray)
+                                           Assert.Equal({"DO", "DO", "TEMP"}, recs.Select(Function(r) CStr(r(1))).ToArray)
+                                           Assert.Equal(21, CDbl(recs(2)(2)), 4)
+                                           Assert.Equal(0, p.GetRecordCount("Data1"))
+                                       End Function)
+        Finally
+            File.Delete(txt)
+        End Try
+    End Sub
+
 End Class

@@ -230,4 +230,38 @@ Public Class ImportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ImportLSPC_AnAirFilesSeries_AreAppendedToTheWorkingTable()
+        Dim Folder As String = TempFile("")
+        Directory.CreateDirectory(Folder)
+        Dim air As String = Path.Combine(Folder, "MET1.air")
+        ' an LSPC air file as clsDataLspcAir reads it: its constituents after the Label line, then the values after DATE/TIME ... VALUES
+        File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description",
+                                 "  TATM                    Air temperature (C)",
+                                 "  PREC                    Precipitation (in)",
+                                 "", "  DATE/TIME       VALUES", "  ----------------------",
+                                 "  1 2020 5 1 1 0 10.5 0.1", "  1 2020 5 1 2 0 12 0", "  1 2020 5 1 24 0 8 0.25"})
+        Try
+            MainWindow.Run("LSPC", Async Function(f As frmMain)
+                                       Dim p = modWRDB.Project
+                                       Assert.True(Await p.CreateAllSupportTablesAsync())
+                                       Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                       Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                       ' Edit > Import > LSPC/EFDC Files: the file, then the series to take (all, as read)
+                                       MainWindow.AnswerFile(air)
+                                       MainWindow.Answer(Of frmImportLSPC)(Sub(d) d.OK_Button.PerformClick())
+                                       MainWindow.Click(f.mnuImportLSPC)
+                                       Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 6)
+                                       Dim recs = p.DB.GetRecordList("SELECT Station_ID, PCode, Date_Time, Result FROM Data1 ORDER BY PCode, Date_Time")
+                                       Assert.Equal({"MET1", "PREC"}, {CStr(recs(0)(0)), CStr(recs(0)(1))})
+                                       Assert.Equal({0.1, 0, 0.25}, recs.Take(3).Select(Function(r) Math.Round(CDbl(r(3)), 4)).ToArray)
+                                       Assert.Equal({"TATM", "TATM"}, {CStr(recs(3)(1)), CStr(recs(5)(1))})
+                                       Assert.Equal(New Date(2020, 5, 2, 0, 0, 0), CDate(recs(5)(2)))     ' hour 24 is the next day's 00:00
+                                       Assert.Equal(8, CDbl(recs(5)(3)), 4)
+                                   End Function)
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
 End Class

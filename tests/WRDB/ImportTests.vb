@@ -311,4 +311,36 @@ Public Class ImportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AppendTables_AWorkingTableOfAnotherProjectOfTheWorkspace_IsAppendedToTheActiveTable()
+        MainWindow.Run("Append", Async Function(f As frmMain)
+                                     Dim p = modWRDB.Project
+                                     Assert.True(Await p.CreateAllSupportTablesAsync())
+                                     Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                     p.DB.ExecuteNonQuery("INSERT INTO Data1 (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-01-01 00:00:00', 'DO', 1)")
+                                     ' a second SQLite project of the same workspace, with a Working table of two records
+                                     ProjectTests.NewWorkspaceProject("Other", modSettings.ApplicationSettings.WorkspacePath)
+                                     Using o As New clsProject("Other", False)
+                                         o.SchemaVersion = p.SchemaVersion
+                                         Assert.True(o.CreateTable(clsProject.enumTableTypes.Working, "Field"))
+                                         o.DB.ExecuteNonQuery("INSERT INTO Field (Station_ID, Date_Time, PCode, Result) VALUES ('S7', '2020-02-01 10:00:00', 'DO', 7.5), ('S8', '2020-02-02 10:00:00', 'TEMP', 20)")
+                                     End Using
+                                     Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                     ' Edit > Append Tables: the source project, then its table
+                                     MainWindow.Answer(Of frmProject)(Sub(d)
+                                                                          d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Other").Selected = True
+                                                                          d.btnOpen.PerformClick()
+                                                                      End Sub)
+                                     MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                       d.lstTables.SelectedItem = "Field"
+                                                                       d.btnOK.PerformClick()
+                                                                   End Sub)
+                                     MainWindow.Click(f.mnuEditAppend)
+                                     Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 3)
+                                     Dim recs = p.DB.GetRecordList("SELECT Station_ID, Result FROM Data1 ORDER BY Station_ID")
+                                     Assert.Equal({"S1", "S7", "S8"}, recs.Select(Function(r) CStr(r(0))).ToArray)
+                                     Assert.Equal(7.5, CDbl(recs(1)(1)), 4)
+                                 End Function)
+    End Sub
+
 End Class

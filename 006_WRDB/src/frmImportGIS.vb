@@ -137,14 +137,14 @@ Public Class frmImportGIS
 		Try
 			Dim File As String = GetFile(_GISProjectPath & "\met", "met*.wdm")
 
+			If File = Nothing Then Return False
+			If File = "" Then Return True
+
 			Dim Filename As String = _GISProjectPath & "\met\" & File & ".dbf"
 			If Not My.Computer.FileSystem.FileExists(Filename) Then
 				WarningMsg("Unable to find " & Filename, "", Nothing, False, "WRDB Warning")
 				Return False
 			End If
-
-			If File = Nothing Then Return False
-			If File = "" Then Return True
 
 			Dim dt As DataTable = Nothing
 

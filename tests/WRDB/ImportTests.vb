@@ -343,4 +343,39 @@ Public Class ImportTests
                                  End Function)
     End Sub
 
+    ''' <summary>
+    ''' Import Data from BASINS (frmImportGIS, which no menu opens): a missing download folder is told once; with the met
+    ''' files there, the station layer (.dbf, read through OleDb, which Windows alone has) gives the program's own message.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportBASINS_MetData_TellsOfAMissingFolder_AndReadsUpToTheStationLayer()
+        Dim Folder As String = TempFile("")
+        Directory.CreateDirectory(Path.Combine(Folder, "met"))
+        File.WriteAllText(Path.Combine(Folder, "met", "met1.wdm"), "")
+        File.WriteAllText(Path.Combine(Folder, "met", "met1.dbf"), "")
+        Try
+            MainWindow.Run("Basins", Async Function(f As frmMain)
+                                         Dim p = modWRDB.Project
+                                         Assert.True(Await p.CreateAllSupportTablesAsync())
+                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                         Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                         For Each BasinsFolder In {Path.Combine(Folder, "none"), Folder}
+                                             Using import As New clsWRDBImport(Nothing, p), frm As New frmImportGIS(BasinsFolder, import)
+                                                 frm.chkAll.Checked = False
+                                                 frm.chkMetObs.Checked = True
+                                                 MainWindow.Answer(Of frmImportGIS)(Sub(d) d.btnOK.PerformClick())
+                                                 frm.ShowDialog(f)
+                                             End Using
+                                         Next
+                                         Await MainWindow.Until(Function() MainWindow.Messages.Count = 2)
+                                         Assert.Contains("BASINS download directory", MainWindow.Messages(0))      ' told once (no "Unable to find" after it)
+                                         Assert.Contains("OleDb is not implemented", MainWindow.Messages(1))
+                                         MainWindow.Messages.RemoveAt(1)
+                                         Assert.Equal(0, p.GetRecordCount("Data1"))
+                                     End Function)
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
 End Class

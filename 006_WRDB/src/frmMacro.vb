@@ -76,7 +76,7 @@ Public Class frmMacro
                 ' The text is split on the whole CR LF sequence written by WriteLine in
                 ' btnSave_Click, so saved files load back line for line. Whitespace-only lines are
                 ' dropped.
-                Dim commands As String() = macroContent.Split(Environment.NewLine)
+                Dim commands As String() = macroContent.Split({Environment.NewLine}, StringSplitOptions.None)
                 For Each command As String In commands
                     If Not command.Trim = "" Then
                         lstMacro.Items.Add(command)

@@ -180,7 +180,7 @@ Public Class MacroUserTests
                                                                       d.Close()
                                                                   End Sub)
                                    MainWindow.Click(f.mnuHelpAbout)
-                                   Assert.Contains($"Version {GetType(frmMain).Assembly.GetName.Version}", About)
+                                   Assert.StartsWith($"WRDB{vbCrLf}Version {GetType(frmMain).Assembly.GetName.Version}", About)
                                End Function)
     End Sub
 

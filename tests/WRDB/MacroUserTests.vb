@@ -91,7 +91,7 @@ Public Class MacroUserTests
 
     ''' <summary>Window menu (tile, cascade, arrange, close, close all), Customize Toolbar, the status bar's Cancel and Page Setup (jobs 123-125, 22).</summary>
     <Fact>
-    Public Sub WindowToolbarCancelPrint_ActOnTheMainWindow()
+    Public Sub WindowToolbarCancelPageSetup_ActOnTheMainWindow()
         MainWindow.Run("Windows", Async Function(f As frmMain)
                                       BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
                                       Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
@@ -121,6 +121,7 @@ Public Class MacroUserTests
                                       Assert.Single(f.MdiChildren)
                                       MainWindow.Click(f.mnuWindowCloseAll)
                                       Assert.Empty(f.MdiChildren)
+                                      Assert.False(f.mnuFilePrint.Enabled)     ' Print Selected Data prints the active browser's grid
                                       ' Customize Toolbar: an item unticked leaves the toolbar, ticked again comes back
                                       For Each Show In {False, True}
                                           MainWindow.Answer(Of WRDB.Controls.frmToolbar)(Sub(d)
@@ -163,7 +164,7 @@ Public Class MacroUserTests
                                        MainWindow.Click(Item)
                                    Next
                                    Await MainWindow.Until(Function() MainWindow.Opened.Length = 6)
-                                   Assert.Contains("mailto:", MainWindow.Opened.First(Function(s) s.StartsWith("mailto:")))
+                                   Assert.Single(MainWindow.Opened, Function(s) s.StartsWith("mailto:support@sampleeng.example"))
                                    Assert.EndsWith("Version History.txt", MainWindow.Opened.Single(Function(s) s.Contains("Help")))
                                    Assert.Equal(2, MainWindow.Opened.Count(Function(s) s = "http://www.wrdb.example"))
                                    MainWindow.Click(f.mnuHelpTechSupport)

@@ -53,6 +53,23 @@ Public Class ProjectTests
         End Using
     End Sub
 
+    ''' <summary>The next project manager opens the project Name (Open, or Select when it picks a source project).</summary>
+    Private Shared Sub PickProject(Name As String)
+        MainWindow.Answer(Of frmProject)(Sub(d)
+                                             d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = Name).Selected = True
+                                             d.btnOpen.PerformClick()
+                                         End Sub)
+    End Sub
+
+    ''' <summary>The next File > Open Working Table dialog opens the table Name.</summary>
+    Private Shared Sub PickTable(Name As String)
+        MainWindow.Answer(Of frmOpen)(Sub(d)
+                                          d.lstTables.ClearSelected()
+                                          d.lstTables.SelectedItem = Name
+                                          d.btnOK.PerformClick()
+                                      End Sub)
+    End Sub
+
     ''' <summary>File > Open Project opens the project picked in the manager; Recent Projects and Recent Tables reopen the item clicked.</summary>
     <Fact>
     Public Sub OpenProject_AndRecentLists_OpenTheItemPicked()
@@ -60,11 +77,7 @@ Public Class ProjectTests
                                    Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
                                    NewWorkspaceProject("Other", modSettings.ApplicationSettings.WorkspacePath)
                                    Assert.True(modWRDB.Project.CreateTable(clsProject.enumTableTypes.Working, "Working1"))
-                                   MainWindow.Answer(Of frmOpen)(Sub(d)
-                                                                     d.lstTables.ClearSelected()
-                                                                     d.lstTables.SelectedItem = "Working1"
-                                                                     d.btnOK.PerformClick()
-                                                                 End Sub)
+                                   PickTable("Working1")
                                    MainWindow.Click(f.mnuFileOpenWorking)
                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
                                    Dim Listed As String() = Nothing
@@ -176,11 +189,7 @@ Public Class ProjectTests
                                                                                 Seen = $"{d.lblProjectName.Text} {d.lblNumTables.Text}"
                                                                                 d.btnOpenWorking.PerformClick()
                                                                             End Sub)
-                                        MainWindow.Answer(Of frmOpen)(Sub(d)
-                                                                          d.lstTables.ClearSelected()
-                                                                          d.lstTables.SelectedItem = "Working1"
-                                                                          d.btnOK.PerformClick()
-                                                                      End Sub)
+                                        PickTable("Working1")
                                         MainWindow.Click(f.mnuFileOpenProject)
                                         Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing AndAlso MainWindow.OpenForm(Of frmNewProject)() Is Nothing)
                                         Assert.StartsWith("Shown ", Seen)
@@ -225,12 +234,6 @@ Public Class ProjectTests
         clsConnections.ResetProjectList()
     End Sub
 
-    Private Shared Sub PickProject(Name As String)
-        MainWindow.Answer(Of frmProject)(Sub(d)
-                                             d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = Name).Selected = True
-                                             d.btnOpen.PerformClick()
-                                         End Sub)
-    End Sub
 
     ''' <summary>Copy Support Tables from Other Project: Yes merges the source's records into the table, No replaces its records with them.</summary>
     <Fact>

@@ -92,6 +92,9 @@ Partial Public Class frmTimeSeriesEditor
 		cboFldCCode.SelectedIndex = -1
 		cboFldLCode.SelectedIndex = -1
 		AdjustControlImagesDpiScale(Me)
+		' ZedGraph's constructor makes Zed's window before Zed has a parent; Mono leaves that window off screen until Zed is parented again
+		Dim ZedParent As Control = Zed.Parent
+		Zed.Parent = Nothing : Zed.Parent = ZedParent : Zed.BringToFront()
 	End Sub
 
 	Private Sub GetChartFraction(pt As Point, ByRef x As Double, ByRef y As Double)

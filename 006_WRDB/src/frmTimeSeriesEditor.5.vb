@@ -37,6 +37,7 @@ Partial Public Class frmTimeSeriesEditor
                 Dim TableList As List(Of String) = Await modWRDB.Project.GetTableListAsync({enumTableTypes.Working, enumTableTypes.Master})
                 .AddRange(TableList.ToArray)
             End With
+            GetControlValue("WRDB6", cboFldTable)
             ' Each pick list is refilled before its saved choice is restored, so the saved value
             ' has entries to match.
             GetControlValue("WRDB6", cboMonStationID)

@@ -26,6 +26,10 @@ Public Class TimeSeriesEditorTests
                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmTimeSeriesEditor)() IsNot Nothing, 20)
                                      Dim ts = MainWindow.OpenForm(Of frmTimeSeriesEditor)()
                                      Await MainWindow.Until(Function() ts.cboMonPCode.Text = "P1" AndAlso Not ts.lblRefreshing.Visible, 20)
+                                     ' the graph shows the monitored series, on screen where its panel is
+                                     Await MainWindow.Until(Function() ts.Zed.GraphPane.CurveList.FirstOrDefault?.Points.Count = 14, 20)
+                                     Assert.Equal(ts.Zed.Parent.PointToScreen(ts.Zed.Location), ts.Zed.PointToScreen(Point.Empty))
+                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of WRDB.Controls.frmInfoMsg)() Is Nothing, 20)    ' the form's note, closed with OK
                                      ' Delete Outliers between 0 and 50, permanently
                                      ts.txtOutlierMin.Text = "0" : ts.txtOutlierMax.Text = "50"
                                      ts.cboAction.SelectedIndex = 1

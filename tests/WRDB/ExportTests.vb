@@ -138,19 +138,27 @@ Public Class ExportTests
         End Try
     End Sub
 
-    ''' <summary>OpenData1, then all its records selected (Select > Use All Data).</summary>
-    Private Shared Async Function SelectData1(f As frmMain) As Task(Of clsProject)
-        Dim p = Await OpenData1(f)
+    ''' <summary>All records of the active table selected (Select > Use All Data).</summary>
+    Private Shared Async Function SelectAll(f As frmMain) As Task
         MainWindow.AnswerMessage(DialogResult.OK)
         MainWindow.Click(f.mnuSelectAll)
         Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+    End Function
+
+    ''' <summary>OpenData1, then all its records selected.</summary>
+    Private Shared Async Function SelectData1(f As frmMain) As Task(Of clsProject)
+        Dim p = Await OpenData1(f)
+        Await SelectAll(f)
         Return p
     End Function
 
-    ''' <summary>Save > Export > Joined Records: the selected records with the station name from the Stations table, as tab-delimited text.</summary>
+    ''' <summary>
+    ''' Save > Export > Joined Records: the selected records with the station name from the Stations table, as tab-delimited
+    ''' text; grouped by the checked fields, Result is aggregated (Average) and its aggregate added.
+    ''' </summary>
     <Fact>
-    Public Sub ExportJoin_AddsTheCheckedSupportFieldsToEachRecord()
-        Dim txt As String = TempFile(".txt")
+    Public Sub ExportJoin_AddsTheCheckedSupportFieldsToEachRecord_OrGroupsByThem()
+        Dim txt As String = TempFile(".txt"), grouped As String = TempFile(".txt")
         Try
             MainWindow.Run("ExpJoin", Async Function(f As frmMain)
                                           Await SelectData1(f)
@@ -162,14 +170,29 @@ Public Class ExportTests
                                           MainWindow.AnswerFile(txt)
                                           MainWindow.Click(f.mnuExportJoin)
                                           Await JobDone(f, Function() MainWindow.Opened.Any)
+
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.Answer(Of frmExportJoin)(Sub(d)
+                                                                                  For Each n As TreeNode In d.tvFields.Nodes("Data").Nodes
+                                                                                      n.Checked = n.Text = "Station_ID" OrElse n.Text = "Result"
+                                                                                  Next
+                                                                                  d.chkGroup.Checked = True
+                                                                                  d.cboAggregate.SelectedIndex = 2      ' Average
+                                                                                  d.OK_Button.PerformClick()
+                                                                              End Sub)
+                                          MainWindow.AnswerFile(grouped)
+                                          MainWindow.Click(f.mnuExportJoin)
+                                          Await JobDone(f, Function() MainWindow.Opened.Length = 2)
                                       End Function)
-            Assert.Equal({txt}, MainWindow.Opened)
+            Assert.Equal({txt, grouped}, MainWindow.Opened)
             Dim lines As String() = File.ReadAllLines(txt)
             Dim head As List(Of String) = lines(0).Split(vbTab).ToList
             Assert.Equal("Station_Name", head.Last)
             Assert.Equal({"ST1 Station 1", "ST1 Station 1", "ST2 Station 2"}, lines.Skip(1).Select(Function(l) l.Split(vbTab)).Select(Function(r) r(head.IndexOf("Station_ID")) & " " & r.Last).OrderBy(Function(x) x))
+            Assert.Equal({"Station_ID Result Avg_Result", "ST1 14.375 14.375", "ST2 6 6"}, File.ReadAllLines(grouped).Select(Function(l) l.Replace(vbTab, " ")))
         Finally
             File.Delete(txt)
+            File.Delete(grouped)
         End Try
     End Sub
 
@@ -189,6 +212,7 @@ Public Class ExportTests
                                                                               End Sub)
                                           MainWindow.Click(f.mnuExportMultFiles)
                                           Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("Export Multiple")))
+                                          Assert.True(f.mnuMain.Enabled)     ' the menus come back
                                       End Function)
             Assert.Equal({"DO/ST1.csv", "DO/ST2.csv", "TEMP/ST1.csv"}, Directory.GetFiles(dir, "*", SearchOption.AllDirectories).Select(Function(x) x.Substring(dir.Length + 1)).OrderBy(Function(x) x))
             Assert.Equal({"2020-05-01 08:00:00,7.5"}, File.ReadAllLines(Path.Combine(dir, "DO", "ST1.csv")))
@@ -303,9 +327,7 @@ Public Class ExportTests
         Try
             AIMenuTests.RunOnData1("ExpSaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
                 Async Function(f As frmMain)
-                    MainWindow.AnswerMessage(DialogResult.OK)
-                    MainWindow.Click(f.mnuSelectAll)
-                    Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableType = clsProject.enumTableTypes.Selected))
+                    Await SelectAll(f)
                     Dim p = modWRDB.Project
                     Dim Folder As String = p.PrivateDir(clsAIAssistant.enumAIType.Export), Saved As String = Path.Combine(Folder, "Station results.exp")
                     MainWindow.Answer(Of frmSQLReport)(Sub(d)
@@ -376,6 +398,45 @@ Public Class ExportTests
                                       End Function)
         Finally
             Environment.SetEnvironmentVariable("PATH", PriorPath)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Save > Saved Views: Edit (the view's definition, changed in Notepad, makes the view again), Delete (drops it); AI
+    ''' writes a view's SELECT from the instructions and saves it as a view.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedView_EditRemakesIt_DeleteDropsIt_AndCreateWithAI()
+        Try
+            AIMenuTests.RunOnData1("ViewSaved", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
+                Async Function(f As frmMain)
+                    Dim p = modWRDB.Project
+                    Assert.True(p.CreateTable(clsProject.enumTableTypes.Criteria))    ' the view reads the criteria
+                    Await SelectAll(f)
+                    Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                    Dim Definition = Function(ViewName As String) CStr(TestNull(p.DB.ExecuteScalar($"SELECT sql FROM sqlite_master WHERE type = 'view' AND name LIKE '{clsProject.DataPrefix}{ViewName}'"), ""))
+                    MainWindow.AnswerInputBox("Create Saved View", "DemoView")
+                    MainWindow.AnswerInputBox("Save View", "All records of Data1")
+                    MainWindow.Click(f.mnuViewCreate)
+                    Await MainWindow.Until(Function() Definition("DemoView").Contains("All records of Data1"))
+
+                    Environment.SetEnvironmentVariable("WRDBTEST_EDIT", "s/All records of Data1/Edited view/")
+                    AnswerSavedItem("Demoview")
+                    MainWindow.Click(f.mnuViewEdit)
+                    Await MainWindow.Until(Function() Definition("DemoView").Contains("Edited view"))
+                    AnswerSavedItem("Demoview")
+                    MainWindow.Click(f.mnuViewDelete)
+                    Await MainWindow.Until(Function() Definition("DemoView") = "")
+
+                    MainWindow.AnswerInputBox("Create Saved View", "B1View")
+                    Dim Status = AIMenuTests.AnswerAssistant("Select all records with a Station_ID of B1")
+                    MainWindow.Click(f.mnuViewAI)
+                    Assert.Equal("Requested file created: B1View.sql.", Await Status)
+                    Await MainWindow.Until(Function() Definition("B1View") <> "")
+                    Assert.Equal(2, CInt(p.DB.ExecuteScalar($"SELECT COUNT(*) FROM {p.DB.AddBrackets(clsProject.DataPrefix & "B1View")}")))
+                End Function)
+        Finally
+            Environment.SetEnvironmentVariable("WRDBTEST_EDIT", Nothing)
         End Try
     End Sub
 

@@ -88,7 +88,7 @@ WHERE
             prog.Report(Nothing)
 
             If nHits > 0 Then
-                ' Criteria excursions only warn. The user's Yes answer decides whether to
+                ' Criteria excursions only warn. The user's OK answer decides whether to
                 ' continue.
                 Return WarningMsg($"A total of {nHits:N0} value(s) were found in the selected records which were " &
                    "outside the designated criteria limits (Min/Max Crit) as indicated in the PCodes Support table " &
@@ -96,7 +96,7 @@ WHERE
                    "Since some data were outside the recommended criteria limits, it is possible that there is an " &
                    "error in the data and it is suggested that you check your data. " &
                    "You can see a detailed list of the records by running Reports | Screen By | Water Quality Criteria.\n\n" &
-                   "Are you SURE you want to continue and validate the data regardless?", "", Nothing, False, "WRDB Warning") = DialogResult.Yes
+                   "Are you SURE you want to continue and validate the data regardless?", "", Nothing, False, "WRDB Warning") = DialogResult.OK
             End If
 
             Return True
@@ -140,7 +140,7 @@ WHERE EXISTS (
             If result > 0 Then
                 Return WarningMsg($"A total of {result} duplicate records (having the same Station ID, PCode, Date-time, and Depth values) were found in the Working table {WorkingTable} and Master table {MasterTable}, which may indicate errors in your data. " &
                "You can check for duplicates in one table using the Database Explorer, Display Duplicates tool. To check for duplicates in two tables (such as when Working table records are being transferred multiple times), you can run queries and reports.\n\n" &
-               "Are you SURE you want to continue despite the presence of duplicates?", "", Nothing, False, "WRDB Warning") = DialogResult.Yes
+               "Are you SURE you want to continue despite the presence of duplicates?", "", Nothing, False, "WRDB Warning") = DialogResult.OK
             End If
             Return True
         End Using
@@ -172,7 +172,7 @@ WHERE
         If result > 0 Then
             Return WarningMsg($"A total of {result} duplicate records (having the same Station ID, PCode, Date-time, and Depth values) were found in the Working table {WorkingTable}, which may indicate errors in your data. " &
                "You can check for duplicates using the Database Explorer, Display Duplicates tool.\n\n" &
-               "Are you SURE you want to continue despite the presence of duplicates?", "", Nothing, False, "WRDB Warning") = DialogResult.Yes
+               "Are you SURE you want to continue despite the presence of duplicates?", "", Nothing, False, "WRDB Warning") = DialogResult.OK
         End If
         Return True
 

@@ -153,14 +153,15 @@ Public Class ProjectTests
     Public Sub NewInstall_AndSelectWorkspace_SwitchTheWorkspace()
         Dim Far As String = NewWorkspaceProject("Far")
         Dim Empty As String = Nothing
+        ' the first run's dialog opens before body: answered from the start
+        MainWindow.Answer(Of frmNewInstall)(Sub(d)
+                                                Empty = modSettings.ApplicationSettings.WorkspacePath
+                                                modSettings.ApplicationSettings.SetTempWorkspacePath(Nothing)    ' the workspace the program keeps (registry)
+                                                d.optBrowse.Checked = True
+                                                d.btnOK.PerformClick()
+                                            End Sub)
+        MainWindow.AnswerFolder(Far)
         MainWindow.Run("", Async Function(f As frmMain)
-                               Empty = modSettings.ApplicationSettings.WorkspacePath
-                               modSettings.ApplicationSettings.SetTempWorkspacePath(Nothing)    ' the workspace the program keeps (registry)
-                               MainWindow.Answer(Of frmNewInstall)(Sub(d)
-                                                                       d.optBrowse.Checked = True
-                                                                       d.btnOK.PerformClick()
-                                                                   End Sub)
-                               MainWindow.AnswerFolder(Far)
                                Await MainWindow.Until(Function() clsConnections.GetProjectList.ContainsKey("Far"))
                                Assert.Equal(Far, modSettings.ApplicationSettings.WorkspacePath)
                                MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())

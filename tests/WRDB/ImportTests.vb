@@ -10,6 +10,15 @@ Public Class ImportTests
         Return Path.Combine(Path.GetTempPath, $"wrdbimport_{Guid.NewGuid:N}{Extension}")
     End Function
 
+    ''' <summary>The project of the main window with its support tables and an empty Working table Data1, open in a browser.</summary>
+    Private Shared Async Function OpenData1(f As frmMain) As Task(Of clsProject)
+        Dim p = modWRDB.Project
+        Assert.True(Await p.CreateAllSupportTablesAsync())
+        Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+        Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+        Return p
+    End Function
+
     ''' <summary>A SQLite project with its support tables, a Working table Data1, station ST1 and PCodes DO and TEMP.</summary>
     Private Shared Function NewProject(fn As String) As clsProject
         Dim p As New clsProject
@@ -105,10 +114,7 @@ Public Class ImportTests
     Public Sub DownloadData_FromTheImportMenu_OpensTheDownloadWindow_AndCancelImportsNothing()
         Dim Shown As Boolean = False
         MainWindow.Run("Download", Async Function(f As frmMain)
-                                       Dim p = modWRDB.Project
-                                       Assert.True(Await p.CreateAllSupportTablesAsync())
-                                       Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                       Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                       Dim p = Await OpenData1(f)
                                        MainWindow.Answer(Of Download.frmDownload)(Sub(d)
                                                                                       Shown = True
                                                                                       d.DialogResult = DialogResult.Cancel
@@ -206,10 +212,7 @@ Public Class ImportTests
                                  "S2" & vbTab & "2020-05-03 09:30" & vbTab & "TEMP" & vbTab & "21"})
         Try
             MainWindow.Run("OpenData", Async Function(f As frmMain)
-                                           Dim p = modWRDB.Project
-                                           Assert.True(Await p.CreateAllSupportTablesAsync())
-                                           Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                           Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                           Dim p = Await OpenData1(f)
                                            ' Edit > Import > Open Data File/Table: the file, then its mapping (the columns of WRDB's names are mapped by name)
                                            MainWindow.AnswerFile(txt)
                                            MainWindow.Answer(Of WRDB.Controls.frmTableMapping)(Sub(d) d.AcceptButton.PerformClick())
@@ -243,10 +246,7 @@ Public Class ImportTests
                                  "  1 2020 5 1 1 0 10.5 0.1", "  1 2020 5 1 2 0 12 0", "  1 2020 5 1 24 0 8 0.25"})
         Try
             MainWindow.Run("LSPC", Async Function(f As frmMain)
-                                       Dim p = modWRDB.Project
-                                       Assert.True(Await p.CreateAllSupportTablesAsync())
-                                       Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                       Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                       Dim p = Await OpenData1(f)
                                        ' Edit > Import > LSPC/EFDC Files: the file, then the series to take (all, as read)
                                        MainWindow.AnswerFile(air)
                                        MainWindow.Answer(Of frmImportLSPC)(Sub(d) d.OK_Button.PerformClick())
@@ -314,9 +314,7 @@ Public Class ImportTests
     <Fact>
     Public Sub AppendTables_AWorkingTableOfAnotherProjectOfTheWorkspace_IsAppendedToTheActiveTable()
         MainWindow.Run("Append", Async Function(f As frmMain)
-                                     Dim p = modWRDB.Project
-                                     Assert.True(Await p.CreateAllSupportTablesAsync())
-                                     Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                     Dim p = Await OpenData1(f)
                                      p.DB.ExecuteNonQuery("INSERT INTO Data1 (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-01-01 00:00:00', 'DO', 1)")
                                      ' a second SQLite project of the same workspace, with a Working table of two records
                                      ProjectTests.NewWorkspaceProject("Other", modSettings.ApplicationSettings.WorkspacePath)
@@ -325,7 +323,6 @@ Public Class ImportTests
                                          Assert.True(o.CreateTable(clsProject.enumTableTypes.Working, "Field"))
                                          o.DB.ExecuteNonQuery("INSERT INTO Field (Station_ID, Date_Time, PCode, Result) VALUES ('S7', '2020-02-01 10:00:00', 'DO', 7.5), ('S8', '2020-02-02 10:00:00', 'TEMP', 20)")
                                      End Using
-                                     Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
                                      ' Edit > Append Tables: the source project, then its table
                                      MainWindow.Answer(Of frmProject)(Sub(d)
                                                                           d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Other").Selected = True
@@ -355,10 +352,7 @@ Public Class ImportTests
         File.WriteAllText(Path.Combine(Folder, "met", "met1.dbf"), "")
         Try
             MainWindow.Run("Basins", Async Function(f As frmMain)
-                                         Dim p = modWRDB.Project
-                                         Assert.True(Await p.CreateAllSupportTablesAsync())
-                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                         Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                         Dim p = Await OpenData1(f)
                                          For Each BasinsFolder In {Path.Combine(Folder, "none"), Folder}
                                              Using import As New clsWRDBImport(Nothing, p), frm As New frmImportGIS(BasinsFolder, import)
                                                  frm.chkAll.Checked = False

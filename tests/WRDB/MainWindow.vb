@@ -21,7 +21,7 @@ Public NotInheritable Class MainWindow
     ''' Makes a workspace with project ProjectName (see ProjectTests.NewWorkspaceProject), starts the main window with
     ''' it open, runs body on the UI thread, then closes the window as File > Exit does. Any error that reaches the
     ''' program's exception handler fails the test. With ShowStartup the welcome screen opens first: answer it (Answer) before
-    ''' Run; body runs once no dialog is open.
+    ''' Run; body then runs once no dialog is open.
     ''' </summary>
     Public Shared Sub Run(ProjectName As String, body As Func(Of frmMain, Task), Optional Seconds As Integer = 60, Optional ShowStartup As Boolean = False)
         ProjectTests.NewWorkspaceProject(ProjectName)
@@ -64,7 +64,7 @@ Public NotInheritable Class MainWindow
                 tmr.Start()
                 Dim onIdle As EventHandler =
                     Sub()
-                        If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible OrElse Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal) Then Exit Sub
+                        If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible OrElse (ShowStartup AndAlso Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal)) Then Exit Sub
                         started = True
                         ctx.Post(Async Sub()
                                      Try

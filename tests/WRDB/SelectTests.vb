@@ -173,4 +173,41 @@ Public Class SelectTests
                                    End Function)
     End Sub
 
+    ''' <summary>The station picker (a map of the project's stations) that btn opens: all stations boxed with the mouse, then Return Selected Stations.</summary>
+    Private Shared Async Function PickAllOnMap(btn As Button) As Task
+        btn.PerformClick()     ' (the GIS sample files can't be fetched here: its warning is closed with Cancel)
+        Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of Gis.frmGIS)()?.GISMap.Layers.Count, 0) > 0)
+        Dim Map = MainWindow.OpenForm(Of Gis.frmGIS)().GISMap
+        Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Map.GetType.GetMethod("OnMouseDown", Flags, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(Map, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
+        Map.GetType.GetMethod("OnMouseUp", Flags, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(Map, {New MouseEventArgs(MouseButtons.Left, 1, Map.Width - 2, Map.Height - 2, 0)})
+        Await MainWindow.Until(Function() MainWindow.OpenForm(Of Gis.frmGIS)().btnSelect.Visible)
+        MainWindow.OpenForm(Of Gis.frmGIS)().btnSelect.PerformClick()
+    End Function
+
+    ''' <summary>The GIS buttons of Advanced Query and Select Data Ranges (beside their station boxes) put the stations picked on the map in the station criterion.</summary>
+    <Fact>
+    Public Sub StationPicker_OfTheQueryForms_FillsTheirStationBox()
+        MainWindow.Run("SelGIS", Async Function(f As frmMain)
+                                     Dim q = Await OpenQuery(f)
+                                     modWRDB.Project.DB.ExecuteNonQuery($"UPDATE {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Stations)} SET Latitude = 33, Longitude = -84, Station_Type = 'River'")
+                                     modWRDB.Project.DB.ExecuteNonQuery($"UPDATE {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Stations)} SET Latitude = 34 WHERE Station_ID = 'S2'")
+                                     ' the station box keeps its width beside the button (Mono gave the button's column the width of the boxes that span it)
+                                     Assert.True(q.txtStationID.Width > 10 * q.btnGIS.Width, $"{q.txtStationID.Width} {q.btnGIS.Width}")
+                                     Await PickAllOnMap(q.btnGIS)
+                                     Await MainWindow.Until(Function() q.txtStationID.Text <> "ALL")
+                                     Assert.Equal("IN ('S1', 'S2')", q.txtStationID.Text)     ' the stations of the table's data
+                                     q.Close()
+                                     MainWindow.Click(f.mnuSelectRng)
+                                     Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of frmRanges)()?.lstSta.Items.Count, 0) = 3)
+                                     Dim r = MainWindow.OpenForm(Of frmRanges)()
+                                     Assert.True(r.cboSta.Width > 2 * r.btnGIS.Width, $"{r.cboSta.Width} {r.btnGIS.Width}")
+                                     r.lstSta.ClearSelected()
+                                     Await PickAllOnMap(r.btnGIS)
+                                     Await MainWindow.Until(Function() r.lstSta.SelectedItems.Count > 0)
+                                     Assert.Equal({"S1", "S2"}, r.lstSta.SelectedItems.Cast(Of String).ToArray)
+                                     r.Close()
+                                 End Function)
+    End Sub
+
 End Class

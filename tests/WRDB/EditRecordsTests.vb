@@ -251,4 +251,61 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
+    ''' <summary>The tables selected in the DB Explorer's list (File > Explore Database).</summary>
+    Private Shared Sub PickTables(d As frmDBExplorer, ParamArray Names() As String)
+        d.lstTables.ClearSelected()
+        For Each n In Names
+            d.lstTables.SetSelected(d.lstTables.Items.Cast(Of String).ToList.FindIndex(Function(x) x.Equals(n, StringComparison.OrdinalIgnoreCase)), True)
+        Next
+    End Sub
+
+    ''' <summary>DB Explorer: Copy, Rename, Display Duplicates (SQL Server and the like only), Delete Records and Delete Tables (job 20).</summary>
+    <Fact>
+    Public Sub DBExplorer_CopyRenameDuplicatesAndDeletes()
+        MainWindow.Run("Explore", Async Function(f As frmMain)
+                                      BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5), ("S3", "P1", #2020-01-03#, 3.5), ("S3", "P1", #2020-01-03#, 3.5))
+                                      Dim b = Await BrowserTests.OpenW1(f)
+                                      Dim Done As Boolean = False
+                                      MainWindow.Answer(Of frmDBExplorer)(Sub(d) d.BeginInvoke(Async Sub()
+                                                                                                   ' Copy Table W1 to W1_Copy
+                                                                                                   PickTables(d, "W1")
+                                                                                                   MainWindow.AnswerInputBox("Copy Table", "W1_Copy")
+                                                                                                   d.btnCopy.PerformClick()
+                                                                                                   Await MainWindow.Until(Function() Project.DB.TableExists("W1_Copy") AndAlso d.lstTables.Items.Count > 0, 20)
+                                                                                                   Await MainWindow.Until(Function() Count("1=1", "W1_Copy") = 4, 20)
+                                                                                                   ' Rename it W9
+                                                                                                   PickTables(d, "W1_Copy")
+                                                                                                   MainWindow.AnswerInputBox("Rename Table", "W9")
+                                                                                                   d.btnRename.PerformClick()
+                                                                                                   Await MainWindow.Until(Function() Project.DB.TableExists("W9") AndAlso Not Project.DB.TableExists("W1_Copy"), 20)
+                                                                                                   ' Display Duplicates: not on SQLite (the program's own message)
+                                                                                                   PickTables(d, "W9")
+                                                                                                   d.btnDisplayDups.PerformClick()
+                                                                                                   Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("not available for this type of data provider")), 20)
+                                                                                                   ' Delete Records of W1 where Station_ID = 'S2'
+                                                                                                   PickTables(d, "W1")
+                                                                                                   MainWindow.Answer(Of frmChangeRecords)(Sub(x) x.BeginInvoke(Async Sub()
+                                                                                                                                                                  x.optNewSelection.Checked = True
+                                                                                                                                                                  SetCell(x, "Station_ID", "Where", "= 'S2'")
+                                                                                                                                                                  MainWindow.AnswerMessage(DialogResult.Yes)
+                                                                                                                                                                  x.btnOK.PerformClick()
+                                                                                                                                                                  Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("1 records were deleted")), 20)
+                                                                                                                                                                  x.Close()
+                                                                                                                                                              End Sub))
+                                                                                                   d.btnDeleteRecords.PerformClick()
+                                                                                                   Await MainWindow.Until(Function() Count("1=1") = 3, 20)
+                                                                                                   ' Delete Tables W9
+                                                                                                   PickTables(d, "W9")
+                                                                                                   MainWindow.AnswerMessage(DialogResult.OK)
+                                                                                                   d.btnDelete.PerformClick()
+                                                                                                   Await MainWindow.Until(Function() Not Project.DB.TableExists("W9") AndAlso Not d.lstTables.Items.Contains("W9"), 20)
+                                                                                                   Assert.True(Project.DB.TableExists("W1"))
+                                                                                                   Done = True
+                                                                                                   d.Close()
+                                                                                               End Sub))
+                                      MainWindow.Click(f.mnuFileExplore)
+                                      Assert.True(Done)
+                                  End Function)
+    End Sub
+
 End Class

@@ -153,16 +153,16 @@ Public Class ProjectTests
     Public Sub NewInstall_AndSelectWorkspace_SwitchTheWorkspace()
         Dim Far As String = NewWorkspaceProject("Far")
         Dim Empty As String = Nothing
+        MainWindow.Answer(Of frmNewInstall)(Sub(d)
+                                                Empty = modSettings.ApplicationSettings.WorkspacePath
+                                                modSettings.ApplicationSettings.SetTempWorkspacePath(Nothing)    ' the workspace the program keeps (registry)
+                                                d.optBrowse.Checked = True
+                                                d.btnOK.PerformClick()
+                                            End Sub)
+        MainWindow.AnswerFolder(Far)
         MainWindow.Run("", Async Function(f As frmMain)
-                               Empty = modSettings.ApplicationSettings.WorkspacePath
-                               modSettings.ApplicationSettings.SetTempWorkspacePath(Nothing)    ' the workspace the program keeps (registry)
-                               MainWindow.Answer(Of frmNewInstall)(Sub(d)
-                                                                       d.optBrowse.Checked = True
-                                                                       d.btnOK.PerformClick()
-                                                                   End Sub)
-                               MainWindow.AnswerFolder(Far)
-                               Await MainWindow.Until(Function() clsConnections.GetProjectList.ContainsKey("Far"))
-                               Assert.Equal(Far, modSettings.ApplicationSettings.WorkspacePath)
+                               Await MainWindow.Until(Function() modSettings.ApplicationSettings.WorkspacePath = Far)
+                               Assert.True(clsConnections.GetProjectList.ContainsKey("Far"))
                                MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
                                MainWindow.Click(f.mnuFileOpenProject)
                                Await MainWindow.Until(Function() modWRDB.Project?.Name = "Far")

@@ -197,4 +197,185 @@ Public Class ImportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OpenDataFile_MapsATextFileOntoWRDBFields_AndShowsItAsATable()
+        Dim txt As String = TempFile(".txt")
+        File.WriteAllLines(txt, {"Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result",
+                                 "S1" & vbTab & "2020-05-01 08:00" & vbTab & "DO" & vbTab & "7.5",
+                                 "S2" & vbTab & "2020-05-02 09:30" & vbTab & "DO" & vbTab & "6",
+                                 "S2" & vbTab & "2020-05-03 09:30" & vbTab & "TEMP" & vbTab & "21"})
+        Try
+            MainWindow.Run("OpenData", Async Function(f As frmMain)
+                                           Dim p = modWRDB.Project
+                                           Assert.True(Await p.CreateAllSupportTablesAsync())
+                                           Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                           Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                           ' Edit > Import > Open Data File/Table: the file, then its mapping (the columns of WRDB's names are mapped by name)
+                                           MainWindow.AnswerFile(txt)
+                                           MainWindow.Answer(Of WRDB.Controls.frmTableMapping)(Sub(d) d.AcceptButton.PerformClick())
+                                           MainWindow.Click(f.mnuImportData)
+                                           Dim b As frmBrowser = Nothing
+                                           Await MainWindow.Until(Function()
+                                                                      b = Application.OpenForms.OfType(Of frmBrowser).FirstOrDefault(Function(x) x.TableName = clsProject.ExtData)
+                                                                      Return b IsNot Nothing AndAlso b.dgBrowser.RowCount = 3
+                                                                  End Function, 30)
+                                           Dim recs = p.DB.GetRecordList($"SELECT Station_ID, PCode, Result FROM {p.FullTableName(clsProject.ExtData)} ORDER BY Date_Time")
+                                           Assert.Equal({"S1", "S2", "S2"}, recs.Select(Function(r) CStr(r(0))).ToArray)
+                                           Assert.Equal({"DO", "DO", "TEMP"}, recs.Select(Function(r) CStr(r(1))).ToArray)
+                                           Assert.Equal(21, CDbl(recs(2)(2)), 4)
+                                           Assert.Equal(0, p.GetRecordCount("Data1"))
+                                       End Function)
+        Finally
+            File.Delete(txt)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportLSPC_AnAirFilesSeries_AreAppendedToTheWorkingTable()
+        Dim Folder As String = TempFile("")
+        Directory.CreateDirectory(Folder)
+        Dim air As String = Path.Combine(Folder, "MET1.air")
+        ' an LSPC air file as clsDataLspcAir reads it: its constituents after the Label line, then the values after DATE/TIME ... VALUES
+        File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description",
+                                 "  TATM                    Air temperature (C)",
+                                 "  PREC                    Precipitation (in)",
+                                 "", "  DATE/TIME       VALUES", "  ----------------------",
+                                 "  1 2020 5 1 1 0 10.5 0.1", "  1 2020 5 1 2 0 12 0", "  1 2020 5 1 24 0 8 0.25"})
+        Try
+            MainWindow.Run("LSPC", Async Function(f As frmMain)
+                                       Dim p = modWRDB.Project
+                                       Assert.True(Await p.CreateAllSupportTablesAsync())
+                                       Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                       Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                       ' Edit > Import > LSPC/EFDC Files: the file, then the series to take (all, as read)
+                                       MainWindow.AnswerFile(air)
+                                       MainWindow.Answer(Of frmImportLSPC)(Sub(d) d.OK_Button.PerformClick())
+                                       MainWindow.Click(f.mnuImportLSPC)
+                                       Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 6)
+                                       Dim recs = p.DB.GetRecordList("SELECT Station_ID, PCode, Date_Time, Result FROM Data1 ORDER BY PCode, Date_Time")
+                                       Assert.Equal({"MET1", "PREC"}, {CStr(recs(0)(0)), CStr(recs(0)(1))})
+                                       Assert.Equal({0.1, 0, 0.25}, recs.Take(3).Select(Function(r) Math.Round(CDbl(r(3)), 4)).ToArray)
+                                       Assert.Equal({"TATM", "TATM"}, {CStr(recs(3)(1)), CStr(recs(5)(1))})
+                                       Assert.Equal(New Date(2020, 5, 2, 0, 0, 0), CDate(recs(5)(2)))     ' hour 24 is the next day's 00:00
+                                       Assert.Equal(8, CDbl(recs(5)(3)), 4)
+                                   End Function)
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Edit > Import > Saved Imports: a saved import script run from its menu item (through the machine's Python, with pandas)
+    ''' reads its control file and leaves its records and their table's name beside it, which are imported; Edit opens it in
+    ''' Notepad, Delete removes it.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedImport_RunFromItsMenuItem_ImportsWhatTheScriptWrote_ThenEditedAndDeleted()
+        Dim PriorPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", String.Join(Path.PathSeparator, {"/usr/bin"}.Concat(PriorPath.Split(Path.PathSeparator).Where(Function(d) Not d.Contains(".pyenv")))))
+        Try
+            MainWindow.Run("ImpSaved", Async Function(f As frmMain)
+                                           Dim p = modWRDB.Project
+                                           Assert.True(Await p.CreateAllSupportTablesAsync())
+                                           Dim Script As String = Path.Combine(p.PrivateDir(clsAIAssistant.enumAIType.Import), "Field sheet.py")
+                                           Directory.CreateDirectory(Path.GetDirectoryName(Script))
+                                           File.WriteAllLines(Script, {"import pandas as pd",
+                                               "ctl = dict(l.split(' = ', 1) for l in open('Field sheet.ctl').read().splitlines() if ' = ' in l)",
+                                               "df = pd.DataFrame({'Station_ID': ['S1', 'S2'], 'Date_Time': ['2021-06-01 10:00', '2021-06-02 11:30'], 'PCode': ['DO', 'DO'], 'Result': [8.5, 9.25]})",
+                                               "df.to_csv('Field sheet.txt', sep='\t', index=False)",
+                                               "open('Field sheet.md', 'w').write('# From ' + ctl['Database Type'] + '\n\nImport Table Name: Field1\n')"})
+                                           f.mnuImportSaved.ShowDropDown()
+                                           Dim item = f.mnuImportSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Field sheet")
+                                           f.mnuImportSaved.HideDropDown()
+                                           MainWindow.Click(item)
+                                           Await ExportTests.JobDone(f, Function() p.DB.TableExists("Field1") AndAlso p.GetRecordCount("Field1") = 2)
+                                           Assert.Contains("SQLite", File.ReadAllText(Path.ChangeExtension(Script, "md")))
+                                           Dim recs = p.DB.GetRecordList("SELECT Station_ID, Date_Time, Result FROM Field1 ORDER BY Station_ID")
+                                           Assert.Equal(New Date(2021, 6, 2, 11, 30, 0), CDate(recs(1)(1)))
+                                           Assert.Equal(9.25, CDbl(recs(1)(2)), 4)
+                                           Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("2 records were acquired and imported to Field1")))
+
+                                           For Each Action In {f.mnuImportSavedEdit, f.mnuImportSavedDelete}
+                                               MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
+                                                                                                 Dim lst = DirectCast(d.Controls.Find("lstItems", True)(0), ListBox)
+                                                                                                 lst.SelectedIndex = lst.FindString("Field sheet")
+                                                                                                 DirectCast(d.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                                                                             End Sub)
+                                               MainWindow.Click(Action)
+                                               If Action Is f.mnuImportSavedEdit Then Await MainWindow.Until(Function() MainWindow.Opened.Contains(Script))
+                                           Next
+                                           Await MainWindow.Until(Function() Not File.Exists(Script))
+                                       End Function)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", PriorPath)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AppendTables_AWorkingTableOfAnotherProjectOfTheWorkspace_IsAppendedToTheActiveTable()
+        MainWindow.Run("Append", Async Function(f As frmMain)
+                                     Dim p = modWRDB.Project
+                                     Assert.True(Await p.CreateAllSupportTablesAsync())
+                                     Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                     p.DB.ExecuteNonQuery("INSERT INTO Data1 (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-01-01 00:00:00', 'DO', 1)")
+                                     ' a second SQLite project of the same workspace, with a Working table of two records
+                                     ProjectTests.NewWorkspaceProject("Other", modSettings.ApplicationSettings.WorkspacePath)
+                                     Using o As New clsProject("Other", False)
+                                         o.SchemaVersion = p.SchemaVersion
+                                         Assert.True(o.CreateTable(clsProject.enumTableTypes.Working, "Field"))
+                                         o.DB.ExecuteNonQuery("INSERT INTO Field (Station_ID, Date_Time, PCode, Result) VALUES ('S7', '2020-02-01 10:00:00', 'DO', 7.5), ('S8', '2020-02-02 10:00:00', 'TEMP', 20)")
+                                     End Using
+                                     Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                     ' Edit > Append Tables: the source project, then its table
+                                     MainWindow.Answer(Of frmProject)(Sub(d)
+                                                                          d.lvwProjects.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Other").Selected = True
+                                                                          d.btnOpen.PerformClick()
+                                                                      End Sub)
+                                     MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                       d.lstTables.SelectedItem = "Field"
+                                                                       d.btnOK.PerformClick()
+                                                                   End Sub)
+                                     MainWindow.Click(f.mnuEditAppend)
+                                     Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 3)
+                                     Dim recs = p.DB.GetRecordList("SELECT Station_ID, Result FROM Data1 ORDER BY Station_ID")
+                                     Assert.Equal({"S1", "S7", "S8"}, recs.Select(Function(r) CStr(r(0))).ToArray)
+                                     Assert.Equal(7.5, CDbl(recs(1)(1)), 4)
+                                 End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Import Data from BASINS (frmImportGIS, which no menu opens): a missing download folder is told once; with the met
+    ''' files there, the station layer (.dbf, read through OleDb, which Windows alone has) gives the program's own message.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportBASINS_MetData_TellsOfAMissingFolder_AndReadsUpToTheStationLayer()
+        Dim Folder As String = TempFile("")
+        Directory.CreateDirectory(Path.Combine(Folder, "met"))
+        File.WriteAllText(Path.Combine(Folder, "met", "met1.wdm"), "")
+        File.WriteAllText(Path.Combine(Folder, "met", "met1.dbf"), "")
+        Try
+            MainWindow.Run("Basins", Async Function(f As frmMain)
+                                         Dim p = modWRDB.Project
+                                         Assert.True(Await p.CreateAllSupportTablesAsync())
+                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                         Assert.True(Await f.OpenDataTableAsync("Data1", f.prog))
+                                         For Each BasinsFolder In {Path.Combine(Folder, "none"), Folder}
+                                             Using import As New clsWRDBImport(Nothing, p), frm As New frmImportGIS(BasinsFolder, import)
+                                                 frm.chkAll.Checked = False
+                                                 frm.chkMetObs.Checked = True
+                                                 MainWindow.Answer(Of frmImportGIS)(Sub(d) d.btnOK.PerformClick())
+                                                 frm.ShowDialog(f)
+                                             End Using
+                                         Next
+                                         Await MainWindow.Until(Function() MainWindow.Messages.Count = 2)
+                                         Assert.Contains("BASINS download directory", MainWindow.Messages(0))      ' told once (no "Unable to find" after it)
+                                         Assert.Contains("OleDb is not implemented", MainWindow.Messages(1))
+                                         MainWindow.Messages.RemoveAt(1)
+                                         Assert.Equal(0, p.GetRecordCount("Data1"))
+                                     End Function)
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
 End Class

@@ -153,7 +153,6 @@ Public Class ProjectTests
     Public Sub NewInstall_AndSelectWorkspace_SwitchTheWorkspace()
         Dim Far As String = NewWorkspaceProject("Far")
         Dim Empty As String = Nothing
-        ' the first run's dialog opens before body: answered from the start
         MainWindow.Answer(Of frmNewInstall)(Sub(d)
                                                 Empty = modSettings.ApplicationSettings.WorkspacePath
                                                 modSettings.ApplicationSettings.SetTempWorkspacePath(Nothing)    ' the workspace the program keeps (registry)
@@ -162,8 +161,8 @@ Public Class ProjectTests
                                             End Sub)
         MainWindow.AnswerFolder(Far)
         MainWindow.Run("", Async Function(f As frmMain)
-                               Await MainWindow.Until(Function() clsConnections.GetProjectList.ContainsKey("Far"))
-                               Assert.Equal(Far, modSettings.ApplicationSettings.WorkspacePath)
+                               Await MainWindow.Until(Function() modSettings.ApplicationSettings.WorkspacePath = Far)
+                               Assert.True(clsConnections.GetProjectList.ContainsKey("Far"))
                                MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
                                MainWindow.Click(f.mnuFileOpenProject)
                                Await MainWindow.Until(Function() modWRDB.Project?.Name = "Far")

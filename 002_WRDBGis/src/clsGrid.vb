@@ -197,7 +197,7 @@ Public Class clsGrid
             Dim a = lo + (hi - lo) * i / n, b = lo + (hi - lo) * (i + 1) / n
             If isLog Then a = 10 ^ a : b = 10 ^ b
             Dim clr = Gradient(colors, If(n = 1, 0, i / (n - 1)))
-            clr = Color.FromArgb(CInt(255 * Math.Max(0, Math.Min(100, opacity)) / 100), clr)
+            clr = WithOpacity(clr, opacity)
             Dim cat As New PolygonCategory(clr, clr, 0) With {.LegendText = $"{a.ToString(fmt)} - {b.ToString(fmt)}"}
             cat.FilterExpression = If(i = n - 1, $"[{Field}] >= {a.ToString("R", inv)}", $"[{Field}] >= {a.ToString("R", inv)} AND [{Field}] < {b.ToString("R", inv)}")
             If i = 0 Then cat.FilterExpression = $"[{Field}] < {b.ToString("R", inv)}"
@@ -208,6 +208,11 @@ Public Class clsGrid
         nullCat.Symbolizer.IsVisible = False
         scheme.AddCategory(nullCat)
         Return scheme
+    End Function
+
+    ''' <summary>The colour at the opacity given in percent.</summary>
+    Private Shared Function WithOpacity(c As Color, opacity As Double) As Color
+        Return Color.FromArgb(CInt(255 * Math.Max(0, Math.Min(100, opacity)) / 100), c)
     End Function
 
     Private Shared Function Gradient(colors As Color(), f As Double) As Color
@@ -272,14 +277,16 @@ Public Class clsGrid
         Return fs
     End Function
 
-    Public Function ContourScheme(color As Color, width As Double, interval As Double) As LineScheme
+    ''' <summary>Contour lines of the colour and width given, at the opacity given in percent.</summary>
+    Public Function ContourScheme(color As Color, width As Double, opacity As Double) As LineScheme
         Dim scheme As New LineScheme
-        scheme.AddCategory(New LineCategory(New LineSymbolizer(color, Math.Max(1, width))) With {.LegendText = $"Contours ({interval})"})
+        scheme.AddCategory(New LineCategory(New LineSymbolizer(WithOpacity(color, opacity), Math.Max(1, width))) With {.LegendText = "Contours"})
         Return scheme
     End Function
 
-    Public Function ContourLabelScheme(labelColor As Color, color As Color, size As Double) As ILabelSymbolizer
-        Return New LabelSymbolizer With {.FontColor = labelColor, .HaloEnabled = True, .HaloColor = color, .FontSize = CSng(Math.Max(1, size)),
+    ''' <summary>Contour labels in labelColor at the opacity given in percent, haloed in the line colour, of the size set in the options.</summary>
+    Public Function ContourLabelScheme(labelColor As Color, color As Color, opacity As Double) As ILabelSymbolizer
+        Return New LabelSymbolizer With {.FontColor = WithOpacity(labelColor, opacity), .HaloEnabled = True, .HaloColor = color, .FontSize = CSng(Math.Max(1, ApplicationSettings.GisContourLabelSize)),
                                          .LabelPlacementMethod = LabelPlacementMethod.InteriorPoint, .PreventCollisions = True}
     End Function
 

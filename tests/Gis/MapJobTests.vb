@@ -112,4 +112,45 @@ Public Class MapJobTests
                                   End Function, 120)
     End Sub
 
+    ''' <summary>
+    ''' Maps > Grid and Maps > Points &amp; Grid on the selected data: the stations' mean results interpolated into the grid layer
+    ''' (a cell at a station holds about its mean); then the map's View > Options with contours on adds the contour layer.
+    ''' </summary>
+    <Fact>
+    Public Sub MapGrid_InterpolatesTheSelectedResults()
+        SetGisRepository()
+        MainWindow.Run("MapGrid", Async Function(f As frmMain)
+                                      AddStationsAndData()
+                                      Await OpenAndSelectAll(f)
+                                      For Each item In {f.mnuGISGrid, f.mnuGISBoth}
+                                          MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                          MainWindow.Click(item)
+                                          Dim gis = Await MapShown()
+                                          Dim grid = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "Spatial Grid"), FeatureLayer)
+                                          Dim sta = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "WRDB Stations"), FeatureLayer)
+                                          Dim CellAt = Function(id As String) CDbl(grid.DataSet.Features.First(Function(c) c.Geometry.Intersects(sta.DataSet.Features.First(Function(s) CStr(s.DataRow("Station_ID")) = id).Geometry)).DataRow("AvgResult"))
+                                          Assert.Equal(6.0, CellAt("S1"), 1)   ' mean of 5 and 7
+                                          Assert.Equal(9.0, CellAt("S2"), 1)
+                                          Assert.Equal(item Is f.mnuGISBoth, sta.IsVisible)
+                                          If item Is f.mnuGISBoth Then
+                                              MainWindow.Answer(Of frmGISOptions)(Sub(d)
+                                                                                      d.chkComputeContours.Checked = True
+                                                                                      d.udContourLabelSize.Value = 12
+                                                                                      d.DialogResult = DialogResult.OK
+                                                                                  End Sub)
+                                              MainWindow.Click(gis.tbViewOptions)
+                                              Await MainWindow.Until(Function() gis.GISMap.Layers.Any(Function(l) l.LegendText = "Contours"), 20)
+                                              Await MainWindow.Until(Function() Not gis.Cancellation.IsTaskRunning, 20)
+                                              ' lines every unit (the options' interval) between the means 6 and 9, labelled in the size chosen
+                                              Dim contours = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "Contours"), FeatureLayer)
+                                              Assert.Contains(7.0, contours.DataSet.Features.Select(Function(c) CDbl(c.DataRow("Value"))))
+                                              Assert.Contains(8.0, contours.DataSet.Features.Select(Function(c) CDbl(c.DataRow("Value"))))
+                                              Assert.Equal(12.0F, contours.LabelLayer.Symbolizer.FontSize)
+                                              MainWindow.AnswerMessage(DialogResult.No)   ' Save the changes to this map?
+                                          End If
+                                          Await CloseMap(gis)
+                                      Next
+                                  End Function, 120)
+    End Sub
+
 End Class

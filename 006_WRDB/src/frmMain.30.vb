@@ -283,7 +283,6 @@ WHERE
                 'all values section
                 If Not SummaryType = enumAverages.None Then
                     dtRpt = Await ShowReportSummarizeAsync(dtRpt, dtPCode, criteria, "")
-                End If
 
                 With dtRpt.Rows(dtRpt.Rows.Count - 1)
 
@@ -393,6 +392,7 @@ WHERE
                         Next
                     End If
                 End With
+                End If
             Next
 
             prog.Report(Nothing)

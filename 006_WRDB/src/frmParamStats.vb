@@ -39,6 +39,8 @@ Public Class frmParamStats
         ' Set first because restoring an unchanged checkbox raises no CheckedChanged.
         chkSuppressSummary.Enabled = chkShowDetails.Checked
         modCommon.GetControlValues("WRDB6", Me)
+        ' nothing saved yet: no overall summary
+        If cboAverages.SelectedIndex = -1 Then cboAverages.SelectedIndex = 0
         modHighDpiHelper.AdjustControlImagesDpiScale(Me)
     End Sub
 

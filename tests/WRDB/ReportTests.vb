@@ -151,6 +151,17 @@ Public Class ReportTests
                                        Assert.Equal({" 00010 3 1 15.167", "S1 00010 1 0 12.000", "S2 00010 2 1 16.750", " 00010 3 1 15.167",
                                                      " 00300 3 1 7.200", "S1 00300 2 0 7.800", "S2 00300 1 1 6.000", " 00300 3 1 7.200"},
                                                     (Await ReportRows("Station_ID", "PCode", "Num", "NumExceedances", "Mean")).Select(Function(r) If(r.StartsWith("("), r.Substring(r.IndexOf(")"c) + 1), r)).ToList)
+                                       MainWindow.OpenForm(Of frmReport)().Close()
+                                       ' no overall summary: the stations' lines alone, without a warning
+                                       ContinueWithSelection()
+                                       MainWindow.Answer(Of frmParamStats)(Sub(d)
+                                                                               d.cboAverages.SelectedIndex = 0
+                                                                               d.chkShowDetails.Checked = False
+                                                                               d.btnOK.PerformClick()
+                                                                           End Sub)
+                                       MainWindow.Click(f.mnuRptStats)
+                                       Assert.Equal({"(2 stations) 00010 3", "(2 stations) 00300 3"}, Await ReportRows("Station_ID", "PCode", "Num"))
+                                       Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
                                    End Function)
     End Sub
 

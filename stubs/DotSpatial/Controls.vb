@@ -577,7 +577,7 @@ Namespace DotSpatial.Controls
         Private ReadOnly _frame As MapFrame
         Private _extent As New Extent
         Private ReadOnly _history As New Stack(Of Extent)
-        Private _projection As ProjectionInfo = New ProjectionInfo
+        Private _projection As ProjectionInfo = KnownCoordinateSystems.Geographic.World.WGS1984     ' a new map is in latitude/longitude
         Private _functionMode As FunctionMode
         Private _dragStart As Point?
         Private _dragNow As Point

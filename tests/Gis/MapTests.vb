@@ -180,6 +180,53 @@ Public Class MapTests
                End Sub)
     End Sub
 
+    ''' <summary>A layer added to a new map keeps its own projection, so that a basemap (Web Mercator) reprojects it, and the map saved so opens again in Web Mercator.</summary>
+    <Fact>
+    Public Sub Basemap_ReprojectsTheLayers_AndASavedMapOpensWithThem()
+        Dim dir = TempDir()
+        Dim gisFile = Path.Combine(dir, "basemap.gis")
+        Dim port = WebMapTests.FreePort()
+        Dim exe = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "bin", "TileServer.exe"))
+        Dim settings = CType(GetType(WRDB.Webmap.clsWebMap).Assembly.GetType("WRDB.Webmap.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        Dim List = settings("List")
+        Using server = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" {port}") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Try
+                Assert.StartsWith("Listening", server.StandardOutput.ReadLine())
+                settings("List") = New Specialized.StringCollection From {$"Local Tiles,http://127.0.0.1:{port}/{{zoom}}/{{x}}/{{y}}.png,18"}
+                Const East As Double = 556597.45     ' square C's east side, 5 degrees, in Web Mercator metres
+                RunSta(Sub()
+                           Dim file = WriteSquares(dir)
+                           Dim gis = OpenMap()
+                           Try
+                               Assert.True(gis.AddLayer(file, , True))
+                               gis.SetBasemap("Local Tiles")
+                               Assert.True(PumpUntil(Function() gis.GetLayer("Online Basemap") IsNot Nothing))
+                               Assert.Equal(East, gis.GetLayer(file).Extent.MaxX, 0)
+                               Assert.True(CBool(Invoke(gis, "SettingsSave", gisFile, False)))
+                           Finally
+                               gis.Close()
+                           End Try
+
+                           ' the map window started on the file (WRDBGis.exe's argument)
+                           Dim gis2 As New frmGIS(frmGIS.enumMode.Animate, Nothing, gisFile)
+                           Dim isStarted = Started(gis2)
+                           gis2.Show()
+                           Try
+                               Assert.True(PumpUntil(isStarted))
+                               Assert.False(gis2.GISMap.Projection.IsLatLon)
+                               Assert.Equal(East, gis2.GetLayer(file).Extent.MaxX, 0)
+                               Assert.True(gis2.GISMap.ViewExtents.MaxX > 1000, gis2.GISMap.ViewExtents.ToString)     ' the view saved in metres too
+                           Finally
+                               gis2.Close()
+                           End Try
+                       End Sub)
+            Finally
+                settings("List") = List
+                server.Kill()
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>Drags a selection rectangle over the map between two map coordinates (select mode).</summary>
     Private Shared Sub DragSelect(map As Map, c1 As Coordinate, c2 As Coordinate)
         Dim p1 = map.ProjToPixel(c1), p2 = map.ProjToPixel(c2)

@@ -83,7 +83,7 @@ Public Class WebMapTests
         t.GetAwaiter().GetResult()
     End Sub
 
-    Private Shared Function FreePort() As Integer
+    Friend Shared Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
         Dim port = CType(l.LocalEndpoint, IPEndPoint).Port

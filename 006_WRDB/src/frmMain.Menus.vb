@@ -49,6 +49,7 @@ Partial Public Class frmMain
         'a Master table is edited in the grid only once Edit | Allow Editing of Master Table is checked
         If HasBrowser Then mnuEditGrid.Enabled = ActiveBrowser.TableType <> clsProject.enumTableTypes.Master OrElse AllowEditMaster : tbEditGrid.Enabled = mnuEditGrid.Enabled
         mnuFileRecentProjects.Enabled = mnuFileRecentProjects.DropDownItems.Count > 0
+        mnuRptACPQA.Available = HasProject AndAlso Project.ReportShowACPQA    ' the project's preference Show ... QA Reports
         mnuWindowClose1.Enabled = ActiveMdiChild IsNot Nothing
         mnuWindowCloseAll.Enabled = MdiChildren.Length > 0
     End Sub

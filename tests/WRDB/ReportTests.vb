@@ -319,4 +319,24 @@ Public Class ReportTests
                                   End Function)
     End Sub
 
+    ''' <summary>
+    ''' Reports > ACP Quality Assurance: the menu appears once the project's preference (Show ... QA Reports) asks for it; its
+    ''' reports have no code in this version, and say so.
+    ''' </summary>
+    <Fact>
+    Public Sub AcpQualityAssurance_MenuFollowsThePreference_ReportsAreNotInThisVersion()
+        MainWindow.Run("RptACP", Async Function(f As frmMain)
+                                     Assert.False(f.mnuRptACPQA.Available)
+                                     MainWindow.Answer(Of frmPrefs)(Sub(d) d.BeginInvoke(Sub()
+                                                                                            Dim o = d.pgProjOptions.SelectedObject
+                                                                                            o.GetType.GetProperty("ReportShowACPQA").SetValue(o, True)
+                                                                                            d.btnOK.PerformClick()
+                                                                                        End Sub))
+                                     MainWindow.Click(f.mnuFilePrefs)
+                                     Await MainWindow.Until(Function() f.mnuRptACPQA.Available)
+                                     Dim ex = Await Assert.ThrowsAsync(Of NotSupportedException)(Function() f.ShowReportAsync(frmMain.enumReportType.ACP_Ion, True, "", "", f.prog))
+                                     Assert.Contains("not part of this version", ex.Message)
+                                 End Function)
+    End Sub
+
 End Class

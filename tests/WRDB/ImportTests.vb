@@ -172,7 +172,6 @@ Public Class ImportTests
     <Fact>
     Public Sub OpenExternal_AMappedTableOfAnotherSQLiteDatabase_IsImportedAndShown()
         Dim ext As String = TempFile(".sdb")
-        Dim Shown As frmBrowser = Nothing
         Try
             Dim db = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, ext)
             Assert.True(db.CreateDatabase(""))
@@ -185,18 +184,26 @@ Public Class ImportTests
                                            clsConnections.ConnectionInfo("ExtConn") = New clsExternalConnection("ExtConn", clsDB.enumDBType.SQLite, ext, "", "", "")
                                            Dim Fields As New ArrayList({"Site", "Param", "Sampled", "Val"}.Concat(Enumerable.Repeat("(None)", 16)).ToList)
                                            clsConnections.TableMappingInfo("ExtConn", "Samples") = New clsTableMapping("Samples", "Samples", False, Fields, New ArrayList, New ArrayList, New ArrayList, New ArrayList({"DO"}), Date.MinValue, Date.MaxValue)
-                                           MainWindow.Answer(Of WRDB.Controls.frmConnect)(Sub(d)
-                                                                                              d.Controls.Find("cboConnectionName", True).OfType(Of ComboBox).Single.Text = "ExtConn"
-                                                                                              d.Controls.Find("cboTables", True).OfType(Of ComboBox).Single.Text = "Samples"
-                                                                                              d.DialogResult = DialogResult.OK
-                                                                                          End Sub)
-                                           MainWindow.Click(f.mnuFileOpenExternal)
-                                           Await ExportTests.JobDone(f, Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
-                                           Shown = MainWindow.OpenForm(Of frmBrowser)()
-                                           Await MainWindow.Until(Function() Shown.dgBrowser.RowCount = 2, 20)
-                                           Dim recs = p.DB.GetRecordList($"SELECT Station_ID, PCode, Result FROM {p.FullTableName(Shown.TableName)} ORDER BY Station_ID")
-                                           Assert.Equal({"S1", "S2"}, recs.Select(Function(r) CStr(r(0))).ToArray)
-                                           Assert.Equal(6.25, CDbl(recs(1)(2)), 4)
+                                           ' a temporary table (the project's external-data table), then a permanent one named in frmTracking
+                                           For Each Permanent In {False, True}
+                                               MainWindow.Answer(Of WRDB.Controls.frmConnect)(Sub(d)
+                                                                                                  d.Controls.Find("cboConnectionName", True).OfType(Of ComboBox).Single.Text = "ExtConn"
+                                                                                                  d.Controls.Find("cboTables", True).OfType(Of ComboBox).Single.Text = "Samples"
+                                                                                                  d.Controls.Find("chkPermanent", True).OfType(Of CheckBox).Single.Checked = Permanent
+                                                                                                  d.DialogResult = DialogResult.OK
+                                                                                              End Sub)
+                                               If Permanent Then MainWindow.Answer(Of frmTracking)(Sub(d)
+                                                                                                       d.txtTableName.Text = "Samples1"
+                                                                                                       d.btnOK.PerformClick()
+                                                                                                   End Sub)
+                                               MainWindow.Click(f.mnuFileOpenExternal)
+                                               Dim Table As String = If(Permanent, "Samples1", clsProject.ExtData)
+                                               Await ExportTests.JobDone(f, Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(b) b.TableName = Table AndAlso b.dgBrowser.RowCount = 2))
+                                               Dim recs = p.DB.GetRecordList($"SELECT Station_ID, PCode, Result FROM {p.FullTableName(Table)} ORDER BY Station_ID")
+                                               Assert.Equal({"S1", "S2"}, recs.Select(Function(r) CStr(r(0))).ToArray)
+                                               Assert.Equal(6.25, CDbl(recs(1)(2)), 4)
+                                           Next
+                                           Assert.Equal(clsProject.enumTableTypes.Working, p.GetTableType("Samples1"))
                                        End Function)
         Finally
             GraphJobTests.DeleteProject(ext)

@@ -40,9 +40,12 @@ Public Class MacroUserTests
                                 End Function)
     End Sub
 
-    ''' <summary>File › User Management: shared project set, a message sent and checked, the users' report, Clear All and Disable (jobs 119-122).</summary>
+    ''' <summary>
+    ''' File › User Management: the shared project set, a message sent to oneself and checked, the users' status report, a role
+    ''' request from the preferences (File › Preferences › Request), Clear All and Disable (jobs 119-122a).
+    ''' </summary>
     <Fact>
-    Public Sub UserMessages_SentToOneself_AreShownOnceThenClearedAndDisabled()
+    Public Sub UserMessages_SentToOneself_AreShownOnce_RoleRequestReachesTheSupervisor()
         MainWindow.Run("Users", Async Function(f As frmMain)
                                     MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
                                     MainWindow.Click(f.mnuUserProject)
@@ -56,27 +59,29 @@ Public Class MacroUserTests
                                     Await MainWindow.Until(Function() MainWindow.Messages.Count >= 2)
                                     Assert.Contains("Meeting at noon", MainWindow.Messages(0))
                                     Assert.Contains("There are no new messages.", MainWindow.Messages(1))
-                                    ' the project opened again (File › Open Project) marks its user active
-                                    MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
-                                    MainWindow.Click(f.mnuFileOpenProject)
-                                    Dim Rows As Integer = -1
-                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
-                                                                             Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(0).Value) = GetLoginName() AndAlso CStr(r.Cells(1).Value) = "Active")
-                                                                             d.Close()
-                                                                         End Sub)
-                                    MainWindow.Click(f.mnuUserReport)
-                                    Await MainWindow.Until(Function() Rows >= 0)
-                                    Assert.Equal(1, Rows)
+                                    Dim Users = Function()
+                                                    Dim Rows As List(Of String) = Nothing
+                                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
+                                                                                                           Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(1).Value} {r.Cells(2).Value}").ToList
+                                                                                                           d.Close()
+                                                                                                       End Sub)
+                                                    MainWindow.Click(f.mnuUserReport)
+                                                    Return Rows
+                                                End Function
+                                    Assert.Equal({$"{GetLoginName()} Active Users"}, Users())
+                                    ' a user without a role on a project with a supervisor password asks the supervisor for one
+                                    Project.Password = "secret"
+                                    Project.SupervisorUserName = "boss"
+                                    MainWindow.Answer(Of frmPrefs)(Sub(d) d.BeginInvoke(Sub()
+                                                                                             d.btnRequestRole.PerformClick()
+                                                                                             d.btnCancel.PerformClick()
+                                                                                         End Sub))
+                                    MainWindow.Click(f.mnuFilePrefs)
+                                    Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("Your request has been sent to the Project Supervisor (boss).")))
+                                    Assert.Equal(1, CInt(Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {Project.FullTableName(clsProject.enumTableTypes.Settings)} WHERE KeyName LIKE 'boss{vbTab}%' AND Setting LIKE '%requests a user role for Project Users.'")))
                                     MainWindow.AnswerMessage(DialogResult.OK)
                                     MainWindow.Click(f.mnuUserClear)
-                                    Rows = -1
-                                    MainWindow.Answer(Of WRDB.Controls.frmTableViewer)(Sub(d)
-                                                                             Rows = d.dgTable.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
-                                                                             d.Close()
-                                                                         End Sub)
-                                    MainWindow.Click(f.mnuUserReport)
-                                    Await MainWindow.Until(Function() Rows >= 0)
-                                    Assert.Equal(0, Rows)
+                                    Assert.Empty(Users())
                                     MainWindow.AnswerMessage(DialogResult.OK)
                                     MainWindow.Click(f.mnuUserDisable)
                                     Assert.Equal("", clsConnections.SharedProjectName)
@@ -86,7 +91,7 @@ Public Class MacroUserTests
 
     ''' <summary>Window menu (tile, cascade, arrange, close, close all), Customize Toolbar, the status bar's Cancel and Page Setup (jobs 123-125, 22).</summary>
     <Fact>
-    Public Sub WindowToolbarCancelPrint_ActOnTheMainWindow()
+    Public Sub WindowToolbarCancelPageSetup_ActOnTheMainWindow()
         MainWindow.Run("Windows", Async Function(f As frmMain)
                                       BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
                                       Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
@@ -116,6 +121,7 @@ Public Class MacroUserTests
                                       Assert.Single(f.MdiChildren)
                                       MainWindow.Click(f.mnuWindowCloseAll)
                                       Assert.Empty(f.MdiChildren)
+                                      Assert.False(f.mnuFilePrint.Enabled)     ' Print Selected Data prints the active browser's grid
                                       ' Customize Toolbar: an item unticked leaves the toolbar, ticked again comes back
                                       For Each Show In {False, True}
                                           MainWindow.Answer(Of WRDB.Controls.frmToolbar)(Sub(d)
@@ -158,7 +164,7 @@ Public Class MacroUserTests
                                        MainWindow.Click(Item)
                                    Next
                                    Await MainWindow.Until(Function() MainWindow.Opened.Length = 6)
-                                   Assert.Contains("mailto:", MainWindow.Opened.First(Function(s) s.StartsWith("mailto:")))
+                                   Assert.Single(MainWindow.Opened, Function(s) s.StartsWith("mailto:support@sampleeng.example"))
                                    Assert.EndsWith("Version History.txt", MainWindow.Opened.Single(Function(s) s.Contains("Help")))
                                    Assert.Equal(2, MainWindow.Opened.Count(Function(s) s = "http://www.wrdb.example"))
                                    MainWindow.Click(f.mnuHelpTechSupport)
@@ -175,7 +181,7 @@ Public Class MacroUserTests
                                                                       d.Close()
                                                                   End Sub)
                                    MainWindow.Click(f.mnuHelpAbout)
-                                   Assert.Contains($"Version {GetType(frmMain).Assembly.GetName.Version}", About)
+                                   Assert.StartsWith($"WRDB{vbCrLf}Version {GetType(frmMain).Assembly.GetName.Version}", About)
                                End Function)
     End Sub
 

@@ -171,7 +171,7 @@ Partial Public Class frmMain
         If SelectedProject Is Nothing Then SelectedProject = Project
         If SelectedProject Is Nothing OrElse String.IsNullOrEmpty(TableName) Then Return False
         For Each brw In MdiChildren.OfType(Of frmBrowser)
-            If brw.TableName.Equals(TableName, StringComparison.OrdinalIgnoreCase) AndAlso brw.Project Is SelectedProject AndAlso SQL = "" Then
+            If (brw.TableName.Equals(TableName, StringComparison.OrdinalIgnoreCase) OrElse brw.FullTableName.Equals(TableName, StringComparison.OrdinalIgnoreCase)) AndAlso brw.Project Is SelectedProject AndAlso SQL = "" Then
                 brw.Activate()
                 Return True
             End If

@@ -308,4 +308,56 @@ Public Class EditRecordsTests
                                   End Function)
     End Sub
 
+    ''' <summary>DB Explorer: Compare Tables, Manage Indices and Compact/Repair (job 20).</summary>
+    <Fact>
+    Public Sub DBExplorer_CompareIndicesCompact()
+        MainWindow.Run("Explore2", Async Function(f As frmMain)
+                                       BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5), ("S3", "P1", #2020-01-03#, 3.5))
+                                       Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
+                                       Project.DB.ExecuteNonQuery("INSERT INTO W2 (Station_ID, PCode, Date_Time, Result) SELECT Station_ID, PCode, Date_Time, Result FROM W1 WHERE Station_ID <> 'S2'")
+                                       Dim b = Await BrowserTests.OpenW1(f)
+                                       Dim Done As Boolean = False
+                                       MainWindow.Answer(Of frmDBExplorer)(Sub(d) d.BeginInvoke(Async Sub()
+                                                                                                    ' Compare Tables W1 and W2 (of the Working tables' list): the record of S2 is in W1 only
+                                                                                                    d.cboTableType.SelectedItem = "Working Tables"
+                                                                                                    PickTables(d, "W1", "W2")
+                                                                                                    d.btnCompare.PerformClick()
+                                                                                                    Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.StartsWith("MessageBox: Compare Tables")), 20)
+                                                                                                    Assert.Contains("1 records of W1 are not in W2." & vbCrLf & "0 records of W2 are not in W1.", MainWindow.Messages.Last)
+                                                                                                    ' Manage Indices: Station_ID indexed
+                                                                                                    PickTables(d, "W2")
+                                                                                                    MainWindow.Answer(Of frmSelectFields)(Sub(x)
+                                                                                                                                              x.lstFields.SetItemChecked(x.lstFields.Items.Cast(Of String).ToList.FindIndex(Function(n) n.Equals("Station_ID", StringComparison.OrdinalIgnoreCase)), True)
+                                                                                                                                              x.DialogResult = DialogResult.OK
+                                                                                                                                          End Sub)
+                                                                                                    Await MainWindow.Until(Function() d.btnIndices.Enabled, 20)
+                                                                                                    d.btnIndices.PerformClick()
+                                                                                                    Await MainWindow.Until(Function() Project.DB.GetIndexListAsync("W2").Result.Contains("Station_ID", System.StringComparer.OrdinalIgnoreCase), 20)
+                                                                                                    ' Compact/Repair: the user's report rows go first
+                                                                                                    Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.RptData)} (Station_ID, Owner) VALUES ('S1', '{ApplicationSettings.UserName}')")
+                                                                                                    MainWindow.AnswerMessage(DialogResult.OK)
+                                                                                                    Await MainWindow.Until(Function() d.btnCompact.Enabled, 20)
+                                                                                                    d.btnCompact.PerformClick()
+                                                                                                    Await MainWindow.Until(Function() d.btnCompact.Enabled AndAlso Count("1=1", Project.FullTableName(clsProject.RptData)) = 0, 20)
+                                                                                                    Assert.Equal(3, Count("1=1"))
+                                                                                                    Done = True
+                                                                                                    d.Close()
+                                                                                                End Sub))
+                                       MainWindow.Click(f.mnuFileExplore)
+                                       Assert.True(Done)
+                                   End Function)
+    End Sub
+
+    ''' <summary>Open Alternate Data Table, for SQL Server and Oracle projects only, says so on a SQLite project (job 18).</summary>
+    <Fact>
+    Public Sub OpenAlternate_OnSQLite_SaysItNeedsAServer()
+        MainWindow.Run("Alternate", Async Function(f As frmMain)
+                                        BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                        Await BrowserTests.OpenW1(f)
+                                        MainWindow.Click(f.mnuFileOpenAlternate)
+                                        Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("Because the current project is not using one of these database types")), 20)
+                                        Assert.Null(MainWindow.OpenForm(Of frmOpenAlternate)())
+                                    End Function)
+    End Sub
+
 End Class

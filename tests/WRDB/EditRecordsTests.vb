@@ -259,14 +259,25 @@ Public Class EditRecordsTests
         Next
     End Sub
 
+    ''' <summary>File > Explore Database, body run on the explorer (a modal dialog), which then closes.</summary>
+    Private Shared Sub InExplorer(f As frmMain, body As Func(Of frmDBExplorer, Task))
+        Dim Done As Boolean = False
+        MainWindow.Answer(Of frmDBExplorer)(Sub(d) d.BeginInvoke(Async Sub()
+                                                                   Await body(d)
+                                                                   Done = True
+                                                                   d.Close()
+                                                               End Sub))
+        MainWindow.Click(f.mnuFileExplore)
+        Assert.True(Done)
+    End Sub
+
     ''' <summary>DB Explorer: Copy, Rename, Display Duplicates (SQL Server and the like only), Delete Records and Delete Tables (job 20).</summary>
     <Fact>
     Public Sub DBExplorer_CopyRenameDuplicatesAndDeletes()
         MainWindow.Run("Explore", Async Function(f As frmMain)
                                       BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5), ("S2", "P2", #2020-01-02#, 2.5), ("S3", "P1", #2020-01-03#, 3.5), ("S3", "P1", #2020-01-03#, 3.5))
                                       Dim b = Await BrowserTests.OpenW1(f)
-                                      Dim Done As Boolean = False
-                                      MainWindow.Answer(Of frmDBExplorer)(Sub(d) d.BeginInvoke(Async Sub()
+                                      InExplorer(f, Async Function(d)
                                                                                                    ' Copy Table W1 to W1_Copy
                                                                                                    PickTables(d, "W1")
                                                                                                    MainWindow.AnswerInputBox("Copy Table", "W1_Copy")
@@ -300,11 +311,7 @@ Public Class EditRecordsTests
                                                                                                    d.btnDelete.PerformClick()
                                                                                                    Await MainWindow.Until(Function() Not Project.DB.TableExists("W9") AndAlso Not d.lstTables.Items.Contains("W9"), 20)
                                                                                                    Assert.True(Project.DB.TableExists("W1"))
-                                                                                                   Done = True
-                                                                                                   d.Close()
-                                                                                               End Sub))
-                                      MainWindow.Click(f.mnuFileExplore)
-                                      Assert.True(Done)
+                                                                                                   End Function)
                                   End Function)
     End Sub
 
@@ -316,8 +323,7 @@ Public Class EditRecordsTests
                                        Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
                                        Project.DB.ExecuteNonQuery("INSERT INTO W2 (Station_ID, PCode, Date_Time, Result) SELECT Station_ID, PCode, Date_Time, Result FROM W1 WHERE Station_ID <> 'S2'")
                                        Dim b = Await BrowserTests.OpenW1(f)
-                                       Dim Done As Boolean = False
-                                       MainWindow.Answer(Of frmDBExplorer)(Sub(d) d.BeginInvoke(Async Sub()
+                                       InExplorer(f, Async Function(d)
                                                                                                     ' Compare Tables W1 and W2 (of the Working tables' list): the record of S2 is in W1 only
                                                                                                     d.cboTableType.SelectedItem = "Working Tables"
                                                                                                     PickTables(d, "W1", "W2")
@@ -340,11 +346,7 @@ Public Class EditRecordsTests
                                                                                                     d.btnCompact.PerformClick()
                                                                                                     Await MainWindow.Until(Function() d.btnCompact.Enabled AndAlso Count("1=1", Project.FullTableName(clsProject.RptData)) = 0, 20)
                                                                                                     Assert.Equal(3, Count("1=1"))
-                                                                                                    Done = True
-                                                                                                    d.Close()
-                                                                                                End Sub))
-                                       MainWindow.Click(f.mnuFileExplore)
-                                       Assert.True(Done)
+                                                                                                    End Function)
                                    End Function)
     End Sub
 

@@ -47,7 +47,7 @@ Partial Public Class frmSeries
                 ' pname is a semicolon-separated date list with nulls written as "<NULL>"; its
                 ' first entry becomes the start date, e.g. "2001-01-01;2001-02-01" gives dStart =
                 ' 2001-01-01.
-                pname = (Await tbls.GetDateList((Await tbls.GetStationListFormatted(cboBranch.Text)).ToArray, "")).ToCSV(";", "<NULL>")
+                pname = (Await tbls.GetDateList((Await tbls.GetStationList(cboBranch.Text)).ToArray, "")).ToCSV(";", "<NULL>")
                 tbls = Nothing
 
                 If pname <> "" Then
@@ -135,8 +135,8 @@ Partial Public Class frmSeries
                             sbDesc.Append(String.Join(";", Await tbl.GetPCodeList(s, cts.Token)))
 
                             ' For other graph types pname is not refreshed, so pname and dStart
-                            ' keep their earlier values.
-                            If g.GraphType = enumGraphType.Timeseries Or g.GraphType = enumGraphType.BoxPlot Or g.GraphType = enumGraphType.Distribution Or g.GraphType = enumGraphType.Weighted_Means Then
+                            ' keep their earlier values. Depth and width profiles start at the series' first date.
+                            If g.GraphType = enumGraphType.Timeseries Or g.GraphType = enumGraphType.BoxPlot Or g.GraphType = enumGraphType.Distribution Or g.GraphType = enumGraphType.Weighted_Means Or g.GraphType = enumGraphType.Depth Or g.GraphType = enumGraphType.Width Then
                                 pname = (Await tbl.GetDateList(s, p)).ToCSV(";", "<NULL>")
                             End If
 

@@ -49,4 +49,89 @@ Public Class GraphMenuTests
                                     End Function)
     End Sub
 
+    ''' <summary>
+    ''' Each other graph type of the Graphs menu opens on the selected data (a station's DO at two depths and widths, two
+    ''' dates, two stations on a branch): Manage Series adds the first station's series, drawn from the table's records
+    ''' (profiles at the first date); the last graph, saved, opens again from Graphs > Open Graph's recent list.
+    ''' </summary>
+    <Fact>
+    Public Sub GraphTypes_OfTheSelectedData_DrawTheTablesRecords_AndASavedGraphReopensFromTheRecentList()
+        Dim Expected As New Dictionary(Of String, String) From {
+            {"mnuGraphLong", "(10,8.5) (10,7.5) (5,5) (5,4)"}, {"mnuGraphDepth", "(8.5,0) (7.5,2)"}, {"mnuGraphWidth", "(20,8.5) (40,7.5)"},
+            {"mnuGraphScatter", "(8.5,8.5) (7.5,8.5) (6,6)"}, {"mnuGraphProb", "(0.25,6) (0.5,7.5) (0.75,8.5)"}, {"mnuGraphFlow", "(25,8.5) (50,7.5) (75,6)"}}
+        Dim Points = Function(c As ZedGraph.CurveItem) String.Join(" ", Enumerable.Range(0, c.NPts).Select(Function(i) $"({c.Points(i).X},{c.Points(i).Y})"))
+        MainWindow.Run("GraphTypes", Async Function(f As frmMain)
+                                         Dim p As clsProject = modWRDB.Project
+                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                         For Each r In {("S1", "2020-01-01 10:00:00", 0, 8.5), ("S1", "2020-01-01 10:00:00", 2, 7.5), ("S1", "2020-02-01 10:00:00", 0, 6.0),
+                                                        ("S2", "2020-01-01 10:00:00", 0, 5.0), ("S2", "2020-01-01 10:00:00", 2, 4.0), ("S2", "2020-02-01 10:00:00", 0, 3.0)}
+                                             p.DB.ExecuteNonQuery($"INSERT INTO {p.FullTableName("Data1")} (Station_ID, Date_Time, PCode, Depth_M, LEW_Pct, Result) VALUES ('{r.Item1}', '{r.Item2}', 'DO', {r.Item3}, {r.Item3 * 10 + 20}, {r.Item4})")
+                                         Next
+                                         ' the stations' river miles on branch B1 (the support tables made as the program asks below)
+                                         MainWindow.AnswerMessage(DialogResult.OK)
+                                         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                         Assert.True(Await f.CheckSupportTablesExistAsync(Nothing))
+                                         p.DB.ExecuteNonQuery($"INSERT INTO {p.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID, Station_Name, River_Mile, Branch_ID) VALUES ('S1', 'Station S1', 10, 'B1'), ('S2', 'Station S2', 5, 'B1')")
+                                         ' The records belong to no user: the browser is told to show them all; then the selection is confirmed for the session.
+                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                         Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
+                                         Assert.True(Await f.SelectAll(True))
+                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn2", True)(0), Button).PerformClick())
+                                         Dim g As frmGraph = Nothing
+                                         For Each mnu In {f.mnuGraphLong, f.mnuGraphDepth, f.mnuGraphWidth, f.mnuGraphScatter, f.mnuGraphFreq, f.mnuGraphProb, f.mnuGraphFlow}
+                                             g?.Close()
+                                             MainWindow.Click(mnu)
+                                             Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing)
+                                             Dim fs As frmSeries = MainWindow.OpenForm(Of frmSeries)()
+                                             Await MainWindow.Until(Function() fs.lstStations.Items.Count = 2)
+                                             fs.lstStations.SelectedIndex = 0
+                                             Await MainWindow.Until(Function() fs.lstPCodes.Items.Contains("DO"))
+                                             fs.lstPCodes.SelectedItem = "DO"
+                                             fs.btnAddLeft.PerformClick()
+                                             g = MainWindow.OpenForm(Of frmGraph)()
+                                             Await MainWindow.Until(Function() g.ActiveGraphTab.Series.Count = 1 AndAlso g.ActiveGraphTab.Series(0).ZedCurve.NPts > 0, 20)
+                                             fs.Close()
+                                             Dim curve = g.ActiveGraphTab.Series(0).ZedCurve
+                                             If mnu Is f.mnuGraphFreq Then
+                                                 ' the histogram's bars span the three results, each a third of them
+                                                 Assert.Equal({6.0, 8.5}, {curve.Points(0).X, curve.Points(curve.NPts - 1).X})
+                                                 Assert.Equal(100, Enumerable.Range(0, curve.NPts).Sum(Function(i) curve.Points(i).Y) / 2, 6)
+                                             Else
+                                                 Assert.Equal(Expected(mnu.Name), Points(curve))
+                                             End If
+                                         Next
+                                         Dim SavedGraph As String = IO.Path.Combine(IO.Path.GetTempPath, "LoadDuration.graph")
+                                         Assert.True(g.SaveSettings(SavedGraph, False, False))
+                                         g.Close()
+                                         f.mruMenuGraph.AddFile(SavedGraph) : f.mruMenuGraph.SaveToRegistry()
+                                         f.mnuGraph.ShowDropDown()
+                                         Dim item = f.mnuGraphOpen.DropDownItems.Cast(Of ToolStripItem).First(Function(i) CStr(i.Tag) = SavedGraph)
+                                         f.mnuGraph.HideDropDown()
+                                         MainWindow.Click(item)
+                                         Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of frmGraph)()?.ActiveGraphTab?.Series.Count, 0) = 1)
+                                         Assert.Equal(Expected("mnuGraphFlow"), Points(MainWindow.OpenForm(Of frmGraph)().ActiveGraphTab.Series(0).ZedCurve))
+                                         MainWindow.OpenForm(Of frmGraph)().Close()
+                                     End Function)
+    End Sub
+
+    ''' <summary>Graphs > Empty Graph and File > Display Tools > Open Empty Graph each open a graph window with no series.</summary>
+    <Fact>
+    Public Sub EmptyGraph_FromEachOfItsMenuItems_OpensAGraphWindow()
+        MainWindow.Run("GraphEmpty", Async Function(f As frmMain)
+                                         ' the program is told to create the support tables (of the WRDB 8 schema)
+                                         MainWindow.AnswerMessage(DialogResult.OK)
+                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                         For Each mnu As ToolStripItem In {f.mnuGraphEmpty, f.mnuFileGraph}
+                                             MainWindow.Click(mnu)
+                                             Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGraph)()?.ActiveGraphTab IsNot Nothing)
+                                             Dim g = MainWindow.OpenForm(Of frmGraph)()
+                                             Assert.True(g.Visible)
+                                             Assert.Equal(0, g.ActiveGraphTab.Series.Count)
+                                             g.Close()
+                                             Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGraph)() Is Nothing)
+                                         Next
+                                     End Function)
+    End Sub
+
 End Class

@@ -49,6 +49,7 @@ Partial Public Class frmMain
         'a Master table is edited in the grid only once Edit | Allow Editing of Master Table is checked
         If HasBrowser Then mnuEditGrid.Enabled = ActiveBrowser.TableType <> clsProject.enumTableTypes.Master OrElse AllowEditMaster : tbEditGrid.Enabled = mnuEditGrid.Enabled
         mnuFileRecentProjects.Enabled = mnuFileRecentProjects.DropDownItems.Count > 0
+        mnuRptACPQA.Available = HasProject AndAlso Project.ReportShowACPQA    ' the project's preference Show ... QA Reports
         mnuWindowClose1.Enabled = ActiveMdiChild IsNot Nothing
         mnuWindowCloseAll.Enabled = MdiChildren.Length > 0
     End Sub
@@ -170,7 +171,7 @@ Partial Public Class frmMain
         If SelectedProject Is Nothing Then SelectedProject = Project
         If SelectedProject Is Nothing OrElse String.IsNullOrEmpty(TableName) Then Return False
         For Each brw In MdiChildren.OfType(Of frmBrowser)
-            If brw.TableName.Equals(TableName, StringComparison.OrdinalIgnoreCase) AndAlso brw.Project Is SelectedProject AndAlso SQL = "" Then
+            If (brw.TableName.Equals(TableName, StringComparison.OrdinalIgnoreCase) OrElse brw.FullTableName.Equals(TableName, StringComparison.OrdinalIgnoreCase)) AndAlso brw.Project Is SelectedProject AndAlso SQL = "" Then
                 brw.Activate()
                 Return True
             End If

@@ -151,6 +151,17 @@ Public Class ReportTests
                                        Assert.Equal({" 00010 3 1 15.167", "S1 00010 1 0 12.000", "S2 00010 2 1 16.750", " 00010 3 1 15.167",
                                                      " 00300 3 1 7.200", "S1 00300 2 0 7.800", "S2 00300 1 1 6.000", " 00300 3 1 7.200"},
                                                     (Await ReportRows("Station_ID", "PCode", "Num", "NumExceedances", "Mean")).Select(Function(r) If(r.StartsWith("("), r.Substring(r.IndexOf(")"c) + 1), r)).ToList)
+                                       MainWindow.OpenForm(Of frmReport)().Close()
+                                       ' no overall summary: the stations' lines alone, without a warning
+                                       ContinueWithSelection()
+                                       MainWindow.Answer(Of frmParamStats)(Sub(d)
+                                                                               d.cboAverages.SelectedIndex = 0
+                                                                               d.chkShowDetails.Checked = False
+                                                                               d.btnOK.PerformClick()
+                                                                           End Sub)
+                                       MainWindow.Click(f.mnuRptStats)
+                                       Assert.Equal({"(2 stations) 00010 3", "(2 stations) 00300 3"}, Await ReportRows("Station_ID", "PCode", "Num"))
+                                       Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
                                    End Function)
     End Sub
 
@@ -306,6 +317,26 @@ Public Class ReportTests
                                           rpt.Close()
                                       Next
                                   End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Reports > ACP Quality Assurance: the menu appears once the project's preference (Show ... QA Reports) asks for it; its
+    ''' reports have no code in this version, and say so.
+    ''' </summary>
+    <Fact>
+    Public Sub AcpQualityAssurance_MenuFollowsThePreference_ReportsAreNotInThisVersion()
+        MainWindow.Run("RptACP", Async Function(f As frmMain)
+                                     Assert.False(f.mnuRptACPQA.Available)
+                                     MainWindow.Answer(Of frmPrefs)(Sub(d) d.BeginInvoke(Sub()
+                                                                                            Dim o = d.pgProjOptions.SelectedObject
+                                                                                            o.GetType.GetProperty("ReportShowACPQA").SetValue(o, True)
+                                                                                            d.btnOK.PerformClick()
+                                                                                        End Sub))
+                                     MainWindow.Click(f.mnuFilePrefs)
+                                     Await MainWindow.Until(Function() f.mnuRptACPQA.Available)
+                                     Dim ex = Await Assert.ThrowsAsync(Of NotSupportedException)(Function() f.ShowReportAsync(frmMain.enumReportType.ACP_Ion, True, "", "", f.prog))
+                                     Assert.Contains("not part of this version", ex.Message)
+                                 End Function)
     End Sub
 
 End Class

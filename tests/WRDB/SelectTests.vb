@@ -210,4 +210,73 @@ Public Class SelectTests
                                  End Function)
     End Sub
 
+    ''' <summary>
+    ''' Select Data Ranges lists the stations and PCodes of the table (available values) and its dates; the picked ones
+    ''' select their records. SQL Query lists the tables, fields, operators and values, checks the query, saves it and
+    ''' selects its records.
+    ''' </summary>
+    <Fact>
+    Public Sub SelectRangesAndSQLQuery_SelectTheRecordsPickedInTheirLists()
+        MainWindow.Run("SelForms", Async Function(f As frmMain)
+                                       Await OpenDataTable(f)
+                                       MainWindow.Click(f.mnuSelectRng)
+                                       Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of frmRanges)()?.lstSta.Items.Count, 0) = 3)
+                                       Dim r = MainWindow.OpenForm(Of frmRanges)()
+                                       r.chkAvail.Checked = True
+                                       Await MainWindow.Until(Function() r.lstPCode.Items.Count = 2 AndAlso r.lstSta.Items.Count = 2)
+                                       Assert.Equal({#1/1/2020 10:00#, #3/1/2020 11:00#}, {r.dtStart.Value, r.dtEnd.Value})
+                                       r.lstSta.SelectedItem = "S1"
+                                       r.lstPCode.SelectedItem = "00300"
+                                       r.dtStart.Value = #1/15/2020#
+                                       Assert.Contains("WHERE Dta.Station_ID IN ('S1') AND Dta.PCode IN ('00300') AND Dta.Date_Time BETWEEN", r.BuildSQL())
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       r.btnExecute.PerformClick()
+                                       Assert.Equal(1, Await SelectedRows())
+                                       r.Close()
+
+                                       Await f.OpenDataTableAsync("Data1", Nothing)
+                                       MainWindow.Click(f.mnuSelectSQL)
+                                       Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSQLQuery)() IsNot Nothing)
+                                       Dim q = MainWindow.OpenForm(Of frmSQLQuery)()
+                                       Assert.Equal({"Current Browser", "Stations"}, q.lstTables.Items.Cast(Of String).Take(2).ToArray)
+                                       q.lstFields.SelectedItem = "Station_ID"
+                                       Await MainWindow.Until(Function() q.cboCondition1.Items.Count = 3)
+                                       q.lstOp.SelectedItem = "="
+                                       q.cboCondition1.SelectedItem = "S2"
+                                       Assert.EndsWith("WHERE Dta.Station_ID = 'S2'", q.txtSQL.Text.Replace(vbCrLf, " ").Replace(vbLf, " ").TrimEnd)
+                                       Assert.Equal("Query syntax is valid", q.lnkSqlValid.Text)
+                                       Dim SavedFile = IO.Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.SavedQuery), "Station S2.sql")
+                                       MainWindow.AnswerFile(SavedFile)
+                                       MainWindow.AnswerInputBox("Save Query", "Records of S2")
+                                       q.btnSave.PerformClick()
+                                       Await MainWindow.Until(Function() IO.File.Exists(SavedFile) AndAlso IO.File.ReadAllText(SavedFile).Contains("'S2'"))
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       q.btnExecute.PerformClick()
+                                       Await MainWindow.Until(Function() SelectedCount() = 3)
+                                       q.Close()
+                                   End Function)
+    End Sub
+
+    ''' <summary>Select From All Tables selects the records of every open Working table; Display Selected Data shows them again once their window is closed.</summary>
+    <Fact>
+    Public Sub SelectFromAllTables_TakesEveryOpenTable_AndDisplaySelectedDataShowsThem()
+        MainWindow.Run("SelAllTbl", Async Function(f As frmMain)
+                                        Await OpenDataTable(f)
+                                        With modWRDB.Project
+                                            Assert.True(.CreateTable(clsProject.enumTableTypes.Working, "Data2"))
+                                            .DB.ExecuteNonQuery($"INSERT INTO {.FullTableName("Data2")} (Station_ID, Date_Time, PCode, Result) VALUES ('S3', '2021-01-01 10:00:00', '00300', 9.5), ('S3', '2021-02-01 10:00:00', '00300', 9.0)")
+                                            .UpdateTrackingRecord("Data2", HasBeenUpdated:=True)
+                                        End With
+                                        Assert.True(Await f.OpenDataTableAsync("Data2", Nothing))
+                                        MainWindow.AnswerMessage(DialogResult.OK)
+                                        MainWindow.Click(f.mnuSelectAllTbl)
+                                        Assert.Equal(8, Await SelectedRows())
+                                        Dim Selected = Function() Application.OpenForms.OfType(Of frmBrowser).FirstOrDefault(Function(b) b.TableType = clsProject.enumTableTypes.Selected)
+                                        Selected().Close()
+                                        Await MainWindow.Until(Function() Selected() Is Nothing)
+                                        MainWindow.Click(f.mnuSelectDisplay)
+                                        Await MainWindow.Until(Function() Selected() IsNot Nothing)
+                                    End Function)
+    End Sub
+
 End Class

@@ -5,6 +5,22 @@ Imports Xunit
 ''' <summary>The main window's Graphs menu (job 89): a graph of the selected data, drawn from the table's records.</summary>
 Public Class GraphMenuTests
 
+    ''' <summary>The graph item mnu clicked: in Manage Series the first of the two stations and its DO are added; the graph window once its series is drawn.</summary>
+    Private Shared Async Function AddFirstSeries(mnu As ToolStripItem) As Task(Of frmGraph)
+        MainWindow.Click(mnu)
+        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing)
+        Dim fs As frmSeries = MainWindow.OpenForm(Of frmSeries)()
+        Await MainWindow.Until(Function() fs.lstStations.Items.Count = 2)
+        fs.lstStations.SelectedIndex = 0
+        Await MainWindow.Until(Function() fs.lstPCodes.Items.Contains("DO"))
+        fs.lstPCodes.SelectedItem = "DO"
+        fs.btnAddLeft.PerformClick()
+        Dim g As frmGraph = MainWindow.OpenForm(Of frmGraph)()
+        Await MainWindow.Until(Function() g.ActiveGraphTab.Series.Count = 1 AndAlso g.ActiveGraphTab.Series(0).ZedCurve.NPts > 0, 20)
+        fs.Close()
+        Return g
+    End Function
+
     <Fact>
     Public Sub TimeSeries_OfTheSelectedData_OpensWithItsPointsFromTheTable()
         Dim Days As Date() = {#1/2/2020 10:00#, #1/5/2020 8:30#, #1/9/2020 14:00#}
@@ -28,17 +44,7 @@ Public Class GraphMenuTests
                                         ' The project has no support tables yet: the program is told to create them.
                                         MainWindow.AnswerMessage(DialogResult.OK)
                                         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
-                                        MainWindow.Click(f.mnuGraphTime)
-                                        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing)
-                                        Dim fs As frmSeries = MainWindow.OpenForm(Of frmSeries)()
-                                        Await MainWindow.Until(Function() fs.lstStations.Items.Count = 2)
-                                        fs.lstStations.SelectedIndex = 0
-                                        Await MainWindow.Until(Function() fs.lstPCodes.Items.Contains("DO"))
-                                        fs.lstPCodes.SelectedItem = "DO"
-                                        fs.btnAddLeft.PerformClick()
-                                        Dim g As frmGraph = MainWindow.OpenForm(Of frmGraph)()
-                                        Await MainWindow.Until(Function() g.ActiveGraphTab.Series.Count = 1, 20)
-                                        fs.Close()
+                                        Dim g As frmGraph = Await AddFirstSeries(f.mnuGraphTime)
                                         Dim tab As clsGraphTab = g.ActiveGraphTab
                                         Assert.Equal(enumGraphType.TimeSeries, tab.GraphType)
                                         Assert.True(tab.Zed.Visible, "the graph is not shown")
@@ -78,19 +84,9 @@ Public Class GraphMenuTests
                                          Assert.True(Await f.SelectAll(True))
                                          MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn2", True)(0), Button).PerformClick())
                                          Dim g As frmGraph = Nothing
-                                         For Each mnu In {f.mnuGraphLong, f.mnuGraphDepth, f.mnuGraphWidth, f.mnuGraphScatter, f.mnuGraphFreq, f.mnuGraphProb, f.mnuGraphFlow}
+                                         For Each mnu As ToolStripItem In {f.mnuGraphLong, f.mnuGraphDepth, f.mnuGraphWidth, f.mnuGraphScatter, f.mnuGraphFreq, f.mnuGraphProb, f.mnuGraphFlow}
                                              g?.Close()
-                                             MainWindow.Click(mnu)
-                                             Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing)
-                                             Dim fs As frmSeries = MainWindow.OpenForm(Of frmSeries)()
-                                             Await MainWindow.Until(Function() fs.lstStations.Items.Count = 2)
-                                             fs.lstStations.SelectedIndex = 0
-                                             Await MainWindow.Until(Function() fs.lstPCodes.Items.Contains("DO"))
-                                             fs.lstPCodes.SelectedItem = "DO"
-                                             fs.btnAddLeft.PerformClick()
-                                             g = MainWindow.OpenForm(Of frmGraph)()
-                                             Await MainWindow.Until(Function() g.ActiveGraphTab.Series.Count = 1 AndAlso g.ActiveGraphTab.Series(0).ZedCurve.NPts > 0, 20)
-                                             fs.Close()
+                                             g = Await AddFirstSeries(mnu)
                                              Dim curve = g.ActiveGraphTab.Series(0).ZedCurve
                                              If mnu Is f.mnuGraphFreq Then
                                                  ' the histogram's bars span the three results, each a third of them

@@ -19,7 +19,7 @@ Public Class clsWebMap
     Private Const TileSize As Integer = 256
 
     Private ReadOnly Map As Map
-    Private Layer As MapTiledImageLayer
+    Private Layer As MapImageLayer
     Private Provider As ServiceProvider
     Private _ServiceProviderName As String = "None"
     Private RefreshCount As Integer
@@ -192,17 +192,16 @@ Public Class clsWebMap
 
     ''' <summary>Shows the picture over the extent in the basemap layer (added at the bottom); Nothing removes the layer.</summary>
     Private Sub ShowBasemap(picture As Bitmap, extent As DotSpatial.Data.Extent)
-        Dim old = Layer?.Picture
+        Dim old = Layer?.DataSet?.Image
         If picture Is Nothing Then
             If Layer IsNot Nothing Then Map.Layers.Remove(Layer)
             Layer = Nothing
         Else
             If Layer Is Nothing OrElse Not Map.Layers.Contains(Layer) Then
-                Layer = New MapTiledImageLayer With {.LegendText = "Online Basemap"}
+                Layer = New MapImageLayer(Nothing) With {.LegendText = "Online Basemap"}
                 Map.Layers.Insert(0, Layer)
             End If
-            Layer.Picture = picture
-            Layer.PictureExtent = extent
+            Layer.DataSet = New DotSpatial.Data.InRamImageData(picture, extent)
         End If
         old?.Dispose()
         Map.Invalidate()

@@ -134,18 +134,10 @@ Namespace DotSpatial.Controls
         End Sub
     End Class
 
-    ''' <summary>Web tiles drawn as one picture over an extent (filled by the web-map code).</summary>
+    ''' <summary>Layer of a tiled image (no such data is opened here).</summary>
     Public Class MapTiledImageLayer
         Inherits Layer
         Implements IMapLayer
-        Public Property Picture As Image
-        Public Property PictureExtent As Extent
-        Public Property Opacity As Single = 1
-        Public Overrides ReadOnly Property Extent As Extent
-            Get
-                Return If(PictureExtent, New Extent)
-            End Get
-        End Property
     End Class
 
     ''' <summary>Texts of a feature layer drawn at each feature (expression "[Field]" filled from the row).</summary>
@@ -992,9 +984,6 @@ Namespace DotSpatial.Controls
                 Case TypeOf layer Is ImageLayer
                     Dim il = CType(layer, ImageLayer)
                     g.DrawImage(il.DataSet.Image, ProjToPixel(il.Extent))
-                Case TypeOf layer Is MapTiledImageLayer
-                    Dim tl = CType(layer, MapTiledImageLayer)
-                    If tl.Picture IsNot Nothing AndAlso tl.PictureExtent IsNot Nothing Then g.DrawImage(tl.Picture, ProjToPixel(tl.PictureExtent))
             End Select
         End Sub
 

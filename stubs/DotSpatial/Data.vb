@@ -824,6 +824,11 @@ Namespace DotSpatial.Data
             ReadProjection()
         End Sub
 
+        Public Sub New(rawImage As Bitmap, extent As Extent)
+            _image = rawImage
+            _extent = extent
+        End Sub
+
         Public ReadOnly Property Image As Image Implements IImageData.Image
             Get
                 Return _image

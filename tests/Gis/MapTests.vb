@@ -180,7 +180,7 @@ Public Class MapTests
                End Sub)
     End Sub
 
-    ''' <summary>A layer added to a new map keeps its own projection, so that a basemap (Web Mercator) reprojects it, and the map saved so opens again in Web Mercator.</summary>
+    ''' <summary>A layer added to a new map keeps its own projection, so that a basemap (Web Mercator) reprojects it, and the map saved so opens again in Web Mercator, with its basemap.</summary>
     <Fact>
     Public Sub Basemap_ReprojectsTheLayers_AndASavedMapOpensWithThem()
         Dim dir = TempDir()
@@ -216,6 +216,9 @@ Public Class MapTests
                                Assert.False(gis2.GISMap.Projection.IsLatLon)
                                Assert.Equal(East, gis2.GetLayer(file).Extent.MaxX, 0)
                                Assert.True(gis2.GISMap.ViewExtents.MaxX > 1000, gis2.GISMap.ViewExtents.ToString)     ' the view saved in metres too
+                               Assert.True(PumpUntil(Function() gis2.GetLayer("Online Basemap") IsNot Nothing))     ' the basemap saved opens again
+                               Assert.Equal("Local Tiles", gis2.cboLayerBasemap.Text)
+                               Assert.DoesNotContain(gis2.GISMap.GetAllLayers, Function(l) l.LegendText = "")     ' and no empty group for it
                            Finally
                                gis2.Close()
                            End Try

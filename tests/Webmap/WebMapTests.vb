@@ -52,9 +52,9 @@ Public Class WebMapTests
                     Assert.False(map.Projection.IsLatLon)
                     map.ViewExtents = New Extent(-half / 2, -half / 2, half / 2, half / 2)
                     Pump(web.Refresh())
-                    Dim layer = map.Layers.OfType(Of MapTiledImageLayer).Single()
+                    Dim layer = map.Layers.OfType(Of MapImageLayer).Single()
                     Assert.Equal("Online Basemap", layer.LegendText)
-                    Dim bmp = CType(layer.Picture, Bitmap)
+                    Dim bmp = CType(layer.DataSet.Image, Bitmap)
                     Assert.Equal(New Size(512, 512), bmp.Size)
                     Assert.Equal(TilePixel(port, "2/1/1"), bmp.GetPixel(10, 10))
                     Assert.Equal(TilePixel(port, "2/2/2"), bmp.GetPixel(266, 266))
@@ -62,7 +62,7 @@ Public Class WebMapTests
 
                     web.Opacity = 50
                     Pump(web.Refresh())
-                    Assert.InRange(CType(layer.Picture, Bitmap).GetPixel(10, 10).A, 126, 129)
+                    Assert.InRange(CType(layer.DataSet.Image, Bitmap).GetPixel(10, 10).A, 126, 129)
 
                     web.ServiceProviderName = "None"
                     Pump(web.Refresh())

@@ -369,36 +369,29 @@ Public Class ExportTests
     ''' </summary>
     <Fact>
     Public Sub SavedPythonGraphAndMap_CreatedFromTheTemplate_RunEditedAndDeleted()
-        Dim PriorPath As String = Environment.GetEnvironmentVariable("PATH")
-        ' the machine's Python, which has pandas (not the one first on the PATH)
-        Environment.SetEnvironmentVariable("PATH", String.Join(Path.PathSeparator, {"/usr/bin"}.Concat(PriorPath.Split(Path.PathSeparator).Where(Function(d) Not d.Contains(".pyenv")))))
-        Try
-            MainWindow.Run("PySaved", Async Function(f As frmMain)
-                                          Dim p = Await SelectData1(f)
-                                          For Each kind In {(Saved:=f.mnuGraphSaved, Create:=f.mnuGraphCreate, Edit:=f.mnuGraphEdit, Delete:=f.mnuGraphDelete, Type:=clsAIAssistant.enumAIType.PythonGraph, Title:="Create Saved Python Graph"),
-                                                            (Saved:=f.mnuSavedMaps, Create:=f.mnuMapCreate, Edit:=f.mnuMapEdit, Delete:=f.mnuMapDelete, Type:=clsAIAssistant.enumAIType.PythonMap, Title:="Create Saved Python Map")}
-                                              Dim Script As String = Path.Combine(p.PrivateDir(kind.Type), "Station table.py"), Output As String = Path.ChangeExtension(Script, "txt")
-                                              ReportTests.ContinueWithSelection()
-                                              MainWindow.AnswerInputBox(kind.Title, "Station table")
-                                              MainWindow.Click(kind.Create)
-                                              Await MainWindow.Until(Function() MainWindow.Opened.Contains(Script))
+        MainWindow.RunWithSystemPython("PySaved", Async Function(f As frmMain)
+                                      Dim p = Await SelectData1(f)
+                                      For Each kind In {(Saved:=f.mnuGraphSaved, Create:=f.mnuGraphCreate, Edit:=f.mnuGraphEdit, Delete:=f.mnuGraphDelete, Type:=clsAIAssistant.enumAIType.PythonGraph, Title:="Create Saved Python Graph"),
+                                                        (Saved:=f.mnuSavedMaps, Create:=f.mnuMapCreate, Edit:=f.mnuMapEdit, Delete:=f.mnuMapDelete, Type:=clsAIAssistant.enumAIType.PythonMap, Title:="Create Saved Python Map")}
+                                          Dim Script As String = Path.Combine(p.PrivateDir(kind.Type), "Station table.py"), Output As String = Path.ChangeExtension(Script, "txt")
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.AnswerInputBox(kind.Title, "Station table")
+                                          MainWindow.Click(kind.Create)
+                                          Await MainWindow.Until(Function() MainWindow.Opened.Contains(Script))
 
-                                              ReportTests.ContinueWithSelection()
-                                              MainWindow.Click(SavedItem(f, kind.Saved, "Station table"))
-                                              Await JobDone(f, Function() MainWindow.Opened.Contains(Output))
-                                              Assert.Matches("ST1\s.*\s21\.25\b", File.ReadAllText(Output))
+                                          ReportTests.ContinueWithSelection()
+                                          MainWindow.Click(SavedItem(f, kind.Saved, "Station table"))
+                                          Await JobDone(f, Function() MainWindow.Opened.Contains(Output))
+                                          Assert.Matches("ST1\s.*\s21\.25\b", File.ReadAllText(Output))
 
-                                              AnswerSavedItem("Station table")
-                                              MainWindow.Click(kind.Edit)
-                                              Await MainWindow.Until(Function() MainWindow.Opened.Count(Function(o) o = Script) = 2)
-                                              AnswerSavedItem("Station table")
-                                              MainWindow.Click(kind.Delete)
-                                              Await MainWindow.Until(Function() Not File.Exists(Script) AndAlso Not File.Exists(Output))
-                                          Next
-                                      End Function)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", PriorPath)
-        End Try
+                                          AnswerSavedItem("Station table")
+                                          MainWindow.Click(kind.Edit)
+                                          Await MainWindow.Until(Function() MainWindow.Opened.Count(Function(o) o = Script) = 2)
+                                          AnswerSavedItem("Station table")
+                                          MainWindow.Click(kind.Delete)
+                                          Await MainWindow.Until(Function() Not File.Exists(Script) AndAlso Not File.Exists(Output))
+                                      Next
+                                  End Function)
     End Sub
 
     ''' <summary>

@@ -278,44 +278,38 @@ Public Class ImportTests
     ''' </summary>
     <Fact>
     Public Sub SavedImport_RunFromItsMenuItem_ImportsWhatTheScriptWrote_ThenEditedAndDeleted()
-        Dim PriorPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", String.Join(Path.PathSeparator, {"/usr/bin"}.Concat(PriorPath.Split(Path.PathSeparator).Where(Function(d) Not d.Contains(".pyenv")))))
-        Try
-            MainWindow.Run("ImpSaved", Async Function(f As frmMain)
-                                           Dim p = modWRDB.Project
-                                           Assert.True(Await p.CreateAllSupportTablesAsync())
-                                           Dim Script As String = Path.Combine(p.PrivateDir(clsAIAssistant.enumAIType.Import), "Field sheet.py")
-                                           Directory.CreateDirectory(Path.GetDirectoryName(Script))
-                                           File.WriteAllLines(Script, {"import pandas as pd",
-                                               "ctl = dict(l.split(' = ', 1) for l in open('Field sheet.ctl').read().splitlines() if ' = ' in l)",
-                                               "df = pd.DataFrame({'Station_ID': ['S1', 'S2'], 'Date_Time': ['2021-06-01 10:00', '2021-06-02 11:30'], 'PCode': ['DO', 'DO'], 'Result': [8.5, 9.25]})",
-                                               "df.to_csv('Field sheet.txt', sep='\t', index=False)",
-                                               "open('Field sheet.md', 'w').write('# From ' + ctl['Database Type'] + '\n\nImport Table Name: Field1\n')"})
-                                           f.mnuImportSaved.ShowDropDown()
-                                           Dim item = f.mnuImportSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Field sheet")
-                                           f.mnuImportSaved.HideDropDown()
-                                           MainWindow.Click(item)
-                                           Await ExportTests.JobDone(f, Function() p.DB.TableExists("Field1") AndAlso p.GetRecordCount("Field1") = 2)
-                                           Assert.Contains("SQLite", File.ReadAllText(Path.ChangeExtension(Script, "md")))
-                                           Dim recs = p.DB.GetRecordList("SELECT Station_ID, Date_Time, Result FROM Field1 ORDER BY Station_ID")
-                                           Assert.Equal(New Date(2021, 6, 2, 11, 30, 0), CDate(recs(1)(1)))
-                                           Assert.Equal(9.25, CDbl(recs(1)(2)), 4)
-                                           Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("2 records were acquired and imported to Field1")))
+        MainWindow.RunWithSystemPython("ImpSaved", Async Function(f As frmMain)
+                                       Dim p = modWRDB.Project
+                                       Assert.True(Await p.CreateAllSupportTablesAsync())
+                                       Dim Script As String = Path.Combine(p.PrivateDir(clsAIAssistant.enumAIType.Import), "Field sheet.py")
+                                       Directory.CreateDirectory(Path.GetDirectoryName(Script))
+                                       File.WriteAllLines(Script, {"import pandas as pd",
+                                           "ctl = dict(l.split(' = ', 1) for l in open('Field sheet.ctl').read().splitlines() if ' = ' in l)",
+                                           "df = pd.DataFrame({'Station_ID': ['S1', 'S2'], 'Date_Time': ['2021-06-01 10:00', '2021-06-02 11:30'], 'PCode': ['DO', 'DO'], 'Result': [8.5, 9.25]})",
+                                           "df.to_csv('Field sheet.txt', sep='\t', index=False)",
+                                           "open('Field sheet.md', 'w').write('# From ' + ctl['Database Type'] + '\n\nImport Table Name: Field1\n')"})
+                                       f.mnuImportSaved.ShowDropDown()
+                                       Dim item = f.mnuImportSaved.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Field sheet")
+                                       f.mnuImportSaved.HideDropDown()
+                                       MainWindow.Click(item)
+                                       Await ExportTests.JobDone(f, Function() p.DB.TableExists("Field1") AndAlso p.GetRecordCount("Field1") = 2)
+                                       Assert.Contains("SQLite", File.ReadAllText(Path.ChangeExtension(Script, "md")))
+                                       Dim recs = p.DB.GetRecordList("SELECT Station_ID, Date_Time, Result FROM Field1 ORDER BY Station_ID")
+                                       Assert.Equal(New Date(2021, 6, 2, 11, 30, 0), CDate(recs(1)(1)))
+                                       Assert.Equal(9.25, CDbl(recs(1)(2)), 4)
+                                       Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("2 records were acquired and imported to Field1")))
 
-                                           For Each Action In {f.mnuImportSavedEdit, f.mnuImportSavedDelete}
-                                               MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
-                                                                                                 Dim lst = DirectCast(d.Controls.Find("lstItems", True)(0), ListBox)
-                                                                                                 lst.SelectedIndex = lst.FindString("Field sheet")
-                                                                                                 DirectCast(d.Controls.Find("btnOK", True)(0), Button).PerformClick()
-                                                                                             End Sub)
-                                               MainWindow.Click(Action)
-                                               If Action Is f.mnuImportSavedEdit Then Await MainWindow.Until(Function() MainWindow.Opened.Contains(Script))
-                                           Next
-                                           Await MainWindow.Until(Function() Not File.Exists(Script))
-                                       End Function)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", PriorPath)
-        End Try
+                                       For Each Action In {f.mnuImportSavedEdit, f.mnuImportSavedDelete}
+                                           MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
+                                                                                             Dim lst = DirectCast(d.Controls.Find("lstItems", True)(0), ListBox)
+                                                                                             lst.SelectedIndex = lst.FindString("Field sheet")
+                                                                                             DirectCast(d.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                                                                         End Sub)
+                                           MainWindow.Click(Action)
+                                           If Action Is f.mnuImportSavedEdit Then Await MainWindow.Until(Function() MainWindow.Opened.Contains(Script))
+                                       Next
+                                       Await MainWindow.Until(Function() Not File.Exists(Script))
+                                   End Function)
     End Sub
 
     <Fact>

@@ -136,6 +136,17 @@ Public NotInheritable Class MainWindow
     ''' through the desktop's xdg-open, which this machine lacks: a stand-in on the PATH notes them instead (and so the
     ''' files given to Notepad).
     ''' </summary>
+    ''' <summary>Run with the machine's Python first on the PATH (/usr/bin's python3 has pandas; pyenv's, first here, has not).</summary>
+    Public Shared Sub RunWithSystemPython(ProjectName As String, body As Func(Of frmMain, Task))
+        Dim PriorPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", String.Join(IO.Path.PathSeparator, {"/usr/bin"}.Concat(PriorPath.Split(IO.Path.PathSeparator).Where(Function(d) Not d.Contains(".pyenv")))))
+        Try
+            Run(ProjectName, body)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", PriorPath)
+        End Try
+    End Sub
+
     Public Shared Function Opened() As String()
         Return If(IO.File.Exists(OpenedLog), IO.File.ReadAllLines(OpenedLog), {})
     End Function

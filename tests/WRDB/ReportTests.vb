@@ -236,33 +236,25 @@ Public Class ReportTests
     ''' </summary>
     <Fact>
     Public Sub PythonReport_FromTheTemplate_ListsTheSelectedData()
-        Dim PathBefore = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", "/usr/bin:" & PathBefore)
-        Environment.SetEnvironmentVariable("PYENV_VERSION", "system")     ' pyenv's shims, if any, hand on to /usr/bin's python3
-        Try
-            MainWindow.Run("RptPy", Async Function(f As frmMain)
-                                        Await SelectAllData(f)
+        MainWindow.RunWithSystemPython("RptPy", Async Function(f As frmMain)
+                                    Await SelectAllData(f)
+                                    ContinueWithSelection()
+                                    MainWindow.AnswerInputBox("Create Saved Python Report", "Listing")
+                                    MainWindow.Click(f.mnuRptPyCreate)
+                                    Dim Output = IO.Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.PythonReport), "Listing.txt")
+                                    Await MainWindow.Until(Function() IO.File.Exists(IO.Path.ChangeExtension(Output, "py")))
+                                    For Run As Integer = 1 To 2
+                                        f.mnuRptPython.ShowDropDown()
+                                        Dim item = f.mnuRptPython.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Listing")
+                                        f.mnuRptPython.HideDropDown()
                                         ContinueWithSelection()
-                                        MainWindow.AnswerInputBox("Create Saved Python Report", "Listing")
-                                        MainWindow.Click(f.mnuRptPyCreate)
-                                        Dim Output = IO.Path.Combine(modWRDB.Project.PrivateDir(clsAIAssistant.enumAIType.PythonReport), "Listing.txt")
-                                        Await MainWindow.Until(Function() IO.File.Exists(IO.Path.ChangeExtension(Output, "py")))
-                                        For Run As Integer = 1 To 2
-                                            f.mnuRptPython.ShowDropDown()
-                                            Dim item = f.mnuRptPython.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Listing")
-                                            f.mnuRptPython.HideDropDown()
-                                            ContinueWithSelection()
-                                            MainWindow.Click(item)
-                                            Await MainWindow.Until(Function() MainWindow.Opened().Count(Function(o) o = Output) = Run)
-                                        Next
-                                        Dim Lines = IO.File.ReadAllLines(Output)
-                                        Assert.Equal(7, Lines.Length)
-                                        Assert.Contains("18.0", Lines(6))
-                                    End Function)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", PathBefore)
-            Environment.SetEnvironmentVariable("PYENV_VERSION", Nothing)
-        End Try
+                                        MainWindow.Click(item)
+                                        Await MainWindow.Until(Function() MainWindow.Opened().Count(Function(o) o = Output) = Run)
+                                    Next
+                                    Dim Lines = IO.File.ReadAllLines(Output)
+                                    Assert.Equal(7, Lines.Length)
+                                    Assert.Contains("18.0", Lines(6))
+                                End Function)
     End Sub
 
     ''' <summary>Reports > Power BI: Power BI Desktop is a Windows program; where it is missing the program says so.</summary>

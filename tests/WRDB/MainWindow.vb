@@ -88,7 +88,7 @@ Public NotInheritable Class MainWindow
                     ' modeless windows that outlive the main window (Mono doesn't close owned forms with their owner) go with this thread
                     ' and so do the answered dialogs that the program closed without disposing (Mono keeps their hidden X windows)
                     For Each Left As Form In Application.OpenForms.Cast(Of Form).Except(OpenBefore).Concat(Answered).Distinct.Where(Function(x) Not x.IsDisposed AndAlso Not x.InvokeRequired).ToList
-                        Left.Dispose()
+                        Try : Left.Dispose() : Catch : End Try     ' (one made on another thread refuses: it goes with the process)
                     Next
                     ' so do the other windows this thread made (menu drop-downs...): X events of a window whose thread has
                     ' ended reach the next test's thread, where Sub Main's cross-thread check refuses them

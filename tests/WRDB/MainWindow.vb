@@ -138,6 +138,7 @@ Public NotInheritable Class MainWindow
     ''' </summary>
     ''' <summary>Run with the machine's Python first on the PATH (/usr/bin's python3 has pandas; pyenv's, first here, has not).</summary>
     Public Shared Sub RunWithSystemPython(ProjectName As String, body As Func(Of frmMain, Task))
+        DesktopOpener()     ' (first: its stand-ins' folder stays on the PATH given back)
         Dim PriorPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", String.Join(IO.Path.PathSeparator, {"/usr/bin"}.Concat(PriorPath.Split(IO.Path.PathSeparator).Where(Function(d) Not d.Contains(".pyenv")))))
         Try

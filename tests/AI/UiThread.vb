@@ -15,9 +15,12 @@ Public Class UiThread
         Posted.Enqueue(Sub() d(state))
     End Sub
 
-    ''' <summary>Runs start on a new UI thread, which keeps pumping until the task it returns ends.</summary>
+    ''' <summary>
+    ''' Runs body on a new UI thread, which keeps pumping until the task it returns ends; the task handed back
+    ''' ends with it (a body may open a modal box before its first await: the caller can answer it).
+    ''' </summary>
     Public Shared Function Start(Of T)(body As Func(Of Task(Of T))) As Task(Of T)
-        Dim started As New TaskCompletionSource(Of Task(Of T))
+        Dim finished As New TaskCompletionSource(Of T)
         Dim th As New Thread(
             Sub()
                 Dim ctx As New UiThread
@@ -32,7 +35,6 @@ Public Class UiThread
                 Catch ex As Exception
                     task = Global.System.Threading.Tasks.Task.FromException(Of T)(ex)
                 End Try
-                started.SetResult(task)
                 Dim a As Action = Nothing
                 Do Until task.IsCompleted AndAlso ctx.Posted.IsEmpty
                     Windows.Forms.Application.DoEvents()
@@ -48,10 +50,17 @@ Public Class UiThread
                     Thread.Sleep(10)
                 Loop
                 Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = autoInstall
+                If task.IsFaulted Then
+                    finished.SetException(task.Exception.InnerExceptions)
+                ElseIf task.IsCanceled Then
+                    finished.SetCanceled()
+                Else
+                    finished.SetResult(task.Result)
+                End If
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
         th.Start()
-        Return started.Task.Result
+        Return finished.Task
     End Function
 
     Public Shared Function Wait(Of T)(task As Task(Of T), Optional seconds As Integer = 60) As T

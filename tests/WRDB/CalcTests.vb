@@ -250,9 +250,9 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
-    ''' <summary>Calculate > New Data from the menu, one PCode and the equation # * 1.8 + 32: temperatures of 20 and 25 °C become 68 and 77 °F.</summary>
+    ''' <summary>Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of and can be clicked again; with # * 1.8 + 32, temperatures of 20 and 25 °C become 68 and 77 °F.</summary>
     <Fact>
-    Public Sub NewData_FromTheCalcMenu_AppendsTheEquationOfEachValue()
+    Public Sub NewData_FromTheCalcMenu_AfterTheNoEquationWarning_AppendsTheEquationOfEachValue()
         MainWindow.Run("CalcNew", Async Function(f As frmMain)
                                       Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "TEMP", 20), ("ST1", "2020-05-02 08:00", "TEMP", 25))
                                       MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
@@ -263,6 +263,9 @@ Public Class CalcTests
                                                                            Pick(d.cboPCodeOut, "Q7")
                                                                            Pick(d.cboCCodeOut, "CALC")
                                                                            Pick(d.cboTableName, "(Current Table)")
+                                                                           d.txtEquation.Text = ""
+                                                                           d.btnCalc.PerformClick()
+                                                                           Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("You must enter an equation!")) AndAlso d.btnCalc.Enabled)
                                                                            d.txtEquation.Text = "# * 1.8 + 32"
                                                                            MainWindow.AnswerMessage(DialogResult.OK)
                                                                            d.btnCalc.PerformClick()

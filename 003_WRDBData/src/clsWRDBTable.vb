@@ -231,6 +231,14 @@ Public Class clsWRDBTable
     ''' </summary>
     Private conn As Common.DbConnection = Nothing
 
+    ''' <summary>
+    ''' A code as the insert stores it: the pick lists' "&lt;Null&gt;" item (clsProject.GetPickList), which
+    ''' the calculations pass on as it is, becomes an empty value, written as NULL (as Low Flow does).
+    ''' </summary>
+    Private Shared Function StoredCode(Code As Object) As Object
+        Return If(TypeOf Code Is String AndAlso CStr(Code).ToUpper = "<NULL>", "", Code)
+    End Function
+
     Public Function InsertRecord(ByVal DataRecord As clsDataRecord) As Boolean
 
         Dim db As clsDB = Project.DB
@@ -281,10 +289,10 @@ Public Class clsWRDBTable
                 & $"{db.SQLTextString(DataRecord.StationID)}, {vbCrLf}" _
                 & $"{db.SQLDateTime(DataRecord.DateTime)}, {vbCrLf}" _
                 & $"{db.SQLTextString(DataRecord.PCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.CCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.LCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.SCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.QCode)}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.CCode))}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.LCode))}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.SCode))}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.QCode))}, {vbCrLf}" _
                 & $"{strResult}, {vbCrLf}" _
                 & $"{db.SQLTextString(DataRecord.RCode)}, {vbCrLf}" _
                 & $"{db.SQLNumeric(DataRecord.LEWPct)}, {vbCrLf}" _
@@ -803,10 +811,10 @@ Public Class clsWRDBTable
                 & $"{db.SQLTextString(DataRecord.StationID)}, {vbCrLf}" _
                 & $"{db.SQLDateTime(DataRecord.DateTime)}, {vbCrLf}" _
                 & $"{db.SQLTextString(DataRecord.PCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.CCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.LCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.SCode)}, {vbCrLf}" _
-                & $"{db.SQLTextString(DataRecord.QCode)}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.CCode))}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.LCode))}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.SCode))}, {vbCrLf}" _
+                & $"{db.SQLTextString(StoredCode(DataRecord.QCode))}, {vbCrLf}" _
                 & $"{strResult}, {vbCrLf}" _
                 & $"{db.SQLTextString(DataRecord.RCode)}, {vbCrLf}" _
                 & $"{db.SQLNumeric(DataRecord.LEWPct)}, {vbCrLf}" _

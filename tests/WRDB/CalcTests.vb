@@ -276,9 +276,9 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
-    ''' <summary>Calculate > Synthetic Time Series from the menu with a standard deviation of 0: every 6-hour value from 1 to 2 January 2020 (through the end day) is the mean, 5.</summary>
+    ''' <summary>Calculate > Synthetic Time Series from the menu with a standard deviation of 0 and the CCode "&lt;Null&gt;": every 6-hour value from 1 to 2 January 2020 (through the end day) is the mean, 5, with a null CCode.</summary>
     <Fact>
-    Public Sub Synth_FromTheCalcMenu_AppendsTheSeriesAtEachTimeStep()
+    Public Sub Synth_FromTheCalcMenu_AppendsTheSeriesAtEachTimeStep_WithANullCCode()
         MainWindow.Run("CalcSynth", Async Function(f As frmMain)
                                         Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "DO", 7))
                                         MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
@@ -286,7 +286,7 @@ Public Class CalcTests
                                                                                Await MainWindow.Until(Function() d.cboCCodeOut.Items.Count > 1 AndAlso d.cboTableName.Items.Count > 0)
                                                                                Pick(d.cboStationID, "ST1")
                                                                                Pick(d.cboPCodeOut, "Q7")
-                                                                               Pick(d.cboCCodeOut, "CALC")
+                                                                               Pick(d.cboCCodeOut, "<Null>")
                                                                                Pick(d.cboTableName, "(Current Table)")
                                                                                d.txtMean.Text = "5" : d.txtStdDev.Text = "0" : d.txtLagOne.Text = "0.5" : d.txtTimeStep.Text = "6"
                                                                                d.dtStart.Value = #2020-01-01# : d.dtEnd.Value = #2020-01-02#
@@ -295,7 +295,7 @@ Public Class CalcTests
                                                                            End Sub)
                                         MainWindow.Click(f.mnuCalcSynth)
                                         Await MainWindow.Until(Function() Results("PCode='Q7'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcSynth)() Is Nothing)
-                                        Assert.Equal(Enumerable.Range(0, 8).Select(Function(i) (#2020-01-01#.AddHours(6 * i), 5.0)).ToArray, Results("PCode='Q7' AND CCode='CALC' AND Station_ID='ST1'").ToArray)
+                                        Assert.Equal(Enumerable.Range(0, 8).Select(Function(i) (#2020-01-01#.AddHours(6 * i), 5.0)).ToArray, Results("PCode='Q7' AND CCode IS NULL AND Station_ID='ST1'").ToArray)
                                     End Function)
     End Sub
 

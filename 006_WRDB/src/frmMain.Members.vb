@@ -618,7 +618,8 @@ Partial Public Class frmMain
                         Loop
                         Await Project.DB.CreateDataTableAsync(dt, SQL, cts.Token)
                     Case Else
-                        Throw New NotSupportedException($"The {ReportType} report is not part of this version of WRDB.")
+                        WarningMsg($"The {ReportType} report is not part of this version of WRDB.")
+                        Return False
                 End Select
 
                 If Fields IsNot Nothing Then

@@ -313,11 +313,12 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Reports > ACP Quality Assurance: the menu appears once the project's preference (Show ... QA Reports) asks for it; its
-    ''' reports have no code in this version, and say so.
+    ''' reports have no code in this version, and clicking one says so.
     ''' </summary>
     <Fact>
-    Public Sub AcpQualityAssurance_MenuFollowsThePreference_ReportsAreNotInThisVersion()
+    Public Sub AcpQualityAssurance_MenuFollowsThePreference_ReportsSayTheyAreNotInThisVersion()
         MainWindow.Run("RptACP", Async Function(f As frmMain)
+                                     Await SelectAllData(f)
                                      Assert.False(f.mnuRptACPQA.Available)
                                      MainWindow.Answer(Of frmPrefs)(Sub(d) d.BeginInvoke(Sub()
                                                                                             Dim o = d.pgProjOptions.SelectedObject
@@ -326,8 +327,9 @@ Public Class ReportTests
                                                                                         End Sub))
                                      MainWindow.Click(f.mnuFilePrefs)
                                      Await MainWindow.Until(Function() f.mnuRptACPQA.Available)
-                                     Dim ex = Await Assert.ThrowsAsync(Of NotSupportedException)(Function() f.ShowReportAsync(frmMain.enumReportType.ACP_Ion, True, "", "", f.prog))
-                                     Assert.Contains("not part of this version", ex.Message)
+                                     ContinueWithSelection()
+                                     MainWindow.Click(f.mnuRptACPIon)
+                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("not part of this version of WRDB")))
                                  End Function)
     End Sub
 

@@ -116,13 +116,18 @@ Partial Public Class frmMain
         mruMenuGraph?.LoadFromRegistry()
     End Sub
 
+    ''' <summary>The recent map list is the map window's too: it is read again as the Maps menu opens.</summary>
+    Private Sub mnuGIS_DropDownOpening(sender As Object, e As EventArgs) Handles mnuGIS.DropDownOpening
+        mruMenuGIS?.LoadFromRegistry()
+    End Sub
+
     Private Async Sub mnuGISOpen_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuGISOpen.DropDownItemClicked
         If e.ClickedItem.Text = "" Then Exit Sub
         ' A recent-list item shows a numbered, shortened path; its Tag holds the file.
         Dim GisFile As String = CStr(If(e.ClickedItem.Tag, e.ClickedItem.Text))
         Await CheckGisData(prog)
         Extensions_Forms.ShowEx(New Gis.frmGIS(GisFile), Me)
-        mruMenuGIS.AddFile(GisFile)
+        mruMenuGIS.AddFile(GisFile) : mruMenuGIS.SaveToRegistry()
     End Sub
 
     ''' <summary>Shows what the user can do next with the project just opened.</summary>

@@ -18,7 +18,7 @@ Partial Public Class frmMain
         mruMenuTable = New clsMruStripMenu(mnuFileRecentTables, AddressOf MruItemClicked, MRUREGISTRY & "\(None)", 9)
         mruMenuGraph = New clsMruStripMenu(mnuGraphOpen, AddressOf MruItemClicked, "Software\VB and VBA Program Settings\WRDB6\Graphs", 9)
         mruMenuGraph.LoadFromRegistry()
-        mruMenuGIS = New clsMruStripMenu(mnuGISOpen, AddressOf MruItemClicked, "Software\VB and VBA Program Settings\WRDB6\GIS Files", 9)
+        mruMenuGIS = New clsMruStripMenu(mnuGISOpen, AddressOf MruItemClicked, "Software\VB and VBA Program Settings\WRDBGRAPH\GIS Files", 9)
         mruMenuGIS.LoadFromRegistry()
 
         frmToolbar.GetToolbarSettings(tbMain)
@@ -69,7 +69,6 @@ Partial Public Class frmMain
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         mruMenuProj?.SaveToRegistry()
         If Project IsNot Nothing Then mruMenuTable?.SaveToRegistry(MRUREGISTRY & "\" & Project.Name)
-        mruMenuGIS?.SaveToRegistry()
         SaveWindowPos("WRDB6", Me)
         ScriptDirWatcher?.Dispose()
         MainWRDB.RaiseFormClosed()

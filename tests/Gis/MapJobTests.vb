@@ -62,8 +62,9 @@ Public Class MapJobTests
     End Function
 
     ''' <summary>
-    ''' The map jobs one after another in one run of the main window: Maps > Empty Map, Maps > Show Stations, File > Display
-    ''' Tools > Animate Data Files, Maps > Open Map > (recent map), and Maps > Points on the selected data.
+    ''' The map jobs one after another in one run of the main window: Maps > Empty Map (a map saved there), Maps > Show
+    ''' Stations, File > Display Tools > Animate Data Files, Maps > Open Map > (the map saved), and Maps > Points on the
+    ''' selected data.
     ''' </summary>
     <Fact>
     Public Sub MapJobs_OpenTheMapWindowWithTheirLayers()
@@ -71,13 +72,17 @@ Public Class MapJobTests
         Dim Dir = MapTests.TempDir()
         Dim Shp = MapTests.WriteSquares(Dir)
         Dim GisFile = Path.Combine(Dir, "Squares.gis")
-        File.WriteAllLines(GisFile, {"[Settings]", "NumLayers=1", "", "[Layer_0]", "LegendText=Squares", "Visible=True", $"ShapeFile={Shp}", "ShapeFileRelative=squares.shp"})
         MainWindow.Run("MapJobs", Async Function(f As frmMain)
                                       AddStationsAndData()
 
                                       MainWindow.Click(f.mnuGISEmpty)
                                       Dim gis = Await MapShown()
                                       Assert.Empty(gis.GISMap.Layers)
+                                      ' the squares, saved with the map window's File > Save GIS As
+                                      Assert.True(gis.AddLayer(Shp, , True))
+                                      MainWindow.AnswerFile(GisFile)
+                                      MainWindow.Click(gis.mnuFileSaveGroupAs)
+                                      Await MainWindow.Until(Function() File.Exists(GisFile), 20)
                                       Await CloseMap(gis)
 
                                       ' all stations with coordinates
@@ -93,11 +98,14 @@ Public Class MapJobTests
                                       Assert.True(gis.tbDataTable.Available)
                                       Await CloseMap(gis)
 
-                                      ' a map on the recent list
-                                      f.mruMenuGIS.AddFile(GisFile)
-                                      MainWindow.Click(f.mnuGISOpen.DropDownItems.Cast(Of ToolStripItem).First(Function(i) GisFile.Equals(i.Tag)))
+                                      ' the map saved, on Maps > Open Map's recent list
+                                      f.mnuGIS.ShowDropDown()
+                                      Dim Recent = f.mnuGISOpen.DropDownItems.Cast(Of ToolStripItem).FirstOrDefault(Function(i) GisFile.Equals(i.Tag))
+                                      f.mnuGIS.HideDropDown()
+                                      Assert.NotNull(Recent)
+                                      MainWindow.Click(Recent)
                                       gis = Await MapShown()
-                                      lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "Squares"), FeatureLayer)
+                                      lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "squares"), FeatureLayer)
                                       Assert.Equal(3, lyr.DataSet.Features.Count)
                                       Await CloseMap(gis)
 

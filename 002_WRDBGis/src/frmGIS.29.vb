@@ -471,7 +471,7 @@ Partial Public Class frmGIS
                     Do
                         Await ChangeTrackbarValue()
                         Await AwaitRendering()
-                        Using bmp = Crop(MapSnapshot(False))
+                        Using bmp = MapSnapshot(False)
                             bmp.Save(Path.Combine(TempPath.Path, "Frames", $"frame{frame:00000}.png"), Imaging.ImageFormat.Png)
                         End Using
                         frame += 1

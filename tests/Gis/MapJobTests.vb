@@ -120,6 +120,32 @@ Public Class MapJobTests
                                   End Function, 120)
     End Sub
 
+    ''' <summary>The map window's File > Save Movie: each frame is the map as it is shown, from its left edge (square A) to its bottom.</summary>
+    <Fact>
+    Public Sub SaveMovie_FramesShowTheWholeMap()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        Dim Shp = MapTests.WriteSquares(Dir)
+        Dim Movie = Path.Combine(Dir, "squares.avi")
+        MainWindow.Run("MapMovie", Async Function(f As frmMain)
+                                       MainWindow.Click(f.mnuFileGISAnimate)
+                                       Dim gis = Await MapShown()
+                                       Assert.True(gis.AddLayer(Shp, , True))
+                                       MainWindow.AnswerFile(Movie)
+                                       MainWindow.Click(gis.mnuFileMovie)
+                                       Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
+                                       Await CloseMap(gis)
+                                   End Function, 120)
+        Dim Frame = Path.Combine(Dir, "frame.png")
+        Process.Start(New ProcessStartInfo("ffmpeg", $"-v error -i ""{Movie}"" -frames:v 1 ""{Frame}""") With {.UseShellExecute = False}).WaitForExit()
+        Using bmp As New Bitmap(Frame)
+            Dim Dark = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness < 0.2
+            Dim White = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness > 0.95
+            Assert.False(White(5, bmp.Height \ 2) OrElse Dark(5, bmp.Height \ 2), "square A is not at the frame's left edge")
+            Assert.False(Dark(5, bmp.Height - 5), "the frame's bottom is black")
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Maps > Grid and Maps > Points &amp; Grid on the selected data: the stations' mean results interpolated into the grid layer
     ''' (a cell at a station holds about its mean); then the map's View > Options with contours on adds the contour layer.

@@ -163,6 +163,13 @@ Partial Public Class frmGIS
             If Mode = enumMode.Animate AndAlso .dsData IsNot Nothing Then
                 .MinDate = .dsData.MinDate
                 .MaxDate = .dsData.MaxDate
+                ' The colour range is the variable's range in the file (-1 marks a station without values).
+                If cboVariable.Text <> "None" AndAlso .StationList IsNot Nothing Then
+                    Dim PCode = cboVariable.Text.SplitString(DashSeparator, False, True)(0)
+                    Dim Mins = .dsData.GetResults(.StationList, .DataLinkageType, PCode, .MinDate, .MaxDate, clsData.enumAggregateFunction.Min, prog).Values.Where(Function(v) v <> -1)
+                    Dim Maxs = .dsData.GetResults(.StationList, .DataLinkageType, PCode, .MinDate, .MaxDate, clsData.enumAggregateFunction.Max, prog).Values.Where(Function(v) v <> -1)
+                    .MinValue = If(Mins.Any, Mins.Min, Double.MaxValue) : .MaxValue = If(Maxs.Any, Maxs.Max, Double.MinValue)
+                End If
                 If .DataShowVectors AndAlso .StationList IsNot Nothing Then
                     Dim all = .dsData.GetResults(.StationList, .DataXParm, .DataYParm, .MinDate, .MaxDate, clsData.enumAggregateFunction.geoMean)
                     .MaxVector = 0

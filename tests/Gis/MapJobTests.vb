@@ -120,6 +120,41 @@ Public Class MapJobTests
                                   End Function, 120)
     End Sub
 
+    ''' <summary>
+    ''' File > Display Tools > Animate Data Files with the squares and a data file of three days (Data > Open, linked by the
+    ''' squares' IDs): the variable picked colours each square by its first day's value, on a legend that spans the file's values.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimateDataFile_ColoursThePolygonsByTheFilesValues()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        Dim Shp = MapTests.WriteSquares(Dir)
+        Dim DataFile = Path.Combine(Dir, "do.txt")
+        File.WriteAllLines(DataFile, {$"Station_ID{vbTab}Date_Time{vbTab}DO"}.Concat(
+                           From s In {("A", 7.5), ("B", 5.5), ("C", 3.5)}, d In {0, 1, 2} Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 00:00{vbTab}{s.Item2 + d / 4}"))
+        MainWindow.Run("MapAnimate", Async Function(f As frmMain)
+                                         MainWindow.Click(f.mnuFileGISAnimate)
+                                         Dim gis = Await MapShown()
+                                         Assert.True(gis.AddLayer(Shp, , True))
+                                         MainWindow.AnswerFile(DataFile)
+                                         MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
+                                         MainWindow.Click(gis.mnuDataOpen)
+                                         Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
+                                         ' DO picked in the Variable box
+                                         gis.cboVariable.SelectedItem = "DO"
+                                         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+                                         Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso gis.lblAnim.Text.StartsWith("01/01/2020"), 20)
+                                         Dim lyr = CType(gis.GetLayer("squares"), MapPolygonLayer)
+                                         Dim Legend = lyr.Symbology.GetCategories.Select(Function(c) c.LegendText).ToList
+                                         Assert.StartsWith("3.50-", Legend.First)
+                                         Assert.EndsWith("-8.00", Legend(Legend.Count - 2))     ' (the last: "Out of range")
+                                         Dim Classes = lyr.CategoryOfFeatures.Select(Function(c) c?.LegendText).ToList
+                                         Assert.Equal(3, Classes.Distinct.Count)
+                                         Assert.DoesNotContain("Out of range", Classes)
+                                         Await CloseMap(gis)
+                                     End Function, 120)
+    End Sub
+
     ''' <summary>The map window's File > Save Movie: each frame is the map as it is shown, from its left edge (square A) to its bottom.</summary>
     <Fact>
     Public Sub SaveMovie_FramesShowTheWholeMap()

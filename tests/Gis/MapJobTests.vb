@@ -62,8 +62,9 @@ Public Class MapJobTests
     End Function
 
     ''' <summary>
-    ''' The map jobs one after another in one run of the main window: Maps > Empty Map, Maps > Show Stations, File > Display
-    ''' Tools > Animate Data Files, Maps > Open Map > (recent map), and Maps > Points on the selected data.
+    ''' The map jobs one after another in one run of the main window: Maps > Empty Map (a map saved there), Maps > Show
+    ''' Stations, File > Display Tools > Animate Data Files, Maps > Open Map > (the map saved), and Maps > Points on the
+    ''' selected data.
     ''' </summary>
     <Fact>
     Public Sub MapJobs_OpenTheMapWindowWithTheirLayers()
@@ -71,13 +72,17 @@ Public Class MapJobTests
         Dim Dir = MapTests.TempDir()
         Dim Shp = MapTests.WriteSquares(Dir)
         Dim GisFile = Path.Combine(Dir, "Squares.gis")
-        File.WriteAllLines(GisFile, {"[Settings]", "NumLayers=1", "", "[Layer_0]", "LegendText=Squares", "Visible=True", $"ShapeFile={Shp}", "ShapeFileRelative=squares.shp"})
         MainWindow.Run("MapJobs", Async Function(f As frmMain)
                                       AddStationsAndData()
 
                                       MainWindow.Click(f.mnuGISEmpty)
                                       Dim gis = Await MapShown()
                                       Assert.Empty(gis.GISMap.Layers)
+                                      ' the squares, saved with the map window's File > Save GIS As
+                                      Assert.True(gis.AddLayer(Shp, , True))
+                                      MainWindow.AnswerFile(GisFile)
+                                      MainWindow.Click(gis.mnuFileSaveGroupAs)
+                                      Await MainWindow.Until(Function() File.Exists(GisFile), 20)
                                       Await CloseMap(gis)
 
                                       ' all stations with coordinates
@@ -93,11 +98,14 @@ Public Class MapJobTests
                                       Assert.True(gis.tbDataTable.Available)
                                       Await CloseMap(gis)
 
-                                      ' a map on the recent list
-                                      f.mruMenuGIS.AddFile(GisFile)
-                                      MainWindow.Click(f.mnuGISOpen.DropDownItems.Cast(Of ToolStripItem).First(Function(i) GisFile.Equals(i.Tag)))
+                                      ' the map saved, on Maps > Open Map's recent list
+                                      f.mnuGIS.ShowDropDown()
+                                      Dim Recent = f.mnuGISOpen.DropDownItems.Cast(Of ToolStripItem).FirstOrDefault(Function(i) GisFile.Equals(i.Tag))
+                                      f.mnuGIS.HideDropDown()
+                                      Assert.NotNull(Recent)
+                                      MainWindow.Click(Recent)
                                       gis = Await MapShown()
-                                      lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "Squares"), FeatureLayer)
+                                      lyr = CType(gis.GISMap.Layers.First(Function(l) l.LegendText = "squares"), FeatureLayer)
                                       Assert.Equal(3, lyr.DataSet.Features.Count)
                                       Await CloseMap(gis)
 
@@ -110,6 +118,67 @@ Public Class MapJobTests
                                       Assert.Equal({"S1", "S2"}, lyr.DataSet.Features.Select(Function(x) CStr(x.DataRow("Station_ID"))).OrderBy(Function(x) x))
                                       Await CloseMap(gis)
                                   End Function, 120)
+    End Sub
+
+    ''' <summary>
+    ''' File > Display Tools > Animate Data Files with the squares and a data file of three days (Data > Open, linked by the
+    ''' squares' IDs): the variable picked colours each square by its first day's value, on a legend that spans the file's values.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimateDataFile_ColoursThePolygonsByTheFilesValues()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        Dim Shp = MapTests.WriteSquares(Dir)
+        Dim DataFile = Path.Combine(Dir, "do.txt")
+        File.WriteAllLines(DataFile, {$"Station_ID{vbTab}Date_Time{vbTab}DO"}.Concat(
+                           From s In {("A", 7.5), ("B", 5.5), ("C", 3.5)}, d In {0, 1, 2} Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 00:00{vbTab}{s.Item2 + d / 4}"))
+        MainWindow.Run("MapAnimate", Async Function(f As frmMain)
+                                         MainWindow.Click(f.mnuFileGISAnimate)
+                                         Dim gis = Await MapShown()
+                                         Assert.True(gis.AddLayer(Shp, , True))
+                                         MainWindow.AnswerFile(DataFile)
+                                         MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
+                                         MainWindow.Click(gis.mnuDataOpen)
+                                         Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
+                                         ' DO picked in the Variable box
+                                         gis.cboVariable.SelectedItem = "DO"
+                                         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+                                         Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso gis.lblAnim.Text.StartsWith("01/01/2020"), 20)
+                                         Dim lyr = CType(gis.GetLayer("squares"), MapPolygonLayer)
+                                         Dim Legend = lyr.Symbology.GetCategories.Select(Function(c) c.LegendText).ToList
+                                         Assert.StartsWith("3.50-", Legend.First)
+                                         Assert.EndsWith("-8.00", Legend(Legend.Count - 2))     ' (the last: "Out of range")
+                                         Dim Classes = lyr.CategoryOfFeatures.Select(Function(c) c?.LegendText).ToList
+                                         Assert.Equal(3, Classes.Distinct.Count)
+                                         Assert.DoesNotContain("Out of range", Classes)
+                                         Await CloseMap(gis)
+                                     End Function, 120)
+    End Sub
+
+    ''' <summary>The map window's File > Save Movie: each frame is the map as it is shown, from its left edge (square A) to its bottom.</summary>
+    <Fact>
+    Public Sub SaveMovie_FramesShowTheWholeMap()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        Dim Shp = MapTests.WriteSquares(Dir)
+        Dim Movie = Path.Combine(Dir, "squares.avi")
+        MainWindow.Run("MapMovie", Async Function(f As frmMain)
+                                       MainWindow.Click(f.mnuFileGISAnimate)
+                                       Dim gis = Await MapShown()
+                                       Assert.True(gis.AddLayer(Shp, , True))
+                                       MainWindow.AnswerFile(Movie)
+                                       MainWindow.Click(gis.mnuFileMovie)
+                                       Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
+                                       Await CloseMap(gis)
+                                   End Function, 120)
+        Dim Frame = Path.Combine(Dir, "frame.png")
+        Process.Start(New ProcessStartInfo("ffmpeg", $"-v error -i ""{Movie}"" -frames:v 1 ""{Frame}""") With {.UseShellExecute = False}).WaitForExit()
+        Using bmp As New Bitmap(Frame)
+            Dim Dark = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness < 0.2
+            Dim White = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness > 0.95
+            Assert.False(White(5, bmp.Height \ 2) OrElse Dark(5, bmp.Height \ 2), "square A is not at the frame's left edge")
+            Assert.False(Dark(5, bmp.Height - 5), "the frame's bottom is black")
+        End Using
     End Sub
 
     ''' <summary>

@@ -32,6 +32,7 @@ Partial Public Class frmMain
         Select Case DirectCast(sender, ToolStripMenuItem).Name
             Case mnuMgmtProjectBackup.Name
                 Await MgmtProjectBackup(frmArchive.enumArchiveOption.None, Me.prog)
+                EnableMenus(True)   ' the backup disables the menus
             Case mnuMgmtChangeSchema.Name
                 Await MgmtChangeSchema(Me.prog)
             Case mnuMgmtProjectCopy.Name

@@ -112,6 +112,7 @@ Public Class ExportTests
                                          MainWindow.AnswerMessage(DialogResult.OK)
                                          MainWindow.Click(f.mnuMgmtProjectBackup)
                                          Await JobDone(f, Function() Not p.DB.TableExists("Data1"))
+                                         Await MainWindow.Until(Function() f.mnuMain.Enabled, 20)    ' the menus are back
                                          Using z As New ICSharpCode.SharpZipLib.Zip.ZipFile(zip)
                                              Entries = z.Cast(Of ICSharpCode.SharpZipLib.Zip.ZipEntry).Select(Function(e) e.Name).ToList
                                          End Using

@@ -124,6 +124,8 @@ Public Class clsWRDBImport
     Private ReadOnly ValidLists As New Dictionary(Of enumTables, HashSet(Of String))
     Private ReadOnly PCodeLimits As New Dictionary(Of String, (Min As Double, Max As Double))(System.StringComparer.OrdinalIgnoreCase)
     Private ReadOnly NewCodes As New Dictionary(Of enumTables, SortedDictionary(Of String, String))
+    ''' <summary>Support import: the file's columns that are fields of each support table (beside its key); NewCodes holds the rows' lines.</summary>
+    Private ReadOnly SupportFields As New Dictionary(Of enumTables, List(Of Integer))
     Private _WRDBDataSource As clsImportDataSource
     Private FileAsked As Boolean
 
@@ -384,6 +386,7 @@ Public Class clsWRDBImport
     Private Function Convert(prog As IProgress(Of clsProgress), ct As CancellationToken) As Boolean
         Warnings.Clear()
         NewCodes.Clear()
+        SupportFields.Clear()
         NumRecordsImported = 0
         Dim Culture As CultureInfo = If(String.IsNullOrEmpty(CultureName) OrElse CultureName.StartsWith("(Current"), CultureInfo.CurrentCulture, New CultureInfo(CultureName))
 
@@ -620,24 +623,34 @@ Public Class clsWRDBImport
         Return True
     End Function
 
-    ''' <summary>Support import: the mapped columns of the row go to the support file of the table whose key field the row holds.</summary>
+    ''' <summary>Support import: the row goes to the support file of the table whose key field the row holds, with its columns that are fields of that table.</summary>
     Private Sub WriteSupportRow(Value As Func(Of String, String))
         For t As enumTables = enumTables.tStationTable To enumTables.tAgencyTable
             Dim Code As String = Value(SupportTables(t).Key).ToUpper
             If Code <> "" Then
                 If Not NewCodes.ContainsKey(t) Then NewCodes(t) = New SortedDictionary(Of String, String)(System.StringComparer.OrdinalIgnoreCase)
-                If Not NewCodes(t).ContainsKey(Code) Then NewCodes(t).Add(Code, "")
+                Dim Names = WRDBDataSource.FieldNames
+                If Not SupportFields.ContainsKey(t) Then SupportFields(t) = Enumerable.Range(0, Names.Count).Where(Function(i) Not Names(i).Trim.Equals(SupportTables(t).Key, StringComparison.OrdinalIgnoreCase) AndAlso Project.GetTableTemplate(SupportTables(t).Table).Columns.Contains(Names(i).Trim)).ToList
+                If Not NewCodes(t).ContainsKey(Code) Then NewCodes(t).Add(Code, String.Join(vbTab, SupportFields(t).Select(Function(i) WRDBDataSource.Items(i).Trim.Replace(vbTab, " ")).Prepend(Code)))
                 NumRecordsImported += 1
                 Return
             End If
         Next
     End Sub
 
-    ''' <summary>Writes one file per support table into TempPath (its key field, and the name where known), the new codes found below it.</summary>
+    ''' <summary>Writes one file per support table into TempPath (its key field, and the name where known; in a support import the file's columns of the table), the new codes found below it.</summary>
     Private Sub WriteSupportFiles()
         For t As enumTables = enumTables.tStationTable To enumTables.tAgencyTable
             Dim Table As String = SupportTables(t).Table.ToString
             Using sw As New StreamWriter(Path.Combine(TempPath.Path, Table & ".txt"), False, Text.Encoding.UTF8)
+                If SupportFields.ContainsKey(t) Then
+                    ' support import: the key and the file's columns that are fields of the table
+                    sw.WriteLine(String.Join(vbTab, SupportFields(t).Select(Function(i) WRDBDataSource.FieldNames(i).Trim).Prepend(SupportTables(t).Key)))
+                    For Each Line In NewCodes(t).Values
+                        sw.WriteLine(Line)
+                    Next
+                    Continue For
+                End If
                 Select Case t
                     Case enumTables.tStationTable
                         sw.WriteLine(String.Join(vbTab, "Station_ID", "Station_Name", "Station_Type", "Agency", "Latitude", "Longitude", "HUC", "Dr_Area"))

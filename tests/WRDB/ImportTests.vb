@@ -87,7 +87,7 @@ Public Class ImportTests
     <Fact>
     Public Sub SupportImport_FromProjectManagement_AddsTheFilesStations()
         Dim txt As String = TempFile(".txt")
-        File.WriteAllLines(txt, {"Station_ID" & vbTab & "Comment", "st7" & vbTab & "new", "ST8" & vbTab & "new", "ST7" & vbTab & "again"})
+        File.WriteAllLines(txt, {"Station_ID" & vbTab & "Station_Name" & vbTab & "Latitude", "st7" & vbTab & "Seven" & vbTab & "33.5", "ST8" & vbTab & "new" & vbTab & "1", "ST7" & vbTab & "again" & vbTab & "2"})
         Try
             MainWindow.Run("SupportImport", Async Function(f As frmMain)
                                                 Dim p = modWRDB.Project
@@ -104,6 +104,8 @@ Public Class ImportTests
                                                 Await ExportTests.JobDone(f, Function() p.GetRecordCount("Stations") = 2)
                                                 Assert.Equal({"ST7", "ST8"}, p.DB.GetRecordList("Stations", "Station_ID").OrderBy(Function(s) s).ToArray)
                                                 Assert.Equal("Eight", CStr(p.DB.GetRecordList("SELECT Station_Name FROM Stations WHERE Station_ID='ST8'")(0)(0)))
+                                                Dim ST7 = p.DB.GetRecordList("SELECT Station_Name, Latitude FROM Stations WHERE Station_ID='ST7'")(0)
+                                                Assert.Equal({"Seven", "33.5"}, {CStr(ST7(0)), CDbl(ST7(1)).ToString(Globalization.CultureInfo.InvariantCulture)})
                                             End Function)
         Finally
             File.Delete(txt)

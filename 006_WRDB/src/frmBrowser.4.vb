@@ -50,7 +50,7 @@ Partial Public Class frmBrowser
                     .AllowUserToAddRows = False
                     .RowHeadersVisible = True
                     .ReadOnly = False
-                    .SelectionMode = DataGridViewSelectionMode.CellSelect
+                    .SelectionMode = DataGridViewSelectionMode.RowHeaderSelect
                 Else
                     .AllowUserToDeleteRows = False
                     .AllowUserToAddRows = False

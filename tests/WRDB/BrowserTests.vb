@@ -69,8 +69,12 @@ Public Class BrowserTests
                                        Await MainWindow.Until(Function() b.dgBrowser.RowCount = 3, 20)
                                        Assert.Equal(1, Count("Station_ID='S9' AND Result=7"))
                                        ' Delete Selected Records (whole rows)
-                                       ' (a click on the row header selects the row)
-                                       GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(b.dgBrowser, {New DataGridViewCellMouseEventArgs(-1, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))})
+                                       ' (a mouse click on the row header selects the row)
+                                       Dim Header = b.dgBrowser.GetCellDisplayRectangle(-1, 0, False)
+                                       Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, Header.X + 5, Header.Y + 5, 0)
+                                       For Each Handler In {"OnMouseDown", "OnMouseUp"}
+                                           GetType(DataGridView).GetMethod(Handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(b.dgBrowser, {Mouse})
+                                       Next
                                        MainWindow.Click(f.mnuEditDeleteRecord)
                                        Await MainWindow.Until(Function() b.dgBrowser.RowCount = 2, 20)
                                        Assert.Equal(0, Count("Station_ID='S1'"))

@@ -143,9 +143,12 @@ Public Class clsDataText
                     tfp.TrimWhiteSpace = True
                     tfp.HasFieldsEnclosedInQuotes = True
                     If Read() Then numFields = mItems.Count
-                    ' Go back to the start so the row just counted is read again as data.
-                    sr.DiscardBufferedData()
-                    sr.BaseStream.Seek(0, IO.SeekOrigin.Begin)
+                    ' Go back to the start so the row just counted is read again as data: the parser has
+                    ' buffered the file, so a new reader (past any byte order mark) and parser start at its top.
+                    sr.Close()
+                    sr = New IO.StreamReader(mFilename, System.Text.Encoding.UTF8, False, cBufferSize)
+                    tfp = New FileIO.TextFieldParser(sr) With {.TextFieldType = FileIO.FieldType.Delimited, .Delimiters = tfp.Delimiters,
+                                                               .CommentTokens = tfp.CommentTokens, .TrimWhiteSpace = True, .HasFieldsEnclosedInQuotes = True}
                 End If
 
                 For i As Integer = 0 To numFields - 1

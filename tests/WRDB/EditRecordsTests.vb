@@ -212,12 +212,13 @@ Public Class EditRecordsTests
                                                                                                       Pick(d.cboStationID, "S7") : Pick(d.cboPCode, "P7")
                                                                                                       d.dgvData.Rows.Add("2021-03-01 08:00", "4.25")
                                                                                                       d.dgvData.Rows.Add("2021-03-02 08:00", "5.5")
+                                                                                                      d.dgvData.Rows.Add("2021-03-03 08:00", "6.75")
                                                                                                       d.btnContinue.PerformClick()
                                                                                                   End Sub))
                                         MainWindow.Click(f.mnuEditDataEntry)
-                                        Await MainWindow.Until(Function() Count("Station_ID = 'S7' AND PCode = 'P7'") = 2, 20)
-                                        Assert.Equal(#2021-03-02 08:00#, CDate(Project.DB.ExecuteScalar("SELECT Date_Time FROM W1 WHERE Result = 5.5")))
-                                        Await MainWindow.Until(Function() b.dgBrowser.RowCount = 3, 20)
+                                        Await MainWindow.Until(Function() Count("Station_ID = 'S7' AND PCode = 'P7'") >= 3, 20)
+                                        Assert.Equal({"2021-03-01 08:00 4.25", "2021-03-02 08:00 5.5", "2021-03-03 08:00 6.75"}, Project.DB.GetRecordList("SELECT Date_Time, Result FROM W1 WHERE Station_ID = 'S7' ORDER BY Date_Time").Select(Function(r) $"{CDate(r(0)):yyyy-MM-dd HH:mm} {CDbl(r(1)).ToString(Globalization.CultureInfo.InvariantCulture)}"))
+                                        Await MainWindow.Until(Function() b.dgBrowser.RowCount = 4, 20)
                                     End Function)
     End Sub
 

@@ -175,6 +175,28 @@ Public Class ProjectTests
                            End Function)
     End Sub
 
+    ''' <summary>File > New Working Table creates the table named in frmTracking and keeps the description typed in its Tracking record.</summary>
+    <Fact>
+    Public Sub NewWorkingTable_KeepsTheDescriptionTyped()
+        MainWindow.Run("NewTable", Async Function(f As frmMain)
+                                       Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                       Dim p = modWRDB.Project
+                                       BrowserTests.MakeWorking()
+                                       ' (a project with a Master table keeps a Tracking record of each table)
+                                       p.CreateTable(clsProject.enumTableTypes.Master, "M1")
+                                       p.MasterTableList.Add("M1") : p.MasterTableName = "M1"
+                                       MainWindow.Answer(Of frmTracking)(Sub(d)
+                                                                             d.txtTableName.Text = "Lake1"
+                                                                             d.txtDescription.Text = "Lake stations"
+                                                                             d.BeginInvoke(Sub() d.btnOK.PerformClick())
+                                                                         End Sub)
+                                       MainWindow.AnswerMessage(DialogResult.Cancel)     ' import data now? later
+                                       MainWindow.Click(f.mnuFileNewWorking)
+                                       Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing AndAlso f.mnuMain.Enabled)
+                                       Assert.Equal("Lake stations", CStr(p.DB.ExecuteScalar($"SELECT Description FROM {p.FullTableName(clsProject.enumTableTypes.Tracking)} WHERE Temp_DB_Name='Lake1'")))
+                                   End Function)
+    End Sub
+
     ''' <summary>Opening a project shows frmNewProject (when the user option asks for it); its Open Working button opens a table.</summary>
     <Fact>
     Public Sub NewProjectForm_ShowsTheProject_AndOpensAWorkingTable()

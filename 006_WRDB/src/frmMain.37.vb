@@ -22,30 +22,7 @@ Partial Public Class frmMain
     Friend Async Function CheckGisData(prog As IProgress(Of Data.clsProgress)) As Task(Of Boolean)
         Using SampleFolder As New Data.clsTempPath()
 
-            Dim strZipPath As String = ""
-            Dim strArchive As String = "GIS Files.zip"
-
-            If Await Updates.DownloadFileAsync(
-            Data.modSettings.ApplicationSettings.GetRepositoryLocation(),
-            SampleFolder.Path, strArchive) Then
-                strZipPath = IO.Path.Combine(SampleFolder.Path, strArchive)
-
-            ElseIf WarningMsg(
-                $"Unable to download sample files from Update Repository location specified in Project Preferences ({Data.modSettings.ApplicationSettings.GetRepositoryLocation()}). Do you want to browse to select the '{strArchive}' file you manually downloaded from the WRDB web site?", "", Nothing, False, "WRDB Warning") = DialogResult.OK _
-                Then
-                Using fd As New OpenFileDialog
-                    fd.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-                    fd.FileName = strArchive
-                    fd.Multiselect = False
-                    fd.CheckFileExists = True
-                    fd.CheckPathExists = True
-                    fd.DefaultExt = ".zip"
-                    fd.Title = "Select GIS Files Archive"
-                    If fd.ShowDialog(Me) = DialogResult.OK AndAlso My.Computer.FileSystem.FileExists(fd.FileName) Then
-                        strZipPath = fd.FileName
-                    End If
-                End Using
-            End If
+            Dim strZipPath As String = Await GetSampleArchive("GIS Files.zip", SampleFolder.Path)
             ' An empty path means the download failed and the user declined the prompt or
             ' cancelled the dialog.
             If strZipPath = "" Then Return False
@@ -63,6 +40,52 @@ Partial Public Class frmMain
             MessageBox.Show("All sample GIS files have been installed. You can now add the shape files as individual layers or open the preconfigured file 'National.gis'", "GIS Files", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Using
 
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The archive strArchive fetched from the update repository into SampleFolder, or the copy the user browses to when it can't
+    ''' be fetched; "" when there is neither.
+    ''' </summary>
+    Private Async Function GetSampleArchive(strArchive As String, SampleFolder As String) As Task(Of String)
+        Dim strZipPath As String = ""
+
+        If Await Updates.DownloadFileAsync(
+        Data.modSettings.ApplicationSettings.GetRepositoryLocation(),
+        SampleFolder, strArchive) Then
+            strZipPath = IO.Path.Combine(SampleFolder, strArchive)
+
+        ElseIf WarningMsg(
+            $"Unable to download sample files from Update Repository location specified in Project Preferences ({Data.modSettings.ApplicationSettings.GetRepositoryLocation()}). Do you want to browse to select the '{strArchive}' file you manually downloaded from the WRDB web site?", "", Nothing, False, "WRDB Warning") = DialogResult.OK _
+            Then
+            Using fd As New OpenFileDialog
+                fd.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
+                fd.FileName = strArchive
+                fd.Multiselect = False
+                fd.CheckFileExists = True
+                fd.CheckPathExists = True
+                fd.DefaultExt = ".zip"
+                fd.Title = $"Select {IO.Path.GetFileNameWithoutExtension(strArchive)} Archive"
+                If fd.ShowDialog(Me) = DialogResult.OK AndAlso My.Computer.FileSystem.FileExists(fd.FileName) Then
+                    strZipPath = fd.FileName
+                End If
+            End Using
+        End If
+        Return strZipPath
+    End Function
+
+    ''' <summary>First start, frmNewInstall's Install choice: the sample data archive, extracted into the workspace.</summary>
+    Friend Async Function InstallSampleFiles(prog As IProgress(Of Data.clsProgress)) As Task(Of Boolean)
+        Using SampleFolder As New Data.clsTempPath()
+            Dim strZipPath As String = Await GetSampleArchive("Sample Files.zip", SampleFolder.Path)
+            If strZipPath = "" Then Return False
+            prog.Report(New Data.clsProgress("Extracting from archive file " & strZipPath, False))
+            Call New ICSharpCode.SharpZipLib.Zip.FastZip().ExtractZip(strZipPath, Data.modSettings.ApplicationSettings.WorkspacePath, "")
+            ' the workspace's projects (its WRDB.INI) are read again
+            Data.clsConnections.ResetProjectList()
+            prog.Report(Nothing)
+            MessageBox.Show("All sample data files have been installed in the project workspace. You can now open a sample project with File > Open Project.", "Sample Files", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Using
         Return True
     End Function
 

@@ -31,7 +31,7 @@ Partial Public Class frmMain
         EnableMenus(True)
     End Sub
 
-    Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Async Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If AlreadyCheckedFirstTime Then Exit Sub
         AlreadyCheckedFirstTime = True
 
@@ -41,6 +41,7 @@ Partial Public Class frmMain
             'first run: no project in this workspace yet
             Using f As New frmNewInstall
                 If f.ShowDialog(Me) = DialogResult.OK AndAlso f.optBrowse.Checked Then FileWorkspace()
+                If f.DialogResult = DialogResult.OK AndAlso f.optInstall.Checked Then Await InstallSampleFiles(prog)
             End Using
         ElseIf ApplicationSettings.ShowStartup Then
             'the welcome form opens the project and table the user picks

@@ -175,6 +175,27 @@ Public Class ProjectTests
                            End Function)
     End Sub
 
+    ''' <summary>First run, frmNewInstall's Install choice: the sample archive of the update repository is extracted into the workspace, whose projects are then listed.</summary>
+    <Fact>
+    Public Sub NewInstall_Install_ExtractsTheSampleArchiveIntoTheWorkspace()
+        Dim Samples As String = NewWorkspaceProject("Sample1")
+        Dim Repo As String = Path.Combine(Path.GetTempPath, $"wrdbrepo_{Guid.NewGuid:N}")
+        Directory.CreateDirectory(Repo)
+        Call New ICSharpCode.SharpZipLib.Zip.FastZip().CreateZip(Path.Combine(Repo, "Sample Files.zip"), Samples, False, "")
+        clsApplicationSettings.SetKey(modSettings.enumKey.RepositoryLocation, Repo.Replace("/", "\"))    ' a folder (Windows form)
+        clsApplicationSettings.SetKey(modSettings.enumKey.RepositoryCheck, "False")
+        MainWindow.Answer(Of frmNewInstall)(Sub(d)
+                                                d.optInstall.Checked = True
+                                                d.btnOK.PerformClick()
+                                            End Sub)
+        MainWindow.Run("", Async Function(f As frmMain)
+                               ' (once the program's note that they are installed is closed)
+                               Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.StartsWith("MessageBox: Sample Files")) AndAlso Not Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal), 20)
+                               Assert.True(clsConnections.GetProjectList.ContainsKey("Sample1"))
+                               Assert.True(File.Exists(Path.Combine(modSettings.ApplicationSettings.WorkspacePath, "Sample1.sqlite")))
+                           End Function)
+    End Sub
+
     ''' <summary>File > New Working Table creates the table named in frmTracking and keeps the description typed in its Tracking record.</summary>
     <Fact>
     Public Sub NewWorkingTable_KeepsTheDescriptionTyped()

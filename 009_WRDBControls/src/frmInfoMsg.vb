@@ -25,15 +25,15 @@ Public Class frmInfoMsg
 
     Private Sub frmInfoBox_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         If chkHide.Checked Then
-            ' The flag is keyed by caption, so messages sharing a caption share one flag.
-            SaveSetting(REGAPP, SECTIONNAME, Me.Text, CStr(chkHide.Checked))
+            ' The flag is keyed by the caption's first 255 characters (the registry's longest name), so messages sharing them share one flag.
+            SaveSetting(REGAPP, SECTIONNAME, Strings.Left(Me.Text, 255), CStr(chkHide.Checked))
         End If
     End Sub
 
     Private Sub frmInfoBox_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' A saved hide flag closes the form during Load, so ShowDialog returns without showing
         ' anything.
-        If CBool(GetSetting(REGAPP, SECTIONNAME, Me.Text, CStr(False))) Then
+        If CBool(GetSetting(REGAPP, SECTIONNAME, Strings.Left(Me.Text, 255), CStr(False))) Then
             Me.Close()
         Else
             AdjustControlImagesDpiScale(Me)
@@ -107,7 +107,7 @@ Public Class frmInfoMsg
         frm.Dispose()
 
         ' True means the message is still to be shown next time; expert mode returns False above.
-        Return Not CBool(GetSetting(REGAPP, SECTIONNAME, Caption, CStr(False)))
+        Return Not CBool(GetSetting(REGAPP, SECTIONNAME, Strings.Left(Caption, 255), CStr(False)))
 
     End Function
 End Class

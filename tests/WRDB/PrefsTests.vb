@@ -22,4 +22,29 @@ Public Class PrefsTests
                                 End Function)
     End Sub
 
+    ''' <summary>"Hide this message" on the info box that Preferences shows first (its caption is the whole help text) hides it the next time.</summary>
+    <Fact>
+    Public Sub PrefsInfoBox_HideThisMessage_HidesItNextTime()
+        Try
+            MainWindow.Run("Hide", Async Function(f As frmMain)
+                                       MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d)
+                                                                                          DirectCast(d.Controls.Find("chkHide", True).Single, CheckBox).Checked = True
+                                                                                          DirectCast(d.Controls.Find("btnClose", True).Single, Button).PerformClick()
+                                                                                      End Sub)
+                                       Dim Shown As Integer = 0
+                                       For Each Time In {1, 2}
+                                           MainWindow.Answer(Of frmPrefs)(Sub(d)
+                                                                              Shown += 1
+                                                                              d.btnCancel.PerformClick()
+                                                                          End Sub)
+                                           MainWindow.Click(f.mnuFilePrefs)
+                                           Await MainWindow.Until(Function() Shown = Time AndAlso MainWindow.OpenForm(Of frmPrefs)() Is Nothing)
+                                       Next
+                                       Assert.Single(MainWindow.Messages, Function(m) m.StartsWith("frmInfoMsg:"))
+                                   End Function)
+        Finally
+            WRDB.Controls.frmInfoMsg.ResetAllInfoMsgs()
+        End Try
+    End Sub
+
 End Class

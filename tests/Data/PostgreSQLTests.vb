@@ -8,10 +8,11 @@ Imports WRDB.Data
 ''' </summary>
 Public Class PostgreSQLTests
 
+    Private Shared ReadOnly Host As String = If(Environment.GetEnvironmentVariable("WRDB_TEST_PGHOST"), "127.0.0.1:54329")
+    Private Shared ReadOnly User As String = If(Environment.GetEnvironmentVariable("WRDB_TEST_PGUSER"), "wrdb")
+
     Private Shared Function Provider(DatabaseName As String) As clsDB
-        Dim host As String = If(Environment.GetEnvironmentVariable("WRDB_TEST_PGHOST"), "127.0.0.1:54329")
-        Dim user As String = If(Environment.GetEnvironmentVariable("WRDB_TEST_PGUSER"), "wrdb")
-        Return clsDB.GetDataProvider(clsDB.enumDBType.PostgreSQL, host, DatabaseName, user, "")
+        Return clsDB.GetDataProvider(clsDB.enumDBType.PostgreSQL, Host, DatabaseName, User, "")
     End Function
 
     <Fact>
@@ -44,6 +45,47 @@ Public Class PostgreSQLTests
             File.Delete(fn)
             server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' In the main window, File > New Project makes project Name in a new database of the server (dropped after body) as a
+    ''' user fills its screens: Database Type PostgreSQL, then the server, user and database fields; body runs once it is open.
+    ''' </summary>
+    Private Shared Sub RunOnNewServerProject(Name As String, body As Func(Of frmMain, Task))
+        Dim dbName As String = $"wrdbtest_{Guid.NewGuid:N}"
+        Assert.True(Provider("postgres").CreateDatabase(dbName))
+        Try
+            MainWindow.Run("PgHost", Async Function(f As frmMain)
+                                         MainWindow.Answer(Of frmCreateProject)(Sub(d)
+                                                                                    d.txtProjectName.Text = Name
+                                                                                    d.OK_Button.PerformClick()
+                                                                                End Sub)
+                                         MainWindow.Answer(Of frmPrefs)(Sub(d)
+                                                                            d.cboDatabaseType.SelectedItem = "PostgreSQL"
+                                                                            d.txtDataSource.Text = Host
+                                                                            d.txtUserName.Text = User
+                                                                            d.txtDatabaseName.Text = dbName
+                                                                            d.btnOK.PerformClick()
+                                                                        End Sub)
+                                         MainWindow.Click(f.mnuFileNewProject)
+                                         Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("No Working tables were found")))
+                                         Await body(f)
+                                     End Function)
+        Finally
+            Provider("postgres").ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName} WITH (FORCE)")
+        End Try
+    End Sub
+
+    ''' <summary>File > New Project on the server: the server fields appear for PostgreSQL, and OK makes the project's tables there and opens it.</summary>
+    <Fact>
+    Public Sub NewProject_OnTheServer_OpensWithItsTables()
+        RunOnNewServerProject("PgNew", Function(f As frmMain)
+                                           Assert.Equal("PgNew", modWRDB.Project.Name)
+                                           Assert.Equal(clsDB.enumDBType.PostgreSQL, modWRDB.Project.DB.DatabaseType)
+                                           Assert.True(modWRDB.Project.TableExists(clsProject.enumTableTypes.Stations, ""))
+                                           Assert.True(clsConnections.GetProjectList.ContainsKey("PgNew"))
+                                           Return Task.CompletedTask
+                                       End Function)
     End Sub
 
 End Class

@@ -1411,7 +1411,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Note: This provider communicates with the database server using TCP/IP port number ({PORT}).  By default, you may have to configure your computer&apos;s (and workgroup&apos;s) firewall to allow traffic through this port..
+        '''  Looks up a localized string similar to Note: This provider communicates with the database server using TCP/IP port number ({0}).  By default, you may have to configure your computer&apos;s (and workgroup&apos;s) firewall to allow traffic through this port..
         '''</summary>
         Friend ReadOnly Property frmPrefs_cboDatabaseType_SelectedIndexChanged_NoteThisProviderCommunicatesWithTheDatabaseServerUsingTCPIPPortNumberPortByDefaultYouMayHaveToConfigureYourComputerAndWorkgroupSFirewallToAllowTrafficThroughThisPortInfo() As String
             Get

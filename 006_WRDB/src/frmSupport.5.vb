@@ -248,8 +248,8 @@ Partial Public Class frmSupport
                 ' equal those names.
                 Dim bsSource As New BindingSource(Project.DataSet, Table.ToString)
                 ' When the template has a RecID column the sort uses the second column, otherwise
-                ' the first.
-                bsSource.Sort = dt.Columns(IIf(dt.Columns.Contains("RecID"), 1, 0)).ColumnName
+                ' the first, by the name the loaded table gives it (PostgreSQL's is lower case).
+                bsSource.Sort = Project.DataSet.Tables(Table.ToString).Columns(dt.Columns(IIf(dt.Columns.Contains("RecID"), 1, 0)).ColumnName).ColumnName
                 .DataSource = bsSource
 
                 For j As Integer = 0 To dt.Columns.Count - 1

@@ -88,4 +88,25 @@ Public Class PostgreSQLTests
                                        End Function)
     End Sub
 
+    ''' <summary>File > Open Support Tables on a PostgreSQL project (lower-case field names) shows the stations, and Apply saves an edit.</summary>
+    <Fact>
+    Public Sub SupportTables_OnTheServer_OpenAndSaveAnEdit()
+        RunOnNewServerProject("PgSupport", Async Function(f As frmMain)
+                                               Dim db = modWRDB.Project.DB
+                                               db.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('S1', 'First'), ('S2', 'Second')")
+                                               MainWindow.Click(f.mnuFileOpenSupport)
+                                               Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
+                                               With MainWindow.OpenForm(Of frmSupport)()
+                                                   Assert.Equal("First", .dgStations.Rows(0).Cells("Station_Name").Value)
+                                                   ' as the user types in the cell, then clicks the next row and Apply
+                                                   .dgStations.CurrentCell = .dgStations.Rows(0).Cells("Station_Name")
+                                                   .dgStations.BeginEdit(True)
+                                                   .dgStations.EditingControl.Text = "Edited"
+                                                   .dgStations.CurrentCell = .dgStations.Rows(1).Cells("Station_ID")
+                                                   .btnApply.PerformClick()
+                                               End With
+                                               Assert.Equal("Edited", db.GetRecordList("SELECT Station_Name FROM Stations WHERE Station_ID = 'S1'")(0)(0))
+                                           End Function)
+    End Sub
+
 End Class

@@ -60,7 +60,9 @@ Public Class PostgreSQLTests
                                                                                     d.txtProjectName.Text = Name
                                                                                     d.OK_Button.PerformClick()
                                                                                 End Sub)
+                                         Dim Prefs As frmPrefs = Nothing
                                          MainWindow.Answer(Of frmPrefs)(Sub(d)
+                                                                            Prefs = d
                                                                             d.cboDatabaseType.SelectedItem = "PostgreSQL"
                                                                             d.txtDataSource.Text = Host
                                                                             d.txtUserName.Text = User
@@ -68,7 +70,9 @@ Public Class PostgreSQLTests
                                                                             d.btnOK.PerformClick()
                                                                         End Sub)
                                          MainWindow.Click(f.mnuFileNewProject)
-                                         Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("No Working tables were found")))
+                                         ' (the job ends by disposing Preferences, after its offer of a Working table)
+                                         Await MainWindow.Until(Function() Prefs IsNot Nothing AndAlso Prefs.IsDisposed)
+                                         Assert.Contains(MainWindow.Messages, Function(m) m.Contains("No Working tables were found"))
                                          Await body(f)
                                      End Function)
         Finally

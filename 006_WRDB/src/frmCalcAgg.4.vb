@@ -31,6 +31,11 @@ Partial Public Class frmCalcAgg
                 Dim QCode As String = Project.GetPickList(cboQCodeOut).Trim
                 Dim SCode As String = Project.GetPickList(cboSCodeOut).Trim
                 Dim LCode As String = Project.GetPickList(cboLCodeOut).Trim
+                ' The pick lists' "<Null>" is an empty code, stored as a null and matched with IS NULL.
+                If CCode.ToUpper = "<NULL>" Then CCode = ""
+                If QCode.ToUpper = "<NULL>" Then QCode = ""
+                If SCode.ToUpper = "<NULL>" Then SCode = ""
+                If LCode.ToUpper = "<NULL>" Then LCode = ""
 
                 'Make sure a valid CCode is selected...
                 If CCode.StartsWith("(Create") Then
@@ -590,7 +595,7 @@ ORDER BY
                 Using Browser As clsWRDBTable = Await clsWRDBTable.CreateAsync(Project, DestTable, Cnx.Token)
 
                     'Check to see if any records with the same codes are present and whether or not the user wants to delete them...
-                    Dim NumRecs As Integer = Await Browser.GetCountAsync(String.Format("CCode='{0}'", CCode.Replace("'", "''")), Cnx.Token)
+                    Dim NumRecs As Integer = Await Browser.GetCountAsync("CCode" & IIf(CCode = "", " IS NULL", String.Format("='{0}'", CCode.Replace("'", "''"))), Cnx.Token)
                     If NumRecs > 0 Then
 
                         Select Case MessageBox.Show(String.Format("Before computing all values, do you want to delete all {0:N0} existing records in this Working table that have the specified CCode ({1}), QCode ({2}), SCode ({3}), and LCode ({4})?", NumRecs, CCode, QCode, SCode, LCode), "Aggregate Data", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)

@@ -35,6 +35,8 @@ Partial Public Class frmCalcNew
                     Exit Sub
                 End If
 
+                ' "<Null>" is stored as a null (clsWRDBTable's inserts), so it is matched with IS NULL.
+                Dim CCodeWhere As String = If(strCCodeOut.ToUpper = "<NULL>", " IS NULL", $"='{strCCodeOut.Replace("'", "''")}'")
                 Prog.Report(New clsProgress("Retrieving existing data", True))
 
                 Dim FilterRecs As List(Of clsDataRecord) = Nothing
@@ -66,13 +68,13 @@ Partial Public Class frmCalcNew
                     Prog.Report(Nothing)
                     ' The count is taken before any deletion so the journal can record how many
                     ' records were replaced.
-                    nExistingRecords = Await DestTable.GetCountAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode='{strCCodeOut.Replace("'", "''")}'", CancelEx.Token)
+                    nExistingRecords = Await DestTable.GetCountAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode{CCodeWhere}", CancelEx.Token)
                     Dim bDelete As Boolean = False
                     ' Batch mode deletes without asking and leaves bDelete False, so no delete
                     ' journal entry is written.
                     If BatchMode Then
                         Prog.Report(New clsProgress("Deleting records"))
-                        Await DestTable.DeleteRecordsAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode='{strCCodeOut.Replace("'", "''")}'", CancelEx.Token)
+                        Await DestTable.DeleteRecordsAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode{CCodeWhere}", CancelEx.Token)
                     ElseIf nExistingRecords > 0 Then
                         ' Cancel stops before anything is calculated; the append choice falls
                         ' through and keeps the existing records.
@@ -80,7 +82,7 @@ Partial Public Class frmCalcNew
                             Case frmSelectOption.enumResult.Cancel : Exit Sub
                             Case frmSelectOption.enumResult.Button1
                                 Prog.Report(New clsProgress("Deleting records"))
-                                Await DestTable.DeleteRecordsAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode='{strCCodeOut.Replace("'", "''")}'", CancelEx.Token)
+                                Await DestTable.DeleteRecordsAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode{CCodeWhere}", CancelEx.Token)
                                 bDelete = True
                         End Select
                     End If

@@ -271,7 +271,7 @@ Partial Public Class frmCalcTSI
 
                     ' Single quotes are doubled so that a code containing a quote stays inside the
                     ' SQL string literal.
-                    records = Await table.GetCountAsync($"PCode='{TSIpcode.Replace("'", "''")}' AND CCode='{TSIccode.Replace("'", "''")}'", Cts.Token())
+                    records = Await table.GetCountAsync($"PCode='{TSIpcode.Replace("'", "''")}' AND CCode{If(TSIccode.ToUpper = "<NULL>", " IS NULL", $"='{TSIccode.Replace("'", "''")}'")}", Cts.Token())
 
                     Cts.Token.ThrowIfCancellationRequested()
 
@@ -282,7 +282,7 @@ Partial Public Class frmCalcTSI
                         Select Case MessageBox.Show($"Before computing all values, do you want to delete all {records:N0} existing records in this Working table that have the specified PCode ({TSIpcode.Trim}) and CCode ({TSIccode.Trim})?", "Calculate Trophic State Index",
                                 MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                             Case DialogResult.Yes
-                                Await table.DeleteRecordsAsync($"PCode='{TSIpcode.Replace("'", "''")}' AND CCode='{TSIccode.Replace("'", "''")}'", Cts.Token())
+                                Await table.DeleteRecordsAsync($"PCode='{TSIpcode.Replace("'", "''")}' AND CCode{If(TSIccode.ToUpper = "<NULL>", " IS NULL", $"='{TSIccode.Replace("'", "''")}'")}", Cts.Token())
                             Case DialogResult.Cancel
                                 GoTo ErrorExit
                             Case DialogResult.No

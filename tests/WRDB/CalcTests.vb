@@ -250,18 +250,23 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
-    ''' <summary>Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of and can be clicked again; with # * 1.8 + 32, temperatures of 20 and 25 °C become 68 and 77 °F.</summary>
+    ''' <summary>
+    ''' Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of and can be clicked again;
+    ''' with # * 1.8 + 32 and the CCode "&lt;Null&gt;", temperatures of 20 and 25 °C become 68 and 77 °F, replacing the
+    ''' earlier record of that PCode with a null CCode.
+    ''' </summary>
     <Fact>
-    Public Sub NewData_FromTheCalcMenu_AfterTheNoEquationWarning_AppendsTheEquationOfEachValue()
+    Public Sub NewData_FromTheCalcMenu_AfterTheNoEquationWarning_ReplacesTheNullCCodeRecordsWithTheEquationOfEachValue()
         MainWindow.Run("CalcNew", Async Function(f As frmMain)
-                                      Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "TEMP", 20), ("ST1", "2020-05-02 08:00", "TEMP", 25))
+                                      Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "TEMP", 20), ("ST1", "2020-05-02 08:00", "TEMP", 25), ("ST1", "2020-05-03 08:00", "Q7", 1))
                                       MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                      MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())   ' DELETE and REPLACE
                                       MainWindow.Answer(Of frmCalcNew)(Async Sub(d)
                                                                            Await MainWindow.Until(Function() d.Enabled AndAlso d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
                                                                            d.cboCalcType.SelectedIndex = 0
                                                                            Pick(d.cboPCodeIn, "TEMP")
                                                                            Pick(d.cboPCodeOut, "Q7")
-                                                                           Pick(d.cboCCodeOut, "CALC")
+                                                                           Pick(d.cboCCodeOut, "<Null>")
                                                                            Pick(d.cboTableName, "(Current Table)")
                                                                            d.txtEquation.Text = ""
                                                                            d.btnCalc.PerformClick()
@@ -272,7 +277,7 @@ Public Class CalcTests
                                                                        End Sub)
                                       MainWindow.Click(f.mnuCalcNew)
                                       Await MainWindow.Until(Function() Results("PCode='Q7'").Count = 2 AndAlso MainWindow.OpenForm(Of frmCalcNew)() Is Nothing)
-                                      Assert.Equal({(#2020-05-01 08:00#, 68.0), (#2020-05-02 08:00#, 77.0)}, Results("PCode='Q7'").ToArray)
+                                      Assert.Equal({(#2020-05-01 08:00#, 68.0), (#2020-05-02 08:00#, 77.0)}, Results("PCode='Q7' AND CCode IS NULL").ToArray)
                                   End Function)
     End Sub
 

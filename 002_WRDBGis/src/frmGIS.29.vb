@@ -163,6 +163,7 @@ Partial Public Class frmGIS
             If Mode = enumMode.Animate AndAlso .dsData IsNot Nothing Then
                 .MinDate = .dsData.MinDate
                 .MaxDate = .dsData.MaxDate
+                trkAnim.Maximum = .dsData.Dates.Count - 1
                 ' The colour range is the variable's range in the file (-1 marks a station without values).
                 If cboVariable.Text <> "None" AndAlso .StationList IsNot Nothing Then
                     Dim PCode = cboVariable.Text.SplitString(DashSeparator, False, True)(0)

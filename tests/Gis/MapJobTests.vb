@@ -122,7 +122,8 @@ Public Class MapJobTests
 
     ''' <summary>
     ''' File > Display Tools > Animate Data Files with the squares and a data file of three days (Data > Open, linked by the
-    ''' squares' IDs): the variable picked colours each square by its first day's value, on a legend that spans the file's values.
+    ''' squares' IDs): the variable picked colours each square by its first day's value, on a legend that spans the file's values;
+    ''' File > Save Movie then saves a frame a day.
     ''' </summary>
     <Fact>
     Public Sub AnimateDataFile_ColoursThePolygonsByTheFilesValues()
@@ -151,6 +152,11 @@ Public Class MapJobTests
                                          Dim Classes = lyr.CategoryOfFeatures.Select(Function(c) c?.LegendText).ToList
                                          Assert.Equal(3, Classes.Distinct.Count)
                                          Assert.DoesNotContain("Out of range", Classes)
+                                         ' File > Save Movie: a frame a date
+                                         MainWindow.AnswerFile(Path.Combine(Dir, "do.avi"))
+                                         MainWindow.Click(gis.mnuFileMovie)
+                                         Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
+                                         Assert.StartsWith("3 frames saved", gis.StatusText.Text)
                                          Await CloseMap(gis)
                                      End Function, 120)
     End Sub

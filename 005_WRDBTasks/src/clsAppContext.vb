@@ -129,7 +129,14 @@ Friend Class clsAppContext
         Dim ProjectList As String = GetKey(enumTaskKey.ProjectList, "")
         If ProjectList = "NONE" Then Return True
         Dim Projects As List(Of String) = IIf(ProjectList = "", clsConnections.GetProjectList.Keys.ToList, ProjectList.Split("~"c).ToList)
-        Dim OverrideFolders() As String = GetKey(enumTaskKey.OverrideList, "").Split("~"c)
+        Dim OverrideFolders As List(Of String) = GetKey(enumTaskKey.OverrideList, "").Replace("<NULL>", "").Split("~"c).ToList
+        ' The form saves both lists with ToCSV, which writes an empty entry as <NULL>: drop empty names with their folders
+        For i As Integer = Projects.Count - 1 To 0 Step -1
+            If Projects(i) = "<NULL>" Then
+                Projects.RemoveAt(i)
+                If i < OverrideFolders.Count Then OverrideFolders.RemoveAt(i)
+            End If
+        Next
         Dim Folder As String = GetKey(enumTaskKey.Folder, Path.Combine(ApplicationSettings.WorkspacePath, "Archives"))
         Dim MaxArchives As Integer = CInt(Val(GetKey(enumTaskKey.MaxArchives, "0")))
 
@@ -140,7 +147,7 @@ Friend Class clsAppContext
                 Dim Name As String = Projects(i)
                 Try
                     prog.Report(New clsProgress($"Archiving project {Name} ({i + 1} of {Projects.Count})", i, Projects.Count, True))
-                    Dim Dest As String = If(i < OverrideFolders.Length AndAlso OverrideFolders(i) <> "", OverrideFolders(i), Folder)
+                    Dim Dest As String = If(i < OverrideFolders.Count AndAlso OverrideFolders(i) <> "", OverrideFolders(i), Folder)
                     CreateDirectoryIfNotExists(Dest)
                     Dim ZipFile As String = Path.Combine(Dest, $"{Name} Backup-{Now:yyyyMMdd HHmm}.zip")
                     Dim Prj As New clsProject(Name)

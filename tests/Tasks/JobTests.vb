@@ -95,6 +95,30 @@ Namespace Tasks
         End Sub
 
         <Fact>
+        Public Sub ScheduledArchive_ProjectCheckedInTheFormGoesToTheChosenFolder()
+            Using ws As New TasksWorkspace
+                Dim ArchiveFolder As String = Path.Combine(ws.Folder, "Chosen")
+                RunOnUiThread(Async Function()
+                                  AppContext = New clsAppContext
+                                  Try
+                                      Using frm As New frmArchiveScheduled
+                                          frm.Show()
+                                          frm.lstProjects.SetItemChecked(frm.lstProjects.Items.IndexOf(TasksWorkspace.ProjectName), True)
+                                          frm.txtFolder.Text = ArchiveFolder
+                                          frm.btnOK.PerformClick()
+                                      End Using
+                                      Assert.True(Await AppContext.RunBackup(True, prog, progDetail))
+                                  Finally
+                                      AppContext.mnuExit.PerformClick()
+                                  End Try
+                              End Function)
+
+                Assert.Single(Directory.GetFiles(ArchiveFolder, $"{TasksWorkspace.ProjectName} Backup-*.zip"))
+                Assert.DoesNotContain("<NULL>", File.ReadAllText(LogFile))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub AquariusImport_ParsesTheServerRepliesIntoRecords()
             Using ws As New TasksWorkspace, srv As New AquariusStandIn
                 srv.Parameters.Add("Stage", ("Stage", "ft"))

@@ -466,14 +466,14 @@ Partial Public Class frmDownload
 
                             Case ".txt"
 
-                                System.IO.File.Copy(CType(spwrData.BaseStream, FileStream).Name, filePath, True)
+                                System.IO.File.Copy(System.IO.Path.Combine(_TempPath, "Data.txt"), filePath, True)
                                 ' Replace swaps every ".txt" in the path, so "C:\out\Run.txt"
                                 ' becomes "C:\out\Run-Stations.txt". Only the main data file gets
                                 ' the chosen name unchanged.
-                                System.IO.File.Copy(CType(spwrStations.BaseStream, FileStream).Name, filePath.Replace(".txt", "-Stations.txt"), True)
-                                System.IO.File.Copy(CType(spwrPCodes.BaseStream, FileStream).Name, filePath.Replace(".txt", "-Parameters.txt"), True)
-                                System.IO.File.Copy(CType(spwrAgencies.BaseStream, FileStream).Name, filePath.Replace(".txt", "-Agencies.txt"), True)
-                                System.IO.File.Copy(CType(spwrValidation.BaseStream, FileStream).Name, filePath.Replace(".txt", "-Validate.txt"), True)
+                                System.IO.File.Copy(System.IO.Path.Combine(_TempPath, "Stations.txt"), filePath.Replace(".txt", "-Stations.txt"), True)
+                                System.IO.File.Copy(System.IO.Path.Combine(_TempPath, "PCodes.txt"), filePath.Replace(".txt", "-Parameters.txt"), True)
+                                System.IO.File.Copy(System.IO.Path.Combine(_TempPath, "Agencies.txt"), filePath.Replace(".txt", "-Agencies.txt"), True)
+                                System.IO.File.Copy(System.IO.Path.Combine(_TempPath, "Validation.txt"), filePath.Replace(".txt", "-Validate.txt"), True)
 
                             Case ".xlsx"
 
@@ -487,23 +487,23 @@ Partial Public Class frmDownload
                                 Excel.AddSheet("Data")
                                 ' Each sheet is filled by pasting tab-delimited text through the
                                 ' clipboard, which replaces whatever the user had copied.
-                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(CType(spwrData.BaseStream, FileStream).Name))
+                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(System.IO.Path.Combine(_TempPath, "Data.txt")))
                                 Excel.PasteToSheet(True)
 
                                 Excel.AddSheet("Stations")
-                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(CType(spwrStations.BaseStream, FileStream).Name))
+                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(System.IO.Path.Combine(_TempPath, "Stations.txt")))
                                 Excel.PasteToSheet(True)
 
                                 Excel.AddSheet("Parameters")
-                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(CType(spwrPCodes.BaseStream, FileStream).Name))
+                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(System.IO.Path.Combine(_TempPath, "PCodes.txt")))
                                 Excel.PasteToSheet(True)
 
                                 Excel.AddSheet("Agencies")
-                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(CType(spwrAgencies.BaseStream, FileStream).Name))
+                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(System.IO.Path.Combine(_TempPath, "Agencies.txt")))
                                 Excel.PasteToSheet(True)
 
                                 Excel.AddSheet("Validate")
-                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(CType(spwrValidation.BaseStream, FileStream).Name))
+                                My.Computer.Clipboard.SetText(System.IO.File.ReadAllText(System.IO.Path.Combine(_TempPath, "Validation.txt")))
                                 Excel.PasteToSheet(True)
 
                                 Excel.DeleteSheet(0)

@@ -279,6 +279,7 @@ Public Class clsNwisQw
                                             ' A result with no value is still kept when it has a
                                             ' qualifier, for example a "<" not-detected result.
                                             If Result <> "" Or ResultDetectionConditionText <> "" Then
+                                                If Not dictParameters.ContainsKey(strParam2) Then dictParameters.Add(strParam2, New clsParameter("", strParam2, strParam2, CharacteristicName.Trim, MeasureUnitCode.Trim, 0, StartDate, EndDate, "", "", "", ""))
                                                 lstData.Add(New WRDB.Data.clsDataRecord(strStation, ActivityStartDate, strParam2, Result, Nothing, ResultDetectionConditionText, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
                                                 DataCount += 1
                                             End If

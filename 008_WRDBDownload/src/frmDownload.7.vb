@@ -44,6 +44,9 @@ Partial Public Class frmDownload
             lstDataSource.Items.AddRange({"USGS NWIS Daily Values", "USGS NWIS Instantaneous Values", "Water Quality Portal (WQP)", "EPA ECHO (Discharge Monitoring Reports)",
                                           "EPA ICIS-NPDES", "EPA PCS (legacy)", "NOAA NCDC Climate Data", "CUAHSI HIS", "WRDB Project", "EPA STORET", "USGS NWIS Water Quality (legacy)"})
 
+            dtStart.CustomFormat = MyDateFormat
+            dtEnd.CustomFormat = MyDateFormat
+
             lstWRDBProjects.Items.Clear()
             For Each ProjectName As String In clsConnections.GetProjectList.Keys
                 lstWRDBProjects.Items.Add(ProjectName)

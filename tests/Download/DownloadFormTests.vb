@@ -69,6 +69,69 @@ Public Class DownloadFormTests
         map.GetType.GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(map, {New MouseEventArgs(Button, 1, p.X, p.Y, 0)})
     End Sub
 
+    ''' <summary>
+    ''' Opens the download window (for Project; Nothing: on its own, as WRDBDownload.exe opens it) on a new UI thread and
+    ''' runs body with it shown. Every modal dialog is handed to Answer (Cancel when it gives Nothing); the titles are given back.
+    ''' </summary>
+    Private Shared Function WithWindow(Project As WRDB.Data.clsProject, TempPath As String, body As Action(Of frmDownload), Optional Answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim Dialogs As New List(Of String)
+        RunSta(Sub()
+                   Using frm As New frmDownload(Project, TempPath)
+                       SynchronizationContext.SetSynchronizationContext(New UIThreadContext)
+                       frm.Show()
+                       Dim tmr As New Windows.Forms.Timer With {.Interval = 200}
+                       Dim Seen As New HashSet(Of Form)
+                       AddHandler tmr.Tick, Sub()
+                                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                                    If f Is frm OrElse Not f.Modal OrElse Not Seen.Add(f) Then Continue For
+                                                    Dialogs.Add(f.Text & String.Join(" ", f.Controls.Find("txtErrorMsg", True).Select(Function(c) ": " & c.Text)))
+                                                    If Answer Is Nothing Then f.DialogResult = DialogResult.Cancel Else Answer(f)
+                                                Next
+                                            End Sub
+                       tmr.Start()
+                       body(frm)
+                       tmr.Stop()
+                   End Using
+               End Sub)
+        Return Dialogs
+    End Function
+
+    ''' <summary>
+    ''' As a user does in the download window: picks Source and the year 2020, drags an area around Atlanta on the map,
+    ''' checks Network where the source lists networks, waits for the Stations stations and Parameters parameters (all
+    ''' checked), presses Download and waits until the window has cleared its lists (the download has ended).
+    ''' </summary>
+    Private Shared Sub PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer)
+        frm.lstDataSource.SelectedIndex = Source
+        frm.dtStart.Value = #1/1/2020#
+        frm.dtEnd.Value = #12/31/2020#
+        WaitUntil(Function() Ctl(Of Label)(frm, "lblDataSource").Text = clsWebProvider.GetWebProvider(Source).Description, "data source")
+
+        Dim map = Ctl(Of GMap.NET.WindowsForms.GMapControl)(frm, "Map")
+        map.Zoom = 9
+        map.Position = New PointLatLng(33.75, -84.4)
+        Ctl(Of Button)(frm, "btnSetAOI").PerformClick()
+        Mouse(map, "OnMouseDown", map.FromLatLngToLocal(New PointLatLng(33.9, -84.6)))
+        Mouse(map, "OnMouseMove", map.FromLatLngToLocal(New PointLatLng(33.6, -84.2)))
+        Mouse(map, "OnMouseUp", map.FromLatLngToLocal(New PointLatLng(33.6, -84.2)))
+
+        If Network IsNot Nothing Then
+            Dim lvNetworks = Ctl(Of ListView)(frm, "lvNetworks")
+            WaitUntil(Function() lvNetworks.Visible AndAlso lvNetworks.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = Network), "networks")
+            lvNetworks.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Network).Checked = True
+        End If
+        WaitUntil(Function() frm.lvStations.Items.Count = Stations, "stations")
+        Assert.Equal(Stations, map.Overlays(1).Markers.Count)
+
+        Dim tabs = Ctl(Of TabControl)(frm, "tabSelect")
+        tabs.SelectedTab = Ctl(Of TabPage)(frm, "TabPageParameters")
+        WaitUntil(Function() frm.lvParameters.Items.Count = Parameters AndAlso frm.lvParameters.Visible, "parameters")
+        Dim btnOK = Ctl(Of Button)(frm, "btnOK")
+        WaitUntil(Function() btnOK.Enabled, "Download enabled")
+        btnOK.PerformClick()
+        WaitUntil(Function() frm.lvStations.Items.Count = 0, "download")
+    End Sub
+
     ' Waits for WRDB.Data's GetControlValue to stop adding a blank item to an empty ListBox (it reads a "_Items" list
     ' SetControlValue never writes for one): the blank project is then selected and opening it throws.
     <Fact>
@@ -77,52 +140,14 @@ Public Class DownloadFormTests
         ' An empty workspace: no WRDB projects to list (and open) on the WRDB tab.
         Directory.CreateDirectory(Path.Combine(TempPath, "Workspace"))
         WRDB.Data.ApplicationSettings.SetTempWorkspacePath(Path.Combine(TempPath, "Workspace"))
-        Dim Dialogs As New List(Of String), DialogTexts As New List(Of String)
         Try
-            RunSta(Sub()
-                       Using frm As New frmDownload(Nothing, TempPath)
-                           SynchronizationContext.SetSynchronizationContext(New UIThreadContext)
-                           frm.Show()
-                           ' Any dialog (the stand-alone Save As) is answered Cancel; its title is noted.
-                           Dim tmr As New Windows.Forms.Timer With {.Interval = 200}
-                           AddHandler tmr.Tick, Sub()
-                                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                                        If f IsNot frm AndAlso f.Modal Then Dialogs.Add(f.Text) : DialogTexts.Add(String.Join(" ", f.Controls.Find("txtErrorMsg", True).Select(Function(c) c.Text))) : f.DialogResult = DialogResult.Cancel
-                                                    Next
-                                                End Sub
-                           tmr.Start()
-                           Assert.Equal(11, frm.lstDataSource.Items.Count)
-                           frm.lstDataSource.SelectedIndex = clsWebProvider.enumProviderType.WQP
-                           frm.dtStart.Value = #1/1/2020#
-                           frm.dtEnd.Value = #12/31/2020#
-                           WaitUntil(Function() Ctl(Of Label)(frm, "lblDataSource").Text.StartsWith("The Water Quality Portal"), "data source", DialogTexts, Function() Ctl(Of Label)(frm, "lblDataSource").Text & "|" & frm.lstDataSource.SelectedIndex)
-
-                           Dim map = Ctl(Of GMap.NET.WindowsForms.GMapControl)(frm, "Map")
-                           map.Zoom = 9
-                           map.Position = New PointLatLng(33.75, -84.4)
-                           Ctl(Of Button)(frm, "btnSetAOI").PerformClick()
-                           Mouse(map, "OnMouseDown", map.FromLatLngToLocal(New PointLatLng(33.9, -84.6)))
-                           Mouse(map, "OnMouseMove", map.FromLatLngToLocal(New PointLatLng(33.6, -84.2)))
-                           Mouse(map, "OnMouseUp", map.FromLatLngToLocal(New PointLatLng(33.6, -84.2)))
-
-                           Dim lvNetworks = Ctl(Of ListView)(frm, "lvNetworks")
-                           WaitUntil(Function() lvNetworks.Items.Count = 2 AndAlso lvNetworks.Visible, "networks")
-                           lvNetworks.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "STORET").Checked = True
-                           WaitUntil(Function() frm.lvStations.Items.Count = 2, "stations")
-                           Assert.Equal(2, map.Overlays(1).Markers.Count)
-
-                           Dim tabs = Ctl(Of TabControl)(frm, "tabSelect")
-                           tabs.SelectedTab = Ctl(Of TabPage)(frm, "TabPageParameters")
-                           WaitUntil(Function() frm.lvParameters.Items.Count = 3 AndAlso frm.lvParameters.Visible, "parameters")
-                           Dim btnOK = Ctl(Of Button)(frm, "btnOK")
-                           WaitUntil(Function() btnOK.Enabled, "Download enabled")
-                           btnOK.PerformClick()
-                           WaitUntil(Function() frm.lvStations.Items.Count = 0 AndAlso Dialogs.Count > 0, "download")
-                           tmr.Stop()
-                           Assert.Equal(2, frm.StationCount)
-                           Assert.Equal(4, frm.DataCount)
-                       End Using
-                   End Sub)
+            ' The stand-alone Save As is answered Cancel.
+            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm)
+                                                            Assert.Equal(11, frm.lstDataSource.Items.Count)
+                                                            PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3)
+                                                            Assert.Equal(2, frm.StationCount)
+                                                            Assert.Equal(4, frm.DataCount)
+                                                        End Sub)
 
             Assert.Equal({"Save Downloaded Data"}, Dialogs.ToArray)
             Dim Data = File.ReadAllLines(Path.Combine(TempPath, "Data.txt"))
@@ -138,6 +163,87 @@ Public Class DownloadFormTests
         Finally
             WRDB.Data.ApplicationSettings.SetTempWorkspacePath(Nothing)
             Directory.Delete(TempPath, True)
+        End Try
+    End Sub
+
+    ''' <summary>On its own the window saves the result as the text file the user names (and the support tables beside it), then opens it.</summary>
+    <Fact>
+    Public Sub DownloadWindow_OnItsOwn_SavesTheResultAsTheTextFileNamed()
+        Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
+        Dim Saved = Path.Combine(TempPath, "out", "Result.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(Saved))
+        MainWindow.DesktopOpener()
+        Try
+            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3),
+                                     Sub(f) If f.Text = "Save Downloaded Data" Then MainWindow.FillFileDialog(f, Saved) Else f.DialogResult = DialogResult.Cancel)
+
+            Assert.Equal({"Save Downloaded Data"}, Dialogs.ToArray)
+            Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "Data.txt")), File.ReadAllLines(Saved))
+            Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "PCodes.txt")), File.ReadAllLines(Path.Combine(TempPath, "out", "Result-Parameters.txt")))
+            Assert.Equal({Saved}, MainWindow.Opened())
+        Finally
+            Directory.Delete(TempPath, True)
+        End Try
+    End Sub
+
+    ''' <summary>NWIS Water Quality (legacy) lists characteristic types; its records carry "Name;Fraction;Unit" codes, which go to the PCodes file.</summary>
+    <Fact>
+    Public Sub DownloadWindow_NwisWaterQuality_WritesTheCharacteristicsAsPCodes()
+        Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
+        Try
+            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisQW, Nothing, 3, 3))
+
+            Assert.Equal({"Save Downloaded Data"}, Dialogs.ToArray)
+            Assert.Contains("USGS-02336000" & vbTab & "2020-04-01" & vbTab & "TEMPERATURE, WATER;;DEG C" & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "16.5", File.ReadAllLines(Path.Combine(TempPath, "Data.txt")))
+            Assert.Contains("TEMPERATURE, WATER;;DEG C" & vbTab & "Temperature, water" & vbTab & "deg C" & vbTab & vbTab & vbTab, File.ReadAllLines(Path.Combine(TempPath, "PCodes.txt")))
+        Finally
+            Directory.Delete(TempPath, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DownloadWindow_ShowsTheStartAndEndDatesInTheProgramsDateFormat()
+        WithWindow(Nothing, Path.GetTempPath, Sub(frm)
+                                                  frm.dtStart.Value = #3/4/2020#
+                                                  Assert.Equal(#3/4/2020#.ToString(WRDB.Data.MyDateFormat), frm.dtStart.Text)
+                                                  Assert.Equal(frm.dtEnd.Value.ToString(WRDB.Data.MyDateFormat), frm.dtEnd.Text)
+                                              End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Import > Download in the main window: the mapping dialog's Parameters tab (Select None and All, a PCode map loaded,
+    ''' a multiplier edited) decides the PCodes and values that reach the table.
+    ''' </summary>
+    <Fact>
+    Public Sub DownloadIntoAProject_ParametersMappedInTheMappingDialogAreImported()
+        Dim MapFile = Path.Combine(Path.GetTempPath, $"PCodeMap{Guid.NewGuid:N}.txt")
+        File.WriteAllLines(MapFile, {"Temperature, water; deg C" & vbTab & "TEMP" & vbTab & "1", "Dissolved oxygen (DO); Dissolved; mg/l" & vbTab & "DO" & vbTab & "1"})
+        Try
+            MainWindow.Run("Download", Async Function(f As frmMain)
+                                           Dim p = Await ExportTests.OpenData1(f)
+                                           p.DB.ExecuteNonQuery("DELETE FROM Data1")
+                                           MainWindow.Answer(Of frmDownload)(Sub(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3))
+                                           MainWindow.Answer(Of frmMapping)(Sub(m)
+                                                                                Dim g = Ctl(Of DataGridView)(m, "dgParameters")
+                                                                                WaitUntil(Function() g.RowCount = 4, "parameter rows")
+                                                                                Ctl(Of TabControl)(m, "TabControl1").SelectedTab = Ctl(Of TabPage)(m, "TabPage2")
+                                                                                Ctl(Of Button)(m, "btnSelectNonePCode").PerformClick()
+                                                                                Ctl(Of Button)(m, "btnSelectAllPCode").PerformClick()
+                                                                                MainWindow.AnswerFile(MapFile)
+                                                                                Ctl(Of Button)(m, "btnLoadPCode").PerformClick()
+                                                                                g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Parameter Code").Value).StartsWith("Dissolved")).Cells("Multiplier")
+                                                                                g.BeginEdit(True)
+                                                                                g.EditingControl.Text = "2"
+                                                                                g.EndEdit()
+                                                                                Ctl(Of Button)(m, "OK_Button").PerformClick()
+                                                                            End Sub)
+                                           MainWindow.AnswerMessage(DialogResult.OK)      ' import the download
+                                           MainWindow.Click(f.mnuImportDown)
+                                           Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") > 0)
+                                           Assert.Equal({"DO 15.8", "TEMP 14.2"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 WHERE PCode IN ('DO', 'TEMP') ORDER BY PCode").Select(Function(r) $"{r(0)} {CDbl(r(1))}").ToArray)
+                                       End Function)
+        Finally
+            File.Delete(MapFile)
         End Try
     End Sub
 

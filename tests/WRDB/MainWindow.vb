@@ -152,7 +152,7 @@ Public NotInheritable Class MainWindow
         Return If(IO.File.Exists(OpenedLog), IO.File.ReadAllLines(OpenedLog), {})
     End Function
 
-    Private Shared Sub DesktopOpener()
+    Friend Shared Sub DesktopOpener()
         IO.File.Delete(OpenedLog)
         Dim Folder As String = IO.Path.ChangeExtension(OpenedLog, Nothing)
         If IO.Directory.Exists(Folder) Then Return
@@ -189,22 +189,24 @@ Public NotInheritable Class MainWindow
     ''' <summary>The next file dialog (Open or Save) is answered with FileName (and the file type FilterIndex, 1-based) and OK.</summary>
     Public Shared Sub AnswerFile(FileName As String, Optional FilterIndex As Integer = 0)
         SyncLock Answers
-            Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm",
-                         Async Sub(f)
-                             ' as the user types the name and clicks Open/Save, once the folder is listed (Mono's lister
-                             ' thread fails when the dialog closes under it)
-                             Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
-                             Dim NonPublic = BindingFlags.Instance Or BindingFlags.NonPublic
-                             Dim vfs = GetType(Control).Assembly.GetType("System.Windows.Forms.MWFFileView").GetField("vfs", NonPublic).GetValue(GetType(FileDialog).GetField("mwfFileView", NonPublic).GetValue(dlg))
-                             Dim Lister = vfs.GetType.GetField("worker", NonPublic)
-                             Dim Listed = Function() Until(Function() Lister.GetValue(vfs) IsNot Nothing AndAlso Not CType(Lister.GetValue(vfs), Thread).IsAlive)
-                             Await Listed()
-                             If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
-                             Await Listed()      ' the folder is listed again for the file type
-                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
-                             GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
-                         End Sub))
+            Answers.Add((Function(f) f.GetType.FullName = "System.Windows.Forms.CommonDialog+DialogForm", Sub(f) FillFileDialog(f, FileName, FilterIndex)))
         End SyncLock
+    End Sub
+
+    ''' <summary>Answers f, the form of a shown file dialog (Open or Save), with FileName (and the file type FilterIndex, 1-based) and OK.</summary>
+    Public Shared Async Sub FillFileDialog(f As Form, FileName As String, Optional FilterIndex As Integer = 0)
+        ' as the user types the name and clicks Open/Save, once the folder is listed (Mono's lister
+        ' thread fails when the dialog closes under it)
+        Dim dlg = DirectCast(f.GetType.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), FileDialog)
+        Dim NonPublic = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim vfs = GetType(Control).Assembly.GetType("System.Windows.Forms.MWFFileView").GetField("vfs", NonPublic).GetValue(GetType(FileDialog).GetField("mwfFileView", NonPublic).GetValue(dlg))
+        Dim Lister = vfs.GetType.GetField("worker", NonPublic)
+        Dim Listed = Function() Until(Function() Lister.GetValue(vfs) IsNot Nothing AndAlso Not CType(Lister.GetValue(vfs), Thread).IsAlive)
+        Await Listed()
+        If FilterIndex > 0 Then DirectCast(GetType(FileDialog).GetField("fileTypeComboBox", NonPublic).GetValue(dlg), ComboBox).SelectedIndex = FilterIndex - 1
+        Await Listed()      ' the folder is listed again for the file type
+        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = FileName
+        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
     End Sub
 
     ''' <summary>The next folder dialog (FolderBrowserDialog) is answered with Folder and OK.</summary>

@@ -92,7 +92,7 @@ Public MustInherit Class clsData
 
     ''' <summary>
     ''' Returns the reader for the file, initialized: .txt/.csv/other text (clsDataText), .bmd, .bmd2, .dss, .sdb/.sqlite/.db3 (SQLite),
-    ''' .dat (YSI), .xml (results or station export), .out (EFDC), .air (LSPC).
+    ''' .dat (YSI), .xml (results or station export), .out (EFDC), .air (LSPC), .xlsx (Excel).
     ''' </summary>
     Public Shared Function Instantiate(FileName As String) As clsData
 
@@ -105,6 +105,7 @@ Public MustInherit Class clsData
             Case ".DAT" : ds = New clsDataYSI
             Case ".OUT" : ds = New clsDataEFDC
             Case ".AIR" : ds = New clsDataLspcAir
+            Case ".XLSX" : ds = New clsDataExcel
             Case ".XML"
                 If IO.File.ReadAllText(FileName).Contains("<Activity") Then ds = New clsDataStoretXML Else ds = New clsDataStoretStaXML
             Case Else : ds = New clsDataText

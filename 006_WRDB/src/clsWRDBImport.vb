@@ -262,7 +262,7 @@ Public Class clsWRDBImport
         If ImportFilename = "" AndAlso Not FileAsked Then
             FileAsked = True
             Using dlg As New OpenFileDialog With {.Title = "Select File(s) to Import", .Multiselect = True, .CheckFileExists = True,
-                                                  .Filter = "Text Files (*.txt;*.csv;*.tab;*.prn)|*.txt;*.csv;*.tab;*.prn|All Files (*.*)|*.*"}
+                                                  .Filter = "Text Files (*.txt;*.csv;*.tab;*.prn)|*.txt;*.csv;*.tab;*.prn|Excel Workbooks (*.xlsx)|*.xlsx|All Files (*.*)|*.*"}
                 If dlg.ShowDialog() <> DialogResult.OK Then Return False
                 ImportFilename = String.Join(";", dlg.FileNames)
             End Using
@@ -285,6 +285,8 @@ Public Class clsWRDBImport
                                End If
                                Dim Tabular As Boolean = DataFormat = enumFormat.Database
                                DirectCast(ds, clsDataText).Initialize(FileName, Delimiters, UseHeadings AndAlso Tabular, Tabular)
+                           ElseIf TypeOf ds Is clsDataExcel AndAlso ExcelSheet <> "" Then
+                               ds.ActiveTable = ExcelSheet
                            End If
                            _WRDBDataSource = New clsImportDataSource(ds)
                        End Sub, ct)

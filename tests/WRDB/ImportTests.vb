@@ -84,6 +84,43 @@ Public Class ImportTests
         End Try
     End Sub
 
+    ''' <summary>Import Data File with an Excel workbook (picked as one in the file dialog): its sheet imports as its tab-text twin does.</summary>
+    <Fact>
+    Public Sub ImportFile_AnExcelWorkbook_ImportsItsSheetAsItsTextTwinDoes()
+        Dim xlsx As String = TempFile(".xlsx")
+        Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
+            Dim ws = pkg.Workbook.Worksheets.Add("Results")
+            ws.Cells("A1").LoadFromArrays({New Object() {"Station_ID", "Date_Time", "PCode", "Result"},
+                                           New Object() {"ST1", #2020-05-01 08:00#, "DO", 7.5}, New Object() {"ST1", #2020-05-02 09:30#, "TEMP", 21.25}})
+            ws.Cells("B2:B3").Style.Numberformat.Format = "yyyy-mm-dd hh:mm"
+            pkg.Save()
+        End Using
+        Dim Mapping As String() = Nothing
+        Try
+            MainWindow.Run("ImportXlsx", Async Function(f As frmMain)
+                                             Dim p = Await OpenData1(f)
+                                             p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST1', 'Station 1')")
+                                             p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, Anal_Name) VALUES ('DO', 'Dissolved oxygen')")
+                                             p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, Anal_Name) VALUES ('TEMP', 'Temperature')")
+                                             MainWindow.AnswerFile(xlsx, 2)
+                                             MainWindow.Answer(Of frmPreviewData)(Async Sub(d)
+                                                                                      Await MainWindow.Until(Function() d.dgvHeader.Rows.Count > 0)
+                                                                                      Mapping = d.dgvHeader.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+                                                                                      d.btnContinue.PerformClick()
+                                                                                  End Sub)
+                                             MainWindow.Click(f.mnuImportFile)
+                                             Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 2)
+                                             Dim recs = p.DB.GetRecordList("SELECT Station_ID, PCode, Result, Date_Time FROM Data1 ORDER BY PCode")
+                                             Assert.Equal({"ST1", "DO"}, {CStr(recs(0)(0)), CStr(recs(0)(1))})
+                                             Assert.Equal(21.25, CDbl(recs(1)(2)), 4)
+                                             Assert.Equal(New Date(2020, 5, 2, 9, 30, 0), CDate(recs(1)(3)))
+                                         End Function)
+            Assert.Equal({"STATION_ID", "DATE_TIME", "PCODE", "RESULT"}, Mapping.Select(Function(m) m.ToUpper))
+        Finally
+            File.Delete(xlsx)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SupportImport_FromProjectManagement_AddsTheFilesStations()
         Dim txt As String = TempFile(".txt")

@@ -111,10 +111,10 @@ Public Class frmImportLSPC
         ElseIf e.ColumnIndex = 3 Then
             Dim cell As DataGridViewCell = dg.Item(e.ColumnIndex, e.RowIndex)
             If Not IsDBNull(cell.Value) Then
-                cell.Value = cell.Value.ToUpper()
-                ' Stations are cut to 25 characters and parameters to 10. Both assignments give
-                ' the same result when repeated, so re-entering this handler changes nothing.
-                cell.Value = Strings.Left(cell.Value, IIf(sender Is dgStations, 25, 10))
+                ' Stations are cut to 25 characters and parameters to 10. The value is assigned only
+                ' when it changes, since each assignment raises this handler again.
+                Dim s As String = Strings.Left(cell.Value.ToUpper(), IIf(sender Is dgStations, 25, 10))
+                If s <> cell.Value Then cell.Value = s
             End If
             cell = Nothing
         End If

@@ -338,11 +338,8 @@ Public Class frmMacro
                     Dim item = FindItems(ts.Items, cntlValue)                   ' Use the control name to find the item; this accommodates differences between tool-bar and menu names
                     If item.Length > 0 AndAlso TypeOf item(0) Is ToolStripItem Then
                         CType(item(0), ToolStripItem).PerformClick()
+                        ' The UI thread runs first, so that the form the click opens plays its own lines.
                         Application.DoEvents()
-                        ' After a toolbar or menu click, the UI thread runs first. The
-                        ' end-of-macro test is then repeated against whatever line is selected by
-                        ' that time.
-                        pauseRequested = (lstMacro.SelectedIndex = lstMacro.Items.Count - 1) ' Pause if this was the last macro item; this involes a yeild to the UI thread to allow the form to open and the the focus to lstMacro to be restored
                     End If
                 End If
             Loop Until pauseRequested OrElse Not lstMacro.Text.StartsWith(frm.Name & ":")

@@ -4,9 +4,9 @@ Imports Xunit
 ' Macros, user messages, the Window menu, toolbar and status bar, and the Help menu of the main window (wrdb-jobs.md A.3, 109-131).
 Public Class MacroUserTests
 
-    ''' <summary>Macros › Record: a command and its dialog are recorded, saved as a .macro file, and played again from the Macros menu, then deleted (jobs 109, 110).</summary>
+    ''' <summary>Macros › Record: a command and its dialog, then a toolbar command, are recorded, saved as a .macro file, and played again (every step) from the Macros menu, then deleted (jobs 109, 110).</summary>
     <Fact>
-    Public Sub Macro_RecordedOpenTable_IsSavedAndPlayedFromTheMacrosMenu()
+    Public Sub Macro_RecordedOpenTableThenSelectAll_IsSavedAndPlayedFromTheMacrosMenu()
         MainWindow.Run("Macro", Async Function(f As frmMain)
                                     BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
                                     MainWindow.Click(f.mnuMacroRecord)
@@ -16,7 +16,12 @@ Public Class MacroUserTests
                                     MainWindow.Answer(Of frmOpen)(Sub(d) d.btnOK.PerformClick())
                                     MainWindow.Click(f.mnuFileOpenWorking)
                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
-                                    Assert.Equal({"frmMain::mnuMain==mnuFileOpenWorking", "frmOpen::btnOK==Click"}, m.lstMacro.Items.Cast(Of String))
+                                    MainWindow.AnswerMessage(DialogResult.OK)
+                                    f.Width = 1200      ' the toolbar's All shows on the bar (not in its overflow)
+                                    Await MainWindow.Until(Function() Not f.tbSelectAll.IsOnOverflow, 10)
+                                    MainWindow.Click(f.tbSelectAll)
+                                    Await MainWindow.Until(Function() Selected() IsNot Nothing)
+                                    Assert.Equal({"frmMain::mnuMain==mnuFileOpenWorking", "frmOpen::btnOK==Click", "frmMain::tbMain==tbSelectAll"}, m.lstMacro.Items.Cast(Of String))
                                     Dim MacroFile = IO.Path.Combine(WRDBPath(), "Open W1.macro")
                                     MainWindow.AnswerFile(MacroFile)
                                     m.btnSave.PerformClick()
@@ -24,12 +29,13 @@ Public Class MacroUserTests
                                     m.btnClose.PerformClick()
                                     MainWindow.Click(f.mnuWindowCloseAll)
                                     Assert.Null(MainWindow.OpenForm(Of frmBrowser)())
+                                    MainWindow.AnswerMessage(DialogResult.OK)
                                     f.mnuMacro.ShowDropDown()
                                     Dim item = f.mnuMacro.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Open W1")
                                     f.mnuMacro.HideDropDown()
                                     MainWindow.Click(item)
-                                    Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)
-                                    Assert.Equal("W1", MainWindow.OpenForm(Of frmBrowser)().TableName)
+                                    Await MainWindow.Until(Function() Selected() IsNot Nothing, 20)
+                                    Assert.Contains(Application.OpenForms.OfType(Of frmBrowser), Function(b) b.TableName = "W1")
                                     ' Macros › Delete
                                     MainWindow.Answer(Of WRDB.Controls.frmSelect)(Sub(d)
                                                                                       d.lstItems.SelectedItem = "Open W1"
@@ -39,6 +45,10 @@ Public Class MacroUserTests
                                     Await MainWindow.Until(Function() Not IO.File.Exists(MacroFile))
                                 End Function)
     End Sub
+
+    Private Shared Function Selected() As frmBrowser
+        Return Application.OpenForms.OfType(Of frmBrowser).FirstOrDefault(Function(b) b.TableType = clsProject.enumTableTypes.Selected)
+    End Function
 
     ''' <summary>
     ''' File › User Management: the shared project set, a message sent to oneself and checked, the users' status report, a role

@@ -169,6 +169,9 @@ Public NotInheritable Class MainWindow
     ''' <summary>Clicks a menu or toolbar item as the mouse does: its Click, then its strip's ItemClicked and its owner's DropDownItemClicked.</summary>
     Public Shared Sub Click(item As ToolStripItem)
         Assert.True(item.Enabled, $"{item.Name} is disabled")
+        ' (Mono raises a toolbar's ItemClicked only from the mouse, before the click; a drop-down's comes with the click)
+        Dim Strip = item.GetCurrentParent
+        If Strip IsNot Nothing AndAlso Not TypeOf Strip Is ToolStripDropDown Then GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Strip, {New ToolStripItemClickedEventArgs(item)})
         GetType(ToolStripItem).GetMethod("HandleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(item, {1, EventArgs.Empty})
     End Sub
 

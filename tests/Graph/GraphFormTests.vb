@@ -42,6 +42,7 @@ Public Class GraphFormTests
                                  f.Show(GraphForm)
                                  Application.DoEvents()
                                  Assert.True(f.Visible, f.GetType.Name)
+                                 Assert.True(FormsOpenTests.KeysShown(f) = "", f.GetType.Name & FormsOpenTests.KeysShown(f))
                                  f.Close()
                              Next
                              For Each f As Form In {ft, cal}

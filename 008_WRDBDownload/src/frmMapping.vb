@@ -52,9 +52,9 @@ Public Class frmMapping
                 ' for parameters.
                 Dim IDLength As Integer = IIf(_Project.SchemaVersion >= 2, IIf(dg Is dgStations, 60, 25), IIf(dg Is dgParameters, 25, 10))
 
-                ' The "Convert To" column is the pick list. Loaded IDs are added to its items so the
+                ' Column 4 is the "Convert To" pick list. Loaded IDs are added to its items so the
                 ' combo will show them.
-                Dim combo As DataGridViewComboBoxColumn = CType(dg.Columns.Item("Convert To"), DataGridViewComboBoxColumn)
+                Dim combo As DataGridViewComboBoxColumn = CType(dg.Columns.Item(4), DataGridViewComboBoxColumn)
                 Dim lstPickList As New List(Of String)
                 For Each item As String In combo.Items
                     lstPickList.Add(item)
@@ -162,7 +162,7 @@ Public Class frmMapping
             Dim dt As DataTable = dg.DataSource
             Dim IDLength As Integer = IIf(_Project.SchemaVersion >= 2, IIf(dg Is dgStations, 60, 25), IIf(dg Is dgParameters, 25, 10))
 
-            Dim combo As DataGridViewComboBoxColumn = CType(dg.Columns.Item("Convert To"), DataGridViewComboBoxColumn)
+            Dim combo As DataGridViewComboBoxColumn = CType(dg.Columns.Item(4), DataGridViewComboBoxColumn)
             Dim lstPickList As New List(Of String)
             For Each item As String In combo.Items
                 lstPickList.Add(item)
@@ -222,7 +222,7 @@ Public Class frmMapping
             Dim dgStaMap As DataGridView = sender
             With dgStaMap
                 Dim IDLength As Integer = IIf(_Project.SchemaVersion >= 2, IIf(dgStaMap Is dgStations, 60, 25), IIf(dgStaMap Is dgParameters, 25, 10))
-                Dim combo As DataGridViewComboBoxColumn = CType(.Columns.Item("Convert To"), DataGridViewComboBoxColumn)
+                Dim combo As DataGridViewComboBoxColumn = CType(.Columns.Item(4), DataGridViewComboBoxColumn)
 
                 If e.ColumnIndex = 0 Then
                     UpdateLabels(sender)
@@ -393,7 +393,7 @@ Public Class frmMapping
             Dim hits As Integer = 0
             ' The count is taken from grid cells, so it reflects committed check box values.
             For i As Integer = 0 To .RowCount - 1
-                If CBool(.Item("Import", i).Value) Then hits += 1
+                If CBool(.Item(0, i).Value) Then hits += 1
             Next
             If dg Is dgStations Then
                 lblNumStations.Text = "Stations Selected: " & hits
@@ -452,6 +452,8 @@ Public Class frmMapping
                 End With
 
                 With dg
+                    ' (Mono binds a grid again, with new columns, when its handle is made: the hidden tab's grid gets it first)
+                    Dim GridHandle As IntPtr = .Handle
                     .DataSource = dt
                     .AllowUserToAddRows = False
                     .AllowUserToDeleteRows = False

@@ -212,12 +212,13 @@ Public Class DownloadFormTests
 
     ''' <summary>
     ''' Import > Download in the main window: the mapping dialog's Parameters tab (Select None and All, a PCode map loaded,
-    ''' a multiplier edited) decides the PCodes and values that reach the table.
+    ''' Import unticked, a Convert To picked, a multiplier edited) decides the PCodes and values that reach the table.
     ''' </summary>
     <Fact>
     Public Sub DownloadIntoAProject_ParametersMappedInTheMappingDialogAreImported()
         Dim MapFile = Path.Combine(Path.GetTempPath, $"PCodeMap{Guid.NewGuid:N}.txt")
-        File.WriteAllLines(MapFile, {"Temperature, water; deg C" & vbTab & "TEMP" & vbTab & "1", "Dissolved oxygen (DO); Dissolved; mg/l" & vbTab & "DO" & vbTab & "1"})
+        File.WriteAllLines(MapFile, {"Temperature, water; deg C" & vbTab & "TEMP" & vbTab & "1"})
+        Dim Selected As String = Nothing
         Try
             MainWindow.Run("Download", Async Function(f As frmMain)
                                            Dim p = Await ExportTests.OpenData1(f)
@@ -231,7 +232,20 @@ Public Class DownloadFormTests
                                                                                 Ctl(Of Button)(m, "btnSelectAllPCode").PerformClick()
                                                                                 MainWindow.AnswerFile(MapFile)
                                                                                 Ctl(Of Button)(m, "btnLoadPCode").PerformClick()
-                                                                                g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Parameter Code").Value).StartsWith("Dissolved")).Cells("Multiplier")
+                                                                                ' Import unticked (clicked) for both phosphorus rows, DO picked from the Convert To combo
+                                                                                For Each r In g.Rows.Cast(Of DataGridViewRow).Where(Function(x) CStr(x.Cells("Parameter Code").Value).StartsWith("Phosphorus"))
+                                                                                    Dim Box = g.GetCellDisplayRectangle(r.Cells("Import").ColumnIndex, r.Index, False)
+                                                                                    Mouse(g, "OnMouseDown", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
+                                                                                    Mouse(g, "OnMouseUp", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
+                                                                                    Mouse(g, "OnMouseClick", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
+                                                                                Next
+                                                                                Dim DoRow = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Parameter Code").Value).StartsWith("Dissolved"))
+                                                                                g.CurrentCell = DoRow.Cells("Convert To")
+                                                                                g.BeginEdit(True)
+                                                                                Dim cbo = CType(g.EditingControl, ComboBox)
+                                                                                cbo.SelectedItem = cbo.Items.Cast(Of String).First(Function(i) i.StartsWith("DO"))
+                                                                                g.CurrentCell = DoRow.Cells("Multiplier")
+                                                                                Selected = Ctl(Of Label)(m, "lblNumPCodes").Text
                                                                                 g.BeginEdit(True)
                                                                                 g.EditingControl.Text = "2"
                                                                                 g.EndEdit()
@@ -240,6 +254,7 @@ Public Class DownloadFormTests
                                            MainWindow.AnswerMessage(DialogResult.OK)      ' import the download
                                            MainWindow.Click(f.mnuImportDown)
                                            Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") > 0)
+                                           Assert.Equal("Parameters Selected: 2", Selected)
                                            Assert.Equal({"DO 15.8", "TEMP 14.2"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 WHERE PCode IN ('DO', 'TEMP') ORDER BY PCode").Select(Function(r) $"{r(0)} {CDbl(r(1))}").ToArray)
                                        End Function)
         Finally

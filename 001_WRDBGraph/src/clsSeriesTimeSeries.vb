@@ -212,7 +212,7 @@ Friend Class clsSeriesTimeSeries
           zcurve.Clear()
           Dim dtData As DataTable
 
-          Dim fMin, fMax, fMean As Single
+          Dim fMin, fMax, fMean As Single, fCount As Integer
           fMin = Single.MaxValue : fMax = Single.MinValue : fMean = 0
           Dim sd As New SortedDictionary(Of Date, List(Of Double))
           Dim key As Date
@@ -295,6 +295,7 @@ Friend Class clsSeriesTimeSeries
                 CheckMissing(ZedCurve, key)
                 zcurve.AddPoint(key.ToOADate, sngValue)
                 fMean += sngValue
+                fCount += 1
                 fMin = Math.Min(fMin, sngValue)
                 fMax = Math.Max(fMax, sngValue)
               Next
@@ -359,6 +360,7 @@ Friend Class clsSeriesTimeSeries
               zcurve.AddPoint(key.ToOADate, avg)
             End If
             fMean += avg
+            fCount += 1
             fMin = Math.Min(fMin, avg)
             fMax = Math.Max(fMax, avg)
 
@@ -374,7 +376,7 @@ Friend Class clsSeriesTimeSeries
           ' Math.Max(..., 1) avoids division by zero. The exceedance percentage is taken over all
           ' raw rows, not aggregated keys.
           StatsText = String.Format("Station: {0}\nPCode: {1}\nCount: {2}\nNon-Calc: {3}\nNon-Det: {4}\nExceed: {5} ({11:N1}%)\nMin Date: {6}\nMax Date: {7}\nMin Value: {8:N3}\nMax Value: {9:N3}\nMean Value: {10:N3}",
-                                    _StationID, _PCode, sd.Count, Table.NumNonCalc, Table.NumNonDetect, Table.NumExceed, dt.ToString(MyDateTimeFormat), dt1.ToString(MyDateTimeFormat), fMin, fMax, fMean / Math.Max(sd.Count, 1), Table.NumExceed * 100 / Math.Max(dtData.Rows.Count, 1))
+                                    _StationID, _PCode, fCount, Table.NumNonCalc, Table.NumNonDetect, Table.NumExceed, dt.ToString(MyDateTimeFormat), dt1.ToString(MyDateTimeFormat), fMin, fMax, fMean / Math.Max(fCount, 1), Table.NumExceed * 100 / Math.Max(dtData.Rows.Count, 1))
         End If
 #End Region
       End If

@@ -122,7 +122,7 @@ Public Class frmStats
 					sLbl = S.Table.Calibration.Name
 				End If
 				Dim nNode As TreeNode = .Nodes.Add(sLbl)
-				For Each s1 As String In S.StatsText.SplitString(vbCrLf)
+				For Each s1 As String In S.StatsText.SplitString("\n")
 					nNode.Nodes.Add(s1)
 
 					'Break out the pieces to do the math at the end

@@ -175,6 +175,23 @@ Public Class GraphJobTests
     End Sub
 
     <Fact>
+    Public Sub SummaryStatistics_ListEachLineOfASeries_CountingEveryValueAtOneTime()
+        RunWithProject(Async Function(Project)
+                   Dim g As New clsGraph
+                   Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
+                   ' DO at three depths at ST3, all at one time: 8, 7 and 6.
+                   Assert.True(Await g.AddSeries("ST3", "DOZ", True, True, ""))
+                   ' View > Summary Statistics, as its menu item raises it.
+                   GetType(frmGraph).GetMethod("mnuView_DropDownItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                       Invoke(GraphForm, {GraphForm.mnuView, New ToolStripItemClickedEventArgs(GraphForm.mnuViewStats)})
+                   Dim lines = StatsForm.tvStats.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray
+                   Assert.Equal("Station: ST3", lines(0))
+                   Assert.Contains("Count: 3", lines)
+                   Assert.Contains($"Mean Value: {7:N3}", lines)
+               End Function)
+    End Sub
+
+    <Fact>
     Public Sub OtherGraphTypes_OfAProjectTable_PlotTheirPositions()
         RunWithProject(Async Function(Project)
                    Dim g As New clsGraph

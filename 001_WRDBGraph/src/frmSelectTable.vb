@@ -27,6 +27,7 @@ Public Class frmSelectTable
         Controls.Add(lstTables)
         Controls.Add(cboProject)
         Controls.Add(pnl)
+        Name = "frmSelectTable"
         Text = "Select Table or File"
         ClientSize = New Size(420, 360)
         AcceptButton = btnOK

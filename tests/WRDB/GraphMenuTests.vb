@@ -110,6 +110,36 @@ Public Class GraphMenuTests
                                      End Function)
     End Sub
 
+    ''' <summary>Manage Series > Open... opens a second table of the project (as the calibration form needs) from the table picker.</summary>
+    <Fact>
+    Public Sub ManageSeries_Open_AddsASecondTableFromThePicker()
+        MainWindow.Run("GraphOpen", Async Function(f As frmMain)
+                                        Dim p As clsProject = modWRDB.Project
+                                        Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                        Dim tbl As New clsWRDBTable(p, "Data1")
+                                        Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/2/2020#, "DO", 8.5F)))
+                                        tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+                                        tbl.Close()
+                                        MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                        Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
+                                        Assert.True(Await f.SelectAll(True))
+                                        MainWindow.AnswerMessage(DialogResult.OK)
+                                        MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                        MainWindow.Click(f.mnuGraphTime)
+                                        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing)
+                                        Dim fs As frmSeries = MainWindow.OpenForm(Of frmSeries)()
+                                        Await MainWindow.Until(Function() fs.lstFiles.Items.Count = 1)
+                                        MainWindow.Answer(Of frmSelectTable)(Sub(d)
+                                                                                 d.lstTables.SelectedItem = "Data1"
+                                                                                 d.btnOK.PerformClick()
+                                                                             End Sub)
+                                        fs.btnFileOpen.PerformClick()
+                                        Assert.Equal(2, fs.lstFiles.Items.Count)
+                                        fs.Close()
+                                        MainWindow.OpenForm(Of frmGraph)().Close()
+                                    End Function)
+    End Sub
+
     ''' <summary>Graphs > Empty Graph and File > Display Tools > Open Empty Graph each open a graph window with no series.</summary>
     <Fact>
     Public Sub EmptyGraph_FromEachOfItsMenuItems_OpensAGraphWindow()

@@ -519,7 +519,7 @@ Partial Public Class frmGraph
                         Frame += 1
                         WriteProgress($"Saving movie frame {Frame}...", True)
                         ' The window repaints and takes a click on Cancel between frames.
-                        Await Task.Yield()
+                        Await Task.Delay(1)
                         If trkAnim.Value >= trkAnim.Maximum OrElse cts.Token.IsCancellationRequested Then Exit Do
                         trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
                     Loop

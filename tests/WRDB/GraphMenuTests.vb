@@ -110,6 +110,42 @@ Public Class GraphMenuTests
                                      End Function)
     End Sub
 
+    ''' <summary>The graph window's File > Save Movie stops when the user clicks Cancel in its status bar.</summary>
+    <Fact>
+    Public Sub SaveMovie_TakesTheStatusBarsCancel()
+        Dim Movie As String = IO.Path.Combine(IO.Path.GetTempPath, $"wrdbmovie_{Guid.NewGuid:N}.avi")
+        MainWindow.Run("GraphMovie", Async Function(f As frmMain)
+                                         Dim p As clsProject = modWRDB.Project
+                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                         Dim tbl As New clsWRDBTable(p, "Data1")
+                                         For i As Integer = 0 To 9
+                                             Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i / 4)))
+                                             Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", #1/1/2020 10:00#.AddDays(i), "TEMP", 20 + i)))
+                                         Next
+                                         tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+                                         tbl.Close()
+                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                         Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
+                                         Assert.True(Await f.SelectAll(True))
+                                         MainWindow.AnswerMessage(DialogResult.OK)
+                                         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                         Dim g As frmGraph = Await AddFirstSeries(f.mnuGraphTime)
+                                         ' The user clicks Cancel as soon as the status bar shows it.
+                                         Dim User As New Windows.Forms.Timer With {.Interval = 20}
+                                         AddHandler User.Tick, Sub()
+                                                                   If Not g.StatusCancel.Visible Then Return
+                                                                   User.Stop()
+                                                                   g.StatusCancel.PerformClick()
+                                                               End Sub
+                                         User.Start()
+                                         MainWindow.AnswerFile(Movie)
+                                         MainWindow.Click(g.mnuFileMovie)
+                                         Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("successfully cancelled")), 30)
+                                         User.Dispose()
+                                         g.Close()
+                                     End Function)
+    End Sub
+
     ''' <summary>Manage Series > Open... opens a second table of the project (as the calibration form needs) from the table picker.</summary>
     <Fact>
     Public Sub ManageSeries_Open_AddsASecondTableFromThePicker()

@@ -219,6 +219,8 @@ Partial Public Class frmSeries
 
         'Turn off the series list for refresh
         tblSeries.Visible = False
+        ' (and kept from editing, so selecting the new row starts no edit of a rebuilt cell; see AddSeriesToGrid)
+        dgSeries.ReadOnly = True
         lblRefreshing.Visible = True
 
         'Add the new series to the graph
@@ -278,6 +280,7 @@ Partial Public Class frmSeries
 
         'Turn list screen back on
         tblSeries.Visible = True
+        dgSeries.ReadOnly = False
         lblRefreshing.Visible = False
 
         'Refresh series grid

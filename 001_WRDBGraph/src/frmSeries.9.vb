@@ -172,6 +172,10 @@ Partial Public Class frmSeries
     ''' <summary>Adds a grid row showing the series' data selection and format (row i is series i).</summary>
     Private Sub AddSeriesToGrid(ser As clsSeries)
         IsFillingGrid = True
+        ' No cell is edited while the row is filled: under Mono a combo cell being edited is left
+        ' without its editor once SetCellFormatList rebuilds its row, and the grid then fails.
+        Dim WasReadOnly As Boolean = dgSeries.ReadOnly
+        dgSeries.ReadOnly = True
         Try
             Dim row As Integer = dgSeries.Rows.Add()
             With ser
@@ -210,6 +214,7 @@ Partial Public Class frmSeries
                 dgSeries(enumCol.Label, row).Value = .Label
             End With
         Finally
+            dgSeries.ReadOnly = WasReadOnly
             IsFillingGrid = False
         End Try
         EnableSeriesButtons()

@@ -176,6 +176,51 @@ Public Class GraphMenuTests
                                     End Function)
     End Sub
 
+    ''' <summary>
+    ''' Graphs > Scatter Plot: the station's DO added to the left axis is listed in Manage Series with that station and PCode
+    ''' on both axes, and Manage Series opens again on it.
+    ''' </summary>
+    <Fact>
+    Public Sub ScatterPlot_NewSeries_IsListedWithItsStationAndPCodeOnBothAxes()
+        MainWindow.Run("GraphScatter", Async Function(f As frmMain)
+                                           Dim p As clsProject = modWRDB.Project
+                                           Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+                                           Dim tbl As New clsWRDBTable(p, "Data1")
+                                           For i As Integer = 0 To 3
+                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i, _DepthM:=0)))
+                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 7.0F - i, _DepthM:=1)))
+                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "TEMP", 10 + i)))
+                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", #1/1/2020 10:00#.AddDays(i), "TEMP", 20 + i)))
+                                           Next
+                                           tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+                                           tbl.Close()
+                                           MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                           Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
+                                           Assert.True(Await f.SelectAll(True))
+                                           MainWindow.AnswerMessage(DialogResult.OK)
+                                           MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                           MainWindow.Click(f.mnuGraphScatter)
+                                           Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing)
+                                           Dim fs As frmSeries = MainWindow.OpenForm(Of frmSeries)()
+                                           Await MainWindow.Until(Function() fs.lstStations.Items.Count = 2 AndAlso fs.lstPCodes.Items.Contains("DO"))
+                                           fs.lstStations.SelectedIndex = 0
+                                           fs.lstPCodes.SelectedItem = "DO"
+                                           fs.btnAddLeft.PerformClick()
+                                           Await MainWindow.Until(Function() Not fs.lblRefreshing.Visible, 20)
+                                           Dim Cells = Function() String.Join(" ", Enumerable.Range(0, 4).Select(Function(c) fs.dgSeries(c, 0).Value))
+                                           Assert.Equal("ST1 DO ST1 DO", Cells())
+                                           fs.Close()
+                                           ' Manage... opens it again on the series.
+                                           Dim g As frmGraph = MainWindow.OpenForm(Of frmGraph)()
+                                           g.btnManage.PerformClick()
+                                           Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSeries)() IsNot Nothing AndAlso MainWindow.OpenForm(Of frmSeries)().dgSeries.RowCount = 1, 20)
+                                           fs = MainWindow.OpenForm(Of frmSeries)()
+                                           Assert.Equal("ST1 DO ST1 DO", Cells())
+                                           fs.Close()
+                                           g.Close()
+                                       End Function)
+    End Sub
+
     ''' <summary>Graphs > Empty Graph and File > Display Tools > Open Empty Graph each open a graph window with no series.</summary>
     <Fact>
     Public Sub EmptyGraph_FromEachOfItsMenuItems_OpensAGraphWindow()

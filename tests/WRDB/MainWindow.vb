@@ -123,7 +123,7 @@ Public NotInheritable Class MainWindow
         SyncLock Answers
             Answers.Clear()
         End SyncLock
-        If Not Ended Then Throw New TimeoutException($"The main window was still open after {Seconds} s; open forms: {String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name))}; messages: {String.Join(" | ", Messages)}")
+        If Not Ended Then Throw New TimeoutException($"The main window was still open after {Seconds} s; open forms: {String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & "[" & String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Where(Function(fi) GetType(Exception).IsAssignableFrom(fi.FieldType)).Select(Function(fi) fi.GetValue(f)?.ToString)) & "]"))}; messages: {String.Join(" | ", Messages)}")
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
         Dim Errors = Messages.Where(Function(m) m.StartsWith("frmError:")).ToList
         Assert.True(Errors.Count = 0, String.Join(" | ", Errors))

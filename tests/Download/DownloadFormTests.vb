@@ -162,7 +162,7 @@ Public Class DownloadFormTests
             Assert.Equal("Field_Name" & vbTab & "Valid_Value", File.ReadAllLines(Path.Combine(TempPath, "Validation.txt"))(0))
         Finally
             WRDB.Data.ApplicationSettings.SetTempWorkspacePath(Nothing)
-            Directory.Delete(TempPath, True)
+            If Directory.Exists(TempPath) Then Directory.Delete(TempPath, True)
         End Try
     End Sub
 
@@ -182,7 +182,7 @@ Public Class DownloadFormTests
             Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "PCodes.txt")), File.ReadAllLines(Path.Combine(TempPath, "out", "Result-Parameters.txt")))
             Assert.Equal({Saved}, MainWindow.Opened())
         Finally
-            Directory.Delete(TempPath, True)
+            If Directory.Exists(TempPath) Then Directory.Delete(TempPath, True)
         End Try
     End Sub
 
@@ -197,7 +197,7 @@ Public Class DownloadFormTests
             Assert.Contains("USGS-02336000" & vbTab & "2020-04-01" & vbTab & "TEMPERATURE, WATER;;DEG C" & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "16.5", File.ReadAllLines(Path.Combine(TempPath, "Data.txt")))
             Assert.Contains("TEMPERATURE, WATER;;DEG C" & vbTab & "Temperature, water" & vbTab & "deg C" & vbTab & vbTab & vbTab, File.ReadAllLines(Path.Combine(TempPath, "PCodes.txt")))
         Finally
-            Directory.Delete(TempPath, True)
+            If Directory.Exists(TempPath) Then Directory.Delete(TempPath, True)
         End Try
     End Sub
 

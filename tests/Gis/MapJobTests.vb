@@ -177,8 +177,9 @@ Public Class MapJobTests
                                        Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
                                        Await CloseMap(gis)
                                    End Function, 120)
+        ' the last frame (a frame is a copy of the screen, and the file dialog may still be closing over the first)
         Dim Frame = Path.Combine(Dir, "frame.png")
-        Process.Start(New ProcessStartInfo("ffmpeg", $"-v error -i ""{Movie}"" -frames:v 1 ""{Frame}""") With {.UseShellExecute = False}).WaitForExit()
+        Process.Start(New ProcessStartInfo("ffmpeg", $"-v error -i ""{Movie}"" -update 1 ""{Frame}""") With {.UseShellExecute = False}).WaitForExit()
         Using bmp As New Bitmap(Frame)
             Dim Dark = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness < 0.2
             Dim White = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness > 0.95

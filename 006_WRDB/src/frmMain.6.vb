@@ -39,12 +39,7 @@ Partial Public Class frmMain
                             Return "" 'Bug #3663
                         Else
                             ' Store the description typed in the table's Tracking record
-                            Using cn As DbConnection = Project.DB.CreateConnection(), cmd As DbCommand = Project.DB.CreateCommand($"UPDATE {Project.FullTableName(clsProject.enumTableTypes.Tracking)} SET Description=@Desc WHERE Temp_DB_Name=@Name", cn)
-                                cn.Open()
-                                Dim pDesc As DbParameter = cmd.CreateParameter() : pDesc.ParameterName = "@Desc" : pDesc.Value = FormTracking.txtDescription.Text : cmd.Parameters.Add(pDesc)
-                                Dim pName As DbParameter = cmd.CreateParameter() : pName.ParameterName = "@Name" : pName.Value = TempTableName : cmd.Parameters.Add(pName)
-                                cmd.ExecuteNonQuery()
-                            End Using
+                            SetTableDescription(TempTableName, FormTracking.txtDescription.Text)
                             ' Open the new table
                             StatusText.Text = "Opening " & TempTableName & "..."
                             Dim frmBrowser As New frmBrowser(TempTableName, clsProject.enumTableTypes.Working, Project, prog, "")

@@ -303,14 +303,22 @@ Partial Public Class frmMain
                 Dim pName As Common.DbParameter = cmd.CreateParameter() : pName.ParameterName = "@Name" : pName.Value = TableName : cmd.Parameters.Add(pName)
                 Using frm As New frmTracking(frmTracking.enumTrackingMode.Edit, TableName, TestNull(cmd.ExecuteScalar(), ""))
                     If frm.ShowDialogEx(Me) <> DialogResult.OK Then Exit Sub
-                    cmd.CommandText = $"UPDATE {Project.FullTableName(clsProject.enumTableTypes.Tracking)} SET Description=@Desc WHERE Temp_DB_Name=@Name"
-                    Dim pDesc As Common.DbParameter = cmd.CreateParameter() : pDesc.ParameterName = "@Desc" : pDesc.Value = frm.txtDescription.Text : cmd.Parameters.Insert(0, pDesc)
-                    cmd.ExecuteNonQuery()
+                    SetTableDescription(TableName, frm.txtDescription.Text)
                 End Using
             End Using
         Catch ex As Exception
             ErrorMsg("Unable to edit the table information.", ex, Project)
         End Try
+    End Sub
+
+    ''' <summary>Stores Description as the table's description in the Tracking table.</summary>
+    Friend Sub SetTableDescription(TableName As String, Description As String)
+        Using cn As Common.DbConnection = Project.DB.CreateConnection(), cmd As Common.DbCommand = Project.DB.CreateCommand($"UPDATE {Project.FullTableName(clsProject.enumTableTypes.Tracking)} SET Description=@Desc WHERE Temp_DB_Name=@Name", cn)
+            cn.Open()
+            Dim pDesc As Common.DbParameter = cmd.CreateParameter() : pDesc.ParameterName = "@Desc" : pDesc.Value = Description : cmd.Parameters.Add(pDesc)
+            Dim pName As Common.DbParameter = cmd.CreateParameter() : pName.ParameterName = "@Name" : pName.Value = TableName : cmd.Parameters.Add(pName)
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
 #End Region

@@ -164,15 +164,15 @@ Partial Public Class frmGIS
                 .MinDate = .dsData.MinDate
                 .MaxDate = .dsData.MaxDate
                 trkAnim.Maximum = .dsData.Dates.Count - 1
-                ' The colour range is the variable's range in the file (-1 marks a station without values).
+                ' The colour range is the variable's range in the whole file (-1 marks a station without values).
                 If cboVariable.Text <> "None" AndAlso .StationList IsNot Nothing Then
                     Dim PCode = cboVariable.Text.SplitString(DashSeparator, False, True)(0)
-                    Dim Mins = .dsData.GetResults(.StationList, .DataLinkageType, PCode, .MinDate, .MaxDate, clsData.enumAggregateFunction.Min, prog).Values.Where(Function(v) v <> -1)
-                    Dim Maxs = .dsData.GetResults(.StationList, .DataLinkageType, PCode, .MinDate, .MaxDate, clsData.enumAggregateFunction.Max, prog).Values.Where(Function(v) v <> -1)
+                    Dim Mins = .dsData.GetResults(.StationList, .DataLinkageType, PCode, .MinDate, Date.MaxValue, clsData.enumAggregateFunction.Min, prog).Values.Where(Function(v) v <> -1)
+                    Dim Maxs = .dsData.GetResults(.StationList, .DataLinkageType, PCode, .MinDate, Date.MaxValue, clsData.enumAggregateFunction.Max, prog).Values.Where(Function(v) v <> -1)
                     .MinValue = If(Mins.Any, Mins.Min, Double.MaxValue) : .MaxValue = If(Maxs.Any, Maxs.Max, Double.MinValue)
                 End If
                 If .DataShowVectors AndAlso .StationList IsNot Nothing Then
-                    Dim all = .dsData.GetResults(.StationList, .DataXParm, .DataYParm, .MinDate, .MaxDate, clsData.enumAggregateFunction.geoMean)
+                    Dim all = .dsData.GetResults(.StationList, .DataXParm, .DataYParm, .MinDate, Date.MaxValue, clsData.enumAggregateFunction.geoMean)
                     .MaxVector = 0
                     For Each v In all.Values
                         .MaxVector = Math.Max(.MaxVector, Math.Sqrt(v.Item1 ^ 2 + v.Item2 ^ 2))

@@ -400,8 +400,8 @@ Public MustInherit Class clsData
 #Region "Results"
 
     ''' <summary>
-    ''' Aggregates the PCode's values between the dates for each ID asked for (read from the records: a column named after the PCode,
-    ''' or PCode/Result columns); -1 marks IDs with no value.
+    ''' Aggregates the PCode's values from MinDate up to (not including) MaxDate for each ID asked for (read from the records:
+    ''' a column named after the PCode, or PCode/Result columns); -1 marks IDs with no value.
     ''' </summary>
     Public Overridable Function GetResults(StationIDList As List(Of String), LinkageType As enumLinkageType, PCode As String, MinDate As Date, MaxDate As Date,
                                            AggregateFunction As enumAggregateFunction, prog As IProgress(Of clsProgress)) As Dictionary(Of String, Single)
@@ -429,7 +429,7 @@ Public MustInherit Class clsData
 
     End Function
 
-    ''' <summary>Aggregates two PCodes (e.g. the X and Y parts of a vector) between the dates for each station.</summary>
+    ''' <summary>Aggregates two PCodes (e.g. the X and Y parts of a vector) from MinDate up to (not including) MaxDate for each station.</summary>
     Public Overridable Function GetResults(StationIDList As List(Of String), PCodeX As String, PCodeY As String, MinDate As Date, MaxDate As Date,
                                            AggregateFunction As enumAggregateFunction) As Dictionary(Of String, Tuple(Of Single, Single))
 
@@ -447,7 +447,7 @@ Public MustInherit Class clsData
 
     End Function
 
-    ''' <summary>The PCode's numeric values between the dates, by station; Nothing when the file has no such PCode.</summary>
+    ''' <summary>The PCode's numeric values from MinDate up to (not including) MaxDate, by station; Nothing when the file has no such PCode.</summary>
     Private Function ReadValues(PCode As String, MinDate As Date, MaxDate As Date, prog As IProgress(Of clsProgress)) As Dictionary(Of String, List(Of Double))
 
         Dim iSta As Integer = FieldIndex("Station_ID")
@@ -465,7 +465,7 @@ Public MustInherit Class clsData
         Do While Read()
             If iPCode <> -1 AndAlso Not String.Equals(mItems(iPCode), PCode, StringComparison.OrdinalIgnoreCase) Then Continue Do
             Dim dt As Date
-            If iDate <> -1 AndAlso ParseDateTime(mItems(iDate), dt) AndAlso (dt < MinDate OrElse dt > MaxDate) Then Continue Do
+            If iDate <> -1 AndAlso ParseDateTime(mItems(iDate), dt) AndAlso (dt < MinDate OrElse dt >= MaxDate) Then Continue Do
             Dim v As Double
             If iVal >= mItems.Count OrElse Not Double.TryParse(mItems(iVal), v) Then Continue Do
             Dim sta As String = If(iSta = -1, IO.Path.GetFileNameWithoutExtension(mFilename), mItems(iSta))

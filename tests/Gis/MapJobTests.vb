@@ -121,8 +121,31 @@ Public Class MapJobTests
     End Sub
 
     ''' <summary>
-    ''' File > Display Tools > Animate Data Files with the squares and a data file of three days (Data > Open, linked by the
-    ''' squares' IDs): the variable picked colours each square by its first day's value, on a legend that spans the file's values;
+    ''' File > Display Tools > Animate Data Files with the squares and the data file (Data > Open, linked by the squares' IDs),
+    ''' DO picked in the Variable box: the map window once it shows the file's first date.
+    ''' </summary>
+    Private Shared Async Function AnimateDO(f As frmMain, Shp As String, DataFile As String) As Task(Of frmGIS)
+        MainWindow.Click(f.mnuFileGISAnimate)
+        Dim gis = Await MapShown()
+        Assert.True(gis.AddLayer(Shp, , True))
+        MainWindow.AnswerFile(DataFile)
+        MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
+        MainWindow.Click(gis.mnuDataOpen)
+        Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
+        gis.cboVariable.SelectedItem = "DO"
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+        Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso gis.lblAnim.Text.StartsWith("01/01/2020"), 20)
+        Return gis
+    End Function
+
+    ''' <summary>The squares' results on the map (the Result attribute that the frame writes), A to C.</summary>
+    Private Shared Function Results(gis As frmGIS) As Double()
+        Return CType(gis.GetLayer("squares"), FeatureLayer).DataSet.Features.Select(Function(x) CDbl(x.DataRow("Result"))).ToArray
+    End Function
+
+    ''' <summary>
+    ''' File > Display Tools > Animate Data Files with the squares and a data file of three days: the variable picked colours each
+    ''' square by its first day's value (not the mean of that day and the next), on a legend that spans the file's values;
     ''' File > Save Movie then saves a frame a day.
     ''' </summary>
     <Fact>
@@ -134,17 +157,8 @@ Public Class MapJobTests
         File.WriteAllLines(DataFile, {$"Station_ID{vbTab}Date_Time{vbTab}DO"}.Concat(
                            From s In {("A", 7.5), ("B", 5.5), ("C", 3.5)}, d In {0, 1, 2} Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 00:00{vbTab}{s.Item2 + d / 4}"))
         MainWindow.Run("MapAnimate", Async Function(f As frmMain)
-                                         MainWindow.Click(f.mnuFileGISAnimate)
-                                         Dim gis = Await MapShown()
-                                         Assert.True(gis.AddLayer(Shp, , True))
-                                         MainWindow.AnswerFile(DataFile)
-                                         MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
-                                         MainWindow.Click(gis.mnuDataOpen)
-                                         Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
-                                         ' DO picked in the Variable box
-                                         gis.cboVariable.SelectedItem = "DO"
-                                         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
-                                         Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso gis.lblAnim.Text.StartsWith("01/01/2020"), 20)
+                                         Dim gis = Await AnimateDO(f, Shp, DataFile)
+                                         Assert.Equal({7.5, 5.5, 3.5}, Results(gis))
                                          Dim lyr = CType(gis.GetLayer("squares"), MapPolygonLayer)
                                          Dim Legend = lyr.Symbology.GetCategories.Select(Function(c) c.LegendText).ToList
                                          Assert.StartsWith("3.50-", Legend.First)

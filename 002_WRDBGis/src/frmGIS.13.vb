@@ -402,44 +402,10 @@ Partial Public Class frmGIS
 
                     'Set min and max and step size on track bar
                     With AnimationInfo
-                        ' The Case Else branch covers None, Hour and POR, which keep the exact
-                        ' dates from the data.
-                        Select Case Aggregate
-                            Case enumAggregate.Growing, enumAggregate.Annual
-                                ' Annual and growing ranges run from January 1 of the first year
-                                ' to January 1 of the year after the last. Data from June 2015 to
-                                ' September 2018 gives 2015-01-01 to 2019-01-01. The Year case
-                                ' then sets the maximum to 2019-2015-1 = 3, so positions 0 to 3
-                                ' cover four years.
-                                .MinDate = New Date(MinDate.Year, 1, 1)
-                                .MaxDate = New Date(MaxDate.Year + 1, 1, 1)
-                            Case enumAggregate.Day
-                                .MinDate = MinDate.Date : .MaxDate = MaxDate.Date
-                            Case enumAggregate.Month
-                                .MinDate = New Date(MinDate.Year, MinDate.Month, 1)
-                                .MaxDate = New Date(MaxDate.Year, MaxDate.Month, 1)
-                            Case Else
-                                .MinDate = MinDate : .MaxDate = MaxDate
-                        End Select
                         .MinValue = MinValue : .MaxValue = MaxValue
                         .MinNum = MinNum : .MaxNum = MaxNum
-
-                        trkAnim.SmallChange = .TimeStep : trkAnim.LargeChange = .TimeStep
-                        trkAnim.Minimum = 0
-                        Select Case .TimeUnits
-                            Case enumTimeUnits.Minute : trkAnim.Maximum = .MaxDate.Subtract(.MinDate).TotalMinutes
-                            Case enumTimeUnits.Hour : trkAnim.Maximum = .MaxDate.Subtract(.MinDate).TotalHours
-                            Case enumTimeUnits.Day : trkAnim.Maximum = .MaxDate.Subtract(.MinDate).TotalDays
-                            ' Months are approximated as 30-day blocks and rounded to Integer.
-                            ' January 2020 to January 2021 is 366 days, which gives 12.2 and
-                            ' rounds to 12.
-                            Case enumTimeUnits.Month : trkAnim.Maximum = New Date(.MaxDate.Year, .MaxDate.Month, 1).Subtract(New Date(.MinDate.Year, .MinDate.Month, 1)).TotalDays / 30
-                            Case enumTimeUnits.Year : trkAnim.Maximum = .MaxDate.Year - .MinDate.Year - 1
-                            ' No time units means one frame, so the track bar has a single
-                            ' position.
-                            Case enumTimeUnits.None : trkAnim.Maximum = 0
-                        End Select
                     End With
+                    SetTrackbarRange(MinDate, MaxDate)
                     'Update time step boxes on map
                     Me.SetAnimationTimeStep()
             End Select
@@ -455,6 +421,50 @@ Partial Public Class frmGIS
         Return True
 
     End Function
+
+    ''' <summary>
+    ''' Sets the animation's first and last dates for the aggregation, and the trackbar's range and step in the time units
+    ''' that SetAnimationTimeStep reads it by.
+    ''' </summary>
+    Private Sub SetTrackbarRange(MinDate As Date, MaxDate As Date)
+        With AnimationInfo
+            ' The Case Else branch covers None, Hour and POR, which keep the exact
+            ' dates from the data.
+            Select Case Aggregate
+                Case enumAggregate.Growing, enumAggregate.Annual
+                    ' Annual and growing ranges run from January 1 of the first year
+                    ' to January 1 of the year after the last. Data from June 2015 to
+                    ' September 2018 gives 2015-01-01 to 2019-01-01. The Year case
+                    ' then sets the maximum to 2019-2015-1 = 3, so positions 0 to 3
+                    ' cover four years.
+                    .MinDate = New Date(MinDate.Year, 1, 1)
+                    .MaxDate = New Date(MaxDate.Year + 1, 1, 1)
+                Case enumAggregate.Day
+                    .MinDate = MinDate.Date : .MaxDate = MaxDate.Date
+                Case enumAggregate.Month
+                    .MinDate = New Date(MinDate.Year, MinDate.Month, 1)
+                    .MaxDate = New Date(MaxDate.Year, MaxDate.Month, 1)
+                Case Else
+                    .MinDate = MinDate : .MaxDate = MaxDate
+            End Select
+
+            trkAnim.SmallChange = .TimeStep : trkAnim.LargeChange = .TimeStep
+            trkAnim.Minimum = 0
+            Select Case .TimeUnits
+                Case enumTimeUnits.Minute : trkAnim.Maximum = .MaxDate.Subtract(.MinDate).TotalMinutes
+                Case enumTimeUnits.Hour : trkAnim.Maximum = .MaxDate.Subtract(.MinDate).TotalHours
+                Case enumTimeUnits.Day : trkAnim.Maximum = .MaxDate.Subtract(.MinDate).TotalDays
+                ' Months are approximated as 30-day blocks and rounded to Integer.
+                ' January 2020 to January 2021 is 366 days, which gives 12.2 and
+                ' rounds to 12.
+                Case enumTimeUnits.Month : trkAnim.Maximum = New Date(.MaxDate.Year, .MaxDate.Month, 1).Subtract(New Date(.MinDate.Year, .MinDate.Month, 1)).TotalDays / 30
+                Case enumTimeUnits.Year : trkAnim.Maximum = .MaxDate.Year - .MinDate.Year - 1
+                ' No time units means one frame, so the track bar has a single
+                ' position.
+                Case enumTimeUnits.None : trkAnim.Maximum = 0
+            End Select
+        End With
+    End Sub
 
 #End Region
 

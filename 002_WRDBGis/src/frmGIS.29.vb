@@ -163,7 +163,15 @@ Partial Public Class frmGIS
             If Mode = enumMode.Animate AndAlso .dsData IsNot Nothing Then
                 .MinDate = .dsData.MinDate
                 .MaxDate = .dsData.MaxDate
-                trkAnim.Maximum = .dsData.Dates.Count - 1
+                ' Without aggregation the trackbar indexes the file's dates; an aggregation steps it by its own time unit from
+                ' the first date, as in output mode (SetAnimationTimeStep reads it so).
+                If Aggregate = enumAggregate.None Then
+                    trkAnim.Maximum = .dsData.Dates.Count - 1
+                Else
+                    .TimeUnits = {enumTimeUnits.None, enumTimeUnits.None, enumTimeUnits.Hour, enumTimeUnits.Day, enumTimeUnits.Month, enumTimeUnits.Year, enumTimeUnits.Year}(Aggregate)
+                    .TimeStep = 1
+                    SetTrackbarRange(.MinDate, .MaxDate)
+                End If
                 ' The colour range is the variable's range in the whole file (-1 marks a station without values).
                 If cboVariable.Text <> "None" AndAlso .StationList IsNot Nothing Then
                     Dim PCode = cboVariable.Text.SplitString(DashSeparator, False, True)(0)

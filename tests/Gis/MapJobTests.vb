@@ -121,13 +121,15 @@ Public Class MapJobTests
     End Sub
 
     ''' <summary>
-    ''' File > Display Tools > Animate Data Files with the squares and the data file (Data > Open, linked by the squares' IDs),
-    ''' DO picked in the Variable box: the map window once it shows the file's first date.
+    ''' File > Display Tools > Animate Data Files with the squares and a data file of DO records written in Dir (Data > Open,
+    ''' linked by the squares' IDs), DO picked in the Variable box: the map window once it shows the file's first date.
     ''' </summary>
-    Private Shared Async Function AnimateDO(f As frmMain, Shp As String, DataFile As String) As Task(Of frmGIS)
+    Private Shared Async Function AnimateDO(f As frmMain, Dir As String, Records As IEnumerable(Of String)) As Task(Of frmGIS)
+        Dim DataFile = Path.Combine(Dir, "do.txt")
+        File.WriteAllLines(DataFile, {$"Station_ID{vbTab}Date_Time{vbTab}DO"}.Concat(Records))
         MainWindow.Click(f.mnuFileGISAnimate)
         Dim gis = Await MapShown()
-        Assert.True(gis.AddLayer(Shp, , True))
+        Assert.True(gis.AddLayer(MapTests.WriteSquares(Dir), , True))
         MainWindow.AnswerFile(DataFile)
         MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
         MainWindow.Click(gis.mnuDataOpen)
@@ -152,12 +154,9 @@ Public Class MapJobTests
     Public Sub AnimateDataFile_ColoursThePolygonsByTheFilesValues()
         SetGisRepository()
         Dim Dir = MapTests.TempDir()
-        Dim Shp = MapTests.WriteSquares(Dir)
-        Dim DataFile = Path.Combine(Dir, "do.txt")
-        File.WriteAllLines(DataFile, {$"Station_ID{vbTab}Date_Time{vbTab}DO"}.Concat(
-                           From s In {("A", 7.5), ("B", 5.5), ("C", 3.5)}, d In {0, 1, 2} Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 00:00{vbTab}{s.Item2 + d / 4}"))
         MainWindow.Run("MapAnimate", Async Function(f As frmMain)
-                                         Dim gis = Await AnimateDO(f, Shp, DataFile)
+                                         Dim gis = Await AnimateDO(f, Dir, From s In {("A", 7.5), ("B", 5.5), ("C", 3.5)}, d In {0, 1, 2}
+                                                                           Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 00:00{vbTab}{s.Item2 + d / 4}")
                                          Assert.Equal({7.5, 5.5, 3.5}, Results(gis))
                                          Dim lyr = CType(gis.GetLayer("squares"), MapPolygonLayer)
                                          Dim Legend = lyr.Symbology.GetCategories.Select(Function(c) c.LegendText).ToList
@@ -173,6 +172,29 @@ Public Class MapJobTests
                                          Assert.StartsWith("3 frames saved", gis.StatusText.Text)
                                          Await CloseMap(gis)
                                      End Function, 120)
+    End Sub
+
+    ''' <summary>
+    ''' Animate Data Files with a data file sorted by date (three days at 08:00) and Data > Aggregation > Day: the trackbar steps
+    ''' a day a frame, so File > Save Movie ends on the last day, showing that day's values.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimateDataFile_AggregatedByDay_StepsADayAFrame()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        MainWindow.Run("MapAnimateDay", Async Function(f As frmMain)
+                                            Dim gis = Await AnimateDO(f, Dir, From d In {0, 1, 2}, s In {("A", 7.0), ("B", 5.0), ("C", 3.0)}
+                                                                              Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 08:00{vbTab}{s.Item2 + d}")
+                                            MainWindow.Click(gis.mnuAggregateDay)
+                                            Await MainWindow.Until(Function() Not gis.Cancellation.IsTaskRunning AndAlso gis.lblAnim.Text = "01/01/2020 00:00", 20)
+                                            MainWindow.AnswerFile(Path.Combine(Dir, "do.avi"))
+                                            MainWindow.Click(gis.mnuFileMovie)
+                                            Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
+                                            Assert.StartsWith("3 frames saved", gis.StatusText.Text)
+                                            Assert.Equal("01/03/2020 00:00", gis.lblAnim.Text)
+                                            Assert.Equal({9.0, 7.0, 5.0}, Results(gis))
+                                            Await CloseMap(gis)
+                                        End Function, 120)
     End Sub
 
     ''' <summary>The map window's File > Save Movie: each frame is the map as it is shown, from its left edge (square A) to its bottom.</summary>

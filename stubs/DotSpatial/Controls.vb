@@ -1095,7 +1095,10 @@ Namespace DotSpatial.Controls
 
     ' ---------------------------------------------------------------- legend
 
-    ''' <summary>The list of layers (a tree with a check box per layer); picking one makes it the selected layer.</summary>
+    ''' <summary>
+    ''' The list of layers (a tree with a check box per layer), a layer of several categories with each category's text and
+    ''' colour under it; picking a layer makes it the selected layer.
+    ''' </summary>
     Public Class Legend
         Inherits TreeView
 
@@ -1105,6 +1108,8 @@ Namespace DotSpatial.Controls
         Public Sub New()
             CheckBoxes = True
             HideSelection = False
+            ImageList = New ImageList
+            ImageList.Images.Add(New Bitmap(16, 16))    ' (a layer: no colour)
         End Sub
 
         Public Property ControlRectangle As Rectangle
@@ -1162,9 +1167,31 @@ Namespace DotSpatial.Controls
                     AddNodes(n.Nodes, CType(l, IMapGroup).Layers)
                     If l.IsExpanded Then n.Expand()
                 End If
+                Dim fl = TryCast(l, FeatureLayer)
+                If fl IsNot Nothing AndAlso fl.Symbology.NumCategories > 1 Then
+                    For Each c In fl.Symbology.GetCategories.Where(Function(x) x.LegendItemVisible)
+                        Dim key = Swatch(c.GetColor)
+                        n.Nodes.Add(New TreeNode(c.LegendText) With {.Tag = c, .Checked = l.IsVisible, .ImageKey = key, .SelectedImageKey = key})
+                    Next
+                    If l.IsExpanded Then n.Expand()
+                End If
                 If l.IsSelected Then SelectedNode = n
             Next
         End Sub
+
+        ''' <summary>The key of a square of the colour among the legend's images (made once a colour).</summary>
+        Private Function Swatch(c As Color) As String
+            Dim key = c.ToArgb.ToString
+            If Not ImageList.Images.ContainsKey(key) Then
+                Dim bmp As New Bitmap(16, 16)
+                Using g = Graphics.FromImage(bmp), b As New SolidBrush(c)
+                    g.FillRectangle(b, 2, 2, 12, 12)
+                    g.DrawRectangle(Pens.Gray, 2, 2, 12, 12)
+                End Using
+                ImageList.Images.Add(key, bmp)
+            End If
+            Return key
+        End Function
 
         Public Sub ResetScroll()
         End Sub

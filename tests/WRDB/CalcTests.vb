@@ -251,15 +251,16 @@ Public Class CalcTests
     End Sub
 
     ''' <summary>
-    ''' Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of and can be clicked again;
-    ''' with # * 1.8 + 32 and the CCode "&lt;Null&gt;", temperatures of 20 and 25 °C become 68 and 77 °F, replacing the
+    ''' Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of, and Cancel at the
+    ''' replace/append question leaves it, both to be clicked again (the message check back on); with # * 1.8 + 32 and the CCode "&lt;Null&gt;", temperatures of 20 and 25 °C become 68 and 77 °F, replacing the
     ''' earlier record of that PCode with a null CCode.
     ''' </summary>
     <Fact>
-    Public Sub NewData_FromTheCalcMenu_AfterTheNoEquationWarning_ReplacesTheNullCCodeRecordsWithTheEquationOfEachValue()
+    Public Sub NewData_FromTheCalcMenu_AfterTheNoEquationWarningAndCancel_ReplacesTheNullCCodeRecordsWithTheEquationOfEachValue()
         MainWindow.Run("CalcNew", Async Function(f As frmMain)
                                       Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "TEMP", 20), ("ST1", "2020-05-02 08:00", "TEMP", 25), ("ST1", "2020-05-03 08:00", "Q7", 1))
                                       MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                      MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btnCancel", True)(0), Button).PerformClick())
                                       MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())   ' DELETE and REPLACE
                                       MainWindow.Answer(Of frmCalcNew)(Async Sub(d)
                                                                            Await MainWindow.Until(Function() d.Enabled AndAlso d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
@@ -272,6 +273,8 @@ Public Class CalcTests
                                                                            d.btnCalc.PerformClick()
                                                                            Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("You must enter an equation!")) AndAlso d.btnCalc.Enabled)
                                                                            d.txtEquation.Text = "# * 1.8 + 32"
+                                                                           d.btnCalc.PerformClick()
+                                                                           Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso f.MessageTimerEnabled)
                                                                            MainWindow.AnswerMessage(DialogResult.OK)
                                                                            d.btnCalc.PerformClick()
                                                                        End Sub)

@@ -195,9 +195,12 @@ Public Class frmImportLSPC
         dtStart.CustomFormat = modCommon.MyDateFormat
         dtEnd.Format = DateTimePickerFormat.Custom
         dtEnd.CustomFormat = modCommon.MyDateFormat
-        ' With nothing saved, the range covers the whole picker range, the same as lnkSelectAll.
-        dtStart.Value = GetSetting("WRDB6", Me.Name, "StartDate", modCommon.MyCDate(dtStart.MinDate))
-        dtEnd.Value = GetSetting("WRDB6", Me.Name, "EndDate", modCommon.MyCDate(dtEnd.MaxDate))
+        ' With nothing saved, the range covers the whole picker range, the same as lnkSelectAll; a saved date outside
+        ' it (another file's) gives way to the range's end.
+        Dim SavedStart As Date = GetSetting("WRDB6", Me.Name, "StartDate", modCommon.MyCDate(dtStart.MinDate))
+        Dim SavedEnd As Date = GetSetting("WRDB6", Me.Name, "EndDate", modCommon.MyCDate(dtEnd.MaxDate))
+        dtStart.Value = If(SavedStart < dtStart.MinDate OrElse SavedStart > dtStart.MaxDate, dtStart.MinDate, SavedStart)
+        dtEnd.Value = If(SavedEnd < dtEnd.MinDate OrElse SavedEnd > dtEnd.MaxDate, dtEnd.MaxDate, SavedEnd)
 
         'restore filter settings
         chkFilter.Checked = CBool(GetSetting("WRDB6", "ImportFilter", "FilterChecked", False))

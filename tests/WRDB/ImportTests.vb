@@ -279,11 +279,17 @@ Public Class ImportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Edit > Import > LSPC/EFDC Files twice in a session: an EFDC .out file of 2000, then an LSPC air file of 2020 (the dates
+    ''' kept from the first lie outside its range and give way to its own), each with every time step of its series appended.
+    ''' </summary>
     <Fact>
-    Public Sub ImportLSPC_AnAirFilesSeries_AreAppendedToTheWorkingTable()
+    Public Sub ImportLSPC_AnEfdcFileThenAnAirFile_AllTheirSeriesAreAppendedToTheWorkingTable()
         Dim Folder As String = TempFile("")
         Directory.CreateDirectory(Folder)
-        Dim air As String = Path.Combine(Folder, "MET1.air")
+        Dim air As String = Path.Combine(Folder, "MET1.air"), efdc As String = Path.Combine(Folder, "efdc.out")
+        ' an EFDC output file as clsDataEFDC reads it: I J K, the day of 2000, then one value per constituent named after the fifth
+        File.WriteAllLines(efdc, {"  I   J   K   DAY   HOUR  TEM", " 12  34   3  1.5  20.1", " 12  34   3  2.5  21.2"})
         ' an LSPC air file as clsDataLspcAir reads it: its constituents after the Label line, then the values after DATE/TIME ... VALUES
         File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description",
                                  "  TATM                    Air temperature (C)",
@@ -293,7 +299,11 @@ Public Class ImportTests
         Try
             MainWindow.Run("LSPC", Async Function(f As frmMain)
                                        Dim p = Await OpenData1(f)
-                                       ' Edit > Import > LSPC/EFDC Files: the file, then the series to take (all; TATM converted to a PCode typed in)
+                                       ' Edit > Import > LSPC/EFDC Files: the file, then the series to take (all; for the air file TATM converted to a PCode typed in)
+                                       MainWindow.AnswerFile(efdc)
+                                       MainWindow.Answer(Of frmImportLSPC)(Sub(d) d.OK_Button.PerformClick())
+                                       MainWindow.Click(f.mnuImportLSPC)
+                                       Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 2)
                                        MainWindow.AnswerFile(air)
                                        MainWindow.Answer(Of frmImportLSPC)(Sub(d)
                                                                                d.dgParameters.CurrentCell = d.dgParameters.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "TATM").Cells(3)
@@ -303,8 +313,9 @@ Public Class ImportTests
                                                                                d.OK_Button.PerformClick()
                                                                            End Sub)
                                        MainWindow.Click(f.mnuImportLSPC)
-                                       Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 6)
-                                       Dim recs = p.DB.GetRecordList("SELECT Station_ID, PCode, Date_Time, Result FROM Data1 ORDER BY PCode, Date_Time")
+                                       Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 8)
+                                       Assert.Equal({#2000-01-02 12:00#, #2000-01-03 12:00#}, p.DB.GetRecordList("SELECT Date_Time FROM Data1 WHERE PCode='TEM' ORDER BY Date_Time").Select(Function(r) CDate(r(0))).ToArray)
+                                       Dim recs = p.DB.GetRecordList("SELECT Station_ID, PCode, Date_Time, Result FROM Data1 WHERE Station_ID='MET1' ORDER BY PCode, Date_Time")
                                        Assert.Equal({"MET1", "PREC"}, {CStr(recs(0)(0)), CStr(recs(0)(1))})
                                        Assert.Equal({0.1, 0, 0.25}, recs.Take(3).Select(Function(r) Math.Round(CDbl(r(3)), 4)).ToArray)
                                        Assert.Equal({"TEMP_OF_AI", "TEMP_OF_AI"}, {CStr(recs(3)(1)), CStr(recs(5)(1))})

@@ -110,6 +110,12 @@ Partial Friend Class frmPreviewData
             txtRowIncr.Text = .Increment
             cboIncrement.SelectedIndex = If(.IncrementType = clsWRDBImport.enumIncrement.incrTime, 1, 0)
             chkBackup.Checked = .BackupFirst
+            ' a workbook's sheets (the import reads the one ExcelSheet names), the one read chosen; hidden otherwise
+            Dim Sheets As List(Of String) = If(TypeOf .WRDBDataSource.Data Is clsDataExcel, .WRDBDataSource.Data.TableNames, New List(Of String))
+            cboImportIndex.Visible = Sheets.Count > 1 : lblImportIndex.Visible = Sheets.Count > 1
+            lblImportIndex.Text = "Sheet:"
+            cboImportIndex.Items.Clear() : cboImportIndex.Items.AddRange(Sheets.ToArray)
+            cboImportIndex.SelectedIndex = Sheets.IndexOf(.WRDBDataSource.Data.ActiveTable)
 
             dgvHeader.Rows.Clear() : dgvHeader.Columns.Clear()
             dgvData.Rows.Clear() : dgvData.Columns.Clear()
@@ -292,6 +298,13 @@ Partial Friend Class frmPreviewData
         GetHeaderFromForm()
         WRDBImport.UseHeadings = chkUseHeadings.Checked
         If Await WRDBImport.SetDataSourceAsync(Nothing, Nothing) AndAlso Await ReadHeaderAsync() Then ShowHeader()
+    End Sub
+
+    ''' <summary>Picking a workbook's sheet makes it the import's and shows the preview of it.</summary>
+    Private Async Sub cboImportIndex_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboImportIndex.SelectedIndexChanged
+        If Initializing Then Return
+        WRDBImport.ExcelSheet = cboImportIndex.Text
+        If Await WRDBImport.SetDataSourceAsync(Nothing, Nothing) AndAlso Await ReadHeaderAsync(SkipExcelInfo:=True) Then ShowHeader()
     End Sub
 
     Private Sub chkHideIgnore_CheckedChanged(sender As Object, e As EventArgs) Handles chkHideIgnore.CheckedChanged

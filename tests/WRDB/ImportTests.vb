@@ -41,7 +41,7 @@ Public Class ImportTests
                                  "ST1" & vbTab & "2020-05-01 08:00" & vbTab & "DO" & vbTab & "7.5",
                                  "ST1" & vbTab & "2020-05-01 08:00" & vbTab & "TEMP" & vbTab & "21.25",
                                  "st2" & vbTab & "2020-05-02 09:30" & vbTab & "do" & vbTab & "6"})
-        Dim Mapping As String() = Nothing
+        Dim Mapping As String() = Nothing, IndexShown As Boolean = True
         Try
             MainWindow.Run("Import", Async Function(f As frmMain)
                                          Dim p = modWRDB.Project
@@ -59,6 +59,7 @@ Public Class ImportTests
                                          MainWindow.Answer(Of frmPreviewData)(Async Sub(d)
                                                                                   Await MainWindow.Until(Function() d.dgvHeader.Rows.Count > 0)
                                                                                   Mapping = d.dgvHeader.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+                                                                                  IndexShown = d.lblImportIndex.Visible OrElse d.cboImportIndex.Visible
                                                                                   d.btnContinue.PerformClick()
                                                                               End Sub)
                                          MainWindow.Answer(Of frmProgress)(Sub(d) d.Close())        ' the import log (ST2 is no station yet)
@@ -78,24 +79,29 @@ Public Class ImportTests
                                          Assert.Equal("Station 1", CStr(p.DB.GetRecordList("SELECT Station_Name FROM Stations WHERE Station_ID='ST1'")(0)(0)))
                                      End Function)
             Assert.Equal({"STATION_ID", "DATE_TIME", "PCODE", "RESULT"}, Mapping.Select(Function(m) m.ToUpper))
+            Assert.False(IndexShown)     ' a text file has no tables to pick from
             Assert.Contains(MainWindow.Messages, Function(m) m.Contains("Support"))
         Finally
             File.Delete(txt)
         End Try
     End Sub
 
-    ''' <summary>Import Data File with an Excel workbook (picked as one in the file dialog): its sheet imports as its tab-text twin does.</summary>
+    ''' <summary>
+    ''' Import Data File with an Excel workbook of two sheets (picked as one in the file dialog): the preview lists the sheets,
+    ''' the second picked there imports as its tab-text twin does.
+    ''' </summary>
     <Fact>
-    Public Sub ImportFile_AnExcelWorkbook_ImportsItsSheetAsItsTextTwinDoes()
+    Public Sub ImportFile_AnExcelWorkbook_ImportsTheSheetPickedInThePreviewAsItsTextTwinDoes()
         Dim xlsx As String = TempFile(".xlsx")
         Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
+            pkg.Workbook.Worksheets.Add("Notes").Cells("A1").LoadFromArrays({New Object() {"Comment"}, New Object() {"sampled at dawn"}})
             Dim ws = pkg.Workbook.Worksheets.Add("Results")
             ws.Cells("A1").LoadFromArrays({New Object() {"Station_ID", "Date_Time", "PCode", "Result"},
                                            New Object() {"ST1", #2020-05-01 08:00#, "DO", 7.5}, New Object() {"ST1", #2020-05-02 09:30#, "TEMP", 21.25}})
             ws.Cells("B2:B3").Style.Numberformat.Format = "yyyy-mm-dd hh:mm"
             pkg.Save()
         End Using
-        Dim Mapping As String() = Nothing
+        Dim Mapping As String() = Nothing, Sheets As String = Nothing
         Try
             MainWindow.Run("ImportXlsx", Async Function(f As frmMain)
                                              Dim p = Await OpenData1(f)
@@ -105,6 +111,9 @@ Public Class ImportTests
                                              MainWindow.AnswerFile(xlsx, 2)
                                              MainWindow.Answer(Of frmPreviewData)(Async Sub(d)
                                                                                       Await MainWindow.Until(Function() d.dgvHeader.Rows.Count > 0)
+                                                                                      Sheets = $"{d.lblImportIndex.Visible} {d.lblImportIndex.Text} {String.Join(",", d.cboImportIndex.Items.Cast(Of String))} {d.cboImportIndex.Text}"
+                                                                                      d.cboImportIndex.SelectedItem = "Results"
+                                                                                      Await MainWindow.Until(Function() d.dgvHeader.Columns.Count = 4)
                                                                                       Mapping = d.dgvHeader.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
                                                                                       d.btnContinue.PerformClick()
                                                                                   End Sub)
@@ -115,6 +124,7 @@ Public Class ImportTests
                                              Assert.Equal(21.25, CDbl(recs(1)(2)), 4)
                                              Assert.Equal(New Date(2020, 5, 2, 9, 30, 0), CDate(recs(1)(3)))
                                          End Function)
+            Assert.Equal("True Sheet: Notes,Results Notes", Sheets)
             Assert.Equal({"STATION_ID", "DATE_TIME", "PCODE", "RESULT"}, Mapping.Select(Function(m) m.ToUpper))
         Finally
             File.Delete(xlsx)

@@ -320,9 +320,9 @@ Partial Public Class frmDownload
             For Each dr As clsDataRecord In WebProvider.lstData
 
                 ' A record is kept only if both its station and its PCode are mapped. The date
-                ' range is inclusive, and a record with no date always passes.
+                ' range takes whole days, and a record with no date always passes.
                 If UserStationsDict.ContainsKey(dr.StationID) AndAlso UserParametersDict.ContainsKey(dr.PCode) Then
-                    If IsDBNull(dr.DateTime) OrElse ((dr.DateTime >= MinDate) AndAlso (dr.DateTime <= MaxDate)) Then
+                    If IsDBNull(dr.DateTime) OrElse ((dr.DateTime >= MinDate.Date) AndAlso (dr.DateTime < MaxDate.Date.AddDays(1))) Then
                         ' IDs are collected before the record is remapped, so StationIDs and
                         ' sPCodes hold downloaded keys for the dictStations and dictParameters
                         ' lookups below.

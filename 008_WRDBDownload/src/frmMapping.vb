@@ -279,6 +279,20 @@ Public Class frmMapping
         End Try
     End Sub
 
+    Private Sub dgParameters_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) _
+        Handles dgParameters.EditingControlShowing, dgStations.EditingControlShowing
+        ' (Mono's combo editor leaves the cell clean when an item is picked, so CurrentCellDirtyStateChanged
+        ' never commits it: the pick commits it here, and CellValueChanged comes at once)
+        If TypeOf e.Control Is ComboBox Then
+            RemoveHandler CType(e.Control, ComboBox).SelectionChangeCommitted, AddressOf Combo_SelectionChangeCommitted
+            AddHandler CType(e.Control, ComboBox).SelectionChangeCommitted, AddressOf Combo_SelectionChangeCommitted
+        End If
+    End Sub
+
+    Private Sub Combo_SelectionChangeCommitted(sender As Object, e As EventArgs)
+        CType(sender, IDataGridViewEditingControl).EditingControlDataGridView.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
     Private Sub dgParameters_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) _
         Handles dgParameters.CurrentCellDirtyStateChanged, dgStations.CurrentCellDirtyStateChanged
         With CType(sender, DataGridView)

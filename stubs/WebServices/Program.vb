@@ -276,7 +276,7 @@ Public Class Server
                             El("MonitoringLocationIdentity", El("MonitoringLocationIdentifier", s("StationID")), El("MonitoringLocationName", s("StationName")),
                                El("MonitoringLocationTypeName", s("StationType")), El("HUCEightDigitCode", s("HUC"))),
                             El("MonitoringLocationGeospatial", El("LatitudeMeasure", s("Latitude")), El("LongitudeMeasure", s("Longitude")),
-                               El("VerticalMeasure", El("MeasureValue", s("Elevation")), El("MeasureUnitCode", "ft")), El("StateCode", s("State")), El("CountyCode", s("County")))))))
+                               El("VerticalMeasure", El("MeasureValue", s("Elevation")), El("MeasureUnitCode", "ft")), El("StateCode", s("FIPS").Substring(0, 2)), El("CountyCode", s("FIPS").Substring(2)))))))
                 Next
                 Return Xml(root)
             Case "/result/search"

@@ -97,14 +97,16 @@ Public Class DownloadFormTests
     End Function
 
     ''' <summary>
-    ''' As a user does in the download window: picks Source and the year 2020, drags an area around Atlanta on the map,
-    ''' checks Network where the source lists networks, waits for the Stations stations and Parameters parameters (all
-    ''' checked), presses Download and waits until the window has cleared its lists (the download has ended).
+    ''' As a user does in the download window: picks Source and the year 2020 (or the days from FirstDay to LastDay),
+    ''' drags an area around Atlanta on the map, checks Network where the source lists networks, waits for the Stations
+    ''' stations and Parameters parameters (all checked), presses Download and waits until the window has cleared its
+    ''' lists (the download has ended).
     ''' </summary>
-    Private Shared Sub PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer)
+    Private Shared Sub PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer,
+                                       Optional FirstDay As Date = #1/1/2020#, Optional LastDay As Date = #12/31/2020#)
         frm.lstDataSource.SelectedIndex = Source
-        frm.dtStart.Value = #1/1/2020#
-        frm.dtEnd.Value = #12/31/2020#
+        frm.dtStart.Value = FirstDay
+        frm.dtEnd.Value = LastDay
         WaitUntil(Function() Ctl(Of Label)(frm, "lblDataSource").Text = clsWebProvider.GetWebProvider(Source).Description, "data source")
 
         Dim map = Ctl(Of GMap.NET.WindowsForms.GMapControl)(frm, "Map")
@@ -201,6 +203,20 @@ Public Class DownloadFormTests
         End Try
     End Sub
 
+    ''' <summary>The records of the whole first and last days come, whatever time of day the date pickers keep.</summary>
+    <Fact>
+    Public Sub DownloadWindow_TakesTheWholeFirstAndLastDays()
+        Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
+        Try
+            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3, #3/4/2020 12:34:55 PM#, #6/10/2020 8:00:00 AM#))
+
+            Assert.Equal({"03/04/2020 10:30:00", "03/04/2020 10:30:00", "05/05/2020 11:00:00", "06/10/2020 09:15:00"},
+                         File.ReadAllLines(Path.Combine(TempPath, "Data.txt")).Skip(1).Select(Function(l) l.Split(vbTab)(1)).OrderBy(Function(d) d).ToArray)
+        Finally
+            If Directory.Exists(TempPath) Then Directory.Delete(TempPath, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DownloadWindow_ShowsTheStartAndEndDatesInTheProgramsDateFormat()
         WithWindow(Nothing, Path.GetTempPath, Sub(frm)
@@ -209,6 +225,27 @@ Public Class DownloadFormTests
                                                   Assert.Equal(frm.dtEnd.Value.ToString(WRDB.Data.MyDateFormat), frm.dtEnd.Text)
                                               End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Import > Download in the main window into Data1 (emptied): WQP's STORET records of 2020, then the mapping dialog's
+    ''' Parameters tab (its grid with the 4 parameter rows) handed to Map before OK; waits for the import to end.
+    ''' </summary>
+    Private Shared Async Function DownloadIntoData1(f As frmMain, Map As Action(Of frmMapping, DataGridView)) As Task(Of WRDB.Data.clsProject)
+        Dim p = Await ExportTests.OpenData1(f)
+        p.DB.ExecuteNonQuery("DELETE FROM Data1")
+        MainWindow.Answer(Of frmDownload)(Sub(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3))
+        MainWindow.Answer(Of frmMapping)(Sub(m)
+                                             Dim g = Ctl(Of DataGridView)(m, "dgParameters")
+                                             WaitUntil(Function() g.RowCount = 4, "parameter rows")
+                                             Ctl(Of TabControl)(m, "TabControl1").SelectedTab = Ctl(Of TabPage)(m, "TabPage2")
+                                             Map(m, g)
+                                             Ctl(Of Button)(m, "OK_Button").PerformClick()
+                                         End Sub)
+        MainWindow.AnswerMessage(DialogResult.OK)      ' import the download
+        MainWindow.Click(f.mnuImportDown)
+        Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") > 0)
+        Return p
+    End Function
 
     ''' <summary>
     ''' Import > Download in the main window: the mapping dialog's Parameters tab (Select None and All, a PCode map loaded,
@@ -221,45 +258,52 @@ Public Class DownloadFormTests
         Dim Selected As String = Nothing
         Try
             MainWindow.Run("Download", Async Function(f As frmMain)
-                                           Dim p = Await ExportTests.OpenData1(f)
-                                           p.DB.ExecuteNonQuery("DELETE FROM Data1")
-                                           MainWindow.Answer(Of frmDownload)(Sub(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3))
-                                           MainWindow.Answer(Of frmMapping)(Sub(m)
-                                                                                Dim g = Ctl(Of DataGridView)(m, "dgParameters")
-                                                                                WaitUntil(Function() g.RowCount = 4, "parameter rows")
-                                                                                Ctl(Of TabControl)(m, "TabControl1").SelectedTab = Ctl(Of TabPage)(m, "TabPage2")
-                                                                                Ctl(Of Button)(m, "btnSelectNonePCode").PerformClick()
-                                                                                Ctl(Of Button)(m, "btnSelectAllPCode").PerformClick()
-                                                                                MainWindow.AnswerFile(MapFile)
-                                                                                Ctl(Of Button)(m, "btnLoadPCode").PerformClick()
-                                                                                ' Import unticked (clicked) for both phosphorus rows, DO picked from the Convert To combo
-                                                                                For Each r In g.Rows.Cast(Of DataGridViewRow).Where(Function(x) CStr(x.Cells("Parameter Code").Value).StartsWith("Phosphorus"))
-                                                                                    Dim Box = g.GetCellDisplayRectangle(r.Cells("Import").ColumnIndex, r.Index, False)
-                                                                                    Mouse(g, "OnMouseDown", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
-                                                                                    Mouse(g, "OnMouseUp", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
-                                                                                    Mouse(g, "OnMouseClick", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
-                                                                                Next
-                                                                                Dim DoRow = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Parameter Code").Value).StartsWith("Dissolved"))
-                                                                                g.CurrentCell = DoRow.Cells("Convert To")
-                                                                                g.BeginEdit(True)
-                                                                                Dim cbo = CType(g.EditingControl, ComboBox)
-                                                                                cbo.SelectedItem = cbo.Items.Cast(Of String).First(Function(i) i.StartsWith("DO"))
-                                                                                g.CurrentCell = DoRow.Cells("Multiplier")
-                                                                                Selected = Ctl(Of Label)(m, "lblNumPCodes").Text
-                                                                                g.BeginEdit(True)
-                                                                                g.EditingControl.Text = "2"
-                                                                                g.EndEdit()
-                                                                                Ctl(Of Button)(m, "OK_Button").PerformClick()
-                                                                            End Sub)
-                                           MainWindow.AnswerMessage(DialogResult.OK)      ' import the download
-                                           MainWindow.Click(f.mnuImportDown)
-                                           Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") > 0)
+                                           Dim p = Await DownloadIntoData1(f, Sub(m, g)
+                                                                                  Ctl(Of Button)(m, "btnSelectNonePCode").PerformClick()
+                                                                                  Ctl(Of Button)(m, "btnSelectAllPCode").PerformClick()
+                                                                                  MainWindow.AnswerFile(MapFile)
+                                                                                  Ctl(Of Button)(m, "btnLoadPCode").PerformClick()
+                                                                                  ' Import unticked (clicked) for both phosphorus rows, DO picked from the Convert To combo
+                                                                                  For Each r In g.Rows.Cast(Of DataGridViewRow).Where(Function(x) CStr(x.Cells("Parameter Code").Value).StartsWith("Phosphorus"))
+                                                                                      Dim Box = g.GetCellDisplayRectangle(r.Cells("Import").ColumnIndex, r.Index, False)
+                                                                                      Mouse(g, "OnMouseDown", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
+                                                                                      Mouse(g, "OnMouseUp", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
+                                                                                      Mouse(g, "OnMouseClick", Box.Location + New Size(Box.Width \ 2, Box.Height \ 2))
+                                                                                  Next
+                                                                                  Dim DoRow = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Parameter Code").Value).StartsWith("Dissolved"))
+                                                                                  g.CurrentCell = DoRow.Cells("Convert To")
+                                                                                  g.BeginEdit(True)
+                                                                                  Dim cbo = CType(g.EditingControl, ComboBox)
+                                                                                  cbo.SelectedItem = cbo.Items.Cast(Of String).First(Function(i) i.StartsWith("DO"))
+                                                                                  g.CurrentCell = DoRow.Cells("Multiplier")
+                                                                                  Selected = Ctl(Of Label)(m, "lblNumPCodes").Text
+                                                                                  g.BeginEdit(True)
+                                                                                  g.EditingControl.Text = "2"
+                                                                                  g.EndEdit()
+                                                                              End Sub)
                                            Assert.Equal("Parameters Selected: 2", Selected)
                                            Assert.Equal({"DO 15.8", "TEMP 14.2"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 WHERE PCode IN ('DO', 'TEMP') ORDER BY PCode").Select(Function(r) $"{r(0)} {CDbl(r(1))}").ToArray)
                                        End Function)
         Finally
             File.Delete(MapFile)
         End Try
+    End Sub
+
+    ''' <summary>The mapping dialog's Parameters tab: "(Create New)" picked in Convert To asks for the new PCode at once, and the records take it.</summary>
+    <Fact>
+    Public Sub DownloadIntoAProject_CreateNewPickedInConvertTo_TheRecordsTakeTheNewPCode()
+        MainWindow.Run("DownloadNewPCode", Async Function(f As frmMain)
+                                               Dim p = Await DownloadIntoData1(f, Sub(m, g)
+                                                                                      g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Parameter Code").Value).StartsWith("Temperature")).Cells("Convert To")
+                                                                                      g.BeginEdit(True)
+                                                                                      ' picked from the drop-down list as the mouse picks it
+                                                                                      Dim cbo = CType(g.EditingControl, ComboBox)
+                                                                                      cbo.SelectedItem = "(Create New)"
+                                                                                      MainWindow.AnswerInputBox("Create New PCode", "WTEMP")
+                                                                                      GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cbo, {EventArgs.Empty})
+                                                                                  End Sub)
+                                               Assert.Equal({"WTEMP 14.2"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 WHERE PCode LIKE '%TEMP%'").Select(Function(r) $"{r(0)} {CDbl(r(1))}").ToArray)
+                                           End Function)
     End Sub
 
 End Class

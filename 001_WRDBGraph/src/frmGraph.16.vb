@@ -437,10 +437,14 @@ Partial Public Class frmGraph
         Return CInt(2000 / 2 ^ (Math.Max(1, Math.Min(7, Speed)) - 1))
     End Function
 
-    ''' <summary>Play: each tick steps the animation to the next time.</summary>
-    Private Sub AnimTimer_Tick(sender As Object, e As EventArgs) Handles AnimTimer.Tick
-        ' The toolbar's handler is called as a click on Next would (PerformClick raises only the item's Click under Mono).
-        tbAnim_ItemClicked(tbAnim, New ToolStripItemClickedEventArgs(tbAnimNext))
+    ''' <summary>Play: each tick steps the animation to the next time, as Next does (from the end to the start) but without Next's pause.</summary>
+    Private Async Sub AnimTimer_Tick(sender As Object, e As EventArgs) Handles AnimTimer.Tick
+        Try
+            trkAnim.Value = If(trkAnim.Value = trkAnim.Maximum, trkAnim.Minimum, Math.Min(trkAnim.Value + trkAnim.SmallChange, trkAnim.Maximum))
+            Await trkAnim_ValueChanged()
+        Catch ex As Exception
+            frmError.ErrorMsg("", ex, Nothing)
+        End Try
     End Sub
 
     Private Sub trkAnim_MouseDown(sender As Object, e As MouseEventArgs) Handles trkAnim.MouseDown

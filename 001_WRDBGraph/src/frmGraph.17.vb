@@ -210,7 +210,7 @@ Partial Public Class frmGraph
             If .TimeWindow = enumTimeWindow.BMD Then Return
             Dim span As Double = .MaxDate.Subtract(.MinDate).TotalMinutes
             If span <= 0 Then Return
-            trkAnim.SmallChange = CInt(Math.Max(1, Math.Min(trkAnim.Maximum, (trkAnim.Maximum - trkAnim.Minimum) * .TimeStep / span)))
+            trkAnim.SmallChange = CInt(Math.Max(1, Math.Min(trkAnim.Maximum, .TimeStep / span * (trkAnim.Maximum - trkAnim.Minimum))))
             trkAnim.LargeChange = Math.Min(trkAnim.Maximum, trkAnim.SmallChange * 10)
         End With
     End Sub

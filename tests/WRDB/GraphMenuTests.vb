@@ -21,20 +21,21 @@ Public Class GraphMenuTests
         Return g
     End Function
 
+    ''' <summary>Working table Data1 of the open project, holding Records.</summary>
+    Private Shared Sub CreateData1(Records As IEnumerable(Of clsDataRecord))
+        Assert.True(modWRDB.Project.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
+        Dim tbl As New clsWRDBTable(modWRDB.Project, "Data1")
+        Assert.True(Records.All(Function(r) tbl.InsertRecord(r)))
+        tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+        tbl.Close()
+    End Sub
+
     <Fact>
     Public Sub TimeSeries_OfTheSelectedData_OpensWithItsPointsFromTheTable()
         Dim Days As Date() = {#1/2/2020 10:00#, #1/5/2020 8:30#, #1/9/2020 14:00#}
         Dim Values As Single() = {8.5F, 7.25F, 6.0F}
         MainWindow.Run("GraphMenu", Async Function(f As frmMain)
-                                        Dim p As clsProject = modWRDB.Project
-                                        Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                        Dim tbl As New clsWRDBTable(p, "Data1")
-                                        For i As Integer = 0 To Days.Length - 1
-                                            Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", Days(i), "DO", Values(i))))
-                                            Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", Days(i), "TEMP", 20 + i)))
-                                        Next
-                                        tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
-                                        tbl.Close()
+                                        CreateData1(Enumerable.Range(0, Days.Length).SelectMany(Function(i) {New clsDataRecord("ST1", Days(i), "DO", Values(i)), New clsDataRecord("ST2", Days(i), "TEMP", 20 + i)}))
                                         ' The records belong to no user: the browser is told to show them all.
                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
                                         Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
@@ -115,15 +116,7 @@ Public Class GraphMenuTests
     Public Sub SaveMovie_TakesTheStatusBarsCancel()
         Dim Movie As String = IO.Path.Combine(IO.Path.GetTempPath, $"wrdbmovie_{Guid.NewGuid:N}.avi")
         MainWindow.Run("GraphMovie", Async Function(f As frmMain)
-                                         Dim p As clsProject = modWRDB.Project
-                                         Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                         Dim tbl As New clsWRDBTable(p, "Data1")
-                                         For i As Integer = 0 To 9
-                                             Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i / 4)))
-                                             Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", #1/1/2020 10:00#.AddDays(i), "TEMP", 20 + i)))
-                                         Next
-                                         tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
-                                         tbl.Close()
+                                         CreateData1(Enumerable.Range(0, 10).SelectMany(Function(i) {New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i / 4), New clsDataRecord("ST2", #1/1/2020 10:00#.AddDays(i), "TEMP", 20 + i)}))
                                          MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
                                          Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
                                          Assert.True(Await f.SelectAll(True))
@@ -146,16 +139,35 @@ Public Class GraphMenuTests
                                      End Function)
     End Sub
 
+    ''' <summary>A profile's Graph > Time Window > 3 Days, then View > Animate: the animation plays on, three days a step.</summary>
+    <Fact>
+    Public Sub ProfileAnimation_WithATimeWindowOfThreeDays_PlaysOnInStepsOfThreeDays()
+        MainWindow.Run("GraphAnimate", Async Function(f As frmMain)
+                                           CreateData1(Enumerable.Range(0, 10).SelectMany(Function(i) {New clsDataRecord("S1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i / 4), New clsDataRecord("S2", #1/1/2020 10:00#.AddDays(i), "DO", 6.0F + i / 4)}))
+                                           ' the stations on branch B1 (the support tables made as the program asks)
+                                           MainWindow.AnswerMessage(DialogResult.OK)
+                                           MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                           Assert.True(Await f.CheckSupportTablesExistAsync(Nothing))
+                                           modWRDB.Project.DB.ExecuteNonQuery($"INSERT INTO {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID, River_Mile, Branch_ID) VALUES ('S1', 10, 'B1'), ('S2', 5, 'B1')")
+                                           MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                           Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
+                                           Assert.True(Await f.SelectAll(True))
+                                           Dim g As frmGraph = Await AddFirstSeries(f.mnuGraphLong)
+                                           Dim Anim As clsAnimationInfo = g.ActiveGraphTab.AnimationInfo
+                                           MainWindow.Click(g.mnuGraphTW3Dy)
+                                           MainWindow.Click(g.mnuViewAnimate)
+                                           Await MainWindow.Until(Function() Anim.DateTime >= Anim.MinDate.AddDays(6), 20)
+                                           g.tbAnimPauseClick()
+                                           Assert.Equal(0, Anim.DateTime.Subtract(Anim.MinDate).TotalDays Mod 3)
+                                           g.Close()
+                                       End Function)
+    End Sub
+
     ''' <summary>Manage Series > Open... opens a second table of the project (as the calibration form needs) from the table picker.</summary>
     <Fact>
     Public Sub ManageSeries_Open_AddsASecondTableFromThePicker()
         MainWindow.Run("GraphOpen", Async Function(f As frmMain)
-                                        Dim p As clsProject = modWRDB.Project
-                                        Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                        Dim tbl As New clsWRDBTable(p, "Data1")
-                                        Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/2/2020#, "DO", 8.5F)))
-                                        tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
-                                        tbl.Close()
+                                        CreateData1({New clsDataRecord("ST1", #1/2/2020#, "DO", 8.5F)})
                                         MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
                                         Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
                                         Assert.True(Await f.SelectAll(True))
@@ -183,17 +195,8 @@ Public Class GraphMenuTests
     <Fact>
     Public Sub ScatterPlot_NewSeries_IsListedWithItsStationAndPCodeOnBothAxes()
         MainWindow.Run("GraphScatter", Async Function(f As frmMain)
-                                           Dim p As clsProject = modWRDB.Project
-                                           Assert.True(p.CreateTable(clsProject.enumTableTypes.Working, "Data1"))
-                                           Dim tbl As New clsWRDBTable(p, "Data1")
-                                           For i As Integer = 0 To 3
-                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i, _DepthM:=0)))
-                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 7.0F - i, _DepthM:=1)))
-                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "TEMP", 10 + i)))
-                                               Assert.True(tbl.InsertRecord(New clsDataRecord("ST2", #1/1/2020 10:00#.AddDays(i), "TEMP", 20 + i)))
-                                           Next
-                                           tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
-                                           tbl.Close()
+                                           CreateData1(Enumerable.Range(0, 4).SelectMany(Function(i) {New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 8.0F - i, _DepthM:=0), New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "DO", 7.0F - i, _DepthM:=1),
+                                                                                                     New clsDataRecord("ST1", #1/1/2020 10:00#.AddDays(i), "TEMP", 10 + i), New clsDataRecord("ST2", #1/1/2020 10:00#.AddDays(i), "TEMP", 20 + i)}))
                                            MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) CType(d.Controls.Find("btn1", True)(0), Button).PerformClick())
                                            Assert.True(Await f.OpenDataTableAsync("Data1", Nothing))
                                            Assert.True(Await f.SelectAll(True))

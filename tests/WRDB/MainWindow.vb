@@ -109,6 +109,8 @@ Public NotInheritable Class MainWindow
                         Next
                     End If
                     KeyboardCapture?.SetValue(Nothing, Nothing)
+                    ' so does the graph window the program keeps for its next graph (its menus went with this thread's windows)
+                    WRDB.Graph.modGraph.GraphForm = Nothing
                     RemoveHandler Application.Idle, onIdle
                     RemoveHandler Application.ThreadException, AddressOf modWRDBClient.ThreadExceptionHandler
                     tmr.Dispose()

@@ -321,7 +321,7 @@ Partial Class frmImage
         AutoScaleDimensions = New SizeF(96F, 96F)
         AutoScaleMode = AutoScaleMode.Dpi
         AutoSize = True
-        AutoSizeMode = AutoSizeMode.GrowAndShrink
+        AutoSizeMode = AutoSizeMode.GrowOnly
         CancelButton = btnCancel
         ClientSize = New Size(528, 496)
         Controls.Add(TableLayoutPanel1)

@@ -23,8 +23,10 @@ Public Class GraphFormTests
                              GraphJobTests.PumpUntil(Function() fs.lstPCodes.Items.Count >= 2)
                              Assert.Equal({"ST1 - Upper", "ST2 - Lower", "ST3"}, fs.lstStations.Items.Cast(Of String).ToArray)
                              Assert.Equal({"DO", "TEMP"}, fs.lstPCodes.Items.Cast(Of String).ToArray)
+                             Assert.True(FormsOpenTests.KeysShown(fs) = "", FormsOpenTests.KeysShown(fs))
                              fs.Close()
                              Assert.True(Await g.AddSeries("ST1", "DO", True, True, ""))
+                             Assert.True(FormsOpenTests.KeysShown(GraphForm) = "", FormsOpenTests.KeysShown(GraphForm))
 
                              ' The data table shows the series' points.
                              Dim ft As New frmTable
@@ -46,6 +48,7 @@ Public Class GraphFormTests
                                  f.Close()
                              Next
                              For Each f As Form In {ft, cal}
+                                 Assert.True(FormsOpenTests.KeysShown(f) = "", f.GetType.Name & FormsOpenTests.KeysShown(f))
                                  f.Close()
                              Next
                                      End Function)

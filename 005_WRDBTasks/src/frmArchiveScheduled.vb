@@ -143,20 +143,22 @@ Public Class frmArchiveScheduled : Dim dictProjects As New Dictionary(Of String,
         With lstProjects
             .Items.Clear()
             ' The two lists are matched by position. Missing trailing overrides become "". A
-            ' repeated project name makes Add throw.
-            Dim buffer() As String = GetKey(enumTaskKey.ProjectList, "").Split("~")
-            Dim [overrides]() As String = GetKey(enumTaskKey.OverrideList, "").Split("~")
+            ' repeated project name makes Add throw. Saving writes empty entries as <NULL> (ToCSV)
+            ' and no checked project as NONE: neither is a project.
+            Dim ProjectList As String = GetKey(enumTaskKey.ProjectList, "")
+            Dim buffer() As String = ProjectList.Split("~")
+            Dim [overrides]() As String = GetKey(enumTaskKey.OverrideList, "").Replace("<NULL>", "").Split("~")
             dictProjects.Clear()
             For i = 0 To buffer.Count - 1
                 Dim strOverride As String = ""
                 If i <= [overrides].Count - 1 Then strOverride = [overrides](i)
-                dictProjects.Add(buffer(i), strOverride)
+                If Not {"", "<NULL>", "NONE"}.Contains(buffer(i)) Then dictProjects.Add(buffer(i), strOverride)
             Next
 
             Dim dictAllProjects = clsConnections.GetProjectList()
             For Each path In dictAllProjects.Keys
-                ' A project starts checked if it is in the saved list, or if that list is empty.
-                .Items.Add(path, dictProjects.Count = 0 OrElse dictProjects.ContainsKey(path))
+                ' A project starts checked if it is in the saved list, or if no list was saved.
+                .Items.Add(path, ProjectList = "" OrElse dictProjects.ContainsKey(path))
             Next
         End With
 

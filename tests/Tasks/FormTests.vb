@@ -40,6 +40,27 @@ Namespace Tasks
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ArchiveForm_ReadsBackTheProjectsAndFoldersItSaved()
+            Using ws As New TasksWorkspace
+                RunOnUiThread(Async Function()
+                                  For Each Saved In {False, True}
+                                      Using frm As New frmArchiveScheduled
+                                          frm.Show()
+                                          Dim i = frm.lstProjects.Items.IndexOf(TasksWorkspace.ProjectName)
+                                          ' no list saved: every project is checked; saved: the checked project, with the default folder
+                                          Assert.True(frm.lstProjects.GetItemChecked(i))
+                                          Assert.Equal($"({If(Saved, 1, 0)}/{frm.lstProjects.Items.Count})", frm.lblProjectsChecked.Text)
+                                          frm.lstProjects.SelectedIndex = i
+                                          Assert.Equal("", frm.txtOverride.Text)
+                                          frm.btnOK.PerformClick()
+                                      End Using
+                                  Next
+                                  Await Task.Yield()
+                              End Function)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

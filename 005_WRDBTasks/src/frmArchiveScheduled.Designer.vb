@@ -230,7 +230,6 @@ Partial Class frmArchiveScheduled
         '
         'udMax
         '
-        Me.udMax.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udMax, "This is the maximum number of archived files to retain, with the oldest archived " &
         "automatically deleted as necessary. Set to zero to keep all archives.")
         Me.udMax.Location = New System.Drawing.Point(100, 219)

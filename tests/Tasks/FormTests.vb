@@ -53,6 +53,8 @@ Namespace Tasks
                                           Assert.Equal($"({If(Saved, 1, 0)}/{frm.lstProjects.Items.Count})", frm.lblProjectsChecked.Text)
                                           frm.lstProjects.SelectedIndex = i
                                           Assert.Equal("", frm.txtOverride.Text)
+                                          ' Max Number can be read (Mono drew an AutoSize NumericUpDown 4 pixels high)
+                                          Assert.True(frm.udMax.Height >= frm.txtTime.Height)
                                           frm.btnOK.PerformClick()
                                       End Using
                                   Next

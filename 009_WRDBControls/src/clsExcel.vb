@@ -44,13 +44,14 @@ Public Class clsExcel
     End Sub
 
     ''' <summary>
-    ''' Stores text as a number or a date where it reads as one, else as text.
+    ''' Stores text as a number or a date where it reads as one, else as text; a code with a leading zero
+    ''' (Station_ID 02336000, PCode 00060) stays text.
     ''' </summary>
     Private Shared Sub SetCell(cell As ExcelRange, Text As String)
         Dim d As Double, dt As Date
         If String.IsNullOrEmpty(Text) Then
             Exit Sub
-        ElseIf Double.TryParse(Text, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then
+        ElseIf Not Text Like "0#*" AndAlso Double.TryParse(Text, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then
             cell.Value = d
         ElseIf Text.IndexOfAny({"/"c, "-"c, ":"c}) > 0 AndAlso Date.TryParse(Text, CultureInfo.CurrentCulture, DateTimeStyles.None, dt) Then
             cell.Value = dt

@@ -81,12 +81,18 @@ Public Class DownloadFormTests
                        frm.Show()
                        Dim tmr As New Windows.Forms.Timer With {.Interval = 200}
                        Dim Seen As New HashSet(Of Form)
+                       ' the answers' awaits (FillFileDialog) come back to the timer: no WaitUntil runs while their dialog is modal
+                       Dim Answers As New UIThreadContext
                        AddHandler tmr.Tick, Sub()
+                                                Dim Current = SynchronizationContext.Current
+                                                SynchronizationContext.SetSynchronizationContext(Answers)
+                                                Answers.RunPending()
                                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                                     If f Is frm OrElse Not f.Modal OrElse Not Seen.Add(f) Then Continue For
                                                     Dialogs.Add(f.Text & String.Join(" ", f.Controls.Find("txtErrorMsg", True).Select(Function(c) ": " & c.Text)))
                                                     If Answer Is Nothing Then f.DialogResult = DialogResult.Cancel Else Answer(f)
                                                 Next
+                                                SynchronizationContext.SetSynchronizationContext(Current)
                                             End Sub
                        tmr.Start()
                        body(frm)
@@ -166,11 +172,14 @@ Public Class DownloadFormTests
         End Try
     End Sub
 
-    ''' <summary>On its own the window saves the result as the text file the user names (and the support tables beside it), then opens it.</summary>
+    ''' <summary>
+    ''' On its own the window saves the result as the text file the user names (and the support tables beside it), then
+    ''' opens it; as an Excel workbook, whose codes keep their leading zeros (text) while the results stay numbers.
+    ''' </summary>
     <Fact>
-    Public Sub DownloadWindow_OnItsOwn_SavesTheResultAsTheTextFileNamed()
+    Public Sub DownloadWindow_OnItsOwn_SavesTheResultAsTheFileNamed()
         Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
-        Dim Saved = Path.Combine(TempPath, "out", "Result.txt")
+        Dim Saved = Path.Combine(TempPath, "out", "Result.txt"), Workbook = Path.ChangeExtension(Saved, ".xlsx")
         Directory.CreateDirectory(Path.GetDirectoryName(Saved))
         MainWindow.DesktopOpener()
         Try
@@ -181,6 +190,17 @@ Public Class DownloadFormTests
             Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "Data.txt")), File.ReadAllLines(Saved))
             Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "PCodes.txt")), File.ReadAllLines(Path.Combine(TempPath, "out", "Result-Parameters.txt")))
             Assert.Equal({Saved}, MainWindow.Opened())
+
+            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisDV, Nothing, 1, 2),
+                       Sub(f) If f.Text = "Save Downloaded Data" Then MainWindow.FillFileDialog(f, Workbook, 2) Else f.DialogResult = DialogResult.Cancel)
+            Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(Workbook))
+                Dim ws = pkg.Workbook.Worksheets("Data")
+                Dim Rows = Enumerable.Range(2, ws.Dimension.End.Row - 1).ToList
+                ' Station_ID, PCode and SCode are text; Result a number
+                Assert.All(Rows, Sub(r) Assert.Equal("02336000", ws.Cells(r, 1).Value))
+                Assert.Contains(("00060", "00003"), Rows.Select(Function(r) (ws.Cells(r, 3).Value, ws.Cells(r, 6).Value)))
+                Assert.All(Rows, Sub(r) Assert.IsType(Of Double)(ws.Cells(r, 9).Value))
+            End Using
         Finally
             If Directory.Exists(TempPath) Then Directory.Delete(TempPath, True)
         End Try

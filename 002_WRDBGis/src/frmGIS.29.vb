@@ -479,6 +479,9 @@ Partial Public Class frmGIS
                     Do
                         Await ChangeTrackbarValue()
                         Await AwaitRendering()
+                        ' the frame is copied from the screen: the window first repaints (where the Save dialog was, say)
+                        Refresh()
+                        Application.DoEvents()
                         Using bmp = MapSnapshot(False)
                             bmp.Save(Path.Combine(TempPath.Path, "Frames", $"frame{frame:00000}.png"), Imaging.ImageFormat.Png)
                         End Using

@@ -177,15 +177,22 @@ Public Class MapJobTests
                                        Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
                                        Await CloseMap(gis)
                                    End Function, 120)
-        ' the last frame (a frame is a copy of the screen, and the file dialog may still be closing over the first)
-        Dim Frame = Path.Combine(Dir, "frame.png")
-        Process.Start(New ProcessStartInfo("ffmpeg", $"-v error -i ""{Movie}"" -update 1 ""{Frame}""") With {.UseShellExecute = False}).WaitForExit()
-        Using bmp As New Bitmap(Frame)
-            Dim Dark = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness < 0.2
-            Dim White = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).GetBrightness > 0.95
-            Assert.False(White(5, bmp.Height \ 2) OrElse Dark(5, bmp.Height \ 2), "square A is not at the frame's left edge")
-            Assert.False(Dark(5, bmp.Height - 5), "the frame's bottom is black")
-        End Using
+        ' every frame, a copy of the screen where the map is (the first is taken as the Save dialog over the map closes)
+        Process.Start(New ProcessStartInfo("ffmpeg", $"-v error -i ""{Movie}"" ""{Path.Combine(Dir, "frame%02d.png")}""") With {.UseShellExecute = False}).WaitForExit()
+        Dim Frames = Directory.GetFiles(Dir, "frame*.png")
+        Assert.NotEmpty(Frames)
+        Dim Green = Function(c As Color) c.G > c.R + 30 AndAlso c.G > c.B + 30
+        For Each Frame In Frames
+            Using bmp As New Bitmap(Frame)
+                Assert.True(Green(bmp.GetPixel(5, bmp.Height \ 2)), $"square A is not at the left edge of {Path.GetFileName(Frame)}")
+                ' across the squares and along the bottom: the map's white and the squares' green only (no black, no other window)
+                For x = 0 To bmp.Width - 1
+                    For Each y In {bmp.Height \ 2, bmp.Height - 5}
+                        Assert.True(bmp.GetPixel(x, y).GetBrightness > 0.9 OrElse Green(bmp.GetPixel(x, y)), $"{Path.GetFileName(Frame)} shows {bmp.GetPixel(x, y)} at ({x}, {y})")
+                    Next
+                Next
+            End Using
+        Next
     End Sub
 
     ''' <summary>

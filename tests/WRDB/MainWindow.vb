@@ -66,6 +66,13 @@ Public NotInheritable Class MainWindow
                     Sub()
                         If started OrElse modWRDB.MainForm Is Nothing OrElse Not modWRDB.MainForm.Visible OrElse (ShowStartup AndAlso Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal)) Then Exit Sub
                         started = True
+                        ' Mono's loop runs on past the main window's close until its quit comes, its thread's context still naming the
+                        ' disposed window: a drop-down made meanwhile (by a graph window that a job still opens) asks it for its handle
+                        AddHandler modWRDB.MainForm.Disposed, Sub(sender, e)
+                                                                  Dim MWFThread = GetType(Application).GetNestedType("MWFThread", BindingFlags.NonPublic)
+                                                                  Dim Context = CType(MWFThread.GetProperty("Context").GetValue(MWFThread.GetProperty("Current").GetValue(Nothing)), ApplicationContext)
+                                                                  If Context?.MainForm Is sender Then Context.MainForm = Nothing
+                                                              End Sub
                         ctx.Post(Async Sub()
                                      Try
                                          Await body(modWRDB.MainForm)

@@ -37,7 +37,7 @@ Public Class MapJobTests
     End Sub
 
     ''' <summary>The map window once its start has finished (frmGIS_Shown activates select/pan, then enables its menus).</summary>
-    Private Shared Async Function MapShown() As Task(Of frmGIS)
+    Friend Shared Async Function MapShown() As Task(Of frmGIS)
         Dim Started = Function(g As frmGIS) g IsNot Nothing AndAlso g.GISMap.MapFunctions.OfType(Of MapFunctionSelectPan).Any AndAlso g.mnuMain.Enabled
         Await MainWindow.Until(Function() Started(MainWindow.OpenForm(Of frmGIS)()), 20)
         Return MainWindow.OpenForm(Of frmGIS)()

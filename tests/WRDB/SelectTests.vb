@@ -176,8 +176,7 @@ Public Class SelectTests
     ''' <summary>The station picker (a map of the project's stations) that btn opens: all stations boxed with the mouse, then Return Selected Stations.</summary>
     Private Shared Async Function PickAllOnMap(btn As Button) As Task
         btn.PerformClick()     ' (the GIS sample files can't be fetched here: its warning is closed with Cancel)
-        Await MainWindow.Until(Function() If(MainWindow.OpenForm(Of Gis.frmGIS)()?.GISMap.Layers.Count, 0) > 0)
-        Dim Map = MainWindow.OpenForm(Of Gis.frmGIS)().GISMap
+        Dim Map = (Await MapJobTests.MapShown()).GISMap     ' (a drag before the map's start has ended selects nothing)
         Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Map.GetType.GetMethod("OnMouseDown", Flags, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(Map, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
         Map.GetType.GetMethod("OnMouseUp", Flags, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(Map, {New MouseEventArgs(MouseButtons.Left, 1, Map.Width - 2, Map.Height - 2, 0)})

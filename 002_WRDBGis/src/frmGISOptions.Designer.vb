@@ -336,7 +336,6 @@ Partial Class frmGISOptions
         'txtValueCategories
         '
         Me.txtValueCategories.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.txtValueCategories.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.txtValueCategories, resources.GetString("txtValueCategories.HelpString"))
         Me.txtValueCategories.Location = New System.Drawing.Point(142, 3)
         Me.txtValueCategories.Maximum = New Decimal(New Integer() {500, 0, 0, 0})
@@ -360,7 +359,6 @@ Partial Class frmGISOptions
         'txtFontSize
         '
         Me.txtFontSize.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.txtFontSize.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.txtFontSize, "This controls the font size of the on-screen legend")
         Me.txtFontSize.Location = New System.Drawing.Point(450, 3)
         Me.txtFontSize.Maximum = New Decimal(New Integer() {24, 0, 0, 0})
@@ -823,7 +821,6 @@ Partial Class frmGISOptions
         'udContourLabelSize
         '
         Me.udContourLabelSize.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udContourLabelSize.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udContourLabelSize, "This controls the font size of the contour labels.")
         Me.udContourLabelSize.Location = New System.Drawing.Point(66, 3)
         Me.udContourLabelSize.Maximum = New Decimal(New Integer() {24, 0, 0, 0})
@@ -878,7 +875,6 @@ Partial Class frmGISOptions
         'udPointLabelSize
         '
         Me.udPointLabelSize.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udPointLabelSize.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udPointLabelSize, "This controls the font size of the point labels.")
         Me.udPointLabelSize.Location = New System.Drawing.Point(66, 3)
         Me.udPointLabelSize.Maximum = New Decimal(New Integer() {24, 0, 0, 0})
@@ -892,7 +888,6 @@ Partial Class frmGISOptions
         'udPointLabelDecimals
         '
         Me.udPointLabelDecimals.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udPointLabelDecimals.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udPointLabelDecimals, "The number of decimal digits to display (for numeric fields only).")
         Me.udPointLabelDecimals.Location = New System.Drawing.Point(199, 3)
         Me.udPointLabelDecimals.Maximum = New Decimal(New Integer() {8, 0, 0, 0})
@@ -974,7 +969,6 @@ Partial Class frmGISOptions
         'udPointLabelAngle
         '
         Me.udPointLabelAngle.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udPointLabelAngle.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udPointLabelAngle, "The desired label angle where 0 deg = horizontal")
         Me.udPointLabelAngle.Increment = New Decimal(New Integer() {5, 0, 0, 0})
         Me.udPointLabelAngle.Location = New System.Drawing.Point(312, 3)
@@ -1003,7 +997,6 @@ Partial Class frmGISOptions
         'udXOffset
         '
         Me.udXOffset.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udXOffset.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udXOffset, "Horizontal offset of label relative to point")
         Me.udXOffset.Location = New System.Drawing.Point(516, 3)
         Me.udXOffset.Maximum = New Decimal(New Integer() {30, 0, 0, 0})
@@ -1016,7 +1009,6 @@ Partial Class frmGISOptions
         'udYOffset
         '
         Me.udYOffset.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udYOffset.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udYOffset, "Vertical offset of label relative to point")
         Me.udYOffset.Location = New System.Drawing.Point(618, 3)
         Me.udYOffset.Maximum = New Decimal(New Integer() {30, 0, 0, 0})
@@ -1057,7 +1049,6 @@ Partial Class frmGISOptions
         'udContourWidth
         '
         Me.udContourWidth.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udContourWidth.AutoSize = True
         Me.HelpProvider1.SetHelpString(Me.udContourWidth, "Width (in pixels) of contour lines; 0 gives thinnest lines.")
         Me.udContourWidth.Location = New System.Drawing.Point(71, 154)
         Me.udContourWidth.Maximum = New Decimal(New Integer() {10, 0, 0, 0})
@@ -1602,7 +1593,6 @@ Partial Class frmGISOptions
         'udContourDecimals
         '
         Me.udContourDecimals.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.udContourDecimals.AutoSize = True
         Me.udContourDecimals.Location = New System.Drawing.Point(199, 3)
         Me.udContourDecimals.Maximum = New Decimal(New Integer() {8, 0, 0, 0})
         Me.udContourDecimals.Name = "udContourDecimals"

@@ -245,7 +245,9 @@ Public Class MapJobTests
                                           Assert.Equal(9.0, CellAt("S2"), 1)
                                           Assert.Equal(item Is f.mnuGISBoth, sta.IsVisible)
                                           If item Is f.mnuGISBoth Then
+                                              Dim Thin As Boolean
                                               MainWindow.Answer(Of frmGISOptions)(Sub(d)
+                                                                                      Thin = d.udContourLabelSize.Height < d.txtContourInterval.Height
                                                                                       d.chkComputeContours.Checked = True
                                                                                       d.udContourLabelSize.Value = 12
                                                                                       d.DialogResult = DialogResult.OK
@@ -258,6 +260,7 @@ Public Class MapJobTests
                                               Assert.Contains(7.0, contours.DataSet.Features.Select(Function(c) CDbl(c.DataRow("Value"))))
                                               Assert.Contains(8.0, contours.DataSet.Features.Select(Function(c) CDbl(c.DataRow("Value"))))
                                               Assert.Equal(12.0F, contours.LabelLayer.Symbolizer.FontSize)
+                                              Assert.False(Thin, "the label size is drawn a few pixels high (an AutoSize NumericUpDown under Mono)")
                                               MainWindow.AnswerMessage(DialogResult.No)   ' Save the changes to this map?
                                           End If
                                           Await CloseMap(gis)

@@ -359,7 +359,7 @@ Public Class clsDataSDB
 
         ' The base class is closed first, then the reader and the connection.
         MyBase.Close()
-        Me.mDataReader.Close()
+        Me.mDataReader?.Close()
         mConnection.Close()
 
     End Sub

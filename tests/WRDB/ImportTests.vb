@@ -10,6 +10,17 @@ Public Class ImportTests
         Return Path.Combine(Path.GetTempPath, $"wrdbimport_{Guid.NewGuid:N}{Extension}")
     End Function
 
+    ''' <summary>A new SQLite database file (not a project) holding what Sql writes.</summary>
+    Private Shared Function SQLiteFile(ParamArray Sql As String()) As String
+        Dim fn As String = TempFile(".sdb")
+        Dim db = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, fn)
+        Assert.True(db.CreateDatabase(""))
+        For Each s In Sql
+            db.ExecuteNonQuery(s)
+        Next
+        Return fn
+    End Function
+
     ''' <summary>The project of the main window with its support tables and an empty Working table Data1, open in a browser.</summary>
     Private Shared Async Function OpenData1(f As frmMain) As Task(Of clsProject)
         Dim p = modWRDB.Project
@@ -131,6 +142,28 @@ Public Class ImportTests
         End Try
     End Sub
 
+    ''' <summary>Import Data File with a SQLite file, then Cancel in the preview (no table was picked): the job ends without an error window.</summary>
+    <Fact>
+    Public Sub ImportFile_ASQLiteFileCancelledInThePreview_EndsWithoutAnError()
+        Dim sdb As String = SQLiteFile("CREATE TABLE Results (Station_ID TEXT, Date_Time TEXT, PCode TEXT, Result REAL)")
+        Try
+            MainWindow.Run("ImportSdb", Async Function(f As frmMain)
+                                            Dim p = Await OpenData1(f)
+                                            Dim Cancelled As Boolean = False
+                                            MainWindow.AnswerFile(sdb, 3)
+                                            MainWindow.Answer(Of frmPreviewData)(Sub(d)
+                                                                                     Cancelled = True
+                                                                                     d.btnCancel.PerformClick()
+                                                                                 End Sub)
+                                            MainWindow.Click(f.mnuImportFile)
+                                            Await ExportTests.JobDone(f, Function() Cancelled AndAlso f.mnuImportFile.Enabled)
+                                            Assert.Equal(0, p.GetRecordCount("Data1"))
+                                        End Function)
+        Finally
+            GraphJobTests.DeleteProject(sdb)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SupportImport_FromProjectManagement_AddsTheFilesStations()
         Dim txt As String = TempFile(".txt")
@@ -220,12 +253,9 @@ Public Class ImportTests
 
     <Fact>
     Public Sub OpenExternal_AMappedTableOfAnotherSQLiteDatabase_IsImportedAndShown()
-        Dim ext As String = TempFile(".sdb")
+        Dim ext As String = SQLiteFile("CREATE TABLE Samples (Site TEXT, Param TEXT, Sampled TEXT, Val REAL)",
+                                       "INSERT INTO Samples VALUES ('S1', 'DO', '2020-05-01 08:00:00', 7.5), ('S2', 'DO', '2020-05-02 08:00:00', 6.25), ('S1', 'PH', '2020-05-01 08:00:00', 7)")
         Try
-            Dim db = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, ext)
-            Assert.True(db.CreateDatabase(""))
-            db.ExecuteNonQuery("CREATE TABLE Samples (Site TEXT, Param TEXT, Sampled TEXT, Val REAL)")
-            db.ExecuteNonQuery("INSERT INTO Samples VALUES ('S1', 'DO', '2020-05-01 08:00:00', 7.5), ('S2', 'DO', '2020-05-02 08:00:00', 6.25), ('S1', 'PH', '2020-05-01 08:00:00', 7)")
             MainWindow.Run("External", Async Function(f As frmMain)
                                            Dim p = modWRDB.Project
                                            Assert.True(Await p.CreateAllSupportTablesAsync())

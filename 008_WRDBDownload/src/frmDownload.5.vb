@@ -292,6 +292,8 @@ Partial Public Class frmDownload
 
             End With
 
+            ' A fill started while this one waited (a new area, network or filter) may have listed its rows already.
+            lvStations.Items.Clear()
             For Each lstData As clsWebProvider.clsStation In WebProvider.dictStations.Values
                 Dim Stn As clsWebProvider.clsStation = DirectCast(lstData, clsWebProvider.clsStation)
                 If WebProvider.ProviderType = enumProviderType.Ncdc Then

@@ -103,18 +103,18 @@ Public Class DownloadFormTests
     End Function
 
     ''' <summary>
-    ''' As a user does in the download window: picks Source and the year 2020 (or the days from FirstDay to LastDay),
-    ''' drags an area around Atlanta on the map, checks Network where the source lists networks, waits for the Stations
-    ''' stations and Parameters parameters (all checked), presses Download and waits until the window has cleared its
-    ''' lists (the download has ended).
+    ''' Picks Source once the source the window opens with has loaded (else the end of its loading lists the stations
+    ''' again, after the area is drawn) and waits until Source has loaded.
     ''' </summary>
-    Private Shared Sub PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer,
-                                       Optional FirstDay As Date = #1/1/2020#, Optional LastDay As Date = #12/31/2020#)
+    Private Shared Sub PickSource(frm As frmDownload, Source As clsWebProvider.enumProviderType)
+        Dim lbl = Ctl(Of Label)(frm, "lblDataSource")
+        WaitUntil(Function() lbl.Text = clsWebProvider.GetWebProvider(frm.lstDataSource.SelectedIndex).Description, "first data source")
         frm.lstDataSource.SelectedIndex = Source
-        frm.dtStart.Value = FirstDay
-        frm.dtEnd.Value = LastDay
-        WaitUntil(Function() Ctl(Of Label)(frm, "lblDataSource").Text = clsWebProvider.GetWebProvider(Source).Description, "data source")
+        WaitUntil(Function() lbl.Text = clsWebProvider.GetWebProvider(Source).Description, "data source")
+    End Sub
 
+    ''' <summary>Presses Set Area of Interest and drags an area around Atlanta on the map; gives the map back.</summary>
+    Private Shared Function DragArea(frm As frmDownload) As GMap.NET.WindowsForms.GMapControl
         Dim map = Ctl(Of GMap.NET.WindowsForms.GMapControl)(frm, "Map")
         map.Zoom = 9
         map.Position = New PointLatLng(33.75, -84.4)
@@ -122,6 +122,21 @@ Public Class DownloadFormTests
         Mouse(map, "OnMouseDown", map.FromLatLngToLocal(New PointLatLng(33.9, -84.6)))
         Mouse(map, "OnMouseMove", map.FromLatLngToLocal(New PointLatLng(33.6, -84.2)))
         Mouse(map, "OnMouseUp", map.FromLatLngToLocal(New PointLatLng(33.6, -84.2)))
+        Return map
+    End Function
+
+    ''' <summary>
+    ''' As a user does in the download window: picks Source and the year 2020 (or the days from FirstDay to LastDay),
+    ''' drags an area around Atlanta on the map, checks Network where the source lists networks, waits for the Stations
+    ''' stations and Parameters parameters (all checked), presses Download and waits until the window has cleared its
+    ''' lists (the download has ended).
+    ''' </summary>
+    Private Shared Sub PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer,
+                                       Optional FirstDay As Date = #1/1/2020#, Optional LastDay As Date = #12/31/2020#)
+        PickSource(frm, Source)
+        frm.dtStart.Value = FirstDay
+        frm.dtEnd.Value = LastDay
+        Dim map = DragArea(frm)
 
         If Network IsNot Nothing Then
             Dim lvNetworks = Ctl(Of ListView)(frm, "lvNetworks")
@@ -221,6 +236,25 @@ Public Class DownloadFormTests
         Finally
             If Directory.Exists(TempPath) Then Directory.Delete(TempPath, True)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The area drawn again while the stations of the first still load: each station is listed once, also when both
+    ''' station fills have ended (5 s on).
+    ''' </summary>
+    <Fact>
+    Public Sub DownloadWindow_AreaDrawnAgainWhileStationsLoad_ListsEachStationOnce()
+        WithWindow(Nothing, Path.GetTempPath, Sub(frm)
+                                                  PickSource(frm, clsWebProvider.enumProviderType.NwisQW)
+                                                  DragArea(frm)
+                                                  ' Set Area of Interest is on the Setup tab, which the first area's listing may have left
+                                                  Ctl(Of TabControl)(frm, "tabSelect").SelectedTab = Ctl(Of TabPage)(frm, "TabPageSetup")
+                                                  Dim map = DragArea(frm)
+                                                  Dim sw = Stopwatch.StartNew
+                                                  WaitUntil(Function() frm.lvStations.Items.Count > 3 OrElse sw.Elapsed.TotalSeconds > 5, "fills")
+                                                  WaitUntil(Function() frm.lvStations.Items.Count = 3 AndAlso frm.lvStations.Visible, "stations", State:=Function() CStr(frm.lvStations.Items.Count))
+                                                  Assert.Equal(3, map.Overlays(1).Markers.Count)
+                                              End Sub)
     End Sub
 
     ''' <summary>The records of the whole first and last days come, whatever time of day the date pickers keep.</summary>

@@ -175,7 +175,9 @@ Public Class SelectTests
 
     ''' <summary>The station picker (a map of the project's stations) that btn opens: all stations boxed with the mouse, then Return Selected Stations.</summary>
     Private Shared Async Function PickAllOnMap(btn As Button) As Task
-        btn.PerformClick()     ' (the GIS sample files can't be fetched here: its warning is closed with Cancel)
+        ' (the GIS sample files can't be fetched here: its warning is closed with Cancel.) Posted: when that check ends at
+        ' once, the click opens the modal map before it returns, and the drag below would wait for the map's close.
+        btn.BeginInvoke(New MethodInvoker(AddressOf btn.PerformClick))
         Dim Map = (Await MapJobTests.MapShown()).GISMap     ' (a drag before the map's start has ended selects nothing)
         Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Map.GetType.GetMethod("OnMouseDown", Flags, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(Map, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})

@@ -129,10 +129,6 @@ Public NotInheritable Class MainWindow
         th.SetApartmentState(ApartmentState.STA)
         th.Start()
         Dim Ended As Boolean = th.Join(Seconds * 1000)
-        ' The run's fonts are finalized now, while no window is being made (libgdiplus now and then aborts in a font's
-        ' finalizer with a corrupt heap; fonts freed while another thread makes some are the suspect)
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
         SyncLock Answers
             Answers.Clear()
         End SyncLock

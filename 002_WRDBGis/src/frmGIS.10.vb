@@ -160,7 +160,9 @@ Partial Public Class frmGIS
                     End If
                     ' This measuring pass must convert labels exactly as the drawing pass below
                     ' does, or the panel width will not fit the drawn text.
-                    maxwidth = CInt(Math.Max(maxwidth, .CreateGraphics.MeasureString(t, fnt).Width))
+                    Using gr = .CreateGraphics
+                        maxwidth = CInt(Math.Max(maxwidth, gr.MeasureString(t, fnt).Width))
+                    End Using
                 Next
                 ' Adds a 10% margin over the widest label.
                 .Width = CInt(maxwidth * 1.1)
@@ -209,7 +211,9 @@ Partial Public Class frmGIS
                 Next
                 ' Drawing through CreateGraphics does not survive a repaint, so the bitmap is also
                 ' kept in Tag.
-                .CreateGraphics.DrawImage(b, 0, 0)
+                Using gr = .CreateGraphics
+                    gr.DrawImage(b, 0, 0)
+                End Using
                 .Tag = b
             End With
 

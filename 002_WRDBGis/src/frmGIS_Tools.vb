@@ -80,14 +80,14 @@ Partial Public Class frmGIS
                             ' erased.
                             If lastDrawPt IsNot Nothing Then g.DrawXORLine(lastScreenStart, lastDrawScreenPoint)
                             g.DrawXORLine(lastScreenStart, currentScreenPoint)
-                            g = Nothing
+                            g.Dispose()
                         Case Else
                             Dim g = GISMap.CreateGraphics()
                             ' Same XOR erase-then-draw order as for lines, using the rectangle
                             ' from the first point to the previous cursor position.
                             If lastDrawPt IsNot Nothing Then g.DrawXORRectangle(New Rectangle(lastScreenStart, CType(lastDrawScreenPoint - CType(lastScreenStart, Size), Size)))
                             g.DrawXORRectangle(New Rectangle(lastScreenStart, CType(currentScreenPoint - CType(lastScreenStart, Size), Size)))
-                            g = Nothing
+                            g.Dispose()
                     End Select
                     ' Stored in map units and converted back to pixels on the next move, so the
                     ' erase lands on what was drawn unless the view changed in between.
@@ -120,7 +120,9 @@ Partial Public Class frmGIS
                         Dim pen As New Pen(Brushes.Red)
                         pen.DashStyle = Drawing2D.DashStyle.Dash
                         pen.Width = 3.0
-                        GISMap.CreateGraphics.DrawLine(pen, lStart, lEnd)
+                        Using g = GISMap.CreateGraphics
+                            g.DrawLine(pen, lStart, lEnd)
+                        End Using
                         lastEndPoint = lEnd
                     Case enumMapMode.PolygonCreate, enumMapMode.PolylineCreate, enumMapMode.PolygonSelect, enumMapMode.PolylineSelect
                         If lstPolygon.Count <= 0 Then Exit Select
@@ -153,11 +155,13 @@ Partial Public Class frmGIS
                         Dim pen As New Pen(Brushes.Red)
                         pen.DashStyle = Drawing2D.DashStyle.Dash
                         pen.Width = 3.0
-                        If MapMode = enumMapMode.PolygonCreate Then
-                            GISMap.CreateGraphics.DrawPolygon(pen, screenPoly.ToArray)
-                        Else
-                            GISMap.CreateGraphics.DrawLines(pen, screenPoly.ToArray)
-                        End If
+                        Using g = GISMap.CreateGraphics
+                            If MapMode = enumMapMode.PolygonCreate Then
+                                g.DrawPolygon(pen, screenPoly.ToArray)
+                            Else
+                                g.DrawLines(pen, screenPoly.ToArray)
+                            End If
+                        End Using
                         lastScreenPoint = lStart
                 End Select
             End If

@@ -72,19 +72,21 @@ Partial Public Class frmQuery
 
     ' ----------------------------------------------------------------------------
     Private Sub ResizeTextbox(ByVal txt As TextBox)
-        If txt.CreateGraphics.MeasureString(txt.Text, txt.Font).Width > txt.Width Then
+        Dim g = txt.CreateGraphics
+        If g.MeasureString(txt.Text, txt.Font).Width > txt.Width Then
             txt.WordWrap = True
             txt.Multiline = True
             txt.ScrollBars = ScrollBars.Vertical
             ' Height is measured on at most the first 1000 characters, padded by 10 percent and
             ' capped at 100 pixels.
-            txt.Height = Math.Min(100, txt.CreateGraphics.MeasureString(txt.Text.Substring(0, Math.Min(txt.Text.Length, 1000)), txt.Font, txt.Width, New StringFormat(CType(0, StringFormatFlags))).Height * 1.1)
+            txt.Height = Math.Min(100, g.MeasureString(txt.Text.Substring(0, Math.Min(txt.Text.Length, 1000)), txt.Font, txt.Width, New StringFormat(CType(0, StringFormatFlags))).Height * 1.1)
         Else
             txt.WordWrap = False
             txt.Multiline = False
             txt.ScrollBars = ScrollBars.None
             txt.Height = 24
         End If
+        g.Dispose()
     End Sub
 
     ' ----------------------------------------------------------------------------

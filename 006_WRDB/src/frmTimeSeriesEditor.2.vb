@@ -305,6 +305,7 @@ Partial Public Class frmTimeSeriesEditor
 					' yet.
 					If Not LastPt2.IsEmpty Then g.DrawXORRectangle(New Rectangle(DrawPt1, LastPt2 - DrawPt1), Nothing)
 					g.DrawXORRectangle(New Rectangle(DrawPt1, e.Location - DrawPt1), Nothing)
+					g.Dispose()
 					LastPt2 = e.Location
 					.Cursor = Cursors.Cross
 				End If
@@ -340,8 +341,11 @@ Partial Public Class frmTimeSeriesEditor
 
 		'popup info about point under cursor
 		If Zed.IsShowPointValues Then
-			Dim o = Nothing : Dim i As Integer
-			If Zed.GraphPane.FindNearestObject(New PointF(e.X, e.Y), Zed.CreateGraphics, o, i) Then
+			Dim o = Nothing : Dim i As Integer, Found As Boolean
+			Using g = Zed.CreateGraphics
+				Found = Zed.GraphPane.FindNearestObject(New PointF(e.X, e.Y), g, o, i)
+			End Using
+			If Found Then
 				If TypeOf o Is LineItem Then
 					With DirectCast(o, LineItem)
 						If .IsVisible Then

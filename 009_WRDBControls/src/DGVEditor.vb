@@ -294,7 +294,10 @@ Public Class DGVEditor
         ' The width starts at the measured width of MinColWidth and ends as the widest auto-sized
         ' visible column in the range. For example, widths of 60, 85 and 70 pixels all become 85.
         ' Hidden columns are left unchanged.
-        Dim width As Integer = CInt(dgv.CreateGraphics.MeasureString(MinColWidth, dgv.DefaultCellStyle.Font, 1000).Width)
+        Dim width As Integer
+        Using g = dgv.CreateGraphics
+            width = CInt(g.MeasureString(MinColWidth, dgv.DefaultCellStyle.Font, 1000).Width)
+        End Using
 
         For i As Integer = columnIndex1 To columnIndex2
             If dgv.Columns(i).Visible Then
@@ -1425,7 +1428,9 @@ Public Class DGVEditor
                 .RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.DisableResizing
                 .ShowRowErrors = True
                 ' As much as 999,999 records
-                .RowHeadersWidth = CInt(.CreateGraphics.MeasureString("999999", .Font).Width + 56)
+                Using g = .CreateGraphics
+                    .RowHeadersWidth = CInt(g.MeasureString("999999", .Font).Width + 56)
+                End Using
 
                 If .VirtualMode Then
                     UpdateRowHeaders()
@@ -1763,7 +1768,10 @@ Public Class DGVEditor
 
     Public Sub SetColumnWidth(Col As Integer, Text As String)
         With dgv.Columns(Col)
-            Dim w As Single = dgv.CreateGraphics.MeasureString(Text, dgv.DefaultCellStyle.Font).Width
+            Dim w As Single
+            Using g = dgv.CreateGraphics
+                w = g.MeasureString(Text, dgv.DefaultCellStyle.Font).Width
+            End Using
 
             .Width = CInt(w)
 
@@ -1909,7 +1917,9 @@ Public Class DGVEditor
             .RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.DisableResizing
             .RowHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            I = CInt(dgv.CreateGraphics.MeasureString("".PadRight(8, "W"c), dgv.DefaultCellStyle.Font, 1000).Width)
+            Using g = dgv.CreateGraphics
+                I = CInt(g.MeasureString("".PadRight(8, "W"c), dgv.DefaultCellStyle.Font, 1000).Width)
+            End Using
             For C As Integer = 0 To .ColumnCount - 1
                 Dim dgvc As DataGridViewColumn = .Columns(C)
                 dgv.Columns(C).SortMode = DataGridViewColumnSortMode.NotSortable

@@ -52,6 +52,10 @@ Public NotInheritable Class MainWindow
                 Dim started As Boolean = False
                 Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
                 AddHandler tmr.Tick, Sub()
+                                         ' Mono's Form constructor leaves a Graphics of a window to the finalizer thread, and cairo's list of a
+                                         ' screen's surfaces has no lock: young ones are finalized here, while this thread waits (README)
+                                         GC.Collect(0)
+                                         GC.WaitForPendingFinalizers()
                                          AnswerDialogs()
                                          ' the window is closed, but Mono may have posted the loop's quit to another thread's window: it is
                                          ' posted again, to this thread's

@@ -206,6 +206,7 @@ Public Class DownloadFormTests
             Assert.Equal({"Save Downloaded Data"}, Dialogs.ToArray)
             Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "Data.txt")), File.ReadAllLines(Saved))
             Assert.Equal(File.ReadAllLines(Path.Combine(TempPath, "PCodes.txt")), File.ReadAllLines(Path.Combine(TempPath, "out", "Result-Parameters.txt")))
+            SpinWait.SpinUntil(Function() MainWindow.Opened.Any, 30000)     ' (the opener is a process of its own)
             Assert.Equal({Saved}, MainWindow.Opened())
 
             WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisDV, Nothing, 1, 2),

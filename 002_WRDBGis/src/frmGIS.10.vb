@@ -144,6 +144,7 @@ Partial Public Class frmGIS
                 If AnimationInfo.DataLayer IsNot Nothing Then scheme = AnimationInfo.DataLayer Else If WRDBGridLayer IsNot Nothing Then scheme = WRDBGridLayer
                 ' Symbology is Nothing after a failed CreateGridScheme.
                 If scheme.Symbology Is Nothing Then Return
+                Dim gm = .CreateGraphics
                 For i As Integer = 0 To scheme.Symbology.Categories.Count - 1
                     Dim t As String = scheme.Symbology.Categories(i).LegendText
                     If t.Contains("-") Then
@@ -160,10 +161,9 @@ Partial Public Class frmGIS
                     End If
                     ' This measuring pass must convert labels exactly as the drawing pass below
                     ' does, or the panel width will not fit the drawn text.
-                    Using gr = .CreateGraphics
-                        maxwidth = CInt(Math.Max(maxwidth, gr.MeasureString(t, fnt).Width))
-                    End Using
+                    maxwidth = CInt(Math.Max(maxwidth, gm.MeasureString(t, fnt).Width))
                 Next
+                gm.Dispose()
                 ' Adds a 10% margin over the widest label.
                 .Width = CInt(maxwidth * 1.1)
                 'this should prevent errors

@@ -218,8 +218,10 @@ Public Class frmArchiveScheduled : Dim dictProjects As New Dictionary(Of String,
     ''' <param name="e">Optional item check event args; Nothing means use the current count.</param>
     Private Sub UpdateCheckedLabel(Optional e As ItemCheckEventArgs = Nothing)
         With lstProjects
-            ' Shows stored entries over listed projects, e.g. "(3/12)".
-            lblProjectsChecked.Text = $"({dictProjects.Count:N0}/{.Items.Count:N0})"
+            ' Shows checked projects over listed projects, e.g. "(3/12)"; in ItemCheck the item's new state counts.
+            Dim intChecked As Integer = .CheckedItems.Count
+            If e IsNot Nothing Then intChecked += If(e.NewValue = CheckState.Unchecked, 0, 1) - If(e.CurrentValue = CheckState.Unchecked, 0, 1)
+            lblProjectsChecked.Text = $"({intChecked:N0}/{.Items.Count:N0})"
         End With
     End Sub
 

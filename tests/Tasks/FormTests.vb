@@ -41,8 +41,14 @@ Namespace Tasks
         End Sub
 
         <Fact>
-        Public Sub ArchiveForm_ReadsBackTheProjectsAndFoldersItSaved()
+        Public Sub ArchiveForm_CountsTheTickedProjectsAndReadsBackThoseItSaved()
             Using ws As New TasksWorkspace
+                Dim ini As New clsIniFile(clsConnections.GetIniFileName, True)
+                For Each p In {"Second", "Third"}
+                    ini.SetKeyText(p, "DatabaseType", clsDB.enumDBType.SQLite.ToString, "alwayscreate")
+                Next
+                ini.Save("")
+                clsConnections.ResetProjectList()
                 RunOnUiThread(Async Function()
                                   For Each Saved In {False, True}
                                       Using frm As New frmArchiveScheduled
@@ -50,7 +56,17 @@ Namespace Tasks
                                           Dim i = frm.lstProjects.Items.IndexOf(TasksWorkspace.ProjectName)
                                           ' no list saved: every project is checked; saved: the checked project, with the default folder
                                           Assert.True(frm.lstProjects.GetItemChecked(i))
-                                          Assert.Equal($"({If(Saved, 1, 0)}/{frm.lstProjects.Items.Count})", frm.lblProjectsChecked.Text)
+                                          Assert.Equal(If(Saved, "(1/3)", "(3/3)"), frm.lblProjectsChecked.Text)
+                                          If Not Saved Then
+                                              ' the count follows Select None, Select All and each tick
+                                              frm.btnProjectsNone.PerformClick()
+                                              Assert.Equal("(0/3)", frm.lblProjectsChecked.Text)
+                                              frm.btnProjectsAll.PerformClick()
+                                              Assert.Equal("(3/3)", frm.lblProjectsChecked.Text)
+                                              frm.lstProjects.SetItemChecked((i + 1) Mod 3, False)
+                                              frm.lstProjects.SetItemChecked((i + 2) Mod 3, False)
+                                              Assert.Equal("(1/3)", frm.lblProjectsChecked.Text)
+                                          End If
                                           frm.lstProjects.SelectedIndex = i
                                           Assert.Equal("", frm.txtOverride.Text)
                                           ' Max Number can be read (Mono drew an AutoSize NumericUpDown 4 pixels high)

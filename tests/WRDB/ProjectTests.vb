@@ -70,6 +70,30 @@ Public Class ProjectTests
                                       End Sub)
     End Sub
 
+    ''' <summary>File > New Project, SQLite, a bare database name: the database is made where the project's entry reads it back, and the project reopens with its tables.</summary>
+    <Fact>
+    Public Sub NewProject_BareSQLiteName_ReopensWithItsTables()
+        MainWindow.Run("Bare0", Async Function(f As frmMain)
+                                    MainWindow.Answer(Of frmCreateProject)(Sub(d)
+                                                                               d.txtProjectName.Text = "Bare"
+                                                                               d.OK_Button.PerformClick()
+                                                                           End Sub)
+                                    MainWindow.Answer(Of frmPrefs)(Sub(d)
+                                                                       d.cboDatabaseType.Text = "SQLite"
+                                                                       d.txtDataSource.Text = "Bare.sqlite"
+                                                                       d.btnOK.PerformClick()
+                                                                   End Sub)
+                                    MainWindow.AnswerMessage(DialogResult.No)   ' no Working table yet: none made
+                                    MainWindow.Click(f.mnuFileNewProject)
+                                    Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("No Working tables") OrElse m.Contains("WRDB Warning")))
+                                    Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
+                                End Function)
+        Using p As New clsProject("Bare", False)
+            Assert.Equal(Path.Combine(modCommon.WRDBPath, "Bare.sqlite"), p.DB.DataSource)
+            Assert.True(p.TableExists(clsProject.enumTableTypes.Stations, ""))
+        End Using
+    End Sub
+
     ''' <summary>File > Open Project opens the project picked in the manager; Recent Projects and Recent Tables reopen the item clicked.</summary>
     <Fact>
     Public Sub OpenProject_AndRecentLists_OpenTheItemPicked()

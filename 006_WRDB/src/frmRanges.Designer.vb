@@ -526,6 +526,7 @@ Partial Class frmRanges
         Me.lblSta.TabIndex = 0
         Me.lblSta.Text = "Stations:"
         Me.lblSta.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblSta.UseCompatibleTextRendering = True
         '
         'lblCCode
         '
@@ -541,6 +542,7 @@ Partial Class frmRanges
         Me.lblCCode.TabIndex = 1
         Me.lblCCode.Text = "Compositing Codes:"
         Me.lblCCode.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblCCode.UseCompatibleTextRendering = True
         '
         'lblPCode
         '
@@ -556,6 +558,7 @@ Partial Class frmRanges
         Me.lblPCode.TabIndex = 9
         Me.lblPCode.Text = "Parameters:"
         Me.lblPCode.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblPCode.UseCompatibleTextRendering = True
         '
         'Label6
         '
@@ -571,6 +574,7 @@ Partial Class frmRanges
         Me.Label6.TabIndex = 10
         Me.Label6.Text = "Dates:"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.Label6.UseCompatibleTextRendering = True
         '
         'TableLayoutPanel2
         '

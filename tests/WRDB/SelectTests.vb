@@ -212,8 +212,8 @@ Public Class SelectTests
     End Sub
 
     ''' <summary>
-    ''' Select Data Ranges lists the stations and PCodes of the table (available values) and its dates; the picked ones
-    ''' select their records. SQL Query lists the tables, fields, operators and values, checks the query, saves it and
+    ''' Select Data Ranges lists the stations and PCodes of the table (available values) and its dates under headings that
+    ''' count the picked ones, which select their records. SQL Query lists the tables, fields, operators and values, checks the query, saves it and
     ''' selects its records.
     ''' </summary>
     <Fact>
@@ -228,6 +228,9 @@ Public Class SelectTests
                                        Assert.Equal({#1/1/2020 10:00#, #3/1/2020 11:00#}, {r.dtStart.Value, r.dtEnd.Value})
                                        r.lstSta.SelectedItem = "S1"
                                        r.lstPCode.SelectedItem = "00300"
+                                       ' the four headings, boxes in 3D, tall enough to draw their text (with the counts picked)
+                                       Assert.All({r.lblSta, r.lblCCode, r.lblPCode, r.Label6}, Sub(l) Assert.True(l.ClientSize.Height >= l.Font.Height, $"{l.Text} {l.ClientSize.Height}"))
+                                       Assert.Equal("Stations (1 selected): Parameter (1 selected):", $"{r.lblSta.Text} {r.lblPCode.Text}")
                                        r.dtStart.Value = #1/15/2020#
                                        Assert.Contains("WHERE Dta.Station_ID IN ('S1') AND Dta.PCode IN ('00300') AND Dta.Date_Time BETWEEN", r.BuildSQL())
                                        MainWindow.AnswerMessage(DialogResult.OK)

@@ -69,13 +69,14 @@ Public Class frmImportLSPC
         UpdateLabels(CType(CType(sender, ContextMenuStrip).SourceControl, DataGridView))
     End Sub
 
-    Private Sub dgParameters_CellValidated(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgParameters.CellValidated
+    Private Sub dgParameters_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgParameters.CellEndEdit
         Dim dg As DataGridView = sender
         ' Column 2 is Multiplier. An empty cell resets to "1.0", and a non-numeric entry is
-        ' treated as a code such as C2F and upper-cased.
+        ' treated as a code such as C2F and upper-cased. At the edit's end the value is stored (Mono validates the cell
+        ' before it stores it, and stores an emptied cell as "" rather than DBNull).
         If e.ColumnIndex = 2 Then
             Dim cell As DataGridViewCell = dg.Item(e.ColumnIndex, e.RowIndex)
-            If Not IsDBNull(cell.Value) Then
+            If Not IsDBNull(cell.Value) AndAlso cell.Value <> "" Then
                 If Not IsNumeric(cell.Value) Then
                     cell.Value = cell.Value.ToUpper
                 End If

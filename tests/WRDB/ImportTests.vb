@@ -368,6 +368,43 @@ Public Class ImportTests
     End Sub
 
     ''' <summary>
+    ''' Edit > Import > LSPC/EFDC Files, multipliers typed in and their cells left: an emptied one shows "1.0" and imports the
+    ''' values unchanged, a code typed in lower case shows upper-cased and converts.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportLSPC_AnEmptiedMultiplierIsOne_AndATypedCodeIsUpperCased()
+        Dim Folder As String = TempFile("")
+        Directory.CreateDirectory(Folder)
+        Dim air As String = Path.Combine(Folder, "MET2.air"), Shown As String() = Nothing
+        File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description", "  FLOW                    Flow (cfs)",
+                                 "  WTMP                    Water temperature (C)", "", "  DATE/TIME       VALUES", "  ----------------------",
+                                 "  1 2020 5 1 1 0 10.5 20", "  1 2020 5 1 2 0 12 25"})
+        Try
+            MainWindow.Run("LSPCMult", Async Function(f As frmMain)
+                                           Dim p = Await OpenData1(f)
+                                           MainWindow.AnswerFile(air)
+                                           MainWindow.Answer(Of frmImportLSPC)(Sub(d)
+                                                                                   Dim Row = Function(Name As String) d.dgParameters.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = Name)
+                                                                                   For Each t In {("FLOW", ""), ("WTMP", "c2f")}
+                                                                                       d.dgParameters.CurrentCell = Row(t.Item1).Cells(2)
+                                                                                       d.dgParameters.BeginEdit(True)
+                                                                                       d.dgParameters.EditingControl.Text = t.Item2
+                                                                                       d.dgParameters.CurrentCell = Row(t.Item1).Cells(3)     ' the cell left, as a click on another does
+                                                                                   Next
+                                                                                   Shown = {CStr(Row("FLOW").Cells(2).Value), CStr(Row("WTMP").Cells(2).Value)}
+                                                                                   d.OK_Button.PerformClick()
+                                                                               End Sub)
+                                           MainWindow.Click(f.mnuImportLSPC)
+                                           Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 4)
+                                           Assert.Equal({"FLOW 10.5", "FLOW 12", "WTMP 68", "WTMP 77"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 ORDER BY PCode, Date_Time").Select(Function(r) $"{r(0)} {Math.Round(CDbl(r(1)), 4)}"))
+                                       End Function)
+            Assert.Equal({"1.0", "C2F"}, Shown)
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Edit > Import > Saved Imports: a saved import script run from its menu item (through the machine's Python, with pandas)
     ''' reads its control file and leaves its records and their table's name beside it, which are imported; Edit opens it in
     ''' Notepad, Delete removes it.

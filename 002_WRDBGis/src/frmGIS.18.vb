@@ -42,11 +42,14 @@ Partial Public Class frmGIS
                     Await SelectionCriteriaChangedAsync()
 
                 ElseIf sender Is cboAggregation Then
-                    ' Aggregation changes are acted on only in OutputData mode.
+                    ' The cast relies on the combo's item order matching enumAggregate.
+                    Aggregate = CType(cboAggregation.SelectedIndex, enumAggregate)
+                    ' As with Data > Aggregation: OutputData mode summarizes again, other modes restart the animation.
                     If Mode = enumMode.OutputData Then
-                        ' The cast relies on the combo's item order matching enumAggregate.
-                        Aggregate = CType(cboAggregation.SelectedIndex, enumAggregate)
                         Await SelectionCriteriaChangedAsync()
+                    Else
+                        Await ResetAnimationAsync()
+                        Await RefreshStationsAsync(prog, _fcParams.Token)
                     End If
 
                 ElseIf sender Is cboLayer Then

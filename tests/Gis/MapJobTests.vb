@@ -134,11 +134,16 @@ Public Class MapJobTests
         MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
         MainWindow.Click(gis.mnuDataOpen)
         Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
-        gis.cboVariable.SelectedItem = "DO"
-        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+        Pick(gis.cboVariable, "DO")
         Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso gis.lblAnim.Text.StartsWith("01/01/2020"), 20)
         Return gis
     End Function
+
+    ''' <summary>Picks Item in box Cbo as the user does (the pick, then its commit).</summary>
+    Private Shared Sub Pick(Cbo As ComboBox, Item As String)
+        Cbo.SelectedItem = Item
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Cbo, {EventArgs.Empty})
+    End Sub
 
     ''' <summary>The squares' results on the map (the Result attribute that the frame writes), A to C.</summary>
     Private Shared Function Results(gis As frmGIS) As Double()
@@ -192,6 +197,27 @@ Public Class MapJobTests
                                             Await MainWindow.Until(Function() gis.StatusText.Text.Contains("frames saved"), 60)
                                             Assert.StartsWith("3 frames saved", gis.StatusText.Text)
                                             Assert.Equal("01/03/2020 00:00", gis.lblAnim.Text)
+                                            Assert.Equal({9.0, 7.0, 5.0}, Results(gis))
+                                            Await CloseMap(gis)
+                                        End Function, 120)
+    End Sub
+
+    ''' <summary>
+    ''' Animate Data Files with three readings a day for three days and Day picked in the animation strip's Aggregation box: as with
+    ''' Data > Aggregation > Day, the map steps a day a frame from the first day, each showing that day's means.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimateDataFile_AggregationBoxDay_ShowsEachDaysMeans()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        MainWindow.Run("MapAnimateBox", Async Function(f As frmMain)
+                                            Dim gis = Await AnimateDO(f, Dir, From d In {0, 1, 2}, h In {6, 12, 18}, s In {("A", 7.0), ("B", 5.0), ("C", 3.0)}
+                                                                              Select $"{s.Item1}{vbTab}2020-01-0{d + 1} {h:00}:00{vbTab}{s.Item2 + d + (h - 12) / 6}")
+                                            Pick(gis.cboAggregation, "Day")
+                                            Await MainWindow.Until(Function() Not gis.Cancellation.IsTaskRunning AndAlso gis.lblAnim.Text = "01/01/2020 00:00", 20)
+                                            Assert.Equal({7.0, 5.0, 3.0}, Results(gis))
+                                            MainWindow.Click(gis.tbAnimEnd)
+                                            Await MainWindow.Until(Function() Not gis.Cancellation.IsTaskRunning AndAlso gis.lblAnim.Text = "01/03/2020 00:00", 20)
                                             Assert.Equal({9.0, 7.0, 5.0}, Results(gis))
                                             Await CloseMap(gis)
                                         End Function, 120)

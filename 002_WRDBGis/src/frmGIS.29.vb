@@ -497,7 +497,8 @@ Partial Public Class frmGIS
                         If trkAnim.Value >= trkAnim.Maximum Then Exit Do
                         trkAnim.Value = Math.Min(trkAnim.Maximum, trkAnim.Value + trkAnim.SmallChange)
                     Loop
-                    Await Maker.CreateVideoFromImages(dlg.FileName, 1000 / AnimTimer.Interval)
+                    ' A frame shows for the speed's timer interval, but at least for the graph window's Fastest (Fastest and Turbo tick each 1 ms).
+                    Await Maker.CreateVideoFromImages(dlg.FileName, 1000 / Math.Max(AnimTimer.Interval, Graph.frmGraph.AnimationInterval(5)))
                 End Using
                 WriteProgress($"{frame} frames saved in {Path.GetFileName(dlg.FileName)}.")
             End Using

@@ -223,6 +223,29 @@ Public Class MapJobTests
                                         End Function, 120)
     End Sub
 
+    ''' <summary>
+    ''' File > Save Movie at the speed Fastest (on the map, a frame as soon as it is drawn) and at Slowest: the movie shows each of its
+    ''' three frames for the graph window's fastest time (125 ms), or for the speed's own (801 ms).
+    ''' </summary>
+    <Fact>
+    Public Sub SaveMovie_FramesLastTheSpeedsTime()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        MainWindow.Run("MapMovieSpeed", Async Function(f As frmMain)
+                                            Dim gis = Await AnimateDO(f, Dir, From d In {1, 2, 3} Select $"A{vbTab}2020-01-0{d} 00:00{vbTab}{d}")
+                                            For Each Speed In {gis.FastestToolStripMenuItem, gis.SlowestToolStripMenuItem}
+                                                Dim Movie = Path.Combine(Dir, $"{Speed.Text}.avi")
+                                                MainWindow.Click(Speed)
+                                                MainWindow.AnswerFile(Movie)
+                                                MainWindow.Click(gis.mnuFileMovie)
+                                                Await MainWindow.Until(Function() gis.StatusText.Text.Contains($"saved in {Speed.Text}"), 60)
+                                                Dim Probe = Process.Start(New ProcessStartInfo("ffprobe", $"-v error -show_entries stream=nb_frames:format=duration -of default=nw=1:nk=1 ""{Movie}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                                Assert.Equal({3, If(Speed Is gis.FastestToolStripMenuItem, 0.375, 2.403)}, Probe.StandardOutput.ReadToEnd.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Val(x)))
+                                            Next
+                                            Await CloseMap(gis)
+                                        End Function, 120)
+    End Sub
+
     ''' <summary>The map window's File > Save Movie: each frame is the map as it is shown, from its left edge (square A) to its bottom.</summary>
     <Fact>
     Public Sub SaveMovie_FramesShowTheWholeMap()

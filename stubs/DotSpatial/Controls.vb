@@ -244,7 +244,11 @@ Namespace DotSpatial.Controls
 
         Protected Overrides Sub InsertItem(index As Integer, item As IMapLayer)
             Dim li = TryCast(item, LegendItem)
-            If li IsNot Nothing Then li.Parent = _owner
+            If li IsNot Nothing Then
+                li.Parent = _owner
+                RemoveHandler li.ItemChanged, AddressOf LayerChanged
+                AddHandler li.ItemChanged, AddressOf LayerChanged
+            End If
             If TypeOf item Is MapGroup Then CType(item, MapGroup).SetMap(_map)
             MyBase.InsertItem(index, item)
             Changed()
@@ -265,6 +269,11 @@ Namespace DotSpatial.Controls
 
         Private Sub Changed()
             If _suspend = 0 Then _map?.OnLayersChanged()
+        End Sub
+
+        ''' <summary>A layer of these shows otherwise (its new symbology): the legend lists it anew.</summary>
+        Private Sub LayerChanged(sender As Object, e As EventArgs)
+            If Contains(TryCast(sender, IMapLayer)) Then _map?.Legend?.RefreshNodes()
         End Sub
 
         Public Overloads Function Add(fileName As String) As IMapLayer Implements IMapLayerCollection.Add
@@ -1108,7 +1117,7 @@ Namespace DotSpatial.Controls
         Public Sub New()
             CheckBoxes = True
             HideSelection = False
-            ImageList = New ImageList
+            ImageList = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}     ' (the 8-bit default shifts the colours)
             ImageList.Images.Add(New Bitmap(16, 16))    ' (a layer: no colour)
         End Sub
 

@@ -97,6 +97,12 @@ Namespace DotSpatial.Symbology
         Public Function GetParentItem() As ILegendItem Implements ILegendItem.GetParentItem
             Return Parent
         End Function
+
+        ''' <summary>Raised when the item shows otherwise in the legend (a layer's new symbology).</summary>
+        Friend Event ItemChanged As EventHandler
+        Friend Sub OnItemChanged()
+            RaiseEvent ItemChanged(Me, EventArgs.Empty)
+        End Sub
     End Class
 
     Public Interface ILayer
@@ -845,7 +851,7 @@ Namespace DotSpatial.Symbology
                 Return _scheme
             End Get
             Set(value As TScheme)
-                _scheme = value
+                SetScheme(value)
             End Set
         End Property
 
@@ -855,6 +861,7 @@ Namespace DotSpatial.Symbology
 
         Protected Overrides Sub SetScheme(value As IFeatureScheme)
             _scheme = CType(value, TScheme)
+            OnItemChanged()
         End Sub
 
         Public Shadows Property Symbolizer As TSymbolizer

@@ -305,4 +305,37 @@ Public Class MapTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Animate Data Files on the squares (WRDB's File > Display Tools): once DO is picked, and again once a file of another range is
+    ''' opened and DO picked, the legend lists the layer's current classes under it, each in its exact colour.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimateDataFile_LegendListsTheLayersClassesInTheirColours()
+        MapJobTests.SetGisRepository()
+        Dim Dir = TempDir()
+        MainWindow.Run("MapLegend", Async Function(f As frmMain)
+                                        MainWindow.Click(f.mnuFileGISAnimate)
+                                        Dim gis = Await MapJobTests.MapShown()
+                                        Assert.True(gis.AddLayer(WriteSquares(Dir), , True))
+                                        Dim lyr = CType(gis.GetLayer("squares"), FeatureLayer)
+                                        ' each class as the legend lists it (text and the colour of its square) and as the layer has it
+                                        Dim Listed = Function() gis.GISLegend.Nodes.Cast(Of TreeNode).First(Function(n) n.Tag Is lyr).Nodes.Cast(Of TreeNode).Select(Function(n) $"{n.Text} {CType(gis.GISLegend.ImageList.Images(n.ImageKey), Bitmap).GetPixel(8, 8).ToArgb:X8}").ToList
+                                        Dim Classes = Function() lyr.Symbology.GetCategories.Where(Function(c) c.LegendItemVisible).Select(Function(c) $"{c.LegendText} {c.GetColor.ToArgb:X8}").ToList
+                                        For Each Low In {3.5, 20.5}
+                                            Dim DataFile = Path.Combine(Dir, $"do{Low}.txt")
+                                            File.WriteAllLines(DataFile, {$"Station_ID{vbTab}Date_Time{vbTab}DO"}.Concat(From s In {("A", 4), ("B", 2), ("C", 0)}, d In {0, 1} Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 00:00{vbTab}{Low + s.Item2 + d}"))
+                                            MainWindow.AnswerFile(DataFile)
+                                            MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
+                                            MainWindow.Click(gis.mnuDataOpen)
+                                            Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
+                                            gis.cboVariable.SelectedItem = "DO"
+                                            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+                                            Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso If(Classes().FirstOrDefault, "").StartsWith($"{Low:0.00}-"), 20)
+                                            Assert.Equal(Classes(), Listed())
+                                        Next
+                                        gis.Close()
+                                        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGIS)() Is Nothing, 20)
+                                    End Function, 120)
+    End Sub
+
 End Class

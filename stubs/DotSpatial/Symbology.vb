@@ -559,12 +559,28 @@ Namespace DotSpatial.Symbology
         Sub ClearCategories()
     End Interface
 
+    ''' <summary>A scheme's categories: some removed show in the legend of the scheme's layer.</summary>
+    Public Class CategoryCollection(Of T)
+        Inherits List(Of T)
+
+        Private ReadOnly _scheme As LegendItem
+
+        Friend Sub New(scheme As LegendItem)
+            _scheme = scheme
+        End Sub
+
+        Public Shadows Sub RemoveRange(index As Integer, count As Integer)
+            MyBase.RemoveRange(index, count)
+            TryCast(_scheme.Parent, LegendItem)?.OnItemChanged()
+        End Sub
+    End Class
+
     ''' <summary>Categories of a vector layer, tried in order against each feature's row.</summary>
     Public MustInherit Class FeatureScheme(Of T As FeatureCategory)
         Inherits LegendItem
         Implements IFeatureScheme
 
-        Public Property Categories As New List(Of T)
+        Public Property Categories As New CategoryCollection(Of T)(Me)
         Public Property AppearsInLegend As Boolean Implements IFeatureScheme.AppearsInLegend
         Public Property EditorSettings As New FeatureEditorSettings
 
@@ -609,7 +625,8 @@ Namespace DotSpatial.Symbology
 
         Public Function Clone() As Object Implements ICloneable.Clone
             Dim c = CType(MemberwiseClone(), FeatureScheme(Of T))
-            c.Categories = New List(Of T)(Categories)
+            c.Categories = New CategoryCollection(Of T)(c)
+            c.Categories.AddRange(Categories)
             Return c
         End Function
     End Class
@@ -844,6 +861,7 @@ Namespace DotSpatial.Symbology
         Protected Sub New(fs As IFeatureSet, defaultCategory As IFeatureCategory)
             MyBase.New(fs)
             _scheme.AddCategory(defaultCategory)
+            SetScheme(_scheme)
         End Sub
 
         Public Shadows Property Symbology As TScheme
@@ -861,6 +879,7 @@ Namespace DotSpatial.Symbology
 
         Protected Overrides Sub SetScheme(value As IFeatureScheme)
             _scheme = CType(value, TScheme)
+            CType(CObj(value), LegendItem).Parent = Me
             OnItemChanged()
         End Sub
 

@@ -333,6 +333,10 @@ Public Class MapTests
                                             Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso If(Classes().FirstOrDefault, "").StartsWith($"{Low:0.00}-"), 20)
                                             Assert.Equal(Classes(), Listed())
                                         Next
+                                        gis.cboVariable.SelectedItem = "None"     ' (one colour: no classes)
+                                        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+                                        Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso Not Classes().Any, 20)
+                                        Assert.Empty(Listed())
                                         gis.Close()
                                         Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmGIS)() Is Nothing, 20)
                                     End Function, 120)

@@ -559,7 +559,7 @@ Namespace DotSpatial.Symbology
         Sub ClearCategories()
     End Interface
 
-    ''' <summary>A scheme's categories: some removed show in the legend of the scheme's layer.</summary>
+    ''' <summary>A scheme's categories; the legend of the scheme's layer lists them anew when a range is removed.</summary>
     Public Class CategoryCollection(Of T)
         Inherits List(Of T)
 

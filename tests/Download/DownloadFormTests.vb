@@ -282,13 +282,13 @@ Public Class DownloadFormTests
     End Sub
 
     ''' <summary>
-    ''' Import > Download in the main window into Data1 (emptied): WQP's STORET records of 2020, then the mapping dialog's
+    ''' Import > Download in the main window into Data1 (emptied): WQP's STORET records of 2020 (from FirstDay), then the mapping dialog's
     ''' Parameters tab (its grid with the 4 parameter rows) handed to Map before OK; waits for the import to end.
     ''' </summary>
-    Private Shared Async Function DownloadIntoData1(f As frmMain, Map As Action(Of frmMapping, DataGridView)) As Task(Of WRDB.Data.clsProject)
+    Private Shared Async Function DownloadIntoData1(f As frmMain, Map As Action(Of frmMapping, DataGridView), Optional FirstDay As Date = #1/1/2020#) As Task(Of WRDB.Data.clsProject)
         Dim p = Await ExportTests.OpenData1(f)
         p.DB.ExecuteNonQuery("DELETE FROM Data1")
-        MainWindow.Answer(Of frmDownload)(Sub(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3))
+        MainWindow.Answer(Of frmDownload)(Sub(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3, FirstDay))
         MainWindow.Answer(Of frmMapping)(Sub(m)
                                              Dim g = Ctl(Of DataGridView)(m, "dgParameters")
                                              WaitUntil(Function() g.RowCount = 4, "parameter rows")
@@ -359,6 +359,24 @@ Public Class DownloadFormTests
                                                                                   End Sub)
                                                Assert.Equal({"WTEMP 14.2"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 WHERE PCode LIKE '%TEMP%'").Select(Function(r) $"{r(0)} {CDbl(r(1))}").ToArray)
                                            End Function)
+    End Sub
+
+    ''' <summary>
+    ''' The mapping dialog's Dates tab: an end date typed before the download's first day (Mono's picker refuses a date
+    ''' outside its limits with an error) gives way to that day, and only its records are imported.
+    ''' </summary>
+    <Fact>
+    Public Sub DownloadIntoAProject_AnEndDateTypedBeforeTheFirstDay_ImportsThatDayOnly()
+        MainWindow.Run("DownloadDates", Async Function(f As frmMain)
+                                            Dim p = Await DownloadIntoData1(f, Sub(m, g)
+                                                                                   Ctl(Of TabControl)(m, "TabControl1").SelectedTab = Ctl(Of TabPage)(m, "TabPage3")
+                                                                                   Dim dtEnd = Ctl(Of DateTimePicker)(m, "dtEnd")
+                                                                                   dtEnd.Value = #3/10/2020#
+                                                                                   ImportTests.TypeInto(dtEnd, "01")     ' 10 January or 1 March
+                                                                                   Ctl(Of Button)(m, "OK_Button").Focus()
+                                                                               End Sub, #3/4/2020#)
+                                            Assert.Equal({#3/4/2020 10:30#}, p.DB.GetRecordList("SELECT DISTINCT Date_Time FROM Data1").Select(Function(r) CDate(r(0))).ToArray)
+                                        End Function)
     End Sub
 
 End Class

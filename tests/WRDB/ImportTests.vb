@@ -506,4 +506,42 @@ Public Class ImportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Edit > Import > LSPC/EFDC Files: a start date typed past the file's last date (Mono's picker refuses a date outside
+    ''' its limits with an error) gives way to that last date, and only its time step is imported.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportLSPC_AStartDateTypedPastTheFilesLastDate_ImportsTheLastTimeStepOnly()
+        Dim air As String = TempFile(".air")
+        File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description", "  TATM                    Air temperature (C)", "",
+                                 "  DATE/TIME       VALUES", "  ----------------------", "  1 2020 5 1 1 0 10.5", "  1 2020 5 1 24 0 8"})
+        Try
+            MainWindow.Run("LSPCDates", Async Function(f As frmMain)
+                                            Dim p = Await OpenData1(f)
+                                            MainWindow.AnswerFile(air)
+                                            MainWindow.Answer(Of frmImportLSPC)(Sub(d)
+                                                                                    TypeInto(d.dtStart, "09")   ' 9 May or 1 September
+                                                                                    d.OK_Button.Focus()
+                                                                                    d.OK_Button.PerformClick()
+                                                                                End Sub)
+                                            MainWindow.Click(f.mnuImportLSPC)
+                                            Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") > 0)
+                                            Assert.Equal({#2020-05-02#}, p.DB.GetRecordList("SELECT Date_Time FROM Data1").Select(Function(r) CDate(r(0))).ToArray)
+                                        End Function)
+        Finally
+            File.Delete(air)
+        End Try
+    End Sub
+
+    ''' <summary>Types Text into a date picker's first field as the keyboard does (Right selects the field; each key goes to its window).</summary>
+    Friend Shared Sub TypeInto(Picker As DateTimePicker, Text As String)
+        Dim Forms = GetType(Control).Assembly, Msg = Forms.GetType("System.Windows.Forms.Msg")
+        Dim Send = Forms.GetType("System.Windows.Forms.XplatUI").GetMethod("SendMessage", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(IntPtr), Msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Picker.Focus()
+        Send.Invoke(Nothing, {Picker.Handle, [Enum].ToObject(Msg, &H100), New IntPtr(Keys.Right), IntPtr.Zero})     ' WM_KEYDOWN
+        For Each c In Text
+            Send.Invoke(Nothing, {Picker.Handle, [Enum].ToObject(Msg, &H102), New IntPtr(AscW(c)), IntPtr.Zero})    ' WM_CHAR
+        Next
+    End Sub
+
 End Class

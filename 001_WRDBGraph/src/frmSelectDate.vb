@@ -2,7 +2,7 @@
 Public Class frmSelectDate
     Inherits Form
 
-    Friend WithEvents dtDate As New DateTimePicker With {.Dock = DockStyle.Top, .Format = DateTimePickerFormat.Custom, .CustomFormat = "MM/dd/yyyy HH:mm"}
+    Friend WithEvents dtDate As New WRDB.Controls.DateTimePickerEx With {.Dock = DockStyle.Top, .Format = DateTimePickerFormat.Custom, .CustomFormat = "MM/dd/yyyy HH:mm"}
     Friend WithEvents btnOK As New Button With {.Text = "&OK", .AutoSize = True}
     Friend WithEvents btnCancel As New Button With {.Text = "&Cancel", .DialogResult = DialogResult.Cancel, .AutoSize = True}
 

@@ -520,6 +520,7 @@ Public Class ImportTests
                                             Dim p = Await OpenData1(f)
                                             MainWindow.AnswerFile(air)
                                             MainWindow.Answer(Of frmImportLSPC)(Sub(d)
+                                                                                    d.dtEnd.Value = d.dtEnd.MaxDate     ' (an earlier import's end date is kept)
                                                                                     TypeInto(d.dtStart, "09")   ' 9 May or 1 September
                                                                                     d.OK_Button.Focus()
                                                                                     d.OK_Button.PerformClick()

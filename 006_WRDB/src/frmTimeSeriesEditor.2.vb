@@ -206,9 +206,10 @@ Partial Public Class frmTimeSeriesEditor
 		Dim txt = DirectCast(sender, TextBox)
 		Dim pad As Double
 		If Not Double.TryParse(txt.Text, pad) Then
-			' Text that does not parse keeps focus in the box. Valid text is rewritten in standard
-			' form.
-			e.Cancel = True
+			' Typed text that does not parse keeps focus in the box. Valid text is rewritten in standard
+			' form. A box as the program left it (empty until its action fills it) is not held: Mono
+			' validates every box, shown or not, when the form closes.
+			e.Cancel = txt.Modified
 			Exit Sub
 		End If
 		txt.Text = pad.ToString

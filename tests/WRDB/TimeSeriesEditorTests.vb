@@ -55,4 +55,24 @@ Public Class TimeSeriesEditorTests
                                  End Function)
     End Sub
 
+    ''' <summary>Close closes the editor whatever the action: Delete Outliers, chosen and then restored on opening (its Min/Max boxes left empty), Delete Selected and Change QCode (the boxes hidden and empty).</summary>
+    <Fact>
+    Public Sub TimeSeriesEditor_ClosesWhateverTheAction()
+        MainWindow.Run("TSClose", Async Function(f As frmMain)
+                                      BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1), ("S1", "P1", #2020-01-01 01:00#, 2))
+                                      Await BrowserTests.OpenW1(f)
+                                      MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                      MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) d.BeginInvoke(Sub() d.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).OfType(Of Button).First(Function(x) x.Text.StartsWith("Continue")).PerformClick()))
+                                      For Each Action In {1, 1, 0, 2}
+                                          MainWindow.Click(f.mnuEditTimeSeries)
+                                          Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmTimeSeriesEditor)() IsNot Nothing, 20)
+                                          Dim ts = MainWindow.OpenForm(Of frmTimeSeriesEditor)()
+                                          Await MainWindow.Until(Function() ts.cboMonPCode.Text = "P1" AndAlso Not ts.lblRefreshing.Visible AndAlso MainWindow.OpenForm(Of WRDB.Controls.frmInfoMsg)() Is Nothing, 20)
+                                          ts.cboAction.SelectedIndex = Action
+                                          ts.btnClose.PerformClick()
+                                          Await MainWindow.Until(Function() ts.IsDisposed, 10)
+                                      Next
+                                  End Function)
+    End Sub
+
 End Class

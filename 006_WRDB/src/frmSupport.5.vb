@@ -246,10 +246,9 @@ Partial Public Class frmSupport
                 Dim dt = Project.GetTableTemplate(Table)
                 ' The data set table is looked up by the enum member name, so table names must
                 ' equal those names.
+                ' Not sorted here: LoadTables reads the rows in order. Under Mono a sorted list lost a row
+                ' when the grid's new row was committed (it moved, and Mono cancelled the new item by its old index).
                 Dim bsSource As New BindingSource(Project.DataSet, Table.ToString)
-                ' When the template has a RecID column the sort uses the second column, otherwise
-                ' the first, by the name the loaded table gives it (PostgreSQL's is lower case).
-                bsSource.Sort = Project.DataSet.Tables(Table.ToString).Columns(dt.Columns(IIf(dt.Columns.Contains("RecID"), 1, 0)).ColumnName).ColumnName
                 .DataSource = bsSource
 
                 For j As Integer = 0 To dt.Columns.Count - 1

@@ -40,6 +40,8 @@ Partial Public Class frmSupport
                                 strOrderClause &= IIf(strOrderClause = "", " ORDER BY ", ",") & Project.DB.GetValidObjectName(DC.ColumnName)
                             End If
                         Next
+                        ' The grid's order comes first: the second column when the template has a RecID column, otherwise the first.
+                        strOrderClause = " ORDER BY " & Project.DB.GetValidObjectName(.Columns(IIf(.Columns.Contains("RecID"), 1, 0)).ColumnName) & strOrderClause.Replace(" ORDER BY ", ",")
                     End With
                     .DB.AddTable(Project.DataSet, TableType.ToString, $"Select * from {.FullTableName(TableType)}{strOrderClause}")
                     ' A heading failure only warns, so the remaining tables still load.

@@ -252,6 +252,35 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
+    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row, Up leaves it untyped, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only (job 17).</summary>
+    <Fact>
+    Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
+        MainWindow.Run("NewRow", Async Function(f As frmMain)
+                                     Await MainWindow.Until(Function() Project IsNot Nothing)
+                                     Assert.True(Project.CreateAllSupportTables())
+                                     Dim Stations = Project.FullTableName(clsProject.enumTableTypes.Stations)
+                                     Project.DB.ExecuteNonQuery($"INSERT INTO {Stations} (Station_ID) VALUES ('S3'), ('S1'), ('S2')")
+                                     MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
+                                     MainWindow.Click(f.mnuFileOpenSupport)
+                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
+                                     Dim sup = MainWindow.OpenForm(Of frmSupport)()
+                                     Dim g = sup.dgStations
+                                     Await MainWindow.Until(Function() g.RowCount = 4, 20)
+                                     Assert.Equal({"S1", "S2", "S3", ""}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("Station_ID").Value)))
+                                     ' keys as the grid gets them
+                                     Dim Key = Sub(k As Keys) GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New KeyEventArgs(k)})
+                                     g.CurrentCell = g("Station_Name", 2)
+                                     g.BeginEdit(True) : g.EditingControl.Text = "Upper Lake" : Key(Keys.Enter)
+                                     Key(Keys.Up)
+                                     Key(Keys.Down)
+                                     g.CurrentCell = g("Station_ID", g.CurrentCellAddress.Y)
+                                     g.BeginEdit(True) : g.EditingControl.Text = "S4" : Key(Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 "}, Project.DB.GetRecordList($"SELECT Station_ID, Station_Name FROM {Stations} ORDER BY Station_ID").Select(Function(r) $"{r(0)} {r(1)}"))
+                                     sup.Close()
+                                 End Function)
+    End Sub
+
     ''' <summary>The tables selected in the DB Explorer's list (File > Explore Database).</summary>
     Private Shared Sub PickTables(d As frmDBExplorer, ParamArray Names() As String)
         d.lstTables.ClearSelected()

@@ -296,6 +296,14 @@ Partial Public Class frmSupport
         lnkConvertLatLong.Visible = dg.ReadOnly = False AndAlso (dg.Columns(e.ColumnIndex).HeaderText = "Latitude" Or dg.Columns(e.ColumnIndex).HeaderText = "Longitude")
         dg = Nothing
     End Sub
+
+    Private Sub dg_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dgStations.CellEnter, dgPCodes.CellEnter, dgBranches.CellEnter, dgStaGrp.CellEnter,
+        dgPCodeGrp.CellEnter, dgConvGrp.CellEnter, dgCriteria.CellEnter, dgJournal.CellEnter, dgTracking.CellEnter
+        ' Mono enters the new row from the last row before its list has the new item, and then adds
+        ' two, keeping the first one blank: the last row is made current first, as from any other row.
+        Dim dg As DataGridView = sender
+        If e.RowIndex > 0 AndAlso e.RowIndex = dg.NewRowIndex AndAlso e.RowIndex = CType(dg.DataSource, BindingSource).Count Then dg.CurrentCell = dg(e.ColumnIndex, e.RowIndex - 1)
+    End Sub
 #End Region
 
 #Region "Groups"

@@ -252,7 +252,7 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row, Up leaves it untyped, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only (job 17).</summary>
+    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only (job 17).</summary>
     <Fact>
     Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
         MainWindow.Run("NewRow", Async Function(f As frmMain)
@@ -271,6 +271,7 @@ Public Class EditRecordsTests
                                      Dim Key = Sub(k As Keys) GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New KeyEventArgs(k)})
                                      g.CurrentCell = g("Station_Name", 2)
                                      g.BeginEdit(True) : g.EditingControl.Text = "Upper Lake" : Key(Keys.Enter)
+                                     Assert.Equal({3, 3}, {g.CurrentCellAddress.Y, g.RowCount - 1})      ' (in the new row, which adds nothing yet)
                                      Key(Keys.Up)
                                      Key(Keys.Down)
                                      g.CurrentCell = g("Station_ID", g.CurrentCellAddress.Y)

@@ -297,10 +297,6 @@ Partial Public Class frmSupport
         For tt = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.StaGrp
             Dim sName = tt.ToString
             Dim dt As DataTable = Project.DataSet.Tables(sName)
-            ' Mono's grid keeps its new row, empty, when the current cell leaves it untyped: such rows are not saved.
-            For Each row As DataRow In dt.Select("", "", DataViewRowState.Added)
-                If row.ItemArray.All(Function(v) IsDBNull(v)) Then dt.Rows.Remove(row)
-            Next
             ' GetChanges returns Nothing when nothing changed, so that table is skipped and gets
             ' no journal entry.
             Dim cng = dt.GetChanges()

@@ -252,7 +252,7 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only (job 17).</summary>
+    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17).</summary>
     <Fact>
     Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
         MainWindow.Run("NewRow", Async Function(f As frmMain)
@@ -269,15 +269,22 @@ Public Class EditRecordsTests
                                      Assert.Equal({"S1", "S2", "S3", ""}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("Station_ID").Value)))
                                      ' keys as the grid gets them
                                      Dim Key = Sub(k As Keys) GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New KeyEventArgs(k)})
+                                     Dim Stored = Function() Project.DB.GetRecordList($"SELECT Station_ID, Station_Name FROM {Stations} ORDER BY Station_ID").Select(Function(r) $"{r(0)} {r(1)}")
                                      g.CurrentCell = g("Station_Name", 2)
                                      g.BeginEdit(True) : g.EditingControl.Text = "Upper Lake" : Key(Keys.Enter)
                                      Assert.Equal({3, 3}, {g.CurrentCellAddress.Y, g.RowCount - 1})      ' (in the new row, which adds nothing yet)
                                      Key(Keys.Up)
-                                     Key(Keys.Down)
-                                     g.CurrentCell = g("Station_ID", g.CurrentCellAddress.Y)
+                                     Assert.Equal(4, g.RowCount)
+                                     g.CurrentCell = g("Station_ID", 2) : Key(Keys.Down)
                                      g.BeginEdit(True) : g.EditingControl.Text = "S4" : Key(Keys.Enter)
                                      sup.btnApply.PerformClick()
-                                     Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 "}, Project.DB.GetRecordList($"SELECT Station_ID, Station_Name FROM {Stations} ORDER BY Station_ID").Select(Function(r) $"{r(0)} {r(1)}"))
+                                     Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 "}, Stored())
+                                     g.CurrentCell = g("Station_ID", 3) : Key(Keys.Down) : Key(Keys.Up)
+                                     Assert.Equal(5, g.RowCount)
+                                     Key(Keys.Down)
+                                     g.BeginEdit(True) : g.EditingControl.Text = "S5" : Key(Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 "}, Stored())
                                      sup.Close()
                                  End Function)
     End Sub

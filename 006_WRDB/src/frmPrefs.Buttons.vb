@@ -6,8 +6,9 @@ Partial Public Class frmPrefs
 
     ''' <summary>The database that the fields of the Database tab describe (a relative SQLite or Access file is taken from the folder the project's entry reads it back from).</summary>
     Private Function DatabaseFromFields() As clsDB
-        Dim IsFile As Boolean = SelectedDatabaseType() = clsDB.enumDBType.SQLite OrElse SelectedDatabaseType() = clsDB.enumDBType.Access
-        Return clsDB.GetDataProvider(SelectedDatabaseType(), If(IsFile, AbsolutePath(txtDataSource.Text.Trim, ""), txtDataSource.Text.Trim), txtDatabaseName.Text.Trim, txtUserName.Text.Trim, txtPswd.Text, CInt(Val(txtTimeout.Text)))
+        Dim DBType = SelectedDatabaseType(), Source As String = txtDataSource.Text.Trim
+        If DBType = clsDB.enumDBType.SQLite OrElse DBType = clsDB.enumDBType.Access Then Source = AbsolutePath(Source, "")
+        Return clsDB.GetDataProvider(DBType, Source, txtDatabaseName.Text.Trim, txtUserName.Text.Trim, txtPswd.Text, CInt(Val(txtTimeout.Text)))
     End Function
 
     ''' <summary>The edited project takes the database of the fields when they changed or it has none (a new SQLite file is created), and the schema version chosen.</summary>

@@ -140,7 +140,7 @@ Public Class MapJobTests
     End Function
 
     ''' <summary>Picks Item in box Cbo as the user does (the pick, then its commit).</summary>
-    Private Shared Sub Pick(Cbo As ComboBox, Item As String)
+    Friend Shared Sub Pick(Cbo As ComboBox, Item As String)
         Cbo.SelectedItem = Item
         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Cbo, {EventArgs.Empty})
     End Sub

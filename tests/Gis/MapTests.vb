@@ -328,13 +328,11 @@ Public Class MapTests
                                             MainWindow.Answer(Of frmSelectLayer)(Sub(d) d.OK_Button.PerformClick())
                                             MainWindow.Click(gis.mnuDataOpen)
                                             Await MainWindow.Until(Function() gis.cboVariable.Items.Contains("DO"), 20)
-                                            gis.cboVariable.SelectedItem = "DO"
-                                            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+                                            MapJobTests.Pick(gis.cboVariable, "DO")
                                             Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso If(Classes().FirstOrDefault, "").StartsWith($"{Low:0.00}-"), 20)
                                             Assert.Equal(Classes(), Listed())
                                         Next
-                                        gis.cboVariable.SelectedItem = "None"     ' (one colour: no classes)
-                                        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gis.cboVariable, {EventArgs.Empty})
+                                        MapJobTests.Pick(gis.cboVariable, "None")     ' (one colour: no classes)
                                         Await MainWindow.Until(Function() gis.tblSelect.Enabled AndAlso Not Classes().Any, 20)
                                         Assert.Empty(Listed())
                                         gis.Close()

@@ -172,6 +172,7 @@ Partial Public Class frmGIS
         Me.lblAnim.Size = New System.Drawing.Size(85, 17)
         Me.lblAnim.TabIndex = 1
         Me.lblAnim.Text = "1/1/2000 10:00"
+        Me.lblAnim.UseCompatibleTextRendering = True
         '
         'tblSelect
         '

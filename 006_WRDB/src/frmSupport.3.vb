@@ -296,29 +296,6 @@ Partial Public Class frmSupport
         lnkConvertLatLong.Visible = dg.ReadOnly = False AndAlso (dg.Columns(e.ColumnIndex).HeaderText = "Latitude" Or dg.Columns(e.ColumnIndex).HeaderText = "Longitude")
         dg = Nothing
     End Sub
-
-    Private Sub dg_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dgStations.CellEnter, dgPCodes.CellEnter, dgBranches.CellEnter, dgStaGrp.CellEnter,
-        dgPCodeGrp.CellEnter, dgConvGrp.CellEnter, dgCriteria.CellEnter, dgJournal.CellEnter, dgTracking.CellEnter
-        ' Mono enters the new row from the last row before its list has the new item, and then adds
-        ' two, keeping the first one blank: the last row is made current first, as from any other row.
-        Dim dg As DataGridView = sender
-        Dim bs As BindingSource = dg.DataSource
-        If e.RowIndex > 0 AndAlso e.RowIndex = dg.NewRowIndex AndAlso e.RowIndex = bs.Count Then
-            dg.CurrentCell = dg(e.ColumnIndex, e.RowIndex - 1)
-            ' A row just typed in the new row is stored first, unannounced: Mono's list announces a stored new item
-            ' as one more item, and the grid would show it twice.
-            bs.RaiseListChangedEvents = False : bs.EndEdit() : bs.RaiseListChangedEvents = True
-        End If
-    End Sub
-
-    Private Sub dg_UserDeletedRow(sender As Object, e As DataGridViewRowEventArgs) Handles dgStations.UserDeletedRow, dgPCodes.UserDeletedRow, dgBranches.UserDeletedRow,
-        dgStaGrp.UserDeletedRow, dgPCodeGrp.UserDeletedRow, dgConvGrp.UserDeletedRow, dgCriteria.UserDeletedRow, dgJournal.UserDeletedRow, dgTracking.UserDeletedRow
-        ' The new row taken away while Mono cancelled its new item (LoadTables) comes back; the grid then needs a current cell.
-        Dim dg As DataGridView = sender
-        If dg.ReadOnly OrElse dg.AllowUserToAddRows Then Exit Sub
-        dg.AllowUserToAddRows = True
-        If dg.CurrentCell Is Nothing Then dg.CurrentCell = dg(dg.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index, dg.NewRowIndex - 1)
-    End Sub
 #End Region
 
 #Region "Groups"

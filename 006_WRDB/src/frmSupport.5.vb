@@ -250,10 +250,6 @@ Partial Public Class frmSupport
                 ' when the grid's new row was committed (it moved, and Mono cancelled the new item by its old index).
                 Dim bsSource As New BindingSource(Project.DataSet, Table.ToString)
                 .DataSource = bsSource
-                ' Mono: when the current cell leaves the new row untyped, the grid cancels its new item, moves off the
-                ' removed row and, still editing it, cancels again and starts another new item that is then saved blank.
-                ' The new row is taken away until the cancel is done (dg_UserDeletedRow brings it back).
-                AddHandler bsSource.CurrencyManager.ItemChanged, Sub(s, e) If e.Index = -1 AndAlso Type.GetType("Mono.Runtime") IsNot Nothing AndAlso GridView.AllowUserToAddRows AndAlso GridView.CurrentCellAddress.Y > 0 AndAlso GridView.CurrentCellAddress.Y = GridView.NewRowIndex AndAlso GridView.CurrentCellAddress.Y >= bsSource.Count Then GridView.AllowUserToAddRows = False
 
                 For j As Integer = 0 To dt.Columns.Count - 1
 

@@ -90,7 +90,9 @@ Partial Public Class frmSupport
 
         ' The old Validate table is dropped first so it holds only the current selection.
         If Project.DataSet.Tables.Contains("Validate") Then Project.DataSet.Tables.Remove("Validate")
-        ValidateDataAdapter = Project.DB.AddTable(Project.DataSet, "Validate", $"SELECT * FROM {Project.FullTableName(strTable)}")
+        ' Read in the grid's order, not sorted live: under Mono a sorted list moved a stored new row, and the grid lost rows.
+        Dim OrderBy = If(Project.GetTableType(strTable) = clsProject.enumTableTypes.Validation, {"Field_Name", "Valid_Value"}, {drView.Columns(IIf(drView.Columns.Contains("RecID"), 1, 0)).ColumnName})
+        ValidateDataAdapter = Project.DB.AddTable(Project.DataSet, "Validate", $"SELECT * FROM {Project.FullTableName(strTable)} ORDER BY {String.Join(",", OrderBy.Select(Function(c) Project.DB.GetValidObjectName(c)))}")
 
         'Set default values
         With Project.DataSet.Tables("Validate")
@@ -120,10 +122,6 @@ Partial Public Class frmSupport
             .StandardTab = False ' Set a proper tab sequence on the datagridview
 
             Dim DatagridBindingsource = New BindingSource(Project.DataSet, "Validate")
-
-            ' When RecID exists it is taken to be the first column, so sorting uses the second
-            ' column; otherwise it uses the first.
-            DatagridBindingsource.Sort = drView.Columns(IIf(drView.Columns.Contains("RecID"), 1, 0)).ColumnName
             .DataSource = DatagridBindingsource
             For i As Integer = 0 To .Columns.Count - 1
                 Dim dg As DataGridViewColumn = .Columns(i)
@@ -155,7 +153,6 @@ Partial Public Class frmSupport
                 .Columns("Field_Name").Visible = False
                 .Columns("Valid_Value").HeaderText = ColName
                 DatagridBindingsource.Filter = $"Field_Name='{ColName}'"
-                DatagridBindingsource.Sort = "Field_Name, Valid_Value"
                 ' Column 1 is taken to be Valid_Value, the only visible data column here.
                 .Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             Else

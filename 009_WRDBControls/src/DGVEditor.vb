@@ -338,6 +338,54 @@ Public Class DGVEditor
         RaiseEvent HasBeenModified(Me, New System.EventArgs)
     End Sub
 
+    ' Mono, a grid bound through a BindingSource: entering the new row, Mono's grid starts the list's new item while its
+    ' current cell is still on the new row it has just taken away, so the move the list asks for next cancels the item
+    ' and enters the new row again (with an empty list the list moves before the grid has the item's row); a typed cell
+    ' ends the new row and moves on to the next one, and Mono's list announces a stored new item as one more item. So
+    ' the item is started here, with the grid's new row away until a cell of the item is edited, and is a row like any
+    ' other for the grid; once its row is left it is stored unannounced, or dropped when nothing was typed into it.
+    Private NewItem As DataRowView, NewItemSource As BindingSource, NewItemRow As Integer, NewItemValues As Object()
+
+    Private Sub dgv_RowLeave(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.RowLeave
+        ' (Mono raises this on every move of the current cell; CellEnter ends the quiet)
+        If NewItem IsNot Nothing Then NewItemSource.RaiseListChangedEvents = False
+    End Sub
+
+    Private Sub dgv_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles dgv.CellBeginEdit
+        If NewItem IsNot Nothing AndAlso e.RowIndex = NewItemRow Then dgv.AllowUserToAddRows = True
+    End Sub
+
+    Private Sub dgv_Leave(sender As Object, e As EventArgs) Handles dgv.Leave
+        If NewItem IsNot Nothing AndAlso NewItem.IsNew AndAlso Not NewItem.Row.ItemArray.SequenceEqual(NewItemValues) Then
+            NewItemSource.RaiseListChangedEvents = False : NewItemSource.CurrencyManager.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
+        End If
+    End Sub
+
+    Private Sub dgv_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.CellEnter
+        If NewItem IsNot Nothing Then
+            NewItemSource.RaiseListChangedEvents = True
+            If e.RowIndex <> NewItemRow OrElse dgv.DataSource IsNot NewItemSource Then
+                Dim Item = NewItem, cm = NewItemSource.CurrencyManager : NewItem = Nothing
+                If Not Item.Row.ItemArray.SequenceEqual(NewItemValues) Then
+                    If Item.IsNew Then NewItemSource.RaiseListChangedEvents = False : cm.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
+                ElseIf Item.IsNew Then
+                    cm.CancelCurrentEdit()
+                Else
+                    Item.Delete()
+                End If
+                dgv.AllowUserToAddRows = True
+            End If
+        End If
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse TypeOf dgv.DataSource IsNot BindingSource OrElse dgv.CurrentCell Is Nothing Then Exit Sub
+        Dim bs As BindingSource = dgv.DataSource, r As Integer = dgv.NewRowIndex
+        If dgv.CurrentCell.RowIndex <> r OrElse bs.Count <> r Then Exit Sub
+        dgv.CurrentCell = Nothing
+        dgv.AllowUserToAddRows = False
+        bs.CurrencyManager.AddNew()
+        NewItem = bs.CurrencyManager.Current : NewItemSource = bs : NewItemRow = r : NewItemValues = NewItem.Row.ItemArray
+        dgv.CurrentCell = dgv(e.ColumnIndex, r)
+    End Sub
+
     Private Sub dgv_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgv.CellFormatting
         With dgv
             ' Only cells within the displayed range, including partly visible rows and columns,

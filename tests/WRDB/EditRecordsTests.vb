@@ -252,7 +252,7 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17).</summary>
+    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed into the next new row (clicked) and Enter; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once.</summary>
     <Fact>
     Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
         MainWindow.Run("NewRow", Async Function(f As frmMain)
@@ -260,6 +260,7 @@ Public Class EditRecordsTests
                                      Assert.True(Project.CreateAllSupportTables())
                                      Dim Stations = Project.FullTableName(clsProject.enumTableTypes.Stations)
                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Stations} (Station_ID) VALUES ('S3'), ('S1'), ('S2')")
+                                     Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.CCodes)} (CCode, CCode_Name) VALUES ('C2', 'Second one'), ('C1', 'First')")
                                      MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
                                      MainWindow.Click(f.mnuFileOpenSupport)
                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
@@ -285,6 +286,28 @@ Public Class EditRecordsTests
                                      g.BeginEdit(True) : g.EditingControl.Text = "S5" : Key(Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 "}, Stored())
+                                     ' the empty PCodes grid
+                                     sup.tabMain.SelectedIndex = 1
+                                     g = sup.dgPCodes
+                                     Assert.Equal(1, g.RowCount)
+                                     Dim Type = Sub(Col As String, Text As String, k As Keys)
+                                                    If Col <> "" Then g.CurrentCell = g(Col, g.RowCount - 1)
+                                                    g.BeginEdit(True) : g.EditingControl.Text = Text : Key(k)
+                                                End Sub
+                                     Type("PCode", "P1", Keys.Enter)
+                                     Type("PCode", "P2", Keys.Tab)
+                                     Type("PCode", "P3", Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"P1", "P2", "P3"}, Project.DB.GetRecordList($"SELECT PCode FROM {Project.FullTableName(clsProject.enumTableTypes.PCodes)} ORDER BY PCode").Select(Function(r) $"{r(0)}"))
+                                     ' the CCodes list
+                                     sup.tabMain.SelectedIndex = 4
+                                     g = sup.dgValidate
+                                     Assert.Equal({"C1", "C2", ""}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("CCode").Value)))
+                                     g.CurrentCell = g("CCode_Name", 1)
+                                     Type("", "Second", Keys.Enter)
+                                     Type("CCode", "C3", Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"C1 First", "C2 Second", "C3 "}, Project.DB.GetRecordList($"SELECT CCode, CCode_Name FROM {Project.FullTableName(clsProject.enumTableTypes.CCodes)} ORDER BY CCode").Select(Function(r) $"{r(0)} {r(1)}"))
                                      sup.Close()
                                  End Function)
     End Sub

@@ -123,6 +123,7 @@ Partial Public Class frmSupport
 
             Dim DatagridBindingsource = New BindingSource(Project.DataSet, "Validate")
             .DataSource = DatagridBindingsource
+            AddHandler DatagridBindingsource.ListChanged, Sub() BeginInvoke(Sub() UpdateNumRec(dgValidate))
             For i As Integer = 0 To .Columns.Count - 1
                 Dim dg As DataGridViewColumn = .Columns(i)
                 dg.HeaderText = drView.Columns(i).Caption

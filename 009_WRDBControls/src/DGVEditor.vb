@@ -342,29 +342,26 @@ Public Class DGVEditor
     ' current cell is still on the new row it has just taken away, so the move the list asks for next cancels the item
     ' and enters the new row again (with an empty list the list moves before the grid has the item's row); a typed cell
     ' ends the new row and moves on to the next one, and Mono's list announces a stored new item as one more item. So
-    ' the item is started here, with the grid's new row away until a cell of the item is edited, and is a row like any
+    ' the item is started here, with the grid's new row away until something is typed into the item, and is a row like any
     ' other for the grid; once its row is left it is stored unannounced, or dropped when nothing was typed into it.
     Private NewItem As DataRowView, NewItemSource As BindingSource, NewItemRow As Integer, NewItemValues As Object()
 
     Private Sub dgv_RowLeave(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.RowLeave
-        ' (Mono raises this on every move of the current cell; CellEnter ends the quiet)
+        ' (Mono raises this on every move of the current cell; CellEnter or CurrentCellChanged ends the quiet)
         If NewItem IsNot Nothing Then NewItemSource.RaiseListChangedEvents = False
     End Sub
 
-    Private Sub dgv_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles dgv.CellBeginEdit
-        If NewItem IsNot Nothing AndAlso e.RowIndex = NewItemRow Then dgv.AllowUserToAddRows = True
-    End Sub
-
     Private Sub dgv_Leave(sender As Object, e As EventArgs) Handles dgv.Leave
-        If NewItem IsNot Nothing AndAlso NewItem.IsNew AndAlso Not NewItem.Row.ItemArray.SequenceEqual(NewItemValues) Then
+        ' (a cell still being edited is ended first: Mono raises Leave before it ends the edit)
+        If NewItem IsNot Nothing AndAlso dgv.EndEdit() AndAlso NewItem.IsNew AndAlso Not NewItem.Row.ItemArray.SequenceEqual(NewItemValues) Then
             NewItemSource.RaiseListChangedEvents = False : NewItemSource.CurrencyManager.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
         End If
     End Sub
 
-    Private Sub dgv_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.CellEnter
+    Private Sub dgv_CurrentCellChanged(sender As Object, e As EventArgs) Handles dgv.CellEnter, dgv.CurrentCellChanged
         If NewItem IsNot Nothing Then
             NewItemSource.RaiseListChangedEvents = True
-            If e.RowIndex <> NewItemRow OrElse dgv.DataSource IsNot NewItemSource Then
+            If dgv.CurrentCell Is Nothing OrElse dgv.CurrentCell.RowIndex <> NewItemRow OrElse dgv.DataSource IsNot NewItemSource Then
                 Dim Item = NewItem, cm = NewItemSource.CurrencyManager : NewItem = Nothing
                 If Not Item.Row.ItemArray.SequenceEqual(NewItemValues) Then
                     If Item.IsNew Then NewItemSource.RaiseListChangedEvents = False : cm.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
@@ -377,13 +374,13 @@ Public Class DGVEditor
             End If
         End If
         If Type.GetType("Mono.Runtime") Is Nothing OrElse TypeOf dgv.DataSource IsNot BindingSource OrElse dgv.CurrentCell Is Nothing Then Exit Sub
-        Dim bs As BindingSource = dgv.DataSource, r As Integer = dgv.NewRowIndex
+        Dim bs As BindingSource = dgv.DataSource, r As Integer = dgv.NewRowIndex, c As Integer = dgv.CurrentCell.ColumnIndex
         If dgv.CurrentCell.RowIndex <> r OrElse bs.Count <> r Then Exit Sub
         dgv.CurrentCell = Nothing
         dgv.AllowUserToAddRows = False
         bs.CurrencyManager.AddNew()
         NewItem = bs.CurrencyManager.Current : NewItemSource = bs : NewItemRow = r : NewItemValues = NewItem.Row.ItemArray
-        dgv.CurrentCell = dgv(e.ColumnIndex, r)
+        dgv.CurrentCell = dgv(c, r)
     End Sub
 
     Private Sub dgv_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgv.CellFormatting
@@ -473,10 +470,17 @@ Public Class DGVEditor
                 With CType(e.Control, Control)
                     RemoveHandler .KeyPress, AddressOf Editor_KeyPress
                     AddHandler .KeyPress, AddressOf Editor_KeyPress
+                    RemoveHandler .TextChanged, AddressOf Editor_TextChanged
+                    AddHandler .TextChanged, AddressOf Editor_TextChanged
                 End With
             End If
         Catch ex As Exception
         End Try
+    End Sub
+
+    Private Sub Editor_TextChanged(sender As Object, e As EventArgs)
+        ' (text typed into the list's new item brings the grid's new row back below it: see NewItem)
+        If NewItem IsNot Nothing AndAlso CType(sender, Control).Text <> "" AndAlso dgv.CurrentCellAddress.Y = NewItemRow Then dgv.AllowUserToAddRows = True
     End Sub
 
     Private Sub Editor_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)

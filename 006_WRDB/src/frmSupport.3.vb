@@ -306,9 +306,8 @@ Partial Public Class frmSupport
         Dim dtb As DataTable = Project.DataSet.Tables("Criteria")
         ' With no pending edits there is nothing to check, and saving may go ahead.
         If dtb.GetChanges Is Nothing Then Return True
-        ' Later checks find columns by name, but the rule engine relies on RegGroup being the
-        ' first column.
-        If dtb.Columns(0).ColumnName.ToUpper <> "REGGROUP" Then
+        ' Later checks find columns by name; RegGroup must be the first column after RecID (the grid's first column).
+        If dtb.Columns(IIf(dtb.Columns.Contains("RecID"), 1, 0)).ColumnName.ToUpper <> "REGGROUP" Then
             WarningMsg("The first column of the Criteria table MUST be associated with the Regulatory Group but it is not. This is because the table was upgraded from a prior version of WRDB and the field could not be placed in the correct position. Cancel your edits to the Criteria table and use the Database Explorer to delete the table; when you close the Explorer a properly formatted empty table will be created for you. If the table is not empty, you may wish to export the data first, then reimport it after the table is recreated.")
             Return False
 

@@ -292,9 +292,9 @@ Partial Public Class frmSupport
         If Not UpdateValidateTable(cboValidate.SelectedIndex, True) Then Return False
         If Not CheckCriteriaTable() Then Return False
 
-        ' This relies on the enum order: every table type from Stations through StaGrp is saved,
+        ' This relies on the enum order: every table type from Stations through Tracking is saved,
         ' and its position in that range gives the progress step.
-        For tt = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.StaGrp
+        For tt = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Tracking
             Dim sName = tt.ToString
             Dim dt As DataTable = Project.DataSet.Tables(sName)
             ' GetChanges returns Nothing when nothing changed, so that table is skipped and gets

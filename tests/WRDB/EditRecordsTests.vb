@@ -252,7 +252,7 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed into the next new row (clicked) and Enter; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once.</summary>
+    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed into the next new row (clicked) and Enter; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once. A Criteria row (its Regulatory Group typed into the empty grid) and a Tracking row typed into the empty grid are saved by Apply.</summary>
     <Fact>
     Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
         MainWindow.Run("NewRow", Async Function(f As frmMain)
@@ -308,6 +308,19 @@ Public Class EditRecordsTests
                                      Type("CCode", "C3", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"C1 First", "C2 Second", "C3 "}, Project.DB.GetRecordList($"SELECT CCode, CCode_Name FROM {Project.FullTableName(clsProject.enumTableTypes.CCodes)} ORDER BY CCode").Select(Function(r) $"{r(0)} {r(1)}"))
+                                     ' the empty Criteria grid: a valid override row (Regulatory Group typed, the rest given to its row); the empty Tracking grid
+                                     MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                     sup.tabMain.SelectedIndex = 5
+                                     g = sup.dgCriteria
+                                     Type("RegGroup", "R1", Keys.Enter)
+                                     Dim Crit = Project.DataSet.Tables("Criteria").Rows(0)
+                                     Crit("CritGroup") = "CG1" : Crit("PCode") = "P1" : Crit("Priority") = 1 : Crit("Station_ID") = "S1" : Crit("Min_Criteria") = 0.5
+                                     sup.tabMain.SelectedIndex = 6
+                                     g = sup.dgTracking
+                                     Type("Temp_DB_Name", "T1", Keys.Tab) : Type("", "M1", Keys.Tab) : Type("", "G1", Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"R1 CG1 P1 S1 0.5"}, Project.DB.GetRecordList($"SELECT RegGroup, CritGroup, PCode, Station_ID, Min_Criteria FROM {Project.FullTableName(clsProject.enumTableTypes.Criteria)}").Select(Function(r) $"{r(0)} {r(1)} {r(2)} {r(3)} {r(4)}"))
+                                     Assert.Equal({"T1 M1 G1"}, Project.DB.GetRecordList($"SELECT Temp_DB_Name, Master_DB_Name, TableGroup FROM {Project.FullTableName(clsProject.enumTableTypes.Tracking)}").Select(Function(r) $"{r(0)} {r(1)} {r(2)}"))
                                      sup.Close()
                                  End Function)
     End Sub

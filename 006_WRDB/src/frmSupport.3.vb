@@ -261,7 +261,7 @@ Partial Public Class frmSupport
         MainForm.WriteProgress()
     End Sub
 
-    Private Sub dgGrp_GotFocus(sender As Object, e As EventArgs) Handles dgPCodeGrp.GotFocus, dgConvGrp.GotFocus
+    Private Sub dgGrp_GotFocus(sender As Object, e As EventArgs) Handles dgStaGrp.GotFocus, dgPCodeGrp.GotFocus, dgConvGrp.GotFocus
         Dim dgv As DataGridView = sender
         lblNumRecGroup.Text = $"{dgv.Rows.Count:N0} records"
     End Sub

@@ -373,9 +373,11 @@ Public Class DGVEditor
                 dgv.AllowUserToAddRows = True
             End If
         End If
-        If Type.GetType("Mono.Runtime") Is Nothing OrElse TypeOf dgv.DataSource IsNot BindingSource OrElse dgv.CurrentCell Is Nothing Then Exit Sub
-        Dim bs As BindingSource = dgv.DataSource, r As Integer = dgv.NewRowIndex, c As Integer = dgv.CurrentCell.ColumnIndex
-        If dgv.CurrentCell.RowIndex <> r OrElse bs.Count <> r Then Exit Sub
+        ' (the cell is CellEnter's: clicked from a row above the last, the new row moves the list past its last item, and
+        ' Mono's grid follows the list to the last row before it tells CellEnter of the new row)
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse TypeOf dgv.DataSource IsNot BindingSource OrElse TypeOf e IsNot DataGridViewCellEventArgs Then Exit Sub
+        Dim bs As BindingSource = dgv.DataSource, r As Integer = dgv.NewRowIndex, c As Integer = CType(e, DataGridViewCellEventArgs).ColumnIndex
+        If CType(e, DataGridViewCellEventArgs).RowIndex <> r OrElse bs.Count <> r Then Exit Sub
         dgv.CurrentCell = Nothing
         dgv.AllowUserToAddRows = False
         bs.CurrencyManager.AddNew()

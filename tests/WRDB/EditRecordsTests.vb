@@ -286,6 +286,14 @@ Public Class EditRecordsTests
                                      g.BeginEdit(True) : g.EditingControl.Text = "S5" : Key(Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 "}, Stored())
+                                     ' the new row entered from the first row (as a click does), S6 and Enter, then the next new row and S7
+                                     g.CurrentCell = g("Station_ID", 0) : g.CurrentCell = g("Station_ID", g.RowCount - 1)
+                                     g.BeginEdit(True) : g.EditingControl.Text = "S6" : Key(Keys.Enter)
+                                     g.CurrentCell = g("Station_ID", g.RowCount - 1)
+                                     g.BeginEdit(True) : g.EditingControl.Text = "S7" : Key(Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 ", "S6 ", "S7 "}, Stored())
+                                     Assert.Equal(8, g.RowCount)
                                      ' the empty PCodes grid
                                      sup.tabMain.SelectedIndex = 1
                                      g = sup.dgPCodes

@@ -263,7 +263,7 @@ Partial Public Class frmSupport
 
     Private Sub dgGrp_GotFocus(sender As Object, e As EventArgs) Handles dgStaGrp.GotFocus, dgPCodeGrp.GotFocus, dgConvGrp.GotFocus
         Dim dgv As DataGridView = sender
-        lblNumRecGroup.Text = $"{dgv.Rows.Count:N0} records"
+        UpdateNumRec(dgv)
     End Sub
 
     Private Sub dgJournal_DefaultValuesNeeded(sender As Object, e As DataGridViewRowEventArgs) Handles dgJournal.DefaultValuesNeeded

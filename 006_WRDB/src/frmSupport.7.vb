@@ -278,8 +278,8 @@ Partial Public Class frmSupport
         ElseIf sender Is dgJournal Then
             lblNumRec = lblNumRecJournal
         End If
-        ' The count includes the grid's new-row placeholder when the grid allows adding rows.
-        lblNumRec.Text = String.Format("{0:N0} records", sender.Rows.Count)
+        ' The grid's new-row placeholder is no record.
+        lblNumRec.Text = String.Format("{0:N0} records", sender.Rows.Count - If(sender.NewRowIndex < 0, 0, 1))
     End Sub
 
     ''' <summary>

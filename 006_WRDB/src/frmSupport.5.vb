@@ -250,8 +250,9 @@ Partial Public Class frmSupport
                 ' when the grid's new row was committed (it moved, and Mono cancelled the new item by its old index).
                 Dim bsSource As New BindingSource(Project.DataSet, Table.ToString)
                 .DataSource = bsSource
-                ' Mono's grid takes back its rows without RowsAdded when the list is reset (Apply): the count follows the list, once the grid has them.
-                If i < 4 OrElse i > 6 Then AddHandler bsSource.ListChanged, Sub() BeginInvoke(Sub() UpdateNumRec(GridView))
+                ' Mono's grid takes back its rows without RowsAdded when the list is reset (Apply): the count follows the list, once the grid has them
+                ' (the three group grids share one count, which follows the grid that has the focus).
+                If Table < enumTableTypes.StaGrp OrElse Table > enumTableTypes.ConvGrp Then AddHandler bsSource.ListChanged, Sub() BeginInvoke(Sub() UpdateNumRec(GridView))
 
                 For j As Integer = 0 To dt.Columns.Count - 1
 

@@ -353,20 +353,23 @@ Public Class DGVEditor
 
     Private Sub dgv_Leave(sender As Object, e As EventArgs) Handles dgv.Leave
         ' (a cell still being edited is ended first: Mono raises Leave before it ends the edit)
-        If NewItem IsNot Nothing AndAlso dgv.EndEdit() AndAlso NewItem.IsNew AndAlso Not NewItem.Row.ItemArray.SequenceEqual(NewItemValues) Then
-            NewItemSource.RaiseListChangedEvents = False : NewItemSource.CurrencyManager.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
-        End If
+        If NewItem IsNot Nothing AndAlso dgv.EndEdit() AndAlso NewItem.IsNew AndAlso Not NewItem.Row.ItemArray.SequenceEqual(NewItemValues) Then StoreNewItem()
+    End Sub
+
+    Private Sub StoreNewItem()
+        ' (unannounced: Mono's list announces a stored new item as one more item)
+        NewItemSource.RaiseListChangedEvents = False : NewItemSource.CurrencyManager.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
     End Sub
 
     Private Sub dgv_CurrentCellChanged(sender As Object, e As EventArgs) Handles dgv.CellEnter, dgv.CurrentCellChanged
         If NewItem IsNot Nothing Then
             NewItemSource.RaiseListChangedEvents = True
             If dgv.CurrentCell Is Nothing OrElse dgv.CurrentCell.RowIndex <> NewItemRow OrElse dgv.DataSource IsNot NewItemSource Then
-                Dim Item = NewItem, cm = NewItemSource.CurrencyManager : NewItem = Nothing
+                Dim Item = NewItem : NewItem = Nothing
                 If Not Item.Row.ItemArray.SequenceEqual(NewItemValues) Then
-                    If Item.IsNew Then NewItemSource.RaiseListChangedEvents = False : cm.EndCurrentEdit() : NewItemSource.RaiseListChangedEvents = True
+                    If Item.IsNew Then StoreNewItem()
                 ElseIf Item.IsNew Then
-                    cm.CancelCurrentEdit()
+                    NewItemSource.CurrencyManager.CancelCurrentEdit()
                 Else
                     Item.Delete()
                 End If

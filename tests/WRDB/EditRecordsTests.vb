@@ -270,27 +270,31 @@ Public Class EditRecordsTests
                                      Assert.Equal({"S1", "S2", "S3", ""}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("Station_ID").Value)))
                                      ' keys as the grid gets them
                                      Dim Key = Sub(k As Keys) GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New KeyEventArgs(k)})
+                                     ' text typed into the current cell (or the last row's cell of a column), then a key
+                                     Dim Type = Sub(Col As String, Text As String, k As Keys)
+                                                    If Col <> "" Then g.CurrentCell = g(Col, g.RowCount - 1)
+                                                    g.BeginEdit(True) : g.EditingControl.Text = Text : Key(k)
+                                                End Sub
                                      Dim Stored = Function() Project.DB.GetRecordList($"SELECT Station_ID, Station_Name FROM {Stations} ORDER BY Station_ID").Select(Function(r) $"{r(0)} {r(1)}")
                                      g.CurrentCell = g("Station_Name", 2)
-                                     g.BeginEdit(True) : g.EditingControl.Text = "Upper Lake" : Key(Keys.Enter)
+                                     Type("", "Upper Lake", Keys.Enter)
                                      Assert.Equal({3, 3}, {g.CurrentCellAddress.Y, g.RowCount - 1})      ' (in the new row, which adds nothing yet)
                                      Key(Keys.Up)
                                      Assert.Equal(4, g.RowCount)
                                      g.CurrentCell = g("Station_ID", 2) : Key(Keys.Down)
-                                     g.BeginEdit(True) : g.EditingControl.Text = "S4" : Key(Keys.Enter)
+                                     Type("", "S4", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 "}, Stored())
                                      g.CurrentCell = g("Station_ID", 3) : Key(Keys.Down) : Key(Keys.Up)
                                      Assert.Equal(5, g.RowCount)
                                      Key(Keys.Down)
-                                     g.BeginEdit(True) : g.EditingControl.Text = "S5" : Key(Keys.Enter)
+                                     Type("", "S5", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 "}, Stored())
                                      ' the new row entered from the first row (as a click does), S6 and Enter, then the next new row and S7
                                      g.CurrentCell = g("Station_ID", 0) : g.CurrentCell = g("Station_ID", g.RowCount - 1)
-                                     g.BeginEdit(True) : g.EditingControl.Text = "S6" : Key(Keys.Enter)
-                                     g.CurrentCell = g("Station_ID", g.RowCount - 1)
-                                     g.BeginEdit(True) : g.EditingControl.Text = "S7" : Key(Keys.Enter)
+                                     Type("", "S6", Keys.Enter)
+                                     Type("Station_ID", "S7", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 ", "S6 ", "S7 "}, Stored())
                                      Assert.Equal(8, g.RowCount)
@@ -298,10 +302,6 @@ Public Class EditRecordsTests
                                      sup.tabMain.SelectedIndex = 1
                                      g = sup.dgPCodes
                                      Assert.Equal(1, g.RowCount)
-                                     Dim Type = Sub(Col As String, Text As String, k As Keys)
-                                                    If Col <> "" Then g.CurrentCell = g(Col, g.RowCount - 1)
-                                                    g.BeginEdit(True) : g.EditingControl.Text = Text : Key(k)
-                                                End Sub
                                      Type("PCode", "P1", Keys.Enter)
                                      Type("PCode", "P2", Keys.Tab)
                                      Type("PCode", "P3", Keys.Enter)

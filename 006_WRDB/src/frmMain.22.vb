@@ -54,7 +54,7 @@ Partial Public Class frmMain
 
 			Case mnuFileGIS.Name
 				Await CheckGisData(prog)
-				Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.Normal,
+				Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, Gis.frmGIS.enumMode.DefaultMode,
 													  MainWRDB.WRDBStationTypes, CStr(TestNull(Project.GisBasemapStations, Project.GISBasemap)),
 													  clsApplicationSettings.enumGisOutputOption.Pnts), Me)
 

@@ -34,7 +34,7 @@ Partial Public Class frmMain
         Next
         For Each mnu As ToolStripItem In {mnuGraph, mnuGIS, mnuAI, mnuFilePrefs, mnuFileNewWorking, mnuFileOpenWorking, mnuFileOpenMaster,
                                           mnuFileOpenSupport, mnuFileOpenAlternate, mnuFileOpenExternal, mnuFileMgmt, mnuFileUser, mnuFileExplore,
-                                          mnuFileRecentTables, mnuFileLogin}
+                                          mnuFileRecentTables, mnuFileLogin, mnuFileGIS, mnuFileGraph}
             mnu.Enabled = HasProject
         Next
         For Each item As ToolStripItem In tbMain.Items

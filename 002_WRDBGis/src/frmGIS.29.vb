@@ -188,6 +188,7 @@ Partial Public Class frmGIS
                 End If
             End If
             .ThisDate = .MinDate
+            If Aggregate = enumAggregate.POR Then .NextDate = Date.MaxValue
         End With
         SetAnimationTimeStep()
         Await ResetTrackbar(AnimationInfo.MinDate)

@@ -224,6 +224,26 @@ Public Class MapJobTests
     End Sub
 
     ''' <summary>
+    ''' Animate Data Files with two days, Day picked in the animation strip's Aggregation box, then Period of Record: the map shows
+    ''' the whole file's means, not only the day that the Day frame showed.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimateDataFile_AggregationBoxPeriodOfRecordAfterDay_ShowsTheWholeFilesMeans()
+        SetGisRepository()
+        Dim Dir = MapTests.TempDir()
+        MainWindow.Run("MapAnimatePOR", Async Function(f As frmMain)
+                                            Dim gis = Await AnimateDO(f, Dir, From d In {0, 1}, s In {("A", 7.0), ("B", 5.0), ("C", 3.0)}
+                                                                              Select $"{s.Item1}{vbTab}2020-01-0{d + 1} 08:00{vbTab}{s.Item2 + 2 * d}")
+                                            Pick(gis.cboAggregation, "Day")
+                                            Await MainWindow.Until(Function() Not gis.Cancellation.IsTaskRunning AndAlso gis.lblAnim.Text = "01/01/2020 00:00", 20)
+                                            Pick(gis.cboAggregation, "Period of Record")
+                                            Await MainWindow.Until(Function() Not gis.Cancellation.IsTaskRunning AndAlso gis.tblSelect.Enabled, 20)
+                                            Assert.Equal({8.0, 6.0, 4.0}, Results(gis))
+                                            Await CloseMap(gis)
+                                        End Function, 120)
+    End Sub
+
+    ''' <summary>
     ''' File > Save Movie at the speed Fastest (on the map, a frame as soon as it is drawn) and at Slowest: the movie shows each of its
     ''' three frames for the graph window's fastest time (125 ms), or for the speed's own (801 ms).
     ''' </summary>

@@ -54,8 +54,10 @@ Partial Public Class frmSupport
     End Sub
 
     Private Sub dg_CellValidated(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgBranches.CellValidated, dgPCodeGrp.CellValidated, dgConvGrp.CellValidated,
-        dgTracking.CellValidated, dgCriteria.CellValidated, dgJournal.CellValidated
+        dgTracking.CellValidated, dgCriteria.CellValidated, dgJournal.CellValidated,
+        dgBranches.CellEndEdit, dgPCodeGrp.CellEndEdit, dgConvGrp.CellEndEdit, dgTracking.CellEndEdit, dgCriteria.CellEndEdit, dgJournal.CellEndEdit
         'Make everything uppercase
+        ' (also once an edit ends: Mono raises CellValidated before it stores the typed value, which then stood as typed)
         Try
             Dim dgv As DataGridView = CType(sender, DataGridView)
 
@@ -76,7 +78,8 @@ Partial Public Class frmSupport
         End Try
     End Sub
 
-    Private Sub dg_CellValidatedPCode(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgPCodes.CellValidated
+    Private Sub dg_CellValidatedPCode(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgPCodes.CellValidated, dgPCodes.CellEndEdit
+        ' (also once an edit ends, as dg_CellValidated)
         Try
             Dim dgp As DataGridView = dgPCodes
 

@@ -252,7 +252,7 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed into the next new row (clicked) and Enter; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once. A Criteria row (its Regulatory Group typed into the empty grid) and a Tracking row typed into the empty grid are saved by Apply.</summary>
+    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed in lower case into the next new row (clicked) and Enter, saved in capitals; Branches: a code read from the database typed over in lower case and one typed so into the new row, saved in capitals; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once. A Criteria row (its Regulatory Group typed into the empty grid) and a Tracking row typed into the empty grid are saved by Apply.</summary>
     <Fact>
     Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
         MainWindow.Run("NewRow", Async Function(f As frmMain)
@@ -261,6 +261,7 @@ Public Class EditRecordsTests
                                      Dim Stations = Project.FullTableName(clsProject.enumTableTypes.Stations)
                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Stations} (Station_ID) VALUES ('S3'), ('S1'), ('S2')")
                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.CCodes)} (CCode, CCode_Name) VALUES ('C2', 'Second one'), ('C1', 'First')")
+                                     Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Branches)} (Branch_ID) VALUES ('B1')")
                                      MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
                                      MainWindow.Click(f.mnuFileOpenSupport)
                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
@@ -304,9 +305,16 @@ Public Class EditRecordsTests
                                      Assert.Equal(1, g.RowCount)
                                      Type("PCode", "P1", Keys.Enter)
                                      Type("PCode", "P2", Keys.Tab)
-                                     Type("PCode", "P3", Keys.Enter)
+                                     Type("PCode", "p3", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"P1", "P2", "P3"}, Project.DB.GetRecordList($"SELECT PCode FROM {Project.FullTableName(clsProject.enumTableTypes.PCodes)} ORDER BY PCode").Select(Function(r) $"{r(0)}"))
+                                     ' Branches: codes typed in lower case over a stored one and into the new row
+                                     sup.tabMain.SelectedIndex = 2
+                                     g = sup.dgBranches
+                                     g.CurrentCell = g("Branch_ID", 0) : Type("", "b2", Keys.Enter)
+                                     Type("Branch_ID", "b3", Keys.Enter)
+                                     sup.btnApply.PerformClick()
+                                     Assert.Equal({"B2", "B3"}, Project.DB.GetRecordList($"SELECT Branch_ID FROM {Project.FullTableName(clsProject.enumTableTypes.Branches)} ORDER BY Branch_ID").Select(Function(r) $"{r(0)}"))
                                      ' the CCodes list
                                      sup.tabMain.SelectedIndex = 4
                                      g = sup.dgValidate

@@ -117,9 +117,11 @@ Partial Public Class frmSupport
         End Try
     End Sub
 
-    Private Sub dg_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles dgStations.RowsAdded, dgValidate.RowsAdded, dgPCodes.RowsAdded, dgBranches.RowsAdded, dgCriteria.RowsAdded,
-        dgTracking.RowsAdded, dgJournal.RowsAdded
+    Private Sub dg_RowsAdded(sender As Object, e As EventArgs) Handles dgStations.RowsAdded, dgValidate.RowsAdded, dgPCodes.RowsAdded, dgBranches.RowsAdded, dgCriteria.RowsAdded,
+        dgTracking.RowsAdded, dgJournal.RowsAdded, dgStations.AllowUserToAddRowsChanged, dgValidate.AllowUserToAddRowsChanged, dgPCodes.AllowUserToAddRowsChanged,
+        dgBranches.AllowUserToAddRowsChanged, dgCriteria.AllowUserToAddRowsChanged, dgTracking.AllowUserToAddRowsChanged, dgJournal.AllowUserToAddRowsChanged
         ' Keeps the record count shown for the grid in step with added rows.
+        ' (and with the grid's new row, which Mono adds without RowsAdded once text is typed into DGVEditor's new item)
         UpdateNumRec(CType(sender, DataGridView))
     End Sub
 

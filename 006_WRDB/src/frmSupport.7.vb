@@ -278,8 +278,10 @@ Partial Public Class frmSupport
         ElseIf sender Is dgJournal Then
             lblNumRec = lblNumRecJournal
         End If
-        ' The grid's new-row placeholder is no record.
-        lblNumRec.Text = String.Format("{0:N0} records", sender.Rows.Count - If(sender.NewRowIndex < 0, 0, 1))
+        ' The records are the grid's list's (Mono binds a grid anew when its tab is first shown and adds its rows unannounced),
+        ' less a new item still untyped: the grid's new row stands on it, or under Mono DGVEditor holds it open with that row away.
+        Dim bs = TryCast(sender.DataSource, BindingSource), Item = TryCast(bs?.Current, DataRowView)
+        lblNumRec.Text = String.Format("{0:N0} records", If(bs?.Count, 0) - If(Item IsNot Nothing AndAlso Item.IsNew AndAlso (sender.NewRowIndex < 0 OrElse sender.NewRowIndex = sender.CurrentCellAddress.Y), 1, 0))
     End Sub
 
     ''' <summary>

@@ -60,6 +60,22 @@ Public Class DownloadFormTests
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Waits until cond holds: pumping for the window on its own (WithWindow); awaiting for a dialog of the main window,
+    ''' whose answer may start inside a DoEvents of the window's own handler (ShowProgress), which a pumping wait would hold.
+    ''' </summary>
+    Private Shared Async Function Until(frm As Form, cond As Func(Of Boolean), what As String) As Task
+        If Not frm.Modal Then
+            WaitUntil(cond, what)
+            Return
+        End If
+        Dim sw = Stopwatch.StartNew
+        Do Until cond()
+            If sw.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(what)
+            Await Task.Delay(20)
+        Loop
+    End Function
+
     ''' <summary>A Friend control of the form (the designer's WithEvents properties).</summary>
     Private Shared Function Ctl(Of T)(frm As Form, Name As String) As T
         Return CType(frm.GetType.GetProperty(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm), T)
@@ -106,12 +122,12 @@ Public Class DownloadFormTests
     ''' Picks Source once the source the window opens with has loaded (else the end of its loading lists the stations
     ''' again, after the area is drawn) and waits until Source has loaded.
     ''' </summary>
-    Private Shared Sub PickSource(frm As frmDownload, Source As clsWebProvider.enumProviderType)
+    Private Shared Async Function PickSource(frm As frmDownload, Source As clsWebProvider.enumProviderType) As Task
         Dim lbl = Ctl(Of Label)(frm, "lblDataSource")
-        WaitUntil(Function() lbl.Text = clsWebProvider.GetWebProvider(frm.lstDataSource.SelectedIndex).Description, "first data source")
+        Await Until(frm, Function() lbl.Text = clsWebProvider.GetWebProvider(frm.lstDataSource.SelectedIndex).Description, "first data source")
         frm.lstDataSource.SelectedIndex = Source
-        WaitUntil(Function() lbl.Text = clsWebProvider.GetWebProvider(Source).Description, "data source")
-    End Sub
+        Await Until(frm, Function() lbl.Text = clsWebProvider.GetWebProvider(Source).Description, "data source")
+    End Function
 
     ''' <summary>Presses Set Area of Interest and drags an area around Atlanta on the map; gives the map back.</summary>
     Private Shared Function DragArea(frm As frmDownload) As GMap.NET.WindowsForms.GMapControl
@@ -131,29 +147,29 @@ Public Class DownloadFormTests
     ''' stations and Parameters parameters (all checked), presses Download and waits until the window has cleared its
     ''' lists (the download has ended).
     ''' </summary>
-    Private Shared Sub PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer,
-                                       Optional FirstDay As Date = #1/1/2020#, Optional LastDay As Date = #12/31/2020#)
-        PickSource(frm, Source)
+    Private Shared Async Function PickAndDownload(frm As frmDownload, Source As clsWebProvider.enumProviderType, Network As String, Stations As Integer, Parameters As Integer,
+                                       Optional FirstDay As Date = #1/1/2020#, Optional LastDay As Date = #12/31/2020#) As Task
+        Await PickSource(frm, Source)
         frm.dtStart.Value = FirstDay
         frm.dtEnd.Value = LastDay
         Dim map = DragArea(frm)
 
         If Network IsNot Nothing Then
             Dim lvNetworks = Ctl(Of ListView)(frm, "lvNetworks")
-            WaitUntil(Function() lvNetworks.Visible AndAlso lvNetworks.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = Network), "networks")
+            Await Until(frm, Function() lvNetworks.Visible AndAlso lvNetworks.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = Network), "networks")
             lvNetworks.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Network).Checked = True
         End If
-        WaitUntil(Function() frm.lvStations.Items.Count = Stations, "stations")
+        Await Until(frm, Function() frm.lvStations.Items.Count = Stations, "stations")
         Assert.Equal(Stations, map.Overlays(1).Markers.Count)
 
         Dim tabs = Ctl(Of TabControl)(frm, "tabSelect")
         tabs.SelectedTab = Ctl(Of TabPage)(frm, "TabPageParameters")
-        WaitUntil(Function() frm.lvParameters.Items.Count = Parameters AndAlso frm.lvParameters.Visible, "parameters")
+        Await Until(frm, Function() frm.lvParameters.Items.Count = Parameters AndAlso frm.lvParameters.Visible, "parameters")
         Dim btnOK = Ctl(Of Button)(frm, "btnOK")
-        WaitUntil(Function() btnOK.Enabled, "Download enabled")
+        Await Until(frm, Function() btnOK.Enabled, "Download enabled")
         btnOK.PerformClick()
-        WaitUntil(Function() frm.lvStations.Items.Count = 0, "download")
-    End Sub
+        Await Until(frm, Function() frm.lvStations.Items.Count = 0, "download")
+    End Function
 
     ' Waits for WRDB.Data's GetControlValue to stop adding a blank item to an empty ListBox (it reads a "_Items" list
     ' SetControlValue never writes for one): the blank project is then selected and opening it throws.
@@ -167,7 +183,7 @@ Public Class DownloadFormTests
             ' The stand-alone Save As is answered Cancel.
             Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm)
                                                             Assert.Equal(11, frm.lstDataSource.Items.Count)
-                                                            PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3)
+                                                            PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3).GetAwaiter.GetResult()
                                                             Assert.Equal(2, frm.StationCount)
                                                             Assert.Equal(4, frm.DataCount)
                                                         End Sub)
@@ -200,7 +216,7 @@ Public Class DownloadFormTests
         Directory.CreateDirectory(Path.GetDirectoryName(Saved))
         MainWindow.DesktopOpener()
         Try
-            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3),
+            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3).GetAwaiter.GetResult(),
                                      Sub(f) If f.Text = "Save Downloaded Data" Then MainWindow.FillFileDialog(f, Saved) Else f.DialogResult = DialogResult.Cancel)
 
             Assert.Equal({"Save Downloaded Data"}, Dialogs.ToArray)
@@ -209,7 +225,7 @@ Public Class DownloadFormTests
             SpinWait.SpinUntil(Function() MainWindow.Opened.Any, 30000)     ' (the opener is a process of its own)
             Assert.Equal({Saved}, MainWindow.Opened())
 
-            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisDV, Nothing, 1, 2),
+            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisDV, Nothing, 1, 2).GetAwaiter.GetResult(),
                        Sub(f) If f.Text = "Save Downloaded Data" Then MainWindow.FillFileDialog(f, Workbook, 2) Else f.DialogResult = DialogResult.Cancel)
             Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(Workbook))
                 Dim ws = pkg.Workbook.Worksheets("Data")
@@ -229,7 +245,7 @@ Public Class DownloadFormTests
     Public Sub DownloadWindow_NwisWaterQuality_WritesTheCharacteristicsAsPCodes()
         Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
         Try
-            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisQW, Nothing, 3, 3))
+            Dim Dialogs = WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisQW, Nothing, 3, 3).GetAwaiter.GetResult())
 
             Assert.Equal({"Save Downloaded Data"}, Dialogs.ToArray)
             Assert.Contains("USGS-02336000" & vbTab & "2020-04-01" & vbTab & "TEMPERATURE, WATER;;DEG C" & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "16.5", File.ReadAllLines(Path.Combine(TempPath, "Data.txt")))
@@ -246,7 +262,7 @@ Public Class DownloadFormTests
     <Fact>
     Public Sub DownloadWindow_AreaDrawnAgainWhileStationsLoad_ListsEachStationOnce()
         WithWindow(Nothing, Path.GetTempPath, Sub(frm)
-                                                  PickSource(frm, clsWebProvider.enumProviderType.NwisQW)
+                                                  PickSource(frm, clsWebProvider.enumProviderType.NwisQW).GetAwaiter.GetResult()
                                                   DragArea(frm)
                                                   ' Set Area of Interest is on the Setup tab, which the first area's listing may have left
                                                   Ctl(Of TabControl)(frm, "tabSelect").SelectedTab = Ctl(Of TabPage)(frm, "TabPageSetup")
@@ -263,7 +279,7 @@ Public Class DownloadFormTests
     Public Sub DownloadWindow_TakesTheWholeFirstAndLastDays()
         Dim TempPath = Path.Combine(Path.GetTempPath, "WRDBDl" & Guid.NewGuid.ToString("N"))
         Try
-            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3, #3/4/2020 12:34:55 PM#, #6/10/2020 8:00:00 AM#))
+            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3, #3/4/2020 12:34:55 PM#, #6/10/2020 8:00:00 AM#).GetAwaiter.GetResult())
 
             Assert.Equal({"03/04/2020 10:30:00", "03/04/2020 10:30:00", "05/05/2020 11:00:00", "06/10/2020 09:15:00"},
                          File.ReadAllLines(Path.Combine(TempPath, "Data.txt")).Skip(1).Select(Function(l) l.Split(vbTab)(1)).OrderBy(Function(d) d).ToArray)
@@ -288,14 +304,14 @@ Public Class DownloadFormTests
     Private Shared Async Function DownloadIntoData1(f As frmMain, Map As Action(Of frmMapping, DataGridView), Optional FirstDay As Date = #1/1/2020#) As Task(Of WRDB.Data.clsProject)
         Dim p = Await ExportTests.OpenData1(f)
         p.DB.ExecuteNonQuery("DELETE FROM Data1")
-        MainWindow.Answer(Of frmDownload)(Sub(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3, FirstDay))
-        MainWindow.Answer(Of frmMapping)(Sub(m)
+        MainWindow.Answer(Of frmDownload)(Function(d) PickAndDownload(d, clsWebProvider.enumProviderType.WQP, "STORET", 2, 3, FirstDay))
+        MainWindow.Answer(Of frmMapping)(Async Function(m)
                                              Dim g = Ctl(Of DataGridView)(m, "dgParameters")
-                                             WaitUntil(Function() g.RowCount = 4, "parameter rows")
+                                             Await Until(m, Function() g.RowCount = 4, "parameter rows")
                                              Ctl(Of TabControl)(m, "TabControl1").SelectedTab = Ctl(Of TabPage)(m, "TabPage2")
                                              Map(m, g)
                                              Ctl(Of Button)(m, "OK_Button").PerformClick()
-                                         End Sub)
+                                         End Function)
         MainWindow.AnswerMessage(DialogResult.OK)      ' import the download
         MainWindow.Click(f.mnuImportDown)
         Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") > 0)

@@ -195,6 +195,30 @@ Public NotInheritable Class MainWindow
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' The next form of type T that opens is handed to act, which awaits rather than pumps: an answer may start inside a
+    ''' DoEvents of the program's own handler (a progress message), which a pumping wait would hold under it.
+    ''' </summary>
+    Public Shared Sub Answer(Of T As Form)(act As Func(Of T, Task))
+        SyncLock Answers
+            Answers.Add((Function(f) TypeOf f Is T,
+                         Async Sub(f)
+                             Try
+                                 Await act(DirectCast(f, T))
+                             Catch ex As Exception
+                                 Failed(f, ex)
+                             End Try
+                         End Sub))
+        End SyncLock
+    End Sub
+
+    ''' <summary>An answer that failed is recorded as an error and its dialog closed (Mono keeps a posted call's exception to itself).</summary>
+    Private Shared Sub Failed(f As Form, ex As Exception)
+        Messages.Add($"frmError: answering {f.GetType.Name}: {ex}")
+        f.DialogResult = DialogResult.Cancel
+        If Not f.Modal Then f.Close()
+    End Sub
+
     ''' <summary>The next message box is answered with result.</summary>
     Public Shared Sub AnswerMessage(result As DialogResult)
         SyncLock Answers
@@ -286,7 +310,13 @@ Public NotInheritable Class MainWindow
             If a.Act IsNot Nothing Then
                 Answered.Add(f)
                 ' posted, so the timer (which Mono doesn't fire again inside its own Tick) answers the dialogs that the act opens
-                f.BeginInvoke(a.Act, f)
+                f.BeginInvoke(Sub()
+                                  Try
+                                      a.Act(f)
+                                  Catch ex As Exception
+                                      Failed(f, ex)
+                                  End Try
+                              End Sub)
             ElseIf IsMessage OrElse IsError OrElse IsInfo Then
                 Answered.Add(f)
                 f.DialogResult = If(IsInfo, DialogResult.OK, DialogResult.Cancel)

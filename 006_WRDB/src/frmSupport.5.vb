@@ -208,7 +208,7 @@ Partial Public Class frmSupport
     ''' The two Choose lists must stay in the same order, because entry i of the tables becomes the
     ''' source of grid i. Always returns True.
     ''' </summary>
-    Private Function LoadGrids() As Boolean
+    Friend Function LoadGrids() As Boolean
 
         'Load grids
         For i As Integer = 1 To 9

@@ -57,7 +57,8 @@ Partial Public Class frmSupport
       End With
    End Sub
 
-   Private Async Sub dg_CellValidatedStations(sender As Object, e As DataGridViewCellEventArgs) Handles dgStations.CellValidated
+   Private Async Sub dg_CellValidatedStations(sender As Object, e As DataGridViewCellEventArgs) Handles dgStations.CellValidated, dgStations.CellEndEdit
+      ' (also once an edit ends, as dg_CellValidated)
       With dgStations
          If .Columns(e.ColumnIndex).Name.ToUpper = "FIPS_CODE_STRING" Then
             If TestNull(.Item(e.ColumnIndex, e.RowIndex).Value, "") = "" Then

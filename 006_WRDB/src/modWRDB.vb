@@ -306,6 +306,8 @@ Module modWRDB
             ElseIf TypeOf kvp.Value Is frmSupport Then
                 ' Recreate subordinate table GSV's in case source TSV's were renewed.
                 DirectCast(kvp.Value, frmSupport).LoadTables(CType(-1, enumTableTypes))
+                ' (and its grids bound to them, as the form's own reloads do: left on the old tables, their edits were never saved by Apply)
+                DirectCast(kvp.Value, frmSupport).LoadGrids()
             End If
 
         Next kvp

@@ -252,7 +252,7 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations, in ID order: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed in lower case into the next new row (clicked) and Enter, saved in capitals; Branches: a code read from the database typed over in lower case and one typed so into the new row, saved in capitals; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once. A Criteria row (its Regulatory Group typed into the empty grid) and a Tracking row typed into the empty grid are saved by Apply.</summary>
+    ''' <summary>Support Tables, Stations, in ID order, after the open windows are refreshed: Enter after an edit of the last row enters the grid's new row (and no other), Up leaves it untyped and adds no row, Down from the last row enters it again and a station is typed; Apply saves the edit and the station only; after Apply the new row is again left untyped, then a station typed into it, and Apply saves just that station; one more typed in lower case is saved in capitals (job 17). The empty PCodes grid: a code typed into its new row and Enter, then one typed and Tab, and one more typed in lower case into the next new row (clicked) and Enter, saved in capitals; Branches: a code read from the database typed over in lower case and one typed so into the new row, saved in capitals; the CCodes list: an edit of the last code and Enter, a new code typed and Enter; Apply saves each of them once. A Criteria row (its Regulatory Group typed into the empty grid) and a Tracking row typed into the empty grid are saved by Apply.</summary>
     <Fact>
     Public Sub SupportStations_TheNewRowKeepsWhatIsTyped()
         MainWindow.Run("NewRow", Async Function(f As frmMain)
@@ -268,6 +268,8 @@ Public Class EditRecordsTests
                                      Dim sup = MainWindow.OpenForm(Of frmSupport)()
                                      Dim g = sup.dgStations
                                      Await MainWindow.Until(Function() g.RowCount = 4, 20)
+                                     ' the open windows refreshed (as after a new project's working-table question): the grid takes the reloaded tables
+                                     Await modWRDB.RefreshAllFormsAsync(f.prog)
                                      Assert.Equal({"S1", "S2", "S3", ""}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("Station_ID").Value)))
                                      ' keys as the grid gets them
                                      Dim Key = Sub(k As Keys) GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New KeyEventArgs(k)})
@@ -292,10 +294,10 @@ Public Class EditRecordsTests
                                      Type("", "S5", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 "}, Stored())
-                                     ' the new row entered from the first row (as a click does), S6 and Enter, then the next new row and S7
+                                     ' the new row entered from the first row (as a click does), S6 and Enter, then the next new row and s7, saved in capitals
                                      g.CurrentCell = g("Station_ID", 0) : g.CurrentCell = g("Station_ID", g.RowCount - 1)
                                      Type("", "S6", Keys.Enter)
-                                     Type("Station_ID", "S7", Keys.Enter)
+                                     Type("Station_ID", "s7", Keys.Enter)
                                      sup.btnApply.PerformClick()
                                      Assert.Equal({"S1 ", "S2 ", "S3 Upper Lake", "S4 ", "S5 ", "S6 ", "S7 "}, Stored())
                                      Assert.Equal(8, g.RowCount)

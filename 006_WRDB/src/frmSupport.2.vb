@@ -34,6 +34,7 @@ Partial Class frmSupport
         Dim frmSG As frmSupportGroup = New frmSupportGroup()
         frmSG.ShowDialog() 'Loads a form that allows the user to build the rows and fields for FullSupport, and loads each of these fields into its own group, as necessary.
         LoadTables(CType(-1, Data.clsProject.enumTableTypes))      'Reload table info after adding and grouping new fields
+        LoadGrids()      ' (the grids then show the reloaded tables, as after Rename and Paste)
         ' A form shown with ShowDialog is hidden, not disposed, when closed, so it is disposed
         ' here after the reload.
         frmSG.Dispose()

@@ -22,6 +22,7 @@ Partial Public Class frmSupport
         }
         fsg.ShowDialog()
         LoadTables(-1) 'we don't know which tables changed
+        LoadGrids()     ' (as after Rename and Paste, so the grids show the groups built)
         fsg.Dispose()
     End Sub
 

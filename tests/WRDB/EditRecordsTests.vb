@@ -343,6 +343,36 @@ Public Class EditRecordsTests
                                  End Function)
     End Sub
 
+    ''' <summary>Support Tables, Groups, Build...: a station added to a group in the Build Groups dialog is saved, and the group grid then shows it (job 17).</summary>
+    <Fact>
+    Public Sub SupportGroupsBuild_TheGroupGridShowsTheStationAdded()
+        MainWindow.Run("BuildGrp", Async Function(f As frmMain)
+                                       Await MainWindow.Until(Function() Project IsNot Nothing)
+                                       Assert.True(Project.CreateAllSupportTables())
+                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID) VALUES ('S1'), ('S2')")
+                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.StaGrp)} (StationGroup, Station_ID) VALUES ('G1', 'S1')")
+                                       MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
+                                       MainWindow.Click(f.mnuFileOpenSupport)
+                                       Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
+                                       Dim sup = MainWindow.OpenForm(Of frmSupport)()
+                                       sup.tabMain.SelectedIndex = 3
+                                       Dim Shown = Function() sup.dgStaGrp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) $"{r.Cells("StationGroup").Value} {r.Cells("Station_ID").Value}").ToArray
+                                       Await MainWindow.Until(Function() Shown().Length = 1, 20)
+                                       MainWindow.Answer(Of frmSupportGroup)(Async Function(d)
+                                                                                   Await MainWindow.Until(Function() d.lstGroup.Items.Contains("S1"), 20)
+                                                                                   d.lstAvail.SelectedItem = "S2"
+                                                                                   d.btnAdd.PerformClick()
+                                                                                   d.btnOK.PerformClick()
+                                                                                   d.btnCancel.PerformClick()
+                                                                               End Function)
+                                       sup.btnBuild.PerformClick()
+                                       Assert.Equal({"S1", "S2"}, Project.DB.GetRecordList($"SELECT Station_ID FROM {Project.FullTableName(clsProject.enumTableTypes.StaGrp)} WHERE StationGroup = 'G1' ORDER BY Station_ID").Select(Function(r) $"{r(0)}"))
+                                       Await MainWindow.Until(Function() Shown().Length = 2, 20)
+                                       Assert.Equal({"G1 S1", "G1 S2"}, Shown())
+                                       sup.Close()
+                                   End Function)
+    End Sub
+
     ''' <summary>The tables selected in the DB Explorer's list (File > Explore Database).</summary>
     Private Shared Sub PickTables(d As frmDBExplorer, ParamArray Names() As String)
         d.lstTables.ClearSelected()

@@ -69,11 +69,7 @@ Public Class DownloadFormTests
             WaitUntil(cond, what)
             Return
         End If
-        Dim sw = Stopwatch.StartNew
-        Do Until cond()
-            If sw.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(what)
-            Await Task.Delay(20)
-        Loop
+        Await MainWindow.Until(cond, 30, what)
     End Function
 
     ''' <summary>A Friend control of the form (the designer's WithEvents properties).</summary>

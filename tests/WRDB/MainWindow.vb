@@ -273,10 +273,10 @@ Public NotInheritable Class MainWindow
     End Sub
 
     ''' <summary>Waits (letting the UI thread run) until condition holds; fails after Seconds.</summary>
-    Public Shared Async Function Until(condition As Func(Of Boolean), Optional Seconds As Integer = 60) As Task
+    Public Shared Async Function Until(condition As Func(Of Boolean), Optional Seconds As Integer = 60, Optional What As String = "Condition") As Task
         Dim Limit = Date.Now.AddSeconds(Seconds)
         Do Until condition()
-            If Date.Now > Limit Then Throw New TimeoutException($"Condition not met in {Seconds} s; messages: {String.Join(" | ", Messages)}")
+            If Date.Now > Limit Then Throw New TimeoutException($"{What} not met in {Seconds} s; messages: {String.Join(" | ", Messages)}")
             Await Task.Delay(50)
         Loop
     End Function

@@ -46,9 +46,10 @@ Public Class ClipboardMetafileHelper
                             ' Success means the clipboard returned the same handle it was
                             ' given.
                             bSuccess = SetClipboardData(14, hEmfClip).Equals(hEmfClip)
-                            CloseClipboard()
                         End If
+                        CloseClipboard()
                     End If
+                    If Not bSuccess Then DeleteEnhMetaFile(hEmfClip)
                 End If
                 ' GetHenhmetafile leaves the Metafile object unusable and the caller owns the
                 ' handle, so it is deleted here on every path that obtained one.

@@ -217,14 +217,14 @@ Friend Class clsSeriesLongProfile
                                         ' SymbolSize 4 gives a width of 2. It depends on the scale
                                         ' in place before these points were added.
                                         Dim width As Double = (MyBase._Zed.GraphPane.XAxis.Scale.Max - MyBase._Zed.GraphPane.XAxis.Scale.Min) * SymbolSize / 100
-                                        If Me._LineType <> enumLineType.None Then MyBase.ZedCurve.AddPoint(rm, mean) 'need this here to prevent the connection of different series when line is on but symbol is off and end points are missing; but the point will be dropped out of the saved PRF file
+                                        If Me._LineType <> enumLineType.None Then MyBase.ZedCurveMeas.AddPoint(rm, mean) 'need this here to prevent the connection of different series when line is on but symbol is off and end points are missing; but the point will be dropped out of the saved PRF file
                                         Dim crv As ZedGraph.LineItem = MyBase.ZedCurveMeas
                                         If Me.LineType = enumLineType.None Then crv.Line.Style = Drawing2D.DashStyle.Solid 'need this to plot a line if it is not plotted
                                         crv.Line.IsVisible = True
                                         ' Only the plain Box_Whisker symbol type omits the raw
                                         ' values; every other symbol type passes them along.
-                                        AddBWSymbol(MyBase.ZedCurve, rm, width, mean, SDev, ConfI, min1, max1, IIf(Me._SymbolType = enumSymbolType.Box_Whisker, Nothing, list.Value))
-                                        If Me._LineType <> enumLineType.None Then MyBase.ZedCurve.AddPoint(rm, mean) 'need this here to prevent the connection of different series when line is on but symbol is off and end points are missing; but the point will be dropped out of the saved PRF file
+                                        AddBWSymbol(MyBase.ZedCurveMeas, rm, width, mean, SDev, ConfI, min1, max1, IIf(Me._SymbolType = enumSymbolType.Box_Whisker, Nothing, list.Value))
+                                        If Me._LineType <> enumLineType.None Then MyBase.ZedCurveMeas.AddPoint(rm, mean) 'need this here to prevent the connection of different series when line is on but symbol is off and end points are missing; but the point will be dropped out of the saved PRF file
                                         crv = Nothing
                                     End If
                                 Next
@@ -245,6 +245,7 @@ Friend Class clsSeriesLongProfile
                 ' A file that is not kept open is reopened here and closed again after the
                 ' snapshot is read.
                 If Not Me.Table.KeepFileOpen Then Me.Table.dsBMD.Reopen("GetData", "C:\Projects\WRDB 8.0\WRDB.Graph\Classes and Modules\clsSeries.vb", 1935)
+                Try
                 Dim dira() As Date = Me.Table.dsBMD.Times
                 ' Allows one second of tolerance at each end of the file's time range. Outside
                 ' that range the curve stays empty. dira(0) requires at least one stored time.
@@ -259,9 +260,9 @@ Friend Class clsSeriesLongProfile
                             If Me._StationID = "All Branches" OrElse (Me._StationID = Me.Table.StationSupport.Item(seg).BranchID AndAlso Not Double.IsNaN(Me.Table.StationSupport.Item(seg).RiverMile)) Then
                                 If Not Single.IsNaN(ddLevel(i)) Then
                                     ' Distance and river mile both key on RiverMile, while segment
-                                    ' mode uses the 1-based segment index. SortedList.Add throws
-                                    ' if two segments map to the same X value.
-                                    dict1.Add(CSng(Choose(Me._ProfXPlot + 1, Me.Table.StationSupport(seg).RiverMile, Me.Table.StationSupport(seg).RiverMile, i + 1)), ddLevel(i))
+                                    ' mode uses the 1-based segment index. A later segment at
+                                    ' the same X value replaces the earlier one.
+                                    dict1(CSng(Choose(Me._ProfXPlot + 1, Me.Table.StationSupport(seg).RiverMile, Me.Table.StationSupport(seg).RiverMile, i + 1))) = ddLevel(i)
                                     sumall += ddLevel(i)
                                     min = Math.Min(min, ddLevel(i))
                                     max = Math.Max(max, ddLevel(i))
@@ -278,9 +279,12 @@ Friend Class clsSeriesLongProfile
                         MyBase.ZedCurve.AddPoint(kv.Key, kv.Value)
                     Next
                 End If
-                If Not Me.Table.dsBMD.KeepFileOpen Then Me.Table.dsBMD.Close()
+                Finally
+                    If Not Me.Table.dsBMD.KeepFileOpen Then Me.Table.dsBMD.Close()
+                End Try
             ElseIf Me.Table.TableType = clsTable.enumTableType.BMD2 Then
                 If Not Me.Table.KeepFileOpen Then Me.Table.dsBMD2.Reopen()
+                Try
                 Dim dira() As Date = Me.Table.dsBMD2.Moments.ToArray
                 If Me._DateTime >= dira(0).AddSeconds(-1) AndAlso Me._DateTime <= dira(dira.Length - 1).AddSeconds(1) Then
                     Dim dict1 As New SortedList(Of Single, Single)
@@ -293,7 +297,7 @@ Friend Class clsSeriesLongProfile
                         If Me.Table.StationSupport.ContainsKey(seg) Then
                             If Me._StationID = "All Branches" OrElse (Me._StationID = Me.Table.StationSupport.Item(seg).BranchID AndAlso Not Double.IsNaN(Me.Table.StationSupport.Item(seg).RiverMile)) Then
                                 If Not Single.IsNaN(dd(vi, i)) Then
-                                    dict1.Add(CSng(Choose(Me._ProfXPlot + 1, Me.Table.StationSupport(seg).RiverMile, Me.Table.StationSupport(seg).RiverMile, i + 1)), dd(vi, i))
+                                    dict1(CSng(Choose(Me._ProfXPlot + 1, Me.Table.StationSupport(seg).RiverMile, Me.Table.StationSupport(seg).RiverMile, i + 1))) = dd(vi, i)
                                     sumall += dd(vi, i)
                                     min = Math.Min(min, dd(vi, i))
                                     max = Math.Max(max, dd(vi, i))
@@ -313,7 +317,9 @@ Friend Class clsSeriesLongProfile
                         maxrm = Math.Max(maxrm, kv.Key)
                     Next
                 End If
-                If Not Me.Table.KeepFileOpen Then Me.Table.dsBMD2.Close()
+                Finally
+                    If Not Me.Table.KeepFileOpen Then Me.Table.dsBMD2.Close()
+                End Try
             ElseIf Me.Table.TableType = clsTable.enumTableType.WRDBData Then
                 '*** WDBX, XML, WRDB Accessdatabase, projectDatabase
             Else

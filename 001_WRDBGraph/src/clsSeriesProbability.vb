@@ -101,7 +101,7 @@ Friend Class clsSeriesProbability
         ' from column 1, so every table passed in must keep Result in that position.
         dt.DefaultView.Sort = "Result"
 
-        Dim sum As Single = 0
+        Dim sum As Double = 0
         min = Single.MaxValue : max = Single.MinValue
         For i As Integer = 0 To dt.Rows.Count - 1
             Dim res As Double = dt.DefaultView(i).Item(1)

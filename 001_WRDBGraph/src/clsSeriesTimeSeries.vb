@@ -172,7 +172,7 @@ Friend Class clsSeriesTimeSeries
               Dim dt As Date = CDate(dr(0))
               ' On a Julian axis every date is moved into one year, so different years overlay by
               ' month and day.
-              If eScaleType = clsAxis.enumScaleType.Date_Julian Then dt = New Date(1900, dt.Month, dt.Day, dt.Hour, dt.Minute, dt.Second)
+              If eScaleType = clsAxis.enumScaleType.Date_Julian Then dt = New Date(2000, dt.Month, dt.Day, dt.Hour, dt.Minute, dt.Second)
               ZedCurve.AddPoint(dt.ToOADate(), CDbl(dr(1)))
             Next
           End If
@@ -181,7 +181,7 @@ Friend Class clsSeriesTimeSeries
             For Each dr As DataRow In dtData.Rows
               ct.ThrowIfCancellationRequested()
               Dim dt As Date = CDate(dr(0))
-              If eScaleType = clsAxis.enumScaleType.Date_Julian Then dt = New Date(1900, dt.Month, dt.Day, dt.Hour, dt.Minute, dt.Second)
+              If eScaleType = clsAxis.enumScaleType.Date_Julian Then dt = New Date(2000, dt.Month, dt.Day, dt.Hour, dt.Minute, dt.Second)
               ZedCurveMeas.AddPoint(dt.ToOADate(), CDbl(dr(1)))
             Next
           End If
@@ -258,7 +258,7 @@ Friend Class clsSeriesTimeSeries
                 dt = dt.AddMonths(Choose(AggAssign + 1, 0, 0, 1))
                 key = dt.AddDays(Choose(AggAssign + 1, 0, 14, 0))
               Case enumAggregationPeriod.Year
-                dt = New Date(dtFull.Year, dtFull.Month, 1)
+                dt = New Date(dtFull.Year, 1, 1)
                 dt = dt.AddYears(Choose(AggAssign + 1, 0, 0, 1))
                 key = dt
                 If AggAssign = enumAggAssign.Middle Then key = New Date(key.Year, 7, 1)
@@ -303,15 +303,15 @@ Friend Class clsSeriesTimeSeries
             ElseIf LineType = enumLineType.Bars And eScaleType <> clsAxis.enumScaleType.Date_Julian Then
               Dim dt0 As Date
               ' Each bar spans from the previous date to this key. The first bar has no previous
-              ' date, so it mirrors the gap to the second row backwards.
+              ' date, so it mirrors the gap to the second key backwards.
               If key = sd.Keys.First Then
                 Dim tsOffset As TimeSpan = TimeSpan.Zero
-                If dtData.Rows.Count > 1 Then
-                  tsOffset = dtData.DefaultView(1)(0).Subtract(key)
+                If dtKeys.Length > 1 Then
+                  tsOffset = dtKeys(1).Subtract(key)
                 End If
                 dt0 = key.Add(-tsOffset)
               Else
-                dt0 = CDate(dtData.DefaultView(i - 1)(0))
+                dt0 = dtKeys(i - 1)
               End If
               ' The four points trace a rectangle up from zero to the average and back down, so
               ' consecutive bars do not join at their tops.

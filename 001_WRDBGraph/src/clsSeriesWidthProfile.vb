@@ -169,6 +169,7 @@ Friend Class clsSeriesWidthProfile
             Select Case Table.TableType
                 Case clsTable.enumTableType.BMD
                     If Table.KeepFileOpen = False Then Table.dsBMD.Reopen()
+                    Try
 
                     Dim Moments() As Date = Table.dsBMD.Times
                     ' The requested time may sit up to one second outside the file's first and
@@ -209,10 +210,13 @@ Friend Class clsSeriesWidthProfile
 
                     End If
 
-                    If Table.dsBMD.KeepFileOpen = False Then Table.dsBMD.Close()
+                    Finally
+                        If Table.dsBMD.KeepFileOpen = False Then Table.dsBMD.Close()
+                    End Try
 
                 Case clsTable.enumTableType.BMD2
                     If Table.KeepFileOpen = False Then Table.dsBMD2.Reopen()
+                    Try
 
                     Dim Moments() As Date = Table.dsBMD2.Moments.ToArray
                     If _DateTime >= Moments(0).AddSeconds(-1) AndAlso _DateTime <= Moments(Moments.Length - 1).AddSeconds(1) Then
@@ -234,7 +238,7 @@ Friend Class clsSeriesWidthProfile
                                     '(or at least this is the case when reading directly from the data file - not so
                                     'when we have saved project files, namely, these values show up as "0").
                                     If Single.IsNaN(ConcArray(ParamIndex, Seg)) = False Then
-                                        LSPoints.Add(CSng(Table.StationSupport(SegName).RiverMile), ConcArray(ParamIndex, Seg))
+                                        LSPoints(CSng(Table.StationSupport(SegName).RiverMile)) = ConcArray(ParamIndex, Seg)
                                     End If
                                 End If
 
@@ -244,7 +248,9 @@ Friend Class clsSeriesWidthProfile
 
                     End If
 
-                    If Table.KeepFileOpen = False Then Table.dsBMD2.Close()
+                    Finally
+                        If Table.KeepFileOpen = False Then Table.dsBMD2.Close()
+                    End Try
 
                 Case Else
 

@@ -31,10 +31,10 @@ Partial Public Class clsTable
                             newPCode.DetectionLimit = TestNull(Reader.GetValue(3), Double.MaxValue)
                             newPCode.MinCriteria = TestNull(Reader.GetValue(4), Double.MinValue)
                             newPCode.MaxCriteria = TestNull(Reader.GetValue(5), Double.MaxValue)
-                            ' Rows with a blank PCode are skipped. Add throws on a PCode seen
-                            ' twice (possible because DISTINCT spans all six columns), and that
-                            ' exception ends loading through the handler below.
-                            If PCode <> "" Then PCodeSupport.Add(PCode, newPCode)
+                            ' Rows with a blank PCode are skipped. A PCode can appear twice
+                            ' (possible because DISTINCT spans all six columns), and only the
+                            ' first row for each PCode is kept.
+                            If PCode <> "" AndAlso Not PCodeSupport.ContainsKey(PCode) Then PCodeSupport.Add(PCode, newPCode)
                         Loop
                     End Using
                 End If
@@ -43,7 +43,8 @@ Partial Public Class clsTable
                     Dim newStationID As New structStationSupport
                     Dim Reader As DbDataReader = WRDBProject.DB.ExecuteReader($"SELECT DISTINCT Station_ID,Station_Name,Branch_ID,River_Mile FROM {WRDBProject.FullTableName(clsProject.enumTableTypes.Stations)} ORDER BY Station_ID", Conn)
                     Using Reader
-                        Do While Reader IsNot Nothing AndAlso Reader.Read AndAlso Not IsDBNull(0)
+                        Do While Reader IsNot Nothing AndAlso Reader.Read
+                            If Reader.IsDBNull(0) Then Continue Do
                             newStationID.StationID = Reader.GetString(0)
                             newStationID.Name = TestNull(Reader.GetValue(1), "")
                             newStationID.BranchID = TestNull(Reader.GetValue(2), "")
@@ -81,9 +82,9 @@ Partial Public Class clsTable
                     If Not IniFile.GetProjectNames.Contains(_ProjectName) Then Return False
                     IniFile.SetProjectName(_ProjectName)
                     Dim sDBType As String = IniFile.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DatabaseType, "")
-                    ' An empty or unknown provider name makes Enum.Parse throw, and nothing in
-                    ' this function catches it.
-                    Dim DBType As clsDB.enumDBType = CType([Enum].Parse(GetType(clsDB.enumDBType), sDBType), clsDB.enumDBType)
+                    ' An empty or unknown provider name makes this function return False.
+                    Dim DBType As clsDB.enumDBType
+                    If Not [Enum].TryParse(sDBType, DBType) Then Return False
                     Dim ServerName As String = clsProject.ReplaceMyDocs(IniFile.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DataSource, ""))
                     Dim DatabaseName As String = IniFile.GetKey(clsWRDB5IniFile.enumSection.Project, clsWRDB5IniFile.enumKey.DatabaseName, "")
                     If Not _WRDBProject.CreateTempProject(DBType, ServerName, DatabaseName) Then Return False

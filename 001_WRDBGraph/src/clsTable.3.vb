@@ -33,8 +33,8 @@ Partial Public Class clsTable
                             For Each pCode In Station.dictParameters.Keys
                                 If Not lstParameters.Contains(pCode) Then
                                     lstParameters.Add(pCode)
+                                    dtParameters.Rows.Add(pCode, Station.dictParameters(pCode).Name)
                                 End If
-                                dtParameters.Rows.Add(pCode, Station.dictParameters(pCode).Name)
                             Next
                         End If
                     Next
@@ -50,9 +50,9 @@ Partial Public Class clsTable
             Dim Query As String = ""
             ' An empty station list means every station in the table.
             If lstStationID.Count = 0 Then
-                Dim q As String = "SELECT DISTINCT PCode,Anal_Name,Units FROM {0} Dta, PCodes " &
+                Dim q As String = "SELECT DISTINCT Dta.PCode,Anal_Name,PCodes.Units FROM {0} Dta, PCodes " &
                                   "WHERE Dta.PCode=PCodes.PCode " &
-                                  "ORDER BY PCode"
+                                  "ORDER BY Dta.PCode"
                 Query = String.Format(q, Me._WRDBProject.FullTableName(Me._TableName))
             Else
                 Dim strStations As String = ""
@@ -61,7 +61,7 @@ Partial Public Class clsTable
                     ' IDs are joined with commas: A'B and C become 'A''B','C'.
                     strStations = strStations & IIf(strStations = "", "", ",") & String.Format("'{0}'", Replace(stationID, "'", "''"))
                 Next
-                Dim q As String = "SELECT DISTINCT Dta.PCode,Anal_Name,Units FROM {0} Dta, PCodes WHERE Dta.PCode = PCodes.PCode And Station_ID IN ({1}) ORDER BY PCode"
+                Dim q As String = "SELECT DISTINCT Dta.PCode,Anal_Name,PCodes.Units FROM {0} Dta, PCodes WHERE Dta.PCode = PCodes.PCode And Station_ID IN ({1}) ORDER BY Dta.PCode"
                 Query = String.Format(q, Me._WRDBProject.FullTableName(Me._TableName), strStations)
             End If
 

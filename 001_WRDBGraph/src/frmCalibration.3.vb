@@ -48,7 +48,7 @@ Partial Public Class frmCalibration
                 For Each intTemp As Integer In lstEFDCJ
                     cboTemp.Items.Add(intTemp)
                 Next
-                If cboTemp.Items.Contains(strText) Then               'Check if the selection still exists, restore if it does
+                If IsNumeric(strText) AndAlso cboTemp.Items.Contains(CInt(Val(strText))) Then               'Check if the selection still exists, restore if it does
                     cboTemp.Text = strText
                 ElseIf cboTemp.Items.Count = 0 Then
                     cboTemp.SelectedIndex = -1
@@ -158,7 +158,7 @@ Partial Public Class frmCalibration
                             ElseIf IsBMD2 Then
                                 ' Nothing passed for an Integer argument is 0, so only segments
                                 ' whose K metadata is 0 can match.
-                                If TryGetBMD2StationName(OpenTables(cboTableSim.SelectedIndex), intI, intJ, Nothing, strStationName) Then
+                                If TryGetBMD2StationName(Calibration.tblSimulated, intI, intJ, Nothing, strStationName) Then
                                     strStationName = strStationName.SplitString(DashSeparator)(0)
                                     If Not dictItem.lstStationsSim.Contains(strStationName) Then dictItem.lstStationsSim.Add(strStationName)
                                 End If

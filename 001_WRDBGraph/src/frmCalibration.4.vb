@@ -29,6 +29,7 @@ Partial Public Class frmCalibration
           chkParmsSim.Items.AddRange((Await _tbl.GetPCodeList("", tokSrc.Token)).ToArray)
           IsEfdc = False
           IsWasp = False
+          IsBMD2 = False
 
           ' only provide station option when the table has efdc model results (i,j,k)
           Dim iEFDC As Integer = 0
@@ -112,7 +113,7 @@ Partial Public Class frmCalibration
                 If Not listEFDC_Parm.Contains(Parm) Then listEFDC_Parm.Add(Parm)
               Next iParm
               listEFDC_Parm.Sort()
-              If listEFDC_Parm.Count > 0 Then IsBMD2 = True Else IsBMD2 = False
+              If listEFDC_Parm.Count = 0 Then IsBMD2 = False
             End If
           End If
 
@@ -196,8 +197,9 @@ Partial Public Class frmCalibration
 
   Private Async Sub btnLoad_Click(sender As Object, e As EventArgs) Handles btnLoad.Click
 
+    Dim FileDialog As System.Windows.Forms.OpenFileDialog = Nothing
     Try
-      Dim FileDialog As New System.Windows.Forms.OpenFileDialog()
+      FileDialog = New System.Windows.Forms.OpenFileDialog()
 
       FileDialog.AddExtension = True
       FileDialog.AutoUpgradeEnabled = True
@@ -214,8 +216,9 @@ Partial Public Class frmCalibration
         ' from the file.
         Dim cname As String = Calibration.Name
         Dim cfile As New clsIniFile(FileDialog.FileName, False)
-        Calibration = New clsCalibration("")
-        Await Calibration.LoadSettingsAsync(cfile, "Mappings")
+        Dim loaded As New clsCalibration("")
+        Await loaded.LoadSettingsAsync(cfile, "Mappings")
+        Calibration = loaded
         Initialize()
         Calibration.Name = cname
 
@@ -252,6 +255,8 @@ Partial Public Class frmCalibration
 
     Catch ex As Exception
       frmError.ErrorMsg("Load File Error", ex, Nothing)
+    Finally
+      If FileDialog IsNot Nothing Then FileDialog.Dispose()
     End Try
   End Sub
 
@@ -268,13 +273,18 @@ Partial Public Class frmCalibration
     For Each _tbl In OpenTables   ' global list of tables loaded into WRDB
       If _tbl.TableName = cboTableSim.Text Then
 
-        For Each Station In Await _tbl.GetStationListFormatted("")
+        Dim stations = Await _tbl.GetStationListFormatted("")
+        list.Items.Clear()
+        For Each Station In stations
 
           ' Case-insensitive substring match, and an empty box lists every station. Characters
           ' such as * ? # [ typed in the box act as Like wildcards.
-          If Station.ToUpper Like "*" & txtSegments.Text.ToUpper & "*" Then
-            list.Items.Add(Station)
-          End If
+          Try
+            If Station.ToUpper Like "*" & txtSegments.Text.ToUpper & "*" Then
+              list.Items.Add(Station)
+            End If
+          Catch ex As ArgumentException
+          End Try
         Next Station
 
         Exit For   ' assume only need to load one table

@@ -22,13 +22,17 @@ Partial Public Class frmCalibration
                 For Each entry In OpenTables
                     If entry.TableName = cboTableSim.Text Then
                         Dim parms = Await entry.GetPCodeList("", cts.Token)
+                        .Items.Clear()
                         For Each itm In parms
                             ' Like treats *, ?, # and [ typed in the box as wildcards; uppercasing
                             ' both sides makes the match case-insensitive, and an empty box
                             ' matches every code.
-                            If itm.ToUpper Like "*" & txtVariables.Text.ToUpper & "*" Then
-                                .Items.Add(itm)
-                            End If
+                            Try
+                                If itm.ToUpper Like "*" & txtVariables.Text.ToUpper & "*" Then
+                                    .Items.Add(itm)
+                                End If
+                            Catch ex As ArgumentException
+                            End Try
                         Next
                         ' Only the first open table with the chosen name supplies codes.
                         Exit For

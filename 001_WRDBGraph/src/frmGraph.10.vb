@@ -84,12 +84,16 @@ Partial Public Class frmGraph
                 splitMain.Enabled = False
                 tbMain.Enabled = False
                 mnuMain.Enabled = False
+                Dim prevGroupFileName As String = GroupFileName
                 GroupFileName = file
 
                 Try
                     ResetTitleBar()
                     Await LoadSettings(file, False, ConfirmTables, Nothing)
                 Catch ex As Exception
+                    GroupFileName = prevGroupFileName
+                    frmError.ErrorMsg("", ex, Nothing)
+                    Exit Sub
                 Finally
                     ' Finally re-enables the UI whether LoadSettings completed or threw.
                     TabGraph.Enabled = True
@@ -208,8 +212,10 @@ Partial Public Class frmGraph
                     If cf.ShowDialog(Me) = DialogResult.OK Then
                         name = cf.lstTables.Text
                     Else
+                        cf.Dispose()
                         Exit Sub
                     End If
+                    cf.Dispose()
                     cf = Nothing
             End Select
 
@@ -226,8 +232,10 @@ Partial Public Class frmGraph
                 ' Only the first selected table is used, even if several were picked.
                 newtab = frm.SelectedTables(0)
             Else
+                frm.Dispose()
                 Exit Sub
             End If
+            frm.Dispose()
             frm = Nothing
 
             ' Compared by display text, so two tables that print the same are refused.
@@ -256,7 +264,7 @@ Partial Public Class frmGraph
                 tab.Zed.AxisChange()
                 tab.Zed.Refresh()
                 'zoom extents if empty
-                If tab.Series.Count = 1 Then ActiveGraphTab.ZoomExtents(Nothing, Nothing)
+                If tab.Series.Count = 1 Then tab.ZoomExtents(Nothing, Nothing)
                 tab = Nothing
             Next
             'remove old table

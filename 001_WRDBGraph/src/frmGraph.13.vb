@@ -173,8 +173,8 @@ Partial Public Class frmGraph
       'Initialize the screen update process
       Dim intSeries As Integer = 0
       _IsBuildCancelled = False
-      ' The tab control stays hidden while graphs are built and is shown again only at the end
-      ' of a completed build.
+      ' The tab control stays hidden while graphs are built and is shown again at the end of
+      ' the build, whether it completes or is cancelled.
       TabGraph.Visible = False
 
       'Set up the calibration layout
@@ -225,12 +225,6 @@ Partial Public Class frmGraph
             'Check for build cancellation (which is at the status bar)
             tokensrc.Token.ThrowIfCancellationRequested()
 
-            'Create new tabs for multiple station single parameter
-            If lstCalibSeries.Count = 1 AndAlso (sender Is mnuToolsBuildMultiSP OrElse sender Is mnuToolsBuildCalib OrElse sender Is tbBuildMultiSP OrElse sender Is tbBuildCalib) Then
-              'Create a new bank of tabs and series based on time series
-              Await AddGraphTab(ini)
-            End If
-
             Dim strStation As String = SplitString(sta, DashSeparator, False, True)(0)
             Dim strPCode As String = SplitString(pc, DashSeparator, False, True)(0)
 
@@ -238,6 +232,12 @@ Partial Public Class frmGraph
             If Not ((String.IsNullOrEmpty(SG.StationFilter) OrElse strStation Like SG.StationFilter) AndAlso
                 (String.IsNullOrEmpty(SG.ParameterFilter) OrElse strPCode Like SG.ParameterFilter)) Then
               Continue For 'Not part of this parameter type
+            End If
+
+            'Create new tabs for multiple station single parameter
+            If lstCalibSeries.Count = 1 AndAlso (sender Is mnuToolsBuildMultiSP OrElse sender Is mnuToolsBuildCalib OrElse sender Is tbBuildMultiSP OrElse sender Is tbBuildCalib) Then
+              'Create a new bank of tabs and series based on time series
+              Await AddGraphTab(ini)
             End If
 
             ' A new pane is made per series, but it is filled and kept only in calibration mode.
@@ -450,9 +450,16 @@ Partial Public Class frmGraph
               End With
             End If
 
-            ' A cancelled build skips the remaining series, the annotation and the menu and tab
-            ' updates. Leaving the Using block this way still disposes the token source.
-            If _IsBuildCancelled Then GoTo Done
+            ' A cancelled build skips the remaining series and the annotation, but the menus,
+            ' tab dropdown and tab control are restored first. Leaving the Using block this way
+            ' still disposes the token source.
+            If _IsBuildCancelled Then
+              WriteProgress()
+              UpdateTabDropdown()
+              EnableMenus()
+              TabGraph.Visible = True
+              GoTo Done
+            End If
 
           Next
 

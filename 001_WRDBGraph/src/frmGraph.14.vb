@@ -39,7 +39,7 @@ Partial Public Class frmGraph
             If strSuffix = "" Then Exit Sub
 
             For i As Integer = 0 To TabGraph.TabCount - 2
-                WriteProgress("Refreshing graphs...", i, TabGraph.TabCount - 2 <> 0)
+                WriteProgress("Refreshing graphs...", i, TabGraph.TabCount - 2, False)
 
                 ' The For bound is evaluated once, so series added inside this loop are not
                 ' visited again.

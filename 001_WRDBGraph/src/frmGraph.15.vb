@@ -76,9 +76,12 @@ Partial Public Class frmGraph
                         ' another step cannot start meanwhile.
                         tbAnimNext.Enabled = False
                         tbAnimPrev.Enabled = False
-                        Await .SetSeriesDateTime(ai.DateTime, , cts.Token)
-                        tbAnimNext.Enabled = True
-                        tbAnimPrev.Enabled = True
+                        Try
+                            Await .SetSeriesDateTime(ai.DateTime, , cts.Token)
+                        Finally
+                            tbAnimNext.Enabled = True
+                            tbAnimPrev.Enabled = True
+                        End Try
                 End Select
                 ToolTip.SetToolTip(trkAnim, ai.DateTime.ToString(modCommon.MyDateTimeFormat))
                 ' The date tooltip is suppressed while the animation timer is running.

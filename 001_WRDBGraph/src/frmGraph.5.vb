@@ -235,7 +235,7 @@ Partial Public Class frmGraph
 
             If GraphForm IsNot Nothing Then
                 GraphForm.Dispose()
-                TableForm = Nothing
+                GraphForm = Nothing
             End If
 
             GC.Collect()
@@ -274,6 +274,7 @@ Partial Public Class frmGraph
 
     Private Sub lstSeries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSeries.SelectedIndexChanged
         'Sets the selected object in the properties grid
+        If lstSeries.SelectedIndex = -1 Then Exit Sub
         pgSeries.SelectedObject = ActiveGraphTab.Series(lstSeries.SelectedIndex)
         pgGraphOptions.SelectedObject = ActiveGraphTab.GraphOptions
     End Sub
@@ -323,8 +324,8 @@ Partial Public Class frmGraph
 
         If dlg.ShowDialog(Me) = DialogResult.OK Then
             ActiveGraphTab.DrawColor = dlg.Color
-            dlg.Dispose()
         End If
+        dlg.Dispose()
     End Sub
 
     Private Sub mnuDrawWidth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDrawWidth.Click, tbDrawWidth.Click
@@ -365,6 +366,7 @@ Partial Public Class frmGraph
 
     Private Sub mnuFileArchive_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFileArchive.Click
         'Send data tables associated with the open graph to a Zip archive file
+        Dim z As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
         Try
             If GroupFileName = "" Then
                 WarningMsg("You cannot archive a graph until you have saved the graph file.")
@@ -391,7 +393,7 @@ Partial Public Class frmGraph
                 ' The user already agreed to overwrite, so the old file is removed and
                 ' ZipFile.Create starts an empty archive.
                 DeleteFileIfExists(FileName)
-                Dim z = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(FileName)
+                z = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(FileName)
                 Dim ClientServer As Boolean = False 'Will be set to True if a file cannot be archived because it is from a database
 
                 ' The form stays disabled while archiving; Finally re-enables it even after an
@@ -459,6 +461,7 @@ Partial Public Class frmGraph
         Catch ex As Exception
             frmError.ErrorMsg("Unable to create archive file.", ex)
         Finally
+            If z IsNot Nothing Then z.Close()
             WriteProgress()
             Me.Enabled = True
         End Try

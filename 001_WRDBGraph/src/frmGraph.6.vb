@@ -21,7 +21,7 @@ Partial Public Class frmGraph
                 frmLayout.chkHide.Visible = True
                 frmLayout.btnClose.Text = "  Print  "
                 ' Cancelling the layout dialog cancels printing.
-                If frmLayout.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+                If frmLayout.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then frmLayout.Dispose() : Exit Sub
                 frmLayout.Dispose()
                 frmLayout = Nothing
             End If
@@ -353,6 +353,7 @@ Partial Public Class frmGraph
     Private Sub mnuToolsOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsOptions.Click
         Dim frm As frmOptions = New frmOptions
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub mnuToolsPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsPaste.Click

@@ -437,6 +437,7 @@ LoadTables:
                                     Await AddGraphTab(.TabPages(0), Nothing)
                                     .SelectedIndex = 0
                                 End With
+                                .Dispose()
                                 Return False
                             End If
                             .Dispose()
@@ -538,8 +539,9 @@ LoadTables:
                             If NewTable.TableIsValid Then
                                 If NewTable.IsConvertedDB Then
                                     NewTable.TableName = "[" & IO.Path.GetFileNameWithoutExtension(NewTable.TableFile) & "#TXT]"
+                                Else
+                                    NewTable.TableName = TableName(i)
                                 End If
-                                NewTable.TableName = TableName(i)
                                 NewTable.SqlString = TableSQL(i)
                                 NewTable.ResultCheckSum = TableResSum(i)
                                 ' A repeated key is overwritten, so the last table with that key
@@ -1051,7 +1053,7 @@ NextSeriesTag:
                                         .Add(o)
                                     End With
                                 Next
-                                WriteProgress($"Loading graph tab: {.Name} (click status bar to cancel)...", iGraphNum, CBool(lNumGraphs - 1))
+                                WriteProgress($"Loading graph tab: {.Name} (click status bar to cancel)...", iGraphNum, lNumGraphs - 1, True)
                                 If _IsLoadCancelled Then Exit Try
                                 With .AnimationInfo
                                     strSection = "Graph" & CStr(iGraphNum)

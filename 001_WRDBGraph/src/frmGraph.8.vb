@@ -54,6 +54,7 @@ Partial Public Class frmGraph
                                 OpenTables.Add(t)
                             Case Else ' otherwise it should be a db so open the db and select the table.
                                 Dim dlg As New frmSelectTable(LoadFile, ExpertMode)
+                                Try
                                 dlg.InitialDatabaseFile = LoadFile
                                 If dlg.ShowDialog(Me) = DialogResult.OK Then
                                     Dim t As clsTable = dlg.SelectedTables(0)
@@ -64,8 +65,10 @@ Partial Public Class frmGraph
                                     End If
                                     OpenTables.Add(t)
                                 End If
+                                Finally
                                 dlg.Dispose()
                                 dlg = Nothing
+                                End Try
                         End Select
                         ' A .GRAPH file brings its own series through LoadSettings, so only table
                         ' sources reach ManageSeries.

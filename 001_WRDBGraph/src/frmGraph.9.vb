@@ -116,7 +116,9 @@ Partial Public Class frmGraph
 
                     ' A new bitmap starts out transparent. Painting it white gives empty cells and
                     ' the gaps between panes a white background in every output format.
-                    Graphics.FromImage(bitMap).FillRectangle(New SolidBrush(Color.White), New Rectangle(0, 0, bitMap.Width, bitMap.Height))
+                    Using gWhite As Graphics = Graphics.FromImage(bitMap), brWhite As New SolidBrush(Color.White)
+                        gWhite.FillRectangle(brWhite, New Rectangle(0, 0, bitMap.Width, bitMap.Height))
+                    End Using
 
                     'now, we need the page width, page height, and the margins around the graph pane.
                     'both the width and margins are in inches and need to be scaled using the DPI.
@@ -182,7 +184,9 @@ Partial Public Class frmGraph
                             Dim dTopLeftY = iRow * dPaneHeight + tl.RowColMargin * iRow
                             If tl.AutoAssign Then
                                 'just plot the current tab in place of gPane.
-                                RenderGraphPane(ActiveGraphTab(iTab), dWidth, dPaneWidth, dPaneHeight, dTopLeftX, dTopLeftY, iDPI, Graphics.FromImage(bitMap))
+                                Using gCell As Graphics = Graphics.FromImage(bitMap)
+                                    RenderGraphPane(ActiveGraphTab(iTab), dWidth, dPaneWidth, dPaneHeight, dTopLeftX, dTopLeftY, iDPI, gCell)
+                                End Using
                                 ' In auto-assign layouts each cell takes the next tab. Once past
                                 ' iEndingTab the rest of the page's cells stay blank.
                                 iTab += 1
@@ -213,7 +217,9 @@ Partial Public Class frmGraph
                                     sList2.Add(strQueryCalName)
 
                                     Dim sMyHeader = Await strCal.CreateReport(sList, sList2, clsCalibration.enumReportStyle.Detailed, clsHTMLBuilder.enumFontSize.Small, cts.Token)
-                                    RenderGraphPane(sMyHeader, dMasterWidth, dPaneWidth, dPaneHeight, dTopLeftX, dTopLeftY, iDPI, Graphics.FromImage(bitMap))
+                                    Using gCell As Graphics = Graphics.FromImage(bitMap)
+                                        RenderGraphPane(sMyHeader, dMasterWidth, dPaneWidth, dPaneHeight, dTopLeftX, dTopLeftY, iDPI, gCell)
+                                    End Using
 
                                 Else
                                     ' Other cells are matched to a tab by its text. The first
@@ -222,7 +228,9 @@ Partial Public Class frmGraph
 
                                         If TabGraph.TabPages(i).Text = tl.PageContents(iTab)(iCol, iRow) Then
 
-                                            RenderGraphPane(ActiveGraphTab(i), dMasterWidth, dPaneWidth, dPaneHeight, dTopLeftX, dTopLeftY, iDPI, Graphics.FromImage(bitMap))
+                                            Using gCell As Graphics = Graphics.FromImage(bitMap)
+                                                RenderGraphPane(ActiveGraphTab(i), dMasterWidth, dPaneWidth, dPaneHeight, dTopLeftX, dTopLeftY, iDPI, gCell)
+                                            End Using
                                             Exit For
                                         End If
                                     Next i
@@ -243,6 +251,7 @@ Partial Public Class frmGraph
                         Case frmImage.enumFormat.Metafile 'send the metafile to the clipboard
                             ' A failed metafile copy ends the export.
                             If Not ClipboardMetafileHelper.CopyToClip(bitMap) Then
+                                bitMap.Dispose()
                                 Exit Sub
                             End If
 
@@ -297,6 +306,8 @@ Partial Public Class frmGraph
                                     SaveSetting("WRDB6", "SendToImage", "Directory", IO.Path.GetDirectoryName(sFile))
                                 Else
                                     ' Cancelling the dialog ends the whole export.
+                                    SaveFileDialog1.Dispose()
+                                    bitMap.Dispose()
                                     Exit Sub
                                 End If
                                 SaveFileDialog1.Dispose()
@@ -311,6 +322,7 @@ Partial Public Class frmGraph
                                 If Not GetWindowHandle(iHwnd) Then
                                     ' No target window means nothing to paste into, so the export
                                     ' ends.
+                                    bitMap.Dispose()
                                     Exit Sub
                                 End If
                             End If
@@ -413,9 +425,9 @@ Partial Public Class frmGraph
                                 ' Characters from the graph title that cannot appear in a file
                                 ' name are replaced.
                                 sFile = CreateTempFile(sPage.Replace("\", "_").Replace("/", "_").Replace(":", "_").Replace("=", "_"), sExt)
-                                .SaveAs(sFile)
+                                Dim sSaved = .SaveAs(sFile)   'the name picked in the save dialog, or "" on cancel
 
-                                objDoc.InsertImage(sFile, sPage)
+                                If sSaved <> "" Then objDoc.InsertImage(sSaved, sPage)
                                 DeleteFileIfExists(sFile)
                         End Select
                     End With

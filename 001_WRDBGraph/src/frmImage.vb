@@ -109,8 +109,8 @@ Public Class frmImage
   Private Sub txtWidth_Validating(ByVal sender As System.Object, ByVal e As CancelEventArgs) Handles txtWidth.Validating, txtResolution.Validating
     ' Val reads leading digits only. Empty or non-numeric text gives 0 and is rejected, while
     ' "6.5in" gives 6.5 and passes.
-    If Val(txtWidth.Text) = 0 Then
-      WarningMsg("You must enter a non-zero numeric value for the width.", "", Nothing, False, "WRDB Warning")
+    If Val(CType(sender, System.Windows.Forms.Control).Text) = 0 Then
+      WarningMsg("You must enter a non-zero numeric value for the " & IIf(sender Is txtResolution, "resolution", "width") & ".", "", Nothing, False, "WRDB Warning")
       e.Cancel = True
       Return
     End If

@@ -30,6 +30,7 @@ Public Class frmInputBox
             resp = ""
         End If
 
+        m.Dispose()
         Return resp
     End Function
 

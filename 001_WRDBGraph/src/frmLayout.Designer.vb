@@ -114,7 +114,7 @@ Partial Class frmLayout
         cboLayout.Anchor = AnchorStyles.Left Or AnchorStyles.Right
         cboLayout.DropDownStyle = ComboBoxStyle.DropDownList
         cboLayout.FormattingEnabled = True
-        HelpProvider1.SetHelpKeyword(cboLayout, "Select the desired names layout from this list. The 'Default' layout is always automatically created for you, designed to print a single graph per page.")
+        HelpProvider1.SetHelpString(cboLayout, "Select the desired names layout from this list. The 'Default' layout is always automatically created for you, designed to print a single graph per page.")
         cboLayout.Location = New Point(94, 4)
         cboLayout.Margin = New Padding(2)
         cboLayout.Name = "cboLayout"

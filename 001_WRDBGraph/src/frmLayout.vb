@@ -329,6 +329,7 @@ Public Class frmLayout
             ' At least one page always remains, so sclPage.Maximum never drops below 0.
             PageSummaries.RemoveAt(sclPage.Value)
             sclPage.Maximum -= 1
+            UpdatePage()
         Else
             WarningMsg("You must keep at least one page in your layout.")
         End If

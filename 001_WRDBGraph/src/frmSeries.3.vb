@@ -112,7 +112,7 @@ Partial Public Class frmSeries
                     prog.Report(New clsProgress("Adding combined series...", False))
                     ct.ThrowIfCancellationRequested()
 
-                    If Await g.AddSeries(tbl, stations.ToString, pcodes.ToString, dStart, timeWindow, aggregationPeriod, "", sbDesc.ToString, pname, IIf(IsLeftAxis = True, clsSeries.enumYAxis.Left, clsSeries.enumYAxis.Right), clsSeries.enumYAxisIndex.Axis_1, AutoYAxisIndex, MoreCriteria, "", "", False, ct) Then
+                    If Await g.AddSeries(tbl, stations.ToString, pcodes.ToString, dStart, timeWindow, aggregationPeriod, "", sbDesc.ToString, pname, IIf(IsLeftAxis = True, clsSeries.enumYAxis.Left, clsSeries.enumYAxis.Right), clsSeries.enumYAxisIndex.Axis_1, AutoYAxisIndex, MoreCriteria.Clone, "", "", False, ct) Then
                         AddSeriesToGrid(g.Series(ActiveGraphTab().Series.Count - 1))
                     End If
 
@@ -157,7 +157,12 @@ Partial Public Class frmSeries
             End If
 
             'Adjust the y-axis
-            If g.Series.Count = 0 Then Return False
+            If g.Series.Count = 0 Then
+                lblRefreshing.Visible = False
+                g.Zed.Visible = True
+                tblSeries.Visible = True
+                Return False
+            End If
 
             ' The series added last is the last one in the list.
             Dim NewSeries As clsSeries = g.Series(g.Series.Count - 1)

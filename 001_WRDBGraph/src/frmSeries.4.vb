@@ -184,6 +184,7 @@ Partial Public Class frmSeries
             Me.lstPCodes.Refresh()
 
             Me.lstPCodes.BeginUpdate()
+            Try
 
             'Get list Of PCodes for selected stations
             Dim StationList As New List(Of String)
@@ -197,10 +198,12 @@ Partial Public Class frmSeries
             For Each Item In PCodes
                 ' Case-insensitive contains; an empty filter matches everything, and ?, # or [ in
                 ' the filter act as Like pattern characters.
-                If Item.ToUpper Like "*" & Me.txtPCodes.Text.ToUpper & "*" Then Me.lstPCodes.Items.Add(Item)
+                If MatchesFilter(Item.ToUpper, Me.txtPCodes.Text.ToUpper) Then Me.lstPCodes.Items.Add(Item)
             Next
 
-            Me.lstPCodes.EndUpdate()
+            Finally
+                Me.lstPCodes.EndUpdate()
+            End Try
 
             For lPCode = 0 To Me.lstPCodes.Items.Count - 1
                 CancellationTokenSourceEx.Token.ThrowIfCancellationRequested()
@@ -253,7 +256,7 @@ Partial Public Class frmSeries
         Dim StationList As List(Of String) = Await tbl.GetStationListFormatted(Me.cboBranch.Text)
 
         For Each Item As String In StationList
-            If Item.ToUpper Like "*" & Me.txtStations.Text.ToUpper & "*" Then Me.lstStations.Items.Add(Item)
+            If MatchesFilter(Item.ToUpper, Me.txtStations.Text.ToUpper) Then Me.lstStations.Items.Add(Item)
         Next
 
         If Me.lstStations.Items.Count > 0 Then
@@ -275,5 +278,13 @@ Partial Public Class frmSeries
         Await Me.FillPCodeList
 
     End Sub
+
+    Private Shared Function MatchesFilter(ByVal Item As String, ByVal Filter As String) As Boolean
+        Try
+            Return Item Like "*" & Filter & "*"
+        Catch ex As ArgumentException
+            Return Item.Contains(Filter)
+        End Try
+    End Function
 
 End Class

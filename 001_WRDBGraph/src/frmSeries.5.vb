@@ -15,6 +15,7 @@ Partial Public Class frmSeries
         If lstFiles.SelectedIndex = -1 Then Exit Sub
         GraphForm.WriteProgress("Updating display...")
 
+        Try
         Dim IniDate As Date = Now
         Dim db As clsTable = OpenTables(lstFiles.SelectedIndex)
         'For now, limit the more criteria to filtering by weather station id to just projects
@@ -52,6 +53,11 @@ Partial Public Class frmSeries
         db = Nothing
         btnFileClose.Enabled = lstFiles.Items.Count > 0
         GraphForm.WriteProgress()
+        Catch ex As Exception
+            ' An Async Sub has no caller to observe exceptions, so they are reported here.
+            GraphForm.WriteProgress()
+            frmError.ErrorMsg("", ex, Nothing)
+        End Try
     End Sub
 
     Private Async Sub lstStations_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstStations.SelectedIndexChanged

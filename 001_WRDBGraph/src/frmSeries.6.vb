@@ -19,7 +19,7 @@ Partial Public Class frmSeries
     Handles mnuCalcAdd.Click, mnuCalcSubtract.Click, mnuCalcAdjust.Click, mnuCalcDuplicate.Click,
     mnuCalcConst.Click, mnuCalcEdit.Click, mnuCalcVariable.Click,
     mnuCalcPCodeLimit.Click,
-    mnuCalcMovingAvg.Click, mnuCalcSine.Click,
+    mnuCalcMovingAvg.Click, mnuCalcLoess.Click, mnuCalcSine.Click,
     mnuCalcDailyAvgMinMax.Click,
     mnuCalcScatterOneToOne.Click,
     mnuCalcScatterLinear.Click, mnuCalcScatterPower.Click, mnuCalcScatterExponential.Click,
@@ -170,12 +170,14 @@ Partial Public Class frmSeries
             modGraph.ActiveGraphTab.Zed.Refresh()
             ' Editing changes the selected curve in place, so the new-series and grid-rebuild
             ' steps below are skipped.
+            FormEdit.Dispose()
             Exit Sub
           Else
             ComputeVariable(myTable, ActiveSeries.ZedCurve, NewLine, description)
             NewLine.Label.Text &= " - Variable"
           End If
         Else
+          FormEdit.Dispose()
           Exit Sub
         End If
         FormEdit.Dispose()

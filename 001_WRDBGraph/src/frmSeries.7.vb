@@ -180,7 +180,7 @@ Partial Public Class frmSeries
                             Await ActiveGraphTab().SetSeriesDateTime(cs.DateTime, cs.TimeWindow, ct)
                             ' Checked after the await so that a cancelled edit does not overwrite
                             ' the tab's animation settings.
-                            ct.ThrowIfCancellationRequested()
+                            If ct.IsCancellationRequested Then Exit Sub
                             ActiveGraphTab().AnimationInfo.TimeWindow = cs.TimeWindow
                             ActiveGraphTab().AnimationInfo.DateTime = cs.DateTime
                             Await ActiveGraphTab().ResetProfileScales()

@@ -30,6 +30,7 @@ Public Class frmVerifyTables
                 If frmReselect.ShowDialog(Me) = DialogResult.OK Then
                     ' Only the first selected table replaces the row, even if several were picked.
                     clsTable = frmReselect.SelectedTables(0)
+                    frmReselect.Dispose()
                     frmReselect = Nothing
                     .Item(0, e.RowIndex).Value = clsTable.TableType
                     .Item(1, e.RowIndex).Value = ""
@@ -73,6 +74,8 @@ Public Class frmVerifyTables
                             .Item(7, e.RowIndex).Value = IO.Path.GetFileName(clsTable.DataSource)
                             .Item(8, e.RowIndex).Value = My.Computer.FileSystem.FileExists(clsTable.DataSource)
                     End Select
+                Else
+                    frmReselect.Dispose()
                 End If
             End If
         End With

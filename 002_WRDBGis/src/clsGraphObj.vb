@@ -52,6 +52,7 @@ Friend MustInherit Class clsGraphObj
     ''' </summary>
     Overridable Sub Draw(graphics As Graphics)
 
+        If pen IsNot Nothing Then pen.Dispose()
         pen = New Pen(color, width)
 
     End Sub

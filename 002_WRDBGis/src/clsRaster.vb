@@ -89,9 +89,9 @@ Public Class clsRaster
         Dim maxBuffer As Double = 0
         Dim lstCoords As New List(Of Coordinate)
         For Each feat In lyrFeature.DataSet.Features
-            ' Point layers use the point itself; other layers use the centroid and set maxBuffer
-            ' to at least MaxDistance or the envelope's larger side.
-            If TypeOf lyrFeature Is MapPointLayer Then lstCoords.Add(feat.Geometry.Coordinates(0)) Else lstCoords.Add(feat.Geometry.Centroid.Coordinates(0)) : maxBuffer = Math.Max(MaxDistance, Math.Max(feat.Geometry.EnvelopeInternal.Height, feat.Geometry.EnvelopeInternal.Width))
+            ' Point layers use the point itself; other layers use the centroid and raise maxBuffer
+            ' to at least MaxDistance and the largest envelope side seen so far.
+            If TypeOf lyrFeature Is MapPointLayer Then lstCoords.Add(feat.Geometry.Coordinates(0)) Else lstCoords.Add(feat.Geometry.Centroid.Coordinates(0)) : maxBuffer = Math.Max(maxBuffer, Math.Max(MaxDistance, Math.Max(feat.Geometry.EnvelopeInternal.Height, feat.Geometry.EnvelopeInternal.Width)))
         Next
         ' Point layers never set maxBuffer, so they search within MaxDistance.
         If maxBuffer = 0 Then maxBuffer = MaxDistance
@@ -111,9 +111,9 @@ Public Class clsRaster
                                                     For i = 0 To lstCoords.Count - 1
                                                         ' The first NumClosestPoints features enter
                                                         ' regardless of distance; later ones only if inside
-                                                        ' maxBuffer and at a distance not already present.
+                                                        ' maxBuffer. A distance already present is skipped.
                                                         If sort.Count < NumClosestPoints Then
-                                                            sort.Add(Pt.Distance(lstCoords(i)), i)
+                                                            If Not sort.ContainsKey(Pt.Distance(lstCoords(i))) Then sort.Add(Pt.Distance(lstCoords(i)), i)
                                                         Else
                                                             ' The cheap box test on X and Y runs before the true
                                                             ' distance is computed.
@@ -157,9 +157,9 @@ Public Class clsRaster
     Public Function CreateContours(raster As Raster) As FeatureSet
         Dim raster_ = raster
         modCommon.WriteProgress(GISForm, "Computing contours...")
-        Dim MyData(raster_.NumRows, raster_.NumColumns) As Double
-        Dim XLocation(raster_.NumColumns) As Double
-        Dim YLocation(raster_.NumRows) As Double
+        Dim MyData(raster_.NumRows - 1, raster_.NumColumns - 1) As Double
+        Dim XLocation(raster_.NumColumns - 1) As Double
+        Dim YLocation(raster_.NumRows - 1) As Double
 
         For i = 0 To raster_.NumRows - 1
             YLocation(i) = raster_.Extent.MinY + (i + 0.5) * raster_.CellHeight
@@ -196,7 +196,7 @@ Public Class clsRaster
         Next
         Dim fsOut As New FeatureSet(FeatureType.Line)
         fsOut.DataTable.Columns.Add("Value", GetType(Double))
-        Dim Ymax = raster_.Yllcenter + raster_.NumRows * raster_.CellHeight / 2
+        Dim Ymax = raster_.Yllcenter + (raster_.NumRows - 1) * raster_.CellHeight / 2
         For Each po In ContourLineList
             Dim coords As New List(Of Coordinate)
             For Each pt In po.Item2
@@ -224,7 +224,7 @@ Public Class clsRaster
                 Dim bandName() As String = New String(0) {}
                 ' Rows and columns round down and add one, e.g. extent height 1230 with CellSize
                 ' 50 gives 24 + 1 = 25 rows.
-                raster = Raster.CreateRaster(RasterName, Nothing, Int(lyrFeature.DataSet.Extent.Height / CellSize) + 1, Int(lyrFeature.DataSet.Extent.Width / CellSize) + 1, 1, GetType(Double), bandName)
+                raster = Raster.CreateRaster(RasterName, Nothing, Int(lyrFeature.DataSet.Extent.Width / CellSize) + 1, Int(lyrFeature.DataSet.Extent.Height / CellSize) + 1, 1, GetType(Double), bandName)
                 ' Stretches the grid over the whole extent, so the real cell height becomes 1230 /
                 ' 25 = 49.2 rather than CellSize.
                 raster.Bounds = New RasterBounds(raster.NumRows, raster.NumColumns, lyrFeature.DataSet.Extent)

@@ -25,17 +25,20 @@ Friend Class clsTextboxObj : Inherits clsGraphObj
         If IsVisible Then
             MyBase.Draw(graphics)
 
-            Dim fnt As New Font("Arial", 10, GraphicsUnit.Point)
+            Using fnt As New Font("Arial", 10, GraphicsUnit.Point)
             Dim sizeF As SizeF = graphics.MeasureString(text, fnt)
             ' pt1 is the top-left corner of the box, whose size is the measured text size
             ' converted to whole pixels.
             Dim rect As New Rectangle(gismap.ProjToPixel(pt1), New Size(sizeF.Width, sizeF.Height))
 
             ' The white fill hides the map underneath; the frame then uses the object's pen width.
-            graphics.FillRectangle(New SolidBrush(Drawing.Color.White), rect)
+            Using whiteBrush As New SolidBrush(Drawing.Color.White), textBrush As New SolidBrush(color), fmt As New StringFormat() With {.Alignment = StringAlignment.Center}
+            graphics.FillRectangle(whiteBrush, rect)
             graphics.DrawRectangle(pen, rect)
             ' Text is centred horizontally on the box, at its top edge, in the object's colour.
-            graphics.DrawString(text, fnt, New SolidBrush(color), CSng((rect.Left + rect.Right) / 2), rect.Top, New StringFormat() With {.Alignment = StringAlignment.Center})
+            graphics.DrawString(text, fnt, textBrush, CSng((rect.Left + rect.Right) / 2), rect.Top, fmt)
+            End Using
+            End Using
         End If
 
     End Sub

@@ -100,7 +100,7 @@ Public Class ctlMoreCriteria
             Else
                 .MinWidth = clsMoreCriteria.MinValue
             End If
-            If txtWidthMax.Text <> "" AndAlso Val(txtWidthMin.Text) <> clsMoreCriteria.MaxValue Then
+            If txtWidthMax.Text <> "" AndAlso Val(txtWidthMax.Text) <> clsMoreCriteria.MaxValue Then
                 .MaxWidth = Val(txtWidthMax.Text)
             Else
                 .MaxWidth = clsMoreCriteria.MaxValue
@@ -243,7 +243,7 @@ Public Class ctlMoreCriteria
                 If lst.Count = 0 Then
                     cboCtl.SelectedIndex = -1
                 Else
-                    cboCtl.Text = lst(0)
+                    cboCtl.Text = IIf(lst(0) = "", "<Null>", lst(0))
                 End If
             Next
             ' Reset is lit whenever the loaded criteria differ from the defaults.

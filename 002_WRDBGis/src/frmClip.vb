@@ -60,6 +60,7 @@ Public Class frmClip
 
     Private Async Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         Using cts = New CancellationTokenSourceEx(GISForm.Cancellation)
+            Try
             ' If either list has no selection, the dialog stays open and nothing is clipped.
             If cboSourceLayer.SelectedIndex = -1 OrElse cboPolyLayer.SelectedIndex = -1 Then
                 Exit Sub
@@ -114,6 +115,9 @@ Public Class frmClip
 
             DialogResult = DialogResult.OK
             Me.Close()
+            Catch ex As Exception
+                frmError.ErrorMsg("", ex, Nothing)
+            End Try
         End Using
     End Sub
 

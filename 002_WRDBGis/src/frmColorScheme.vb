@@ -138,7 +138,7 @@ Public Class frmColorScheme
         Dim colors As List(Of Color) = rColumn.SortedColors
 
         For idx As Integer = 0 To dgCategories.RowCount - 1
-            dgCategories(1, idx).Value = colors(rand.Next(colors.Count - 1)).Name
+            dgCategories(1, idx).Value = colors(rand.Next(colors.Count)).Name
         Next
     End Sub
 
@@ -149,7 +149,7 @@ Public Class frmColorScheme
         For value As Decimal = GISForm.AnimationInfo.CustomScheme.Count To udNumCat.Value - 1
             Dim colors As List(Of Color) = DirectCast(dgCategories.Columns(1), DataGridViewColorPickerColumn).SortedColors
 
-            GISForm.AnimationInfo.CustomScheme.Add(Tuple.Create(CDbl(value), colors(rand.Next(colors.Count - 1))))
+            GISForm.AnimationInfo.CustomScheme.Add(Tuple.Create(CDbl(value), colors(rand.Next(colors.Count))))
         Next
 
         FillGrid()

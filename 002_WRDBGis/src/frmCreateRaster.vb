@@ -42,6 +42,8 @@ Public Class frmCreateRaster
 
             End Select
 
+            If FinalRaster Is Nothing Then Exit Sub
+
             clsRaster.CreateScheme(GISForm.GISMap.AddLayer(FinalRaster.Filename))
 
             If Me.chkContour.Checked Then

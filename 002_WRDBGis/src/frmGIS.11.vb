@@ -140,7 +140,7 @@ Partial Public Class frmGIS
     Private Sub MoveLayerTo(ByVal Layer As IMapLayer, ByVal Index As Integer, ByVal Group As IMapGroup)
         With Group
             ' An Index of -1, or one not below the last position, leaves the group unchanged.
-            If (Index <> -1) And (Index < .Layers.Count - 1) Then
+            If (Index <> -1) And (Index < .Layers.Count - 1) And (.Layers.IndexOf(Layer) <> -1) Then
                 Layer.LockDispose()
                 .Layers.Remove(Layer)
                 .Layers.SuspendEvents()
@@ -394,7 +394,7 @@ Partial Public Class frmGIS
                         Dim CatColor As Color
                         ' Spreads the categories across the gradient from 0 for the first to 1 for
                         ' the last, e.g. 5 breaks gives 0, 0.25, 0.5, 0.75 and 1.
-                        CatColor = GradientColor(n * 1.0 / (numbreaks - 1))
+                        CatColor = GradientColor(If(numbreaks > 1, n * 1.0 / (numbreaks - 1), 0.0))
                         ' A MinValue still at Double.MaxValue is treated as no data. The sub exits
                         ' without replacing the layer's symbology, so the previous scheme stays on
                         ' screen.
@@ -417,17 +417,20 @@ Partial Public Class frmGIS
                         If Statistic() = 0 Then interval = Math.Ceiling(interval)
 
                         m = MinValue + n * interval
+                        Dim mUpper As Double = m + interval
                         If .ScalingOption = enumScalingOption.DataLog Then
-                            ' Every auto category's filter is half-open, from m inclusive to m +
-                            ' interval exclusive, with both bounds rounded to three decimals.
+                            ' Every auto category's filter runs from m inclusive to its upper
+                            ' bound exclusive (inclusive for the last category), with both bounds
+                            ' rounded to three decimals.
                             ' Values outside the limits fall to the "Out of range" category built
                             ' after the last break.
-                            m = 10 ^ Math.Log10(IIf(MinValue <= 0, 0.001, MinValue) + n * interval)
+                            m = 10 ^ (Math.Log10(IIf(MinValue <= 0, 0.001, MinValue)) + n * interval)
+                            mUpper = 10 ^ (Math.Log10(IIf(MinValue <= 0, 0.001, MinValue)) + (n + 1) * interval)
                         End If
 
                         Dim cat = New PolygonCategory(CatColor, Color.Gray, 0)
-                        cat.FilterExpression = String.Format("[{0}]>={1:0.000} and [{2}]<{3:0.000}", "Result", m, "Result", m + interval)
-                        cat.LegendText = String.Format(CStr(IIf(Statistic() = enumStatistic.Num, "{0:0}-{1:0}", "{0:0.00}-{1:0.00}")), m, m + interval)
+                        cat.FilterExpression = String.Format("[{0}]>={1:0.000} and [{2}]{4}{3:0.000}", "Result", m, "Result", mUpper, If(n = numbreaks - 1, "<=", "<"))
+                        cat.LegendText = String.Format(CStr(IIf(Statistic() = enumStatistic.Num, "{0:0}-{1:0}", "{0:0.00}-{1:0.00}")), m, mUpper)
                         newscheme.AddCategory(cat)
 
                         If n = numbreaks - 1 Then

@@ -192,10 +192,10 @@ Partial Public Class frmGIS
                                                                    315, 1115)
                                 Case clsDB.enumDBType.SQLite
                                     SGroup = ", STRFTIME('%Y',Date_Time)"
-                                    WhereDateGroup = String.Format(" AND STRFTIME('%m',Date_Time) * 100 + STRFTIME('%D',Date_Time) >= {0} AND STRFTIME('%m',Date_Time) * 100 + STRFTIME('%D',Date_Time) <= {1}",
+                                    WhereDateGroup = String.Format(" AND STRFTIME('%m',Date_Time) * 100 + STRFTIME('%d',Date_Time) >= {0} AND STRFTIME('%m',Date_Time) * 100 + STRFTIME('%d',Date_Time) <= {1}",
                                                                    315, 1115)
                                 Case Else
-                                    SGroup = ", EXTRACT(YEAR from Date_Time) as Year"
+                                    SGroup = ", EXTRACT(YEAR from Date_Time)"
                                     WhereDateGroup = String.Format(" AND EXTRACT(MONTH FROM Date_Time) * 100 + EXTRACT(DAY FROM Date_Time) >= {0} AND EXTRACT(MONTH FROM Date_Time) * 100 + EXTRACT(DAY FROM Date_Time) <= {1}",
                                                                    315, 1115)
                             End Select
@@ -314,7 +314,9 @@ Partial Public Class frmGIS
                                 'Just copy all of the values from dtresults into the active layer, assuming
                                 'dtResults comes before all records in the layer so we don't overwrite any values in the layer.
                                 For I = 1 To dtResults.Columns.Count - 1
-                                    Array.Copy(dr.ItemArray, 1, drStation.ItemArray, NumResultIndex, 6) 'Index of NumResults is assumed to be 1 so the array starts with result
+                                    Dim StationItems As Object() = drStation.ItemArray
+                                    Array.Copy(dr.ItemArray, 1, StationItems, NumResultIndex, 6) 'Index of NumResults is assumed to be 1 so the array starts with result
+                                    drStation.ItemArray = StationItems
                                 Next
                             End If
                         Next

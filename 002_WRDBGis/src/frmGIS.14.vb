@@ -114,7 +114,7 @@ Partial Public Class frmGIS
                         Dim RemainS As Double = CInt(TotalTimeMS) - RemainMin * 60
                         Txt = String.Format("{0}; Remaining time: {1}:{2:00}", Txt, RemainMin, RemainS)
                         .Style = progress.ProgressStyle
-                        .Value = progress.Pct
+                        .Value = Math.Min(100, progress.Pct)
                         .ToolTipText = String.Format("{0}{1}{2:N0}% complete", Txt, vbNewLine, progress.Pct)
                         'Windows 7 TaskbarProgressBar
                         Dim pctComplete As Integer = progress.Pct
@@ -236,8 +236,8 @@ Partial Public Class frmGIS
                 ' so files work under any regional setting.
                 Dim x1 As Double = Double.Parse(ini.GetKeyText(sect, "X1"), System.Globalization.CultureInfo.InvariantCulture)
                 Dim y1 As Double = Double.Parse(ini.GetKeyText(sect, "Y1"), System.Globalization.CultureInfo.InvariantCulture)
-                Dim x2 As Double = Double.Parse(ini.GetKeyText(sect, "X2"), System.Globalization.CultureInfo.InvariantCulture)
-                Dim y2 As Double = Double.Parse(ini.GetKeyText(sect, "Y2"), System.Globalization.CultureInfo.InvariantCulture)
+                Dim x2 As Double = Double.Parse(ini.GetKeyText(sect, "X2", "0"), System.Globalization.CultureInfo.InvariantCulture)
+                Dim y2 As Double = Double.Parse(ini.GetKeyText(sect, "Y2", "0"), System.Globalization.CultureInfo.InvariantCulture)
                 Dim AsString As String = ini.GetKeyText(sect, "Color", Color.Black.ToArgb)
                 ' A stored color of 0 is read as black.
                 If Val(AsString) = 0 Then AsString = Color.Black.ToArgb  ' Catch for older incorrect Wells color 

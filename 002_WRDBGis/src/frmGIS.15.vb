@@ -45,7 +45,8 @@ Partial Public Class frmGIS
             'and don't worry about loading any layers.
             Dim CurBasemap As String = IniFile.GetKeyText(Section, enumKey.Basemap.ToString, "")
             If String.IsNullOrEmpty(CurBasemap) Then
-                NewLayer = New MapGroup(GISMap, LayerName)
+                NewLayer = New MapGroup
+                MapGroup.Layers.Add(NewLayer)
                 'Possible bug in Dotspatial, NewLayer.LegendText should already be
                 ' set to LayerName, but isn't.
                 NewLayer.LegendText = LayerName
@@ -384,15 +385,19 @@ Partial Public Class frmGIS
                                         IniFile.GetKeyText(catSection,
                                                            enumKey.LegendItemVisible.ToString, True)
                                 End With
-                                'Test the filter expression; stop loading the layer if it fails.
+                                'Test the filter expression; skip the category if it fails.
                                 Try
                                     CType(NewLayer, FeatureLayer).DataSet.DataTable.Select(curFeatureCategory.FilterExpression)
                                 Catch ex As Exception
-                                    ' A filter that DataTable.Select rejects ends the whole load
-                                    ' for this layer. The layer stays in the map with the
-                                    ' symbology it was opened with, and no category read so far is
-                                    ' applied.
-                                    Exit Sub
+                                    ' A filter that DataTable.Select rejects skips only this
+                                    ' category, with a warning. The other categories are still
+                                    ' loaded and applied.
+                                    modCommon.WarningMsg(
+                                        String.Format(
+                                            "Unable to apply category filter '{0}' for layer {1}; category will be skipped.",
+                                            curFeatureCategory.FilterExpression, NewLayer.LegendText),
+                                        Caption:="WRDB Warning")
+                                    Continue For
                                 End Try
                         End Select
                         ' Every category gets the same cloned selection symbolizer instance.

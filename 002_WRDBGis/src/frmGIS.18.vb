@@ -145,6 +145,7 @@ Partial Public Class frmGIS
 
     Private Async Sub frmGIS_DragDrop(sender As Object, e As DragEventArgs) Handles Me.DragDrop
 
+        Try
         Using _fcParams As New CancellationTokenSourceEx(Cancellation)
 
             For _ind As Integer = 0 To CInt(e.Data.GetData(DataFormats.FileDrop).length - 1)
@@ -167,6 +168,10 @@ Partial Public Class frmGIS
                 End Select
             Next
         End Using
+
+        Catch ex As Exception
+            frmError.ErrorMsg("", ex, WRDBProject)
+        End Try
     End Sub
 
 #End Region

@@ -101,10 +101,18 @@ Partial Public Class frmGIS
             End Using
 
         Catch ex As Exception
-            ' Clears the loading flag so a failed load does not leave the form marked as loading;
-            ' the error still propagates.
+            ' Clears the loading flag and re-enables the controls so a failed or cancelled load
+            ' leaves the form usable; errors other than cancellation are shown to the user.
             IsLoading = False
-            Throw
+            mnuMain.Enabled = True
+            tbMain.Enabled = True
+            GISLegend.Enabled = True
+            tblSelect.Enabled = True
+            tblAnim.Enabled = (cboAggregation.Text <> "Period of Record" And
+                               cboVariable.Text <> "None")
+            If Not TypeOf ex Is OperationCanceledException Then
+                frmError.ErrorMsg("", ex, WRDBProject)
+            End If
         End Try
 
     End Sub

@@ -127,9 +127,9 @@ Partial Public Class frmGIS
                         Dim lstVariables As New List(Of String)
                         Dim lstMenuItems As New List(Of ToolStripMenuItem)
                         prog.Report(New clsProgress("Compiling data...", False))
+                        cboVariable.SuspendLayout()
                         For Each row As Object() In WRDBProject.DB.GetRecordList(sql)
                             ct.ThrowIfCancellationRequested()
-                            cboVariable.SuspendLayout()
                             ct.ThrowIfCancellationRequested()
                             If Not IsDBNull(row(0)) Then
                                 Dim sVariable As String = CStr(row(0))

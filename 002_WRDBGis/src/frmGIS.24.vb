@@ -154,7 +154,7 @@ Partial Public Class frmGIS
                                 Dim cat As New LabelCategory() With {
                                     .Expression = "[Value]",
                                     .Name = "Contour Level",
-                                    .Symbolizer = WRDBGrid.ContourLabelScheme(labelColor, color, interval)
+                                    .Symbolizer = WRDBGrid.ContourLabelScheme(labelColor, color, labelSize)
                                 }
                                 categories.Add(cat)
                             Else

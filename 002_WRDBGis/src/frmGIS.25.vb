@@ -209,7 +209,7 @@ Partial Public Class frmGIS
                             FoundRowCount += 1
                             ' Progress is throttled through IsTimeElapsed so large tables are not
                             ' slowed by constant reporting.
-                            If IsTimeElapsed(500) Then prog?.Report(New clsProgress("Creating WRDB stations shape file...", FoundRowCount, StationsTable.Rows.Count - 1 <> 0)) ' 160824
+                            If IsTimeElapsed(500) Then prog?.Report(New clsProgress("Creating WRDB stations shape file...", FoundRowCount, StationsTable.Rows.Count - 1, True)) ' 160824
 
                         Next
 
@@ -218,7 +218,7 @@ Partial Public Class frmGIS
 
                         FeatureCount = .DataTable.Rows.Count
                         ' Caught by the inner handler at the end of this block, which reports it,
-                        ' and the function still returns True.
+                        ' and the function returns False.
                         If FeatureCount = 0 Then Throw New ApplicationException("No stations have been added to the WRDB Stations layer because none of the selected data items referenced stations with valid latitude and longitude.")
 
                         .Projection = New ProjectionInfo
@@ -274,10 +274,10 @@ Partial Public Class frmGIS
 
             Catch ex As Exception
                 frmError.ErrorMsg("", ex, Nothing)
+                Return False
             End Try
 
-            ' Also reached after the inner handler reported an error, so True does not prove the
-            ' layer was built.
+            ' Reached only when the inner block completed without error.
             Return True
 
         Catch ex As Exception

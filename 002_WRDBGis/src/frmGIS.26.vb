@@ -118,6 +118,7 @@ Partial Public Class frmGIS
                         distConv = Val(distForm.txtConversion.Text)
                         distOffset = Val(distForm.txtOffset.Text)
                     Else
+                        distForm.Dispose()
                         Return False
                     End If
                     distForm.Dispose()
@@ -162,6 +163,7 @@ Partial Public Class frmGIS
                 End If
 
                 Dim DepthVariable As String = "Depth"
+                Dim DepthAsked As Boolean = False
                 Dim distTotal As Double = 0
                 ' With combined graphs and 3 layers this loops over indexes 0 to 2. A disabled
                 ' cboLayer always gives one pass at index 0.
@@ -182,8 +184,9 @@ Partial Public Class frmGIS
                     If cboLayer.Enabled Then optionalLayerName = " " & cboLayer.Items(intLayer)
                     Dim seriesBaseString As String = "GIS Layer" & optionalLayerName
 
-                    ' A new dictionary for each layer. Distances restart at 0 when i = 0.
+                    ' A new dictionary for each layer. Distances restart at 0 for each layer.
                     Dim RiverMile As New Dictionary(Of Double, String)
+                    distTotal = 0
                     For i As Integer = 0 To lstStations.Count - 1
 
                         Dim stationID As String = ""
@@ -213,7 +216,7 @@ Partial Public Class frmGIS
                         If stationID <> "" And cboVariable.Text <> "None" Then
                             Select Case GraphType
                                 Case enumGraphType.Depth
-                                    If i = 0 Then
+                                    If Not DepthAsked Then
                                         'first time through, update depth series
                                         Dim GraphWithDepthOptions As New frmGraphDepth()
                                         ' Item 0 of cboVariable is not offered as a depth
@@ -227,7 +230,9 @@ Partial Public Class frmGIS
                                         GraphWithDepthOptions.cboDepthVar.Text = DepthVariable
                                         If GraphWithDepthOptions.ShowDialog(Me) = DialogResult.OK Then
                                             DepthVariable = GraphWithDepthOptions.cboDepthVar.Text
+                                            DepthAsked = True
                                         Else
+                                            GraphWithDepthOptions.Dispose()
                                             Return False
                                         End If
 
@@ -254,12 +259,6 @@ Partial Public Class frmGIS
                                     lstStations(i).DataRow("River Mile") = System.Math.Round(distTotal, 3)
                                     lstStations(i).DataRow("Segment Name") = stationID
 
-                                    ' The whole profile becomes one series, added after the last
-                                    ' station has been processed.
-                                    If i = lstStations.Count - 1 Then
-                                        Await myGraph.AddSeries(seriesBaseString, RiverMile, SplitString(cboVariable.Text, DashSeparator)(0), AnimationInfo.ThisDate)
-                                    End If
-
                                 ' Same distances as Profile, but the River Mile and Segment Name
                                 ' columns are not written. They are created only for Profile
                                 ' graphs.
@@ -274,16 +273,17 @@ Partial Public Class frmGIS
 
                                     RiverMile.Add(distTotal, stationID)
 
-                                    If i = lstStations.Count - 1 Then
-                                        Await myGraph.AddSeries(seriesBaseString, RiverMile, SplitString(cboVariable.Text, DashSeparator)(0), AnimationInfo.ThisDate)
-                                    End If
-
                                 Case Else 'Bar, Line or Other
                                     Await myGraph.AddSeries(stationID, SplitString(cboVariable.Text, DashSeparator)(0), "Depth")
                             End Select
                         End If
 
                     Next
+                    ' The whole profile becomes one series, added after the last
+                    ' station has been processed.
+                    If (GraphType = enumGraphType.Profile OrElse GraphType = enumGraphType.CrossSection) AndAlso RiverMile.Count > 0 Then
+                        Await myGraph.AddSeries(seriesBaseString, RiverMile, SplitString(cboVariable.Text, DashSeparator)(0), AnimationInfo.ThisDate)
+                    End If
                 Next
             End If
         End If

@@ -153,7 +153,7 @@ Partial Public Class frmGIS
                             ' and 24.
                             For j = 0 To numCurrent
                                 minSize = startNum + ((j * interval / numCurrent))
-                                maxSize = minSize + (interval / numCurrent)
+                                maxSize = startNum + (((j + 1) * interval / numCurrent))
                                 tempsize = startValue + ((j * 1 / (numCurrent - 1)) * (endValue - startValue))
                                 If ApplicationSettings.GisPointColor = clsApplicationSettings.enumGISPointColor.Gradient Then
                                     lowColor = GradientColor(((j * 1 / (numCurrent - 1))))
@@ -168,8 +168,8 @@ Partial Public Class frmGIS
                                 ' Invariant culture keeps the decimal point as "." in the filter
                                 ' on every locale.
                                 cpt.FilterExpression = String.Format("[{0}] >= {1} AND [{2}] < {3}", fldName,
-                                                                   minSize.ToString(System.Globalization.CultureInfo.InvariantCulture), fldName,
-                                                                   maxSize.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+                                                                   minSize.ToString("R", System.Globalization.CultureInfo.InvariantCulture), fldName,
+                                                                   maxSize.ToString("R", System.Globalization.CultureInfo.InvariantCulture))
                                 ' The band computed on the last pass is discarded. Stations with
                                 ' no value match this invisible category instead, so they are
                                 ' neither drawn nor listed in the legend.
@@ -303,7 +303,7 @@ Partial Public Class frmGIS
                         CType(WRDBStationsLayer, FeatureLayer).ShowLabels = ApplicationSettings.GisPointLabelShow
                         ' The label filter mirrors the category filter, so hidden types get no
                         ' labels.
-                        RefreshLabels(IIf(cboStationType.SelectedIndex = 0, "", String.Format("[STAT_TYPE]='{0}'", cboStationType.Text)))
+                        RefreshLabels(IIf(cboStationType.SelectedIndex = 0, "", IIf(cboStationType.Text = "<Null>", "[STAT_TYPE] Is NULL Or [STAT_TYPE]=''", String.Format("[STAT_TYPE]='{0}'", cboStationType.Text))))
                         GISMap.Refresh()
                     End If
 

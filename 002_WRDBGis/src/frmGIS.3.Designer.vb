@@ -442,7 +442,8 @@ Partial Public Class frmGIS
         Me.mnuZoomOut.Image = CType(resources.GetObject("mnuZoomOut.Image"), System.Drawing.Image)
         Me.mnuZoomOut.ImageTransparentColor = System.Drawing.Color.Silver
         Me.mnuZoomOut.Name = "mnuZoomOut"
-        Me.mnuZoomOut.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.O), System.Windows.Forms.Keys)
+        Me.mnuZoomOut.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+                    Or System.Windows.Forms.Keys.O), System.Windows.Forms.Keys)
         Me.mnuZoomOut.Size = New System.Drawing.Size(213, 22)
         Me.mnuZoomOut.Text = "Zoom &Out"
         Me.mnuZoomOut.ToolTipText = "Zoom out around the current cursor position"
@@ -477,7 +478,8 @@ Partial Public Class frmGIS
         Me.mnuPan.Image = CType(resources.GetObject("mnuPan.Image"), System.Drawing.Image)
         Me.mnuPan.ImageTransparentColor = System.Drawing.Color.Silver
         Me.mnuPan.Name = "mnuPan"
-        Me.mnuPan.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.N), System.Windows.Forms.Keys)
+        Me.mnuPan.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+                    Or System.Windows.Forms.Keys.N), System.Windows.Forms.Keys)
         Me.mnuPan.Size = New System.Drawing.Size(213, 22)
         Me.mnuPan.Text = "Pa&n"
         Me.mnuPan.ToolTipText = "Put in pan mode; click and drag on map to pan"

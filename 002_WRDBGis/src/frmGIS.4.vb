@@ -616,8 +616,8 @@ Partial Public Class frmGIS
             .Color = DrawColor
             If .ShowDialog(Me) = DialogResult.OK Then
                 DrawColor = .Color
-                .Dispose()
             End If
+            .Dispose()
         End With
 
     End Sub

@@ -164,7 +164,7 @@ Partial Public Class frmGIS
                 End If
                 dlgOpen = Nothing
             End If
-            SaveSetting("WRDB6", "General", "LastOpenDir", Path.GetDirectoryName(Filename))
+            If Filename <> "" Then SaveSetting("WRDB6", "General", "LastOpenDir", Path.GetDirectoryName(Filename))
 
             With AnimationInfo
                 ' Thresholds are reset to NaN so that values from a previously attached file do
@@ -203,6 +203,7 @@ Partial Public Class frmGIS
         Dim dlgLayout As LayoutForm
         dlgLayout = New LayoutForm With {.Text = "WRDB GIS Print Layout", .MapControl = GISMap}
         dlgLayout.ShowDialog(Me)
+        dlgLayout.Dispose()
 
     End Sub
 
@@ -447,6 +448,7 @@ Partial Public Class frmGIS
         Dim frm As frmClip
         frm = New frmClip
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
 
@@ -478,6 +480,7 @@ Partial Public Class frmGIS
                 Dim frm As New frmEditTable(sf, mnuLayerEditFields.DropDownItems.IndexOf(e.ClickedItem))
                 .DataSet = sf
                 If frm.ShowDialog = DialogResult.OK Then RefreshPolygons()
+                frm.Dispose()
             End With
         Catch ex As Exception
             frmError.ErrorMsg("", ex, Nothing)
@@ -510,6 +513,7 @@ Partial Public Class frmGIS
         If GISMap.Layers.SelectedLayer Is Nothing = False AndAlso GISMap.Layers.SelectedLayer.LegendType = LegendType.Layer Then
             Dim LayerDialog As New DotSpatial.Symbology.Forms.LayerDialog(CType(GISMap.Layers.SelectedLayer, DotSpatial.Symbology.ILayer), New DotSpatial.Symbology.Forms.FeatureCategoryControl)
             LayerDialog.ShowDialog(Me)
+            LayerDialog.Dispose()
         End If
 
     End Sub

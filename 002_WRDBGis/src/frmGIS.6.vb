@@ -54,7 +54,7 @@ Partial Public Class frmGIS
                         AddLayer(frmSave.FileName, Nothing, False)
                     End If
                 Else
-                    Dim sw As New StreamWriter(frmSave.FileName)
+                    Using sw As New StreamWriter(frmSave.FileName)
                     Dim lstSelected As New List(Of Feature)
                     'If lstPolygon has any objects, then the selected cells should be ordered starting with
                     'first object listed in lstPolygon, then moving to adjacent cells
@@ -87,6 +87,7 @@ Partial Public Class frmGIS
                     End If
                     sw.Close()
                     sw.Dispose()
+                    End Using
                 End If
             End If
             frmSave.Dispose()
@@ -136,6 +137,7 @@ Partial Public Class frmGIS
                 If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     IsSelectingByFile = True
                     Dim tfp As New Microsoft.VisualBasic.FileIO.TextFieldParser(.FileName)
+                    Try
                     ' Comment tokens only count at the start of a line. Any line starting with C,
                     ' # or ; is skipped.
                     tfp.CommentTokens = {"C", "#", ";"}
@@ -160,6 +162,7 @@ Partial Public Class frmGIS
                     ' Change events are held back while rows are appended and resumed after the
                     ' loop.
                     ActiveFeatureLayer.SuspendChangeEvent()
+                    Try
                     Do Until tfp.EndOfData
                         Dim strText() As String = tfp.ReadFields()
                         ' The first row with an unsupported column count stops reading. Cells
@@ -178,11 +181,15 @@ Partial Public Class frmGIS
                             ActiveFeatureLayer.SelectByAttribute(String.Format("[ID]={0}", strText(0)), ModifySelectionMode.Append)
                         End If
                     Loop
+                    Finally
                     ActiveFeatureLayer.ResumeChangeEvent()
+                    End Try
                     ' This runs after ResumeChangeEvent, so it is the only append made with change
                     ' events active.
                     ActiveFeatureLayer.SelectByAttribute("[ID]=-999", DotSpatial.Symbology.ModifySelectionMode.Append)
+                    Finally
                     tfp.Close()
+                    End Try
                     tfp = Nothing
                 End If
             End With

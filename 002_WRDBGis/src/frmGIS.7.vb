@@ -366,8 +366,8 @@ Partial Public Class frmGIS
 
             If e.Button = MouseButtons.Left Then
 
-                Const SHIFT_FLAG = 131072              ' Flag to set in IF statement that checks state of shift key
-                Const CTRL_FLAG = 65536                ' Flag to set in IF statement that checks state of control key
+                Const SHIFT_FLAG = 65536               ' Flag to set in IF statement that checks state of shift key
+                Const CTRL_FLAG = 131072               ' Flag to set in IF statement that checks state of control key
 
                 Dim IsShiftDown As Boolean = (Control.ModifierKeys And SHIFT_FLAG) > 0
                 Dim IsCtrlDown As Boolean = (Control.ModifierKeys And CTRL_FLAG) > 0
@@ -375,7 +375,7 @@ Partial Public Class frmGIS
 
                 Select Case MapMode
                     Case enumMapMode.Select           ' SELECT AND PROFILE
-                        If IsCtrlDown Then
+                        If IsShiftDown Then
                             ' This starts a cross section. The mode switches and the list is reset
                             ' to hold only the start point.
                             MapMode = enumMapMode.XSect

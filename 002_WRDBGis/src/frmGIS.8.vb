@@ -374,6 +374,8 @@ Partial Public Class frmGIS
                 ' After the map projection changes, the view zooms to the full extent of the new
                 ' projection.
                 If bReprojectMap Then m.ZoomToMaxExtent()
+            Else
+                Return False
             End If
 
             ' The first layer loaded sets the initial view.

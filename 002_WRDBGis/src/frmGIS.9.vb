@@ -41,14 +41,14 @@ Partial Public Class frmGIS
         Dim LayerExpanded As Boolean = True
 
         'First, check if map layer file contains specific properties for this layer
-        Dim MWSRfile As String = String.Format("renderers\{0}.mwsr", System.IO.Path.GetFileNameWithoutExtension(GISFile))
+        Dim MWSRfile As String = String.Format("{0}\renderers\{1}.mwsr", My.Application.Info.DirectoryPath, System.IO.Path.GetFileNameWithoutExtension(GISFile))
         Dim dsProperties As System.Data.DataSet = Nothing
         If My.Computer.FileSystem.FileExists(MWSRfile) Then
 
             dsProperties = New System.Data.DataSet
             dsProperties.ReadXml(MWSRfile)
             Dim drLayer As System.Data.DataRow = dsProperties.Tables("Layer").Rows(0)
-            If dsProperties.Tables("Layer").Columns.Contains("Layer") Then GroupName = CStr(drLayer("GroupName"))
+            If dsProperties.Tables("Layer").Columns.Contains("GroupName") Then GroupName = CStr(drLayer("GroupName"))
             LayerName = CStr(drLayer("Name"))
             LayerVisible = CBool(drLayer("Visible"))
             LayerExpanded = CBool(drLayer("Expanded"))
@@ -209,7 +209,7 @@ Partial Public Class frmGIS
                 frm = Nothing
             Else
                 .DataLayerName = LayerName
-                .DataLayer = CType(GISForm.GetLayer(.DataLayerName), MapPolygonLayer)
+                .DataLayer = TryCast(GISForm.GetLayer(.DataLayerName), MapPolygonLayer)
             End If
 
             ' Covers both a cancelled lookup and a layer name that does not resolve to a polygon
@@ -265,6 +265,10 @@ Partial Public Class frmGIS
             .StationList = New List(Of String)
 
             If Not .DataLayer Is Nothing Then
+
+                If Not .DataLayer.DataSet.AttributesPopulated Then
+                    .DataLayer.DataSet.FillAttributes()
+                End If
 
                 Select Case .DataLinkageType
                     Case enumLinkageType.SegmentNum, enumLinkageType.StationID, enumLinkageType.Metadata
@@ -371,7 +375,7 @@ Partial Public Class frmGIS
                         Next
                     Case enumLinkageType.ParseIJK, enumLinkageType.IJKtoIJK
                         'if i,j,k, only compare i and j values in data to i and j values in layer
-                        For i As Integer = 1 To (.dsData.StationIDs.Count - 1)
+                        For i As Integer = 0 To (.dsData.StationIDs.Count - 1)
                             If Not .dsData.StationIDs().Item(i).StartsWith("I=") Then Continue For
 
                             ' Splitting on "=" and reading with Val takes the leading numbers, so

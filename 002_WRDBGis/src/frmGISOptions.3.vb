@@ -150,7 +150,7 @@ Partial Public Class frmGISOptions
         chkContourBackground.Checked = prefs.GisContourLabelBackground
         chkContourBorder.Checked = prefs.GisContourLabelBorder
         chkContourLabelCollisions.Checked = prefs.GisContourLabelCollisions
-        trkContourOpacity.Value = prefs.GisContourLabelOpacity
+        trkContourOpacity.Value = prefs.GisContourOpacity
         ToolTip1.SetToolTip(trkContourOpacity, trkContourOpacity.Value & "%")
         trkContourLabelOpacity.Value = prefs.GisContourLabelOpacity
         ToolTip1.SetToolTip(trkContourLabelOpacity, trkContourLabelOpacity.Value & "%")
@@ -177,14 +177,18 @@ Partial Public Class frmGISOptions
         ' The top band is as tall as cboColor0 and is painted solid in that color.
         For i As Integer = 0 To cboColor0.Height - 1
             Dim col As Color = colors(0)
-            e.Graphics.DrawLine(New Pen(col, 1), 0, i, picColor.Width - 1, i)
+            Using p As New Pen(col, 1)
+                e.Graphics.DrawLine(p, 0, i, picColor.Width - 1, i)
+            End Using
         Next i
 
         For i As Integer = cboColor0.Height To picColor.Height - 1
             ' The fraction runs from 0 up to just under 1. For example, with picColor 100 high and
             ' cboColor0 20 high, row 20 gives 0/80 = 0 and row 99 gives 79/80 ≈ 0.99.
             Dim col As Color = frmGIS.GradientColor(CSng(i - cboColor0.Height) / CSng(picColor.Height - cboColor0.Height), colors, False, Double.MinValue, Double.MaxValue)
-            e.Graphics.DrawLine(New Pen(col, 1), 0, i, picColor.Width - 1, i)
+            Using p As New Pen(col, 1)
+                e.Graphics.DrawLine(p, 0, i, picColor.Width - 1, i)
+            End Using
         Next i
 
     End Sub

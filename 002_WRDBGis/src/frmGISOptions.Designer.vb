@@ -507,7 +507,7 @@ Partial Class frmGISOptions
         Me.cboColor4.Name = "cboColor4"
         Me.HelpProvider1.SetShowHelp(Me.cboColor4, True)
         Me.cboColor4.Size = New System.Drawing.Size(460, 24)
-        Me.cboColor4.TabIndex = 10
+        Me.cboColor4.TabIndex = 11
         '
         'lblColor1
         '
@@ -546,7 +546,7 @@ Partial Class frmGISOptions
         Me.lblColor4.Location = New System.Drawing.Point(3, 166)
         Me.lblColor4.Name = "lblColor4"
         Me.lblColor4.Size = New System.Drawing.Size(112, 15)
-        Me.lblColor4.TabIndex = 11
+        Me.lblColor4.TabIndex = 10
         Me.lblColor4.Text = "Color &4 (Max Value):"
         '
         'chkInvert

@@ -114,11 +114,11 @@ Public Class frmSelectLayer
 
         ' Default selections
         If cboLayerName.Items.Count > 0 Then cboLayerName.SelectedIndex = 0
-        If cboXParm.Items.Count > 0 AndAlso cboXParm.SelectedIndex = -1 Then cboXParm.SelectedIndex = 0
-        If cboYParm.Items.Count > 0 AndAlso cboYParm.SelectedIndex = -1 Then cboYParm.SelectedIndex = 0
         cboArrowColor.Text = "Black"
 
 
+
+        If Not String.IsNullOrEmpty(GISForm.AnimationInfo.DataLayerName) Then cboLayerName.Text = GISForm.AnimationInfo.DataLayerName
 
         ' Get the existing feature set
         Dim FeatSet As FeatureSet = modGIS.GetFeatureSet(GISMap, cboLayerName.Text)
@@ -158,8 +158,6 @@ Public Class frmSelectLayer
             ' Setting the layer first fires its SelectedIndexChanged, which reloads the attribute
             ' list; the attribute restored next must exist in that list.
             If Not String.IsNullOrEmpty(.DataLayerName) Then cboLayerName.Text = .DataLayerName
-            cboAttributeName.Text = .DataAttribute
-            cboDataField.Text = .DataField
             Select Case .dsData.DataType
                 Case enumDataType.BMDS
                     ' Choose is 1-based, hence the +1. It maps the stored linkage type to its
@@ -174,10 +172,14 @@ Public Class frmSelectLayer
                 Case Else
                     cboLinkageType.SelectedIndex = 0
             End Select
+            If .DataAttribute <> "" Then cboAttributeName.Text = .DataAttribute
+            If .DataField <> "" Then cboDataField.Text = .DataField
 
             chkVectors.Checked = .DataShowVectors
             cboXParm.Text = .DataXParm
             cboYParm.Text = .DataYParm
+            If cboXParm.Items.Count > 0 AndAlso cboXParm.SelectedIndex = -1 Then cboXParm.SelectedIndex = 0
+            If cboYParm.Items.Count > 0 AndAlso cboYParm.SelectedIndex = -1 Then cboYParm.SelectedIndex = 0
             ' Setting Value above Maximum (10000) throws, so larger saved lengths are clamped.
             nudArrowLength.Value = CDec(Math.Min(CDbl(nudArrowLength.Maximum), .DataArrowLength))
             cboArrowColor.Text = .DataArrowColor.Name

@@ -79,9 +79,11 @@ Public Class frmTable
             .ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomCenter
 
             ' Set cell formats
-            .DefaultCellStyle.Font = New Font(.DefaultCellStyle.Font.FontFamily, 8)
-            ' Built from the 8 point cell font just set, so headers are bold 8 point.
-            .ColumnHeadersDefaultCellStyle.Font = New Font(.DefaultCellStyle.Font, FontStyle.Bold)
+            If .DefaultCellStyle.Font.Size <> 8 OrElse .ColumnHeadersDefaultCellStyle.Font Is Nothing OrElse .ColumnHeadersDefaultCellStyle.Font.Size <> 8 OrElse Not .ColumnHeadersDefaultCellStyle.Font.Bold Then
+                .DefaultCellStyle.Font = New Font(.DefaultCellStyle.Font.FontFamily, 8)
+                ' Built from the 8 point cell font just set, so headers are bold 8 point.
+                .ColumnHeadersDefaultCellStyle.Font = New Font(.DefaultCellStyle.Font, FontStyle.Bold)
+            End If
 
             ' Creat columns
             If DataSource IsNot Nothing Then
@@ -106,7 +108,7 @@ Public Class frmTable
             ElseIf GISShapefile IsNot Nothing Then
                 ' From the shapefile's data table
                 .DataSource = GISShapefile.DataTable
-                Me.Text = "WRDB GIS Attribute Table"
+                Me.Text = "WRDB GIS Attribute Table" & IIf(mnuEditEnable.Checked, " [Editing]", "")
             End If
 
             For i As Integer = 0 To dgTable.ColumnCount - 1

@@ -230,7 +230,7 @@ Public Module modGIS
         ' DontDisplay keeps its value across calls. While it is True, the first path found is
         ' returned in the order full path, relative path, base-directory path, and "" when none
         ' exists, with no dialog.
-        Static DontDisplay As Boolean = True
+        Static DontDisplay As Boolean = False
 
         'Try finding directly with full file path and name
         If FullFilePath <> "" And My.Computer.FileSystem.FileExists(FullFilePath) Then FilePath = FullFilePath : Successes += 1
@@ -289,10 +289,12 @@ Public Module modGIS
                     For Ctr As Integer = 0 To 2
                         If rdoList(Ctr).Checked Then
                             DontDisplay = frmFindFile.chkDontDisplay.Checked
+                            frmFindFile.Dispose()
                             Return PathList(Ctr)
                         End If
                     Next
                 Else
+                    frmFindFile.Dispose()
                     Return ""
                 End If
                 frmFindFile.Dispose()
@@ -423,9 +425,9 @@ Public Module modGIS
             ' the file untouched, yet True is still returned.
             If .DataTable.Rows.Count > 0 Then
                 If .Projection.ToProj4String <> NewProj.ToProj4String AndAlso NewProj.IsValid Then
-                    ' Only a lowercase ".shp" is replaced, e.g. "roads.shp" becomes
+                    ' The extension is replaced whatever its case, e.g. "roads.shp" becomes
                     ' "roads-reproject.shp". Any old copy is deleted first so SaveAs starts clean.
-                    Dim OutFileName As String = .Filename.Replace(".shp", "-reproject.shp")
+                    Dim OutFileName As String = Path.ChangeExtension(.Filename, Nothing) & "-reproject.shp"
                     If My.Computer.FileSystem.FileExists(OutFileName) Then DeleteShapeFiles(OutFileName)
                     Dim OldProj As ProjectionInfo = .Projection
                     .Close()

@@ -16,9 +16,9 @@ Public Class ApplicationSettings
             Return _UserName
         End Get
         Set(value As String)
-            ' The cache keeps the text as passed. Only the stored copy is cut and upper-cased, so
-            ' a Nothing value throws on the next line.
-            _UserName = value
+            ' The cache and the stored copy are both cut and upper-cased, so a Nothing value
+            ' throws on the next line.
+            _UserName = Strings.Left(value.ToUpper, 3)
             SetKey(enumKey.UserName, Strings.Left(value.ToUpper, 3))
             ' Under a debugger "_Debug" is added to the recorded login.
             LastLoginName = Environment.UserName & IIf(System.Diagnostics.Debugger.IsAttached, "_Debug", "")
@@ -145,10 +145,10 @@ Public Class ApplicationSettings
         Dim Style As FontStyle = Val(GetKey(enumKey.GridFontStyle, "0"))
         ' CSng uses the current culture, as does the size text written by SaveSettings.
         GridFont = New Font(GetKey(enumKey.GridFontName, "Segoe UI"), CSng(GetKey(enumKey.GridFontSize, "9")), Style)
-        ' Only known colour names resolve. A colour built from ARGB saves as a hex name that
-        ' FromName does not map back.
-        GridForeColor = Color.FromName(GetKey(enumKey.GridForeColor, Color.Blue.Name))
-        GridBackColor = Color.FromName(GetKey(enumKey.GridBackColor, Color.White.Name))
+        ' Known colour names resolve by name. A colour built from ARGB saves as a hex name,
+        ' which is read back as its ARGB value.
+        GridForeColor = ColorFromName(GetKey(enumKey.GridForeColor, Color.Blue.Name))
+        GridBackColor = ColorFromName(GetKey(enumKey.GridBackColor, Color.White.Name))
 
         ScriptDir = GetKey(enumKey.Path_Script, "")
         ' Falls back to "Scripts" under WRDBPath when the key is unset or the folder is gone.
@@ -166,6 +166,11 @@ Public Class ApplicationSettings
         TimeoutOverride = GetKey(enumKey.TimeoutOverride, 0)
 
     End Sub
+    Private Shared Function ColorFromName(Name As String) As Color
+        Dim Argb As Integer
+        If Not Color.FromName(Name).IsKnownColor AndAlso Integer.TryParse(Name, NumberStyles.HexNumber, CultureInfo.InvariantCulture, Argb) Then Return Color.FromArgb(Argb)
+        Return Color.FromName(Name)
+    End Function
     Public Shared Sub ResetEditTime()
         ' Invariant culture keeps the stored time parseable under any locale.
         SetKey(enumKey.LastEditTime, Now.ToString(DateTimeFormatInfo.InvariantInfo))

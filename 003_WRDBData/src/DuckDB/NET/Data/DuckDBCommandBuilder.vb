@@ -36,9 +36,8 @@ Namespace DuckDB.NET.Data
         End Sub
 
         Protected Overrides Function GetParameterName(parameterOrdinal As Integer) As String
-            ' Takes the name from the select command's fill parameter at this ordinal. That
-            ' command needs at least ordinal + 1 parameters.
-            Return "$" + DataAdapter.GetFillParameters()(parameterOrdinal).ParameterName
+            ' Builds the name from the ordinal, so each generated parameter gets a distinct name.
+            Return "$p" + parameterOrdinal.ToString(Globalization.CultureInfo.InvariantCulture)
         End Function
 
         Protected Overrides Function GetParameterName(parameterName As String) As String

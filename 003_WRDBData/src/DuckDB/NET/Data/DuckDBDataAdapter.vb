@@ -22,5 +22,9 @@ Namespace DuckDB.NET.Data
 
         Public Shadows Event RowUpdating As RowUpdatingEventHandler
         Public Delegate Sub RowUpdatingEventHandler(args As RowUpdatingEventArgs)
+
+        Protected Overrides Sub OnRowUpdating(value As RowUpdatingEventArgs)
+            RaiseEvent RowUpdating(value)
+        End Sub
     End Class
 End Namespace

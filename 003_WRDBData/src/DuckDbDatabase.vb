@@ -47,7 +47,7 @@ Public Class DuckDbDatabase
         If DataType Is GetType(String) Then
             dty = Data.DbType.String
         ElseIf DataType Is GetType(DateTime) Then
-            dty = Data.DbType.Date
+            dty = Data.DbType.DateTime
         ElseIf DataType Is GetType(Double) Then
             dty = Data.DbType.Double
         ElseIf DataType Is GetType(Integer) Then
@@ -94,9 +94,9 @@ Public Class DuckDbDatabase
 
     Private Function GetTable_ViewList(IsTable As Boolean) As List(Of String)
         Dim ls As New List(Of String)
-        ' Builds either "SELECT table_name FROM duckdb_tables" or "SELECT view_name FROM
-        ' duckdb_views". Each name goes through Proper before it is added.
-        Using reader As DbDataReader = ExecuteReader($"SELECT {IIf(IsTable, "table", "view")}_name FROM duckdb_{IIf(IsTable, "tables", "views")}")
+        ' Builds either "SELECT table_name FROM duckdb_tables WHERE NOT internal" or "SELECT view_name FROM
+        ' duckdb_views WHERE NOT internal". Each name goes through Proper before it is added.
+        Using reader As DbDataReader = ExecuteReader($"SELECT {IIf(IsTable, "table", "view")}_name FROM duckdb_{IIf(IsTable, "tables", "views")} WHERE NOT internal")
             ' If the reader is Nothing, the condition is not True, so an empty list is returned.
             While reader?.Read
                 ls.Add(Proper(reader.GetString(0)))
@@ -133,7 +133,7 @@ Public Class DuckDbDatabase
         Dim ls As New List(Of String)
         ' Same query as the synchronous version. Only opening the reader is awaited; the rows are
         ' read synchronously.
-        Using reader As DbDataReader = Await ExecuteReaderAsync($"SELECT {IIf(IsTable, "table", "view")}_name FROM duckdb_{IIf(IsTable, "tables", "views")}", Nothing, -1)
+        Using reader As DbDataReader = Await ExecuteReaderAsync($"SELECT {IIf(IsTable, "table", "view")}_name FROM duckdb_{IIf(IsTable, "tables", "views")} WHERE NOT internal", Nothing, -1)
             While reader?.Read
                 ls.Add(Proper(reader.GetString(0)))
             End While

@@ -83,6 +83,7 @@ Public Class clsBlob
                 ' .TSB is the raw blob, and any other extension writes nothing.
                 If Path.GetExtension(FileName).ToUpper = ".TSF" Then
                     Dim objSW As New StreamWriter(FileName)
+                    Try
                     objSW.WriteLine("Date_Time" & ControlChars.Tab & "Result")
                     Dim strDate As String
                     Select Case ObjectType
@@ -129,8 +130,10 @@ Public Class clsBlob
                                 objSW.WriteLine(strDate & ControlChars.Tab & Math.Round(fltValue, 6).ToString(CultureInfo.InvariantCulture))
                             Next
                     End Select
+                    Finally
                     objSW.Close()
                     objSW.Dispose()
+                    End Try
 
 
                 ElseIf Path.GetExtension(FileName).ToUpper = ".TSB" Then
@@ -191,11 +194,10 @@ Public Class clsBlob
                     Dim BaseFound As Boolean = False
                     Dim culture As CultureInfo = CultureInfo.InvariantCulture
 
-                    ' Read and parse the file data into native Date + Single pairs using parallel processing
-                    Parallel.For(1, allLines.Length - 1, Sub(i)
+                    ' Read and parse the file data into native Date + Single pairs in file order
+                    For i As Integer = 1 To allLines.Length - 2
                                                              ' Line i always writes to slot i - 1, so the byte
-                                                             ' order follows the file order whatever order the
-                                                             ' threads run in. Fields may be separated by a comma
+                                                             ' order follows the file order. Fields may be separated by a comma
                                                              ' or a tab, and a line without exactly two fields is
                                                              ' skipped.
                                                              Dim s() As String = allLines(i).Split(","c, ControlChars.Tab)
@@ -230,7 +232,7 @@ Public Class clsBlob
                                                                              ' throws OverflowException.
                                                                              Dim intTm As Integer = dteTemp.Subtract(BaseDate).TotalSeconds
                                                                              Dim fltValue As Single = Single.MinValue
-                                                                             If Not Single.TryParse(s(1), fltValue) Then
+                                                                             If Not Single.TryParse(s(1), NumberStyles.Float, culture, fltValue) Then
                                                                                  intRecords -= 1
                                                                              Else
                                                                                  If Double.IsNaN(FirstValue) Then FirstValue = fltValue
@@ -245,7 +247,7 @@ Public Class clsBlob
                                                                          Else
                                                                              Dim intDiff As Integer = dteTemp.Subtract(BaseDate).TotalSeconds
                                                                              Dim fltValue As Single = Single.MinValue
-                                                                             If Not Single.TryParse(s(1), fltValue) Then
+                                                                             If Not Single.TryParse(s(1), NumberStyles.Float, culture, fltValue) Then
                                                                                  intRecords -= 1
                                                                              Else
                                                                                  If Not ValuesStarted Then
@@ -268,7 +270,7 @@ Public Class clsBlob
                                                                          End If
                                                                  End Select
                                                              End If
-                                                         End Sub)
+                                                         Next
 
                     ' Counts accepted rows only. It is not the number of records the buffer can
                     ' hold.

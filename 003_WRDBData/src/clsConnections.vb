@@ -124,6 +124,7 @@ Public Class clsConnections
 
 		'upgrade the recently used projects
 		'5.0 stored information for 5 projects and the system shared connection information in the WRDB.ini
+		Dim aAllUpgraded As Boolean = True
 		For Each aProjectName As String In aWrapper.GetProjectNames
 			' An exception for one project skips only that project and continues with the
 			' next; an unparseable or empty DatabaseType at 115 ends up here.
@@ -141,10 +142,9 @@ Public Class clsConnections
 					'Get project level settings
 					aProject.DB.CreateConnection()
 					Dim aPrjSettings As New clsProjectSettings(aProject)
-					' Returning here ends the whole upgrade before application settings are
-					' saved at 159; the original WRDB.INI has already been deleted by this
-					' point.
-					If aPrjSettings.CheckSettingsTable() = False Then Return False
+					' A failed check skips only this project so application settings are still
+					' saved; the original WRDB.INI has already been deleted by this point.
+					If aPrjSettings.CheckSettingsTable() = False Then aAllUpgraded = False : Continue For
 					'update connection settings
 					aPrjSettings.SetKey(modSettings.enumKey.SQL_ServerURL, aWrapper.GetKey(clsWRDB5IniFile.enumSection.Application, clsWRDB5IniFile.enumKey.AppSQLServerURL, ""))
 					aPrjSettings.SetKey(modSettings.enumKey.SQL_ReportPath, aWrapper.GetKey(clsWRDB5IniFile.enumSection.Application, clsWRDB5IniFile.enumKey.AppSQLReportPath, ""))
@@ -182,13 +182,14 @@ Public Class clsConnections
 					If aPrjSettings.SetProjectInfo() = False Then Return False
 				End If
 			Catch ex As Exception
+				aAllUpgraded = False
 			End Try
 		Next
 
 		aWrapper = Nothing
 
 		modSettings.ApplicationSettings.SaveSettings()
-		Return True
+		Return aAllUpgraded
 	End Function
 
 	Public Shared Function ProjectExists(ByVal ProjectName As String) As Boolean
@@ -279,9 +280,8 @@ Public Class clsConnections
 		Set(ByVal Connection As clsExternalConnection)
 			Dim aIniFile As New clsIniFile(GetIniFileName(), True)
 			Dim aConnection As clsExternalConnection = Connection
-			' VB has no \t escape, so the placeholders are literal backslash-t and are turned
-			' into real tabs by Replace.
-			Dim aValueString As String = String.Format("{0}\t{1}\t{2}\t{3}\t{4}", aConnection.DatabaseType.ToString, aConnection.ServerAddress, aConnection.DatabaseName, aConnection.UserName, modCommon.EncryptText(aConnection.Password)).Replace("\t", vbTab)
+			' The fields are joined with real tab characters.
+			Dim aValueString As String = String.Join(vbTab, New String() {aConnection.DatabaseType.ToString, aConnection.ServerAddress, aConnection.DatabaseName, aConnection.UserName, modCommon.EncryptText(aConnection.Password)})
 			aIniFile.SetKeyText(SectionName(enumSection.ExternalConnection), ConnectionName, aValueString, "alwayscreate")
 			aConnection = Nothing
 			aIniFile.Save("")
@@ -312,13 +312,18 @@ Public Class clsConnections
 
 				' A missing or unparseable date widens the range to Date.MinValue or
 				' Date.MaxValue.
-				If aValues.Length >= 7 AndAlso IsDate(aValues(6)) Then
+				Dim aDate As Date
+				If aValues.Length >= 7 AndAlso Date.TryParseExact(aValues(6), "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, aDate) Then
+					.MinDate = aDate
+				ElseIf aValues.Length >= 7 AndAlso IsDate(aValues(6)) Then
 					.MinDate = aValues(6)
 				Else
 					.MinDate = Date.MinValue
 				End If
 
-				If aValues.Length >= 8 AndAlso IsDate(aValues(7)) Then
+				If aValues.Length >= 8 AndAlso Date.TryParseExact(aValues(7), "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, aDate) Then
+					.MaxDate = aDate
+				ElseIf aValues.Length >= 8 AndAlso IsDate(aValues(7)) Then
 					.MaxDate = aValues(7)
 				Else
 					.MaxDate = Date.MaxValue
@@ -371,7 +376,7 @@ Public Class clsConnections
 
 			' The argument order must match the field order read by the getter; dates are
 			' written month-first with the time dropped.
-			Dim aValueString As String = String.Format("{1}{0}{2}{0}{3}{0}{4}{0}{5}{0}{6}{0}{7:MM/dd/yyyy}{0}{8:MM/dd/yyyy}{0}{9}", Delimiter, aTblCnxn.TableName, aFieldNames, aAvailStations.ToString(), aSelStations.ToString(), aAvailParameters.ToString(), aSelParameters.ToString(), aTblCnxn.MinDate.Date, aTblCnxn.MaxDate.Date, aTblCnxn.BypassMapping)
+			Dim aValueString As String = String.Format(Globalization.CultureInfo.InvariantCulture, "{1}{0}{2}{0}{3}{0}{4}{0}{5}{0}{6}{0}{7:MM/dd/yyyy}{0}{8:MM/dd/yyyy}{0}{9}", Delimiter, aTblCnxn.TableName, aFieldNames, aAvailStations.ToString(), aSelStations.ToString(), aAvailParameters.ToString(), aSelParameters.ToString(), aTblCnxn.MinDate.Date, aTblCnxn.MaxDate.Date, aTblCnxn.BypassMapping)
 			aIniFile.SetKeyText(SectionName(enumSection.ExternalConnection), ConnectionName & Delimiter & TableConnectionName, aValueString, "alwayscreate")
 			aTblCnxn = Nothing
 			aIniFile.Save("")
@@ -486,9 +491,8 @@ Public Class clsConnections
 	Public Shared Function GetProjectList() As Dictionary(Of String, String)
 		Static aDictSystemList As Object = ""
 
-		' This runs before the cache check, so a call answered from the cache leaves
-		' ProjectsMissingPassword empty.
-		ProjectsMissingPassword.Clear()
+		' ProjectsMissingPassword is cleared only when the list is rebuilt, so a call
+		' answered from the cache keeps the last result.
 		' The cache is reused only while the workspace path is unchanged; switching workspaces
 		' rebuilds the list even if the cache was not reset.
 		If GetIniFileName() = aDictSystemList AndAlso dictProjectList IsNot Nothing Then
@@ -496,6 +500,7 @@ Public Class clsConnections
 		Else
 			aDictSystemList = GetIniFileName()
 			dictProjectList = New Dictionary(Of String, String)
+			ProjectsMissingPassword.Clear()
 			Dim aIniFile As New clsIniFile(GetIniFileName(), True)
 			SharedProjectName = aIniFile.GetKeyText(SectionName(enumSection._General), enumKey.SharedProjectName.ToString, "")
 			ApplicationSettings.RepositoryLocationShared = aIniFile.GetKeyText(SectionName(enumSection._General), enumKey.RepositoryLocationShared.ToString, "")
@@ -532,9 +537,14 @@ Public Class clsConnections
 							If RequireProjectPasswords Then
 								'check for passwords
 								sysPassword = aIniFile.GetKeyText(aSectionName, enumKey.Password.ToString(), "")
-								' Only an absent or empty key counts as missing, because
-								' SetProjectInfo always writes an encrypted "Blank" for a
-								' project without a password.
+								' An absent key, an unreadable value or the encrypted "Blank"
+								' that SetProjectInfo writes for a project without a password
+								' all count as missing.
+								Try
+									If modCommon.DecryptText(sysPassword) = "Blank" Then sysPassword = ""
+								Catch ex As Exception
+									sysPassword = ""
+								End Try
 								If sysPassword = "" Then
 									ProjectsMissingPassword.Add(aSectionName)
 								End If

@@ -157,7 +157,7 @@ Public Class clsCriteria
                     ' Result 10 with Detect_Mult 0.5 returns DetectionLimit 10 and Result 5.
                     DetectionLimit = Result                                      '--Set the ByRef DetectionLimit to equal the numerical result value.
                     Result = Result * PCodeRCode.Detect_Mult
-                ElseIf RCode = ">" And Result = System.Double.MinValue Then
+                ElseIf RCode = ">" Then
                     Result = System.Double.MaxValue                              '--Dirty trick to evaluate as if the result is very large. 
                 End If
 
@@ -184,10 +184,10 @@ Public Class clsCriteria
                     ' Ties pass with >=, so among rows of equal priority the one Select returns
                     ' last sets the limits.
                     If rowPriority >= HiPriority Then
-                        HiPriority = rowPriority
 
                         '--If the month list is blank, then these criteria apply year-round
                         If (TestNull(thisRow("MonthList"), "") = "") Then
+                            HiPriority = rowPriority
                             MinCriteria = thisRow("MinCrit")
                             MaxCriteria = thisRow("MaxCrit")
                             CriteriaGroup = thisRow("CritGroup")
@@ -197,6 +197,7 @@ Public Class clsCriteria
                                 ' IsNumeric and Val both accept surrounding spaces, so "6, 7, 8"
                                 ' matches June, July and August. Non-numeric entries are skipped.
                                 If IsNumeric(MonthNum) AndAlso DateTime.Month = Val(MonthNum) Then
+                                    HiPriority = rowPriority
                                     MinCriteria = thisRow("MinCrit")
                                     MaxCriteria = thisRow("MaxCrit")
                                     CriteriaGroup = thisRow("CritGroup")

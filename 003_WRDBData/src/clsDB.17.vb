@@ -138,9 +138,12 @@ Partial Public MustInherit Class clsDB
                         If a.ToString.EndsWith("(") = False Then a.Append(",")
 
                         If dc.DataType Is GetType(String) Then
-                            ' A null string cell becomes '' rather than NULL, because
-                            ' DBNull.ToString returns an empty string.
-                            a.Append(String.Format("'{0}'", dt.Rows(r).Item(dc).ToString.Replace("'", "''")))
+                            ' A null string cell is written as NULL rather than ''.
+                            If dt.Rows(r).IsNull(dc) Then
+                                a.Append("NULL")
+                            Else
+                                a.Append(String.Format("'{0}'", dt.Rows(r).Item(dc).ToString.Replace("'", "''")))
+                            End If
                         ElseIf dc.DataType Is GetType(Date) Then
                             If dt.Rows(r).IsNull(dc) Then
                                 a.Append("NULL")
@@ -182,7 +185,6 @@ LoopEnd:
                     If ct.IsCancellationRequested Then
 
                         trn.Rollback()
-                        dt.Dispose()
                         Return False
 
                     End If

@@ -1,4 +1,5 @@
 Imports System.Data.Common
+Imports System.Text.RegularExpressions
 
 Partial Public MustInherit Class clsDB
   Implements IDisposable
@@ -55,9 +56,8 @@ Partial Public MustInherit Class clsDB
         Await Conn.OpenAsync
         ' Only rows whose CREATE_UPDATE is null are set, so existing stamps are kept.
         SQL = $"UPDATE {FullTableName(TableName)} SET CREATE_UPDATE={ParameterName("Create_Update")} WHERE CREATE_UPDATE IS NULL"
-        ' Every "WHERE " in the upper-cased criteria is removed so the rest can be joined with
-        ' AND.
-        If WhereClause <> "" Then SQL &= " AND " & WhereClause.ToUpper.Replace("WHERE ", "")
+        ' A leading "WHERE " in any letter case is removed so the rest can be joined with AND.
+        If WhereClause <> "" Then SQL &= " AND " & Regex.Replace(WhereClause, "^\s*WHERE\s+", "", RegexOptions.IgnoreCase)
         Using Cmd As DbCommand = Conn.CreateCommand
           With Cmd
             ' Zero removes the command time limit.

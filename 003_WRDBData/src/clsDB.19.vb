@@ -40,8 +40,7 @@ Partial Public MustInherit Class clsDB
 			If lstColTemplate.ContainsKey(RemoveBrackets(KeyName)) Then Continue For
 			Dim lstIndx = Await GetIndexListAsync(TableName)
 			If lstIndx.Contains(KeyName) Or TableName = "Tracking" Then
-				Await ChangeTableSchemaBruteForceAsync(TableName, dtTemplate, prog, ct)
-				Continue For
+				Return Await ChangeTableSchemaBruteForceAsync(TableName, dtTemplate, prog, ct)
 			End If
 			Dim strSQL As String = ""
 			Select Case DatabaseType

@@ -69,18 +69,18 @@ Partial Public MustInherit Class clsDB
             ElseIf dcColumn.DataType Is GetType(Double) Or dcColumn.DataType Is GetType(Single) Or dcColumn.DataType Is GetType(Decimal) Then
                Select Case dbType
                   Case enumDBType.Access, enumDBType.DBase, enumDBType.Excel, enumDBType.Text, enumDBType.CSV
-                     sqlColumn &= "SINGLE"
+                     sqlColumn &= "DOUBLE"
                   Case enumDBType.Oracle
                      sqlColumn &= "BINARY_DOUBLE"
                   Case enumDBType.PostgreSQL
-                     sqlColumn &= "REAL"
+                     sqlColumn &= "DOUBLE PRECISION"
                   Case Else
                      sqlColumn &= "FLOAT"
                End Select
-            ElseIf dcColumn.DataType Is GetType(Integer) Or dcColumn.DataType Is GetType(Long) Or dcColumn.DataType Is GetType(Integer) Or dcColumn.DataType Is GetType(Integer) Then
+            ElseIf dcColumn.DataType Is GetType(Integer) Or dcColumn.DataType Is GetType(Long) Or dcColumn.DataType Is GetType(Short) Or dcColumn.DataType Is GetType(Integer) Then
                Select Case dbType
                   Case enumDBType.Oracle
-                     sqlColumn &= "NUMBER(8)"
+                     sqlColumn &= "NUMBER(19)"
                   Case enumDBType.PostgreSQL, enumDBType.SQLite
                      sqlColumn &= "INTEGER"
                   Case Else
@@ -109,11 +109,11 @@ Partial Public MustInherit Class clsDB
             ElseIf dcColumn.DataType Is GetType(Byte) Then
                Select Case dbType
                   Case enumDBType.Oracle
-                     sqlColumn &= "NUMBER(0)"
+                     sqlColumn &= "NUMBER(3)"
                   Case enumDBType.SQLite
                      sqlColumn &= "INTEGER"
                   Case Else
-                     sqlColumn &= "BIT"
+                     sqlColumn &= "SMALLINT"
                End Select
             ElseIf dcColumn.DataType Is GetType(Byte()) Then
                Select Case dbType
@@ -140,7 +140,7 @@ Partial Public MustInherit Class clsDB
                   ' on insert.
                   Case enumDBType.PostgreSQL : sqlColumn &= " GENERATED ALWAYS AS IDENTITY"
                   Case enumDBType.SQL_Server : sqlColumn &= $" IDENTITY({dcColumn.AutoIncrementSeed},{dcColumn.AutoIncrementStep})"
-                  Case enumDBType.ODBC : sqlColumn = sqlColumn.Replace(" INT ", " COUNTER ") & " PRIMARY KEY"
+                  Case enumDBType.ODBC : sqlColumn = (sqlColumn & " ").Replace(" INT ", " COUNTER ") & "PRIMARY KEY"
                   Case Else : Throw New ArgumentException("Unexpected database type passed to SQLGetFieldList")
                End Select
             Else
@@ -202,18 +202,18 @@ Partial Public MustInherit Class clsDB
    ''' Makes a query return no rows by adding the always-false predicate 'A'='B'. It goes after the
    ''' last "WHERE " or "WHERE"+CR; failing that, before every GROUP BY, ORDER BY (only when "OVER"
    ''' is absent) or " LIMIT "; otherwise it is appended. Example: "SELECT * FROM T WHERE X=1"
-   ''' becomes "SELECT * FROM T WHERE 'A'='B' AND X=1".
+   ''' becomes "SELECT * FROM T WHERE 'A'='B' AND (X=1)".
    ''' </summary>
    Private Function SQLNullString(ByVal SqlString As String) As String
       If SqlString.ToUpper.Contains("WHERE ") Then
          Dim Index As Integer = SqlString.ToUpper.LastIndexOf("WHERE ")
          ' Index + 6 places the predicate just past "WHERE ", ahead of the existing condition.
-         SqlString = SqlString.Insert(Index + 6, "'A'='B' AND ")
+         SqlString = SqlString.Insert(SQLWhereEnd(SqlString, Index + 6), ")").Insert(Index + 6, "'A'='B' AND (")
       ElseIf SqlString.ToUpper.Contains("WHERE" & vbCr) Then
          Dim Index As Integer = SqlString.ToUpper.LastIndexOf("WHERE" & vbCr)
          ' Index + 5 inserts right after WHERE and before the carriage return, so the leading
          ' space is needed.
-         SqlString = SqlString.Insert(Index + 5, " 'A'='B' AND ")
+         SqlString = SqlString.Insert(SQLWhereEnd(SqlString, Index + 5), ")").Insert(Index + 5, " 'A'='B' AND (")
       ElseIf SqlString.ToUpper.Contains("GROUP BY ") Then
          SqlString = Regex.Replace(SqlString, "GROUP BY ", " WHERE 'A'='B' GROUP BY ", RegexOptions.IgnoreCase)
       ElseIf SqlString.ToUpper.Contains("ORDER BY ") AndAlso Not SqlString.ToUpper.Contains("OVER") Then
@@ -224,6 +224,22 @@ Partial Public MustInherit Class clsDB
          SqlString &= " WHERE 'A'='B'"
       End If
       Return SqlString
+   End Function
+
+   Private Shared Function SQLWhereEnd(ByVal SqlString As String, ByVal StartIndex As Integer) As Integer
+      Dim Depth As Integer = 0
+      Dim InQuote As Boolean = False
+      For i As Integer = StartIndex To SqlString.Length - 1
+         If SqlString(i) = "'"c Then InQuote = Not InQuote
+         If InQuote Then Continue For
+         If SqlString(i) = "("c Then Depth += 1
+         If SqlString(i) = ")"c Then
+            If Depth = 0 Then Return i
+            Depth -= 1
+         End If
+         If Depth = 0 AndAlso Regex.IsMatch(SqlString.Substring(i), "^\s+(GROUP BY|ORDER BY|LIMIT|UNION|EXCEPT|INTERSECT)\s", RegexOptions.IgnoreCase) Then Return i
+      Next
+      Return SqlString.TrimEnd().TrimEnd(";"c).Length
    End Function
 
    ''' <summary>
@@ -401,7 +417,7 @@ Partial Public MustInherit Class clsDB
          LastException = ex
          Return -2
       Finally
-         If Trans Is Nothing Then
+         If Trans Is Nothing AndAlso Conn IsNot Nothing Then
             Conn.Close()
             Conn.Dispose()
          End If
@@ -450,6 +466,7 @@ Partial Public MustInherit Class clsDB
       Dim sw As New Stopwatch : sw.Start() : Dim Results As DbDataReader = Nothing
       Using dbCMD As DbCommand = Conn.CreateCommand()
          With dbCMD
+            .Transaction = Trans
             .CommandText = SqlString
             .CommandTimeout = IIf(TimeoutOverride = -1, Me.CommandTimeout, TimeoutOverride)
             If ApplicationSettings.TimeoutOverride > 0 Then .CommandTimeout = ApplicationSettings.TimeoutOverride
@@ -592,11 +609,12 @@ Partial Public MustInherit Class clsDB
          ' major.minor version, defaulting to the program folder. A found path is cached; setting
          ' "" forces a new lookup.
          If _DLLPath = "" Then
-            _DLLPath = GetSetting("WRDB6", "Defaults", String.Format("DLL Path {0}", My.Application.Info.Version.ToString(2)), My.Application.Info.DirectoryPath)
-            If Not My.Computer.FileSystem.DirectoryExists(_DLLPath) Then
+            Dim StoredPath As String = GetSetting("WRDB6", "Defaults", String.Format("DLL Path {0}", My.Application.Info.Version.ToString(2)), My.Application.Info.DirectoryPath)
+            If Not My.Computer.FileSystem.DirectoryExists(StoredPath) Then
                ' Throws rather than returning a path that does not exist.
                Throw New IO.DirectoryNotFoundException("The directory containing the WRDB program was not found; please make sure that WRDB is installed and run it at least one time to initialize the system so that it may be found by other applications.")
             End If
+            _DLLPath = StoredPath
          End If
          Return _DLLPath
       End Get

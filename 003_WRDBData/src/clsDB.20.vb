@@ -80,7 +80,7 @@ Partial Public MustInherit Class clsDB
                 End Try
 
                 'If you modify the database structure, get rid of the cache
-                If sqlString.ToUpper.Contains("CREATE VIEW") Then
+                If sqlString.ToUpper.Contains("CREATE VIEW") OrElse sqlString.ToUpper.Contains("DROP VIEW") OrElse sqlString.ToUpper.Contains("ALTER VIEW") OrElse sqlString.ToUpper.Contains("CREATE OR REPLACE VIEW") OrElse sqlString.ToUpper.Contains("ALTER TABLE") Then
                     Schema_Views = Nothing
                     Schema_Columns = Nothing
                 End If
@@ -156,7 +156,11 @@ Partial Public MustInherit Class clsDB
                             Await Task.Run(Function()
                                                reader = cmd.ExecuteReader
                                                Return True
-                                           End Function)
+                                           End Function, ct)
+                            If ct.IsCancellationRequested Then
+                                reader?.Dispose()
+                                ct.ThrowIfCancellationRequested()
+                            End If
                         Catch ex As OperationCanceledException
                             ' Cancellation surfaces to callers as a TimeoutException, matching
                             ' ExecuteNonQueryAsync.

@@ -50,15 +50,15 @@ Public Class DbSqlException
         MyBase.New(TimeoutMsg(ex) + ErrorMsg, ex)
     End Sub
     Public Sub New(ErrorMsg As String, SQLString As String)
-        MyBase.New($"{ErrorMsg}\n\nThe SQL string was:\n\n{FormatSQL(SQLString, True)}")
+        MyBase.New($"{ErrorMsg}{vbCrLf}{vbCrLf}The SQL string was:{vbCrLf}{vbCrLf}{FormatSQL(SQLString, True)}")
     End Sub
 
     Public Sub New(ErrorMsg As String, SQLString As String, ByRef ex As Exception)
         ' When SQLString is empty, both the SQL text and the detailed inner message are left out,
         ' since both sit in the same branch.
-        MyBase.New($"{TimeoutMsg(ex) + ErrorMsg}\n\n" &
-                    IIf(SQLString = "", "", $"The SQL string was:\n\n{FormatSQL(SQLString, True)}\n\n" +
-                  $"The detailed error was:\n\n{ex.Message}"),
+        MyBase.New($"{TimeoutMsg(ex) + ErrorMsg}{vbCrLf}{vbCrLf}" &
+                    IIf(SQLString = "", "", $"The SQL string was:{vbCrLf}{vbCrLf}{FormatSQL(SQLString, True)}{vbCrLf}{vbCrLf}" +
+                  $"The detailed error was:{vbCrLf}{vbCrLf}{ex.Message}"),
                   ex)
     End Sub
 
@@ -71,7 +71,7 @@ Public Class DbSqlException
         Do
             Dim msg As String = ex.Message.ToLower
             If msg.Contains("timeout") OrElse msg.Contains("timed out") OrElse msg.Contains("ora-01013") Then             'ora error number for oracle timeout
-                Return $"Warning! A database timeout error occurred. You can increase the command timeout setting under Project Preferences to allow longer queries to execute without error. In addition, consider adding indices to your data tables to speed up queries.\n\n"
+                Return $"Warning! A database timeout error occurred. You can increase the command timeout setting under Project Preferences to allow longer queries to execute without error. In addition, consider adding indices to your data tables to speed up queries.{vbCrLf}{vbCrLf}"
             End If
             ex = ex.InnerException
         Loop While ex IsNot Nothing

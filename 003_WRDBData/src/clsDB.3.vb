@@ -48,6 +48,7 @@ Partial Public MustInherit Class clsDB
         Dim conn = CreateConnection()
         conn.Open()
         Dim da = AddTableAdapter(conn, dt, SqlString)
+        conn.Close()
         If da IsNot Nothing Then
             If DataSet Is Nothing Then DataSet = New DataSet
             ' A table of the same name is disposed and replaced.
@@ -89,7 +90,7 @@ Partial Public MustInherit Class clsDB
                 End If
         End Select
         Dim da = CreateDataAdapter(SqlString, conn)
-        CreateCommandBuilder(db_da)
+        CreateCommandBuilder(da)
         da.ReturnProviderSpecificTypes = False
         da.SelectCommand.CommandTimeout = CommandTimeout
         da.Fill(dt)
@@ -287,7 +288,7 @@ Partial Public MustInherit Class clsDB
                         ' throwing.
                         DirectCast(dbRead, Oracle.ManagedDataAccess.Client.OracleDataReader).SuppressGetDecimalInvalidCastException = True
                     End If
-                    While dbRead IsNot Nothing And dbRead.Read    'Fill the data table
+                    While dbRead IsNot Nothing AndAlso dbRead.Read    'Fill the data table
                         ' GetValues fills at most ColumnNames.Length values, so extra reader
                         ' columns are ignored.
                         Dim obArr(ColumnNames.Length - 1) As Object
@@ -387,7 +388,7 @@ Partial Public MustInherit Class clsDB
         Using conn As DbConnection = CreateConnection()
             conn.Open()
             Using dbRead = ExecuteReader(SqlString, conn)
-                While dbRead IsNot Nothing And dbRead.Read    'Fill the data table
+                While dbRead IsNot Nothing AndAlso dbRead.Read    'Fill the data table
                     Dim obArr(ColumnNames.Length - 1) As Object
                     dbRead.GetValues(obArr)
                     dtT.Rows.Add(obArr)

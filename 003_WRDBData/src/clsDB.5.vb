@@ -510,6 +510,7 @@ Partial Public MustInherit Class clsDB
 
                         Dim cmdImport2Parameters As New List(Of DbParameter)
                         Dim cmdImport3Parameters As New List(Of DbParameter)
+                        Dim keyColumnNums As New List(Of Integer)
                         Dim strParameterName As String
 
                         Dim columnNum As Integer
@@ -526,6 +527,7 @@ Partial Public MustInherit Class clsDB
                                 sWhereClause &= IIf(sWhereClause = "", " WHERE ", " AND ") & columnDT.ColumnName & " = " & strParameterName
                                 cmdImport2Parameters.Add(Parameter(cmdImport2, strParameterName & "_Key", columnDT.DataType, columnDT.MaxLength))
                                 cmdImport3Parameters.Add(Parameter(cmdImport3, strParameterName, columnDT.DataType, columnDT.MaxLength))
+                                keyColumnNums.Add(columnNum)
                             End If
                         Next
 
@@ -716,11 +718,12 @@ Partial Public MustInherit Class clsDB
                                     Dim RecordCount As Object
 
                                     ' Count the number of rows in the table with that key
-                                    For p = 0 To cmdImport3Parameters.Count - 1
-                                        ' Values are copied by position. The p-th key column met
-                                        ' in the file row fills the p-th SELECT parameter, and
-                                        ' those parameters were built in table column order.
-                                        cmdImport3.Parameters(p).Value = cmdImport3Parameters(p).Value
+                                    For p = 0 To keyColumnNums.Count - 1
+                                        ' Values are copied by table column. The p-th SELECT
+                                        ' parameter and the p-th UPDATE key parameter get the
+                                        ' value of the key column they were built for.
+                                        cmdImport3.Parameters(p).Value = cmdImport1.Parameters(keyColumnNums(p)).Value
+                                        cmdImport2.Parameters(columnList.Count + p).Value = cmdImport3.Parameters(p).Value
                                     Next
 
                                     RecordCount = cmdImport3.ExecuteScalar()

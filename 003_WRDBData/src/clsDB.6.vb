@@ -234,9 +234,14 @@ Partial Public MustInherit Class clsDB
 
     Public Sub TestConnectionQuick(conn As Common.DbConnection, timeout As Integer)
 
+        Dim OpenError As Exception = Nothing
         Dim th As New Threading.Thread(
                                         Sub()
-                                            conn.Open()
+                                            Try
+                                                conn.Open()
+                                            Catch ex As Exception
+                                                OpenError = ex
+                                            End Try
                                         End Sub)
 
         Dim sw As New Stopwatch
@@ -247,8 +252,12 @@ Partial Public MustInherit Class clsDB
         th.Start()
         Do While timeout > sw.Elapsed.TotalSeconds
             ' Polls the thread in 1 ms waits.
-            If th.Join(1) Then Exit Do
+            If th.Join(1) Then
+                Completed = True
+                Exit Do
+            End If
         Loop
+        If OpenError IsNot Nothing Then Throw OpenError
         If Not Completed Then Throw New Exception("Timed out while trying to connect.")
 
     End Sub
@@ -272,9 +281,9 @@ Partial Public MustInherit Class clsDB
             SQL = String.Format("UPDATE {0} SET CREATE_UPDATE={1} WHERE CREATE_UPDATE IS NULL",
                                     FullTableName(TableName), ParameterName("Create_Update"))
             If WhereClause <> "" Then
-                ' The whole clause is uppercased, literals included, and "WHERE " is stripped, so
-                ' "where id=5" becomes "ID=5".
-                SQL &= " AND " & WhereClause.ToUpper.Replace("WHERE ", "")
+                ' A leading "WHERE " is stripped in any case and the rest is kept as given, so
+                ' "where id=5" becomes "id=5".
+                SQL &= " AND " & System.Text.RegularExpressions.Regex.Replace(WhereClause, "^\s*WHERE\s+", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             End If
 
             Using cmd = conn.CreateCommand

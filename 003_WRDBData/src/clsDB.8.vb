@@ -203,6 +203,7 @@ Partial Public MustInherit Class clsDB
 			' Cached index schema is cleared so the next read reloads it.
 			Schema_IndexColumns = Nothing
 			Schema_Indexes = Nothing
+			If retint = -2 Then Return False
 		End If
 
 		Return True

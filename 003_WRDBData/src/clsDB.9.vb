@@ -139,7 +139,7 @@ Partial Public MustInherit Class clsDB
     ''' </summary>
     ''' <param name="TableName">Table name between 1 and 128 characters</param>
     ''' <param name="dtTemplate">Datatable used to build the new table schema</param>
-    Public Async Function CreateTableAsync(TableName As String, dtTemplate As DataTable, Optional ct As CancellationToken = Nothing) As Task(Of Boolean)
+    Public Async Function CreateTableAsync(TableName As String, dtTemplate As DataTable, ct As CancellationToken) As Task(Of Boolean)
 
         'to add a key column to an existing table is more complicated
         Dim sql = SQLCreateTable(TableName, dtTemplate)

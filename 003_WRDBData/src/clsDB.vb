@@ -1,4 +1,5 @@
 Imports System.Collections.Concurrent
+Imports System.Globalization
 Imports System.Security
 
 <CLSCompliant(True)>
@@ -227,7 +228,7 @@ Partial Public MustInherit Class clsDB
             ' anywhere in the query, including subqueries.
             Return SQLString.ToUpper.Contains(" LIMIT ")
          Case enumDBType.Oracle
-            Return SQLString.ToUpper.Contains(" WHERE ROWNUM ")
+            Return SQLString.ToUpper.Contains(" WHERE ROWNUM")
          Case Else
             Return SQLString.ToUpper.Contains("SELECT TOP ")
       End Select
@@ -622,7 +623,7 @@ Partial Public MustInherit Class clsDB
                Case enumDateFormat.MM01YYYY
                   sFormat = "MM/01/YYYY"
                   F = 101
-
+                  DateTimeFieldName = String.Format("DATEADD(DAY, 1 - DAY({0}), {0})", DateTimeFieldName)
                Case enumDateFormat.YYYYMM
                   sFormat = "YYYYMM"
                   F = 112
@@ -658,20 +659,20 @@ Partial Public MustInherit Class clsDB
              Case enumDBType.Access, enumDBType.ODBC, enumDBType.DBase, enumDBType.Excel, enumDBType.Text, enumDBType.CSV
                ' Access and the file-based sources take #-delimited date literals. ODBC is grouped
                ' with them, so an ODBC source must accept the same literal form.
-               Return String.Format("#{0:MM/dd/yyyy HH:mm:ss}#", CDate(DateTimeValue))
+               Return String.Format(CultureInfo.InvariantCulture, "#{0:MM/dd/yyyy HH:mm:ss}#", CDate(DateTimeValue))
             Case enumDBType.SQLite
                ' SQLite has no date type and compares text, so the sortable year-month-day form is
                ' used.
-               Return String.Format("'{0:yyyy-MM-dd HH:mm:ss}'", CDate(DateTimeValue))
+               Return String.Format(CultureInfo.InvariantCulture, "'{0:yyyy-MM-dd HH:mm:ss}'", CDate(DateTimeValue))
             Case enumDBType.Oracle
                ' ANSI TIMESTAMP literal in year-month-day form, used for both Oracle and
                ' PostgreSQL.
-               Return String.Format("TIMESTAMP '{0:yyyy-MM-dd HH:mm:ss}'", CDate(DateTimeValue))
+               Return String.Format(CultureInfo.InvariantCulture, "TIMESTAMP '{0:yyyy-MM-dd HH:mm:ss}'", CDate(DateTimeValue))
             Case enumDBType.PostgreSQL
-               Return String.Format("TIMESTAMP '{0:yyyy-MM-dd HH:mm:ss}'", CDate(DateTimeValue))
+               Return String.Format(CultureInfo.InvariantCulture, "TIMESTAMP '{0:yyyy-MM-dd HH:mm:ss}'", CDate(DateTimeValue))
             Case Else
 
-               Return String.Format("'{0:MM/dd/yyyy HH:mm:ss}'", CDate(DateTimeValue))
+               Return String.Format(CultureInfo.InvariantCulture, "'{0:MM/dd/yyyy HH:mm:ss}'", CDate(DateTimeValue))
          End Select
       End If
    End Function

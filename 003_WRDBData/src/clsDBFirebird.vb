@@ -163,7 +163,7 @@ Public Class clsDBFirebird
                     ' Verbose makes the service raise ServiceOutput, which is the only thing that
                     ' sets the flag the loop waits on.
                     .Verbose = True
-                    .BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(bup, CInt(FileLen(Me.DataSource))))
+                    .BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(bup, CInt(Math.Min(FileLen(Me.DataSource), Integer.MaxValue))))
                 End With
                 ' The flag is cleared before Execute so that output from an earlier run cannot end
                 ' this wait.
@@ -183,13 +183,13 @@ Public Class clsDBFirebird
                     .ConnectionString = cs.ConnectionString
                     ' Create together with Replace writes over the existing database file at
                     ' AllDB.
-                    .Options = FirebirdSql.Data.Services.FbRestoreFlags.Create Or FirebirdSql.Data.Services.FbRestoreFlags.Replace Or FirebirdSql.Data.Services.FbRestoreFlags.DeactivateIndexes
+                    .Options = FirebirdSql.Data.Services.FbRestoreFlags.Create Or FirebirdSql.Data.Services.FbRestoreFlags.Replace
                     .Verbose = True
                     .PageSize = 4096
                     ' Pooled connections would keep the database file open while the restore
                     ' replaces it.
                     FirebirdSql.Data.FirebirdClient.FbConnection.ClearAllPools()
-                    .BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(bup, CInt(FileLen(Me.DataSource))))
+                    .BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(bup, CInt(Math.Min(FileLen(Me.DataSource), Integer.MaxValue))))
                     FirebirdBackupFlag = False
                     AddHandler restoreService.ServiceOutput, AddressOf FirebirdBackupDone
                     restoreService.Execute()

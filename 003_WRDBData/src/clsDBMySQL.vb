@@ -71,7 +71,7 @@ Public Class clsDBMySQL
         ElseIf DataType Is GetType(Date) Then
             DbType = MySqlDbType.DateTime
         ElseIf DataType Is GetType(Double) Then
-            DbType = MySqlDbType.Float
+            DbType = MySqlDbType.Double
         ElseIf DataType Is GetType(Integer) Then
             DbType = MySqlDbType.Int32
         ElseIf DataType Is GetType(Boolean) Then
@@ -147,7 +147,7 @@ Public Class clsDBMySQL
         End If
         Dim OutList As New List(Of String)
 
-        For Each fields As Object() In GetRecordList($"Select {SQLUCase("column_name")} FROM information_schema.columns WHERE table_name Like '{EscapeSql(sTableName)}' AND table_schema LIKE '{EscapeSql(sDBName)}'")
+        For Each fields As Object() In GetRecordList($"Select {SQLUCase("column_name")} FROM information_schema.columns WHERE table_name = '{EscapeSql(sTableName)}' AND table_schema LIKE '{EscapeSql(sDBName)}'")
             OutList.Add(fields(0))
         Next
 
@@ -220,7 +220,7 @@ Public Class clsDBMySQL
             sName = Name.Split(".")(1)
         End If
         ' A null count is treated as zero, which means the table or view is not found.
-        Return TestNull(ExecuteScalar($"Select COUNT(*) FROM information_schema.tables WHERE table_schema Like '{EscapeSql(sDBName)}' AND table_name LIKE '{EscapeSql(sName)}' AND table_type LIKE '{IIf(IsTable, "Base Table", "View")}'"), 0) <> 0
+        Return TestNull(ExecuteScalar($"Select COUNT(*) FROM information_schema.tables WHERE table_schema Like '{EscapeSql(sDBName)}' AND table_name = '{EscapeSql(sName)}' AND table_type LIKE '{IIf(IsTable, "Base Table", "View")}'"), 0) <> 0
     End Function
 
     Public Overrides Function TableExists(ByVal TableName As String) As Boolean
@@ -244,7 +244,7 @@ Public Class clsDBMySQL
                 sTableName = TableName.Split(".")(1)
             End If
 
-            Using dr As DbDataReader = Await ExecuteReaderAsync($"SELECT column_name FROM information_schema.columns WHERE table_name LIKE '{EscapeSql(sTableName)}' AND table_schema LIKE '{EscapeSql(sDBName)}'", connection)
+            Using dr As DbDataReader = Await ExecuteReaderAsync($"SELECT column_name FROM information_schema.columns WHERE table_name = '{EscapeSql(sTableName)}' AND table_schema LIKE '{EscapeSql(sDBName)}'", connection)
                 While dr IsNot Nothing AndAlso dr.Read
                     ' Names are upper-cased here in code, while the synchronous version applies
                     ' SQLUCase in the query.
@@ -270,7 +270,7 @@ Public Class clsDBMySQL
 
             ' information_schema.statistics has one row per index column, so a column used in
             ' several indexes appears more than once.
-            Using dr As DbDataReader = Await ExecuteReaderAsync($"SELECT column_name FROM information_schema.statistics WHERE table_name LIKE '{EscapeSql(sTableName)}' AND table_schema LIKE '{EscapeSql(sDBName)}'", connection)
+            Using dr As DbDataReader = Await ExecuteReaderAsync($"SELECT column_name FROM information_schema.statistics WHERE table_name = '{EscapeSql(sTableName)}' AND table_schema LIKE '{EscapeSql(sDBName)}'", connection)
                 While dr IsNot Nothing AndAlso dr.Read
                     OutList.Add(dr.GetString(0).ToUpper)
                 End While
@@ -301,8 +301,8 @@ Public Class clsDBMySQL
                 End If
             End If
 
-            lstTables.Clear()
-            lstViews.Clear()
+            Dim newTables As New List(Of String)
+            Dim newViews As New List(Of String)
 
             For i As Integer = 1 To 2
                 Using dr As DbDataReader = Await ExecuteReaderAsync($"SELECT table_name,table_type FROM information_schema.tables WHERE table_schema LIKE '{EscapeSql(CStr(Choose(i, DatabaseName, TempDBName)))}'", connection)
@@ -310,13 +310,20 @@ Public Class clsDBMySQL
                         Dim sTName As String = Proper(dr.GetString(0))
                         Dim sType As String = dr.GetString(1)
                         If String.Compare(sType, "Base Table", True) = 0 Then
-                            lstTables.Add(sTName)
+                            newTables.Add(sTName)
                         ElseIf String.Compare(sType, "View", True) = 0 Then
-                            lstViews.Add(sTName)
+                            newViews.Add(sTName)
                         End If
                     End While
                 End Using
             Next
+
+            SyncLock lstTables
+                lstTables.Clear()
+                lstTables.AddRange(newTables)
+                lstViews.Clear()
+                lstViews.AddRange(newViews)
+            End SyncLock
 
             ' update final datetime
             LastRequest = Now
@@ -346,7 +353,7 @@ Public Class clsDBMySQL
             sDBName = Name.Split(".")(0)
             sName = Name.Split(".")(1)
         End If
-        Return TestNull(Await ExecuteScalarAsync($"SELECT COUNT(*) FROM information_schema.tables WHERE table_schema LIKE '{EscapeSql(sDBName)}' AND table_name LIKE '{EscapeSql(sName)}' AND table_type LIKE '{IIf(IsTable, "Base Table", "View")}'"), 0) <> 0
+        Return TestNull(Await ExecuteScalarAsync($"SELECT COUNT(*) FROM information_schema.tables WHERE table_schema LIKE '{EscapeSql(sDBName)}' AND table_name = '{EscapeSql(sName)}' AND table_type LIKE '{IIf(IsTable, "Base Table", "View")}'"), 0) <> 0
     End Function
 
     Public Overrides Async Function TableExistsAsync(TableName As String) As Task(Of Boolean)

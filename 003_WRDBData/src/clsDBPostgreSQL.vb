@@ -259,7 +259,7 @@ Public Class clsDBPostgreSQL
                                         lngRecIDIncrement += 1
                                     ElseIf lstDataTypesDestinationTable(i) Is GetType(Boolean) Then
                                         'we try to import bit values as true/false but access can store -1, 0, 1
-                                        Select Case csv(i).ToUpper
+                                        Select Case If(csv(i), "").ToUpper
                                             Case "0", "F", "FALSE"
                                                 NewRow(i) = "False"
                                             Case "1", "T", "TRUE"
@@ -267,7 +267,7 @@ Public Class clsDBPostgreSQL
                                             Case Else
                                                 NewRow(i) = DBNull.Value
                                         End Select
-                                    ElseIf csv(i).Trim = "" Then
+                                    ElseIf If(csv(i), "").Trim = "" Then
                                         'if trimmed blank string, use Null if the column allows it, or "" if not
                                         If dtBulkInsert.Columns(i).AllowDBNull Then
                                             NewRow(i) = DBNull.Value
@@ -302,7 +302,7 @@ Public Class clsDBPostgreSQL
                     End Try
 
                     ' This sends whatever is left over after the last full batch.
-                    Await ImportDataTableAsync(myConn, dtBulkInsert, dtTemplate, prog, ct)
+                    If Not Await ImportDataTableAsync(myConn, dtBulkInsert, dtTemplate, prog, ct) Then Return False
 
                     sr.Close()
                     sr.Dispose()
@@ -364,7 +364,7 @@ Public Class clsDBPostgreSQL
                             ' Backslashes are doubled before the null check below, so the \N null
                             ' marker written there is not escaped. A text value that is literally
                             ' \N is sent as \\N and stored as text, not as null.
-                            value = value.ToString.Replace("\", "\\")
+                            value = value.ToString.Replace("\", "\\").Replace(vbTab, "\t").Replace(vbCr, "\r").Replace(vbLf, "\n")
                         End If
 
                         If IsDBNull(value) Then

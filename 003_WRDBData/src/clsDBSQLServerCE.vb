@@ -114,8 +114,9 @@ Public Class clsDBSQLServerCE
         cs.Password = Password
 
         Try
-            Dim SQLCE As New SqlCeEngine(cs.ConnectionString)
-            SQLCE.CreateDatabase()
+            Using SQLCE As New SqlCeEngine(cs.ConnectionString)
+                SQLCE.CreateDatabase()
+            End Using
             CreateDatabase = True
         Catch ex As Exception
             Throw New ApplicationException("Unable to create SQL Server CE database: " & DatabaseName, ex)

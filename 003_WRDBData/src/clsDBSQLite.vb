@@ -73,7 +73,7 @@ Public Overrides Function CreateConnection() As System.Data.Common.DbConnection
     If String.IsNullOrEmpty(Password) = False Then
         CSB.Password = Password
     End If
-    CSB.DefaultTimeout = CommandTimeout * 1000 ' Command timeout is in seconds, 
+    CSB.DefaultTimeout = CommandTimeout ' Command timeout is in seconds, 
     CSB.SyncMode = System.Data.SQLite.SynchronizationModes.Off ' Full If want Rollback journaling  Not the speed, Off disables all disk sync operations - risk of corruption if save failure/crash
     ' WAL mode keeps "-wal" and "-shm" files beside the database file, so copies of the
     ' database must include them.

@@ -422,6 +422,7 @@ Partial Public MustInherit Class clsDB
                               End If
                            End If
                         Next j
+                        ParamsUpdateWhere.Sort(Function(a, b) cmuPush.Parameters.IndexOf(a).CompareTo(cmuPush.Parameters.IndexOf(b)))
 
                         cmi.Prepare()
 
@@ -482,6 +483,9 @@ Partial Public MustInherit Class clsDB
                            ' 5000, after 4999 data rows.
                            trans.Commit()
                            trans = cn.BeginTransaction
+                           cmi.Transaction = trans
+                           cmuPush.Transaction = trans
+                           cmuPull.Transaction = trans
                         End If
 
                      Catch ex As FileIO.MalformedLineException

@@ -64,7 +64,7 @@ Public Class clsDataBMD
           PCode &= CStr(num)
         End While
         mPCodes.Add(PCode)
-        mFieldNames.Add(PCode & CStr(IIf(.VarUnits(i).Trim = "", "", " (" & .VarUnits(i).Replace(vbNullChar, "").Trim & ")")))
+        mFieldNames.Add(PCode & CStr(IIf(.VarUnits(i).Replace(vbNullChar, "").Trim = "", "", " (" & .VarUnits(i).Replace(vbNullChar, "").Trim & ")")))
 
         mMinValue(mFieldNames.Count - 1) = .VarMin(i)
         mMaxValue(mFieldNames.Count - 1) = .VarMax(i)
@@ -140,7 +140,11 @@ Public Class clsDataBMD
   Public Overrides Sub Rewind()
     MyBase.Rewind()
     _TimeNum = 0
-    _SegmentNum = 0
+    If mActiveStationIDSet Then
+      _SegmentNum = StationIDs.IndexOf(ActiveStationID)
+    Else
+      _SegmentNum = 0
+    End If
   End Sub
 
   Public Overrides Function PercentComplete() As Double
@@ -158,23 +162,20 @@ Public Class clsDataBMD
     Dim dt As DataTable = SetupDataTable(enumDataTableColumns.All)
 
     With _BMD
-      ' Rows are added per segment, variable and time step, so the table holds NumSegments ×
-      ' NumVars × NumTimes rows.
+      ' Rows are added per segment and time step, so the table holds NumSegments × NumTimes
+      ' rows.
       For SegNum As Integer = 0 To .NumSegments - 1
-
-        For VarNum As Integer = 0 To .NumVars - 1
 
           For TimeNum As Integer = 0 To .NumTimes - 1
             Dim newRow As DataRow = dt.NewRow()
             newRow.Item(0) = .SegmentName(SegNum)
             newRow.Item(1) = .Time(TimeNum).ToString(MyDateTimeFormat)
             For ColNum As Integer = 0 To .NumVars - 1
-              newRow.Item(ColNum + 2) = .Value(VarNum, SegNum, TimeNum)
+              newRow.Item(ColNum + 2) = .Value(ColNum, SegNum, TimeNum)
             Next
 
             dt.Rows.Add(newRow)
           Next
-        Next
 
         prog.Report(New clsProgress("Loading data...", SegNum, .NumSegments - 1, True))
       Next
@@ -246,7 +247,7 @@ Public Class clsDataBMD
           Dim value As Single = values(intStationArray(j), VarNum)
           dt.Rows.Add(StationIDs(j), dtime, value)
         Next
-        prog.Report(New clsProgress("Loading data...", spot, CBool(.NumTimes - 1)))
+        prog.Report(New clsProgress("Loading data...", spot, .NumTimes - 1, True))
       Next
     End With
 
@@ -323,8 +324,12 @@ Public Class clsDataBMD
       ElseIf AggregateFunction = enumAggregateFunction.Num Then
 
         For Each StationID As String In StationIDList
-          ' The count comes from the index difference and reads no values.
-          dict.Add(StationID, EndTimeNum - StartTimeNum)
+          ' The count comes from the index difference and reads no values; -1 marks a station
+          ' that matched no segment.
+          Dim SegNum As Integer = .SegmentIndex(StationID)
+          If LinkageType = enumLinkageType.SegmentNum Then SegNum = Val(StationID) - 1
+          If LinkageType = enumLinkageType.ParseIJK Then SegNum = If(dictIJK_StationID.ContainsKey(StationID), .SegmentIndex(dictIJK_StationID(StationID)), -1)
+          dict.Add(StationID, If(SegNum >= 0 AndAlso SegNum <= .NumSegments - 1, EndTimeNum - StartTimeNum + 1, -1))
         Next
 
       Else
@@ -365,7 +370,7 @@ Public Class clsDataBMD
         Next
 
         For Each StationID As String In dictValues.Keys
-          If LinkageType = enumLinkageType.SegmentNum AndAlso CDbl(StationID) = -1 Then
+          If LinkageType = enumLinkageType.SegmentNum AndAlso dictValues(StationID).Count = 0 Then
             dict(StationID) = -1
           ElseIf LinkageType = enumLinkageType.ParseIJK AndAlso Not dictIJK_StationID.ContainsKey(StationID) Then
             dict(StationID) = -1
@@ -374,8 +379,6 @@ Public Class clsDataBMD
           Else
             Dim value As Double = -1
             Dim AggCount As Double = 0
-            ' When a station has no values in range, these starting values are returned
-            ' unchanged. Converting Double.MaxValue to Single gives infinity.
             Dim MinVal As Double = Double.MaxValue
             Dim MaxVal As Double = Double.MinValue
             Dim LogSum As Double = 0
@@ -494,7 +497,8 @@ Public Class clsDataBMD
       ElseIf AggregateFunction = enumAggregateFunction.Num Then
 
         For Each StationID As String In StationIDList
-          dict.Add(StationID, New Tuple(Of Single, Single)(EndTimeNum - StartTimeNum, 0))
+          Dim SegNum As Integer = If(AllNumeric, CInt(Val(StationID) - 1), .SegmentIndex(StationID))
+          dict.Add(StationID, If(SegNum >= 0 AndAlso SegNum <= .NumSegments - 1, New Tuple(Of Single, Single)(EndTimeNum - StartTimeNum + 1, 0), New Tuple(Of Single, Single)(-1, -1)))
         Next
 
       Else
@@ -547,7 +551,7 @@ Public Class clsDataBMD
 
         For Each StationID As String In StationIDList
           If dict.ContainsKey(StationID) Then
-            If AllNumeric And CDbl(StationID) = -1 Then
+            If AllNumeric AndAlso (CInt(Val(StationID) - 1) < 0 OrElse CInt(Val(StationID) - 1) > .NumSegments - 1) Then
               dict(StationID) = New Tuple(Of Single, Single)(-1, -1)
             ElseIf Not AllNumeric AndAlso .SegmentIndex(StationID) = -1 Then
               dict(StationID) = New Tuple(Of Single, Single)(-1, -1)

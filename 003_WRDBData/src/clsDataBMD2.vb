@@ -59,7 +59,7 @@ Public Class clsDataBMD2
                     str = str & j
                 Loop
                 mPCodes.Add(str)
-                mFieldNames.Add(str & IIf(.VariableUnits(i).Trim() = "", "", " (" & .VariableUnits(i).Replace(Chr(0), "").Trim & ")"))      'Strings with a lenght of 10 may have an additional character that needs to be removed
+                mFieldNames.Add(str & IIf(.VariableUnits(i).Replace(Chr(0), "").Trim() = "", "", " (" & .VariableUnits(i).Replace(Chr(0), "").Trim & ")"))      'Strings with a lenght of 10 may have an additional character that needs to be removed
                 .MinMaxForVariable(i, mMinValue(Me.mFieldNames.Count - 1), mMaxValue(Me.mFieldNames.Count - 1))
             Next
 
@@ -124,7 +124,11 @@ Public Class clsDataBMD2
         'Reinitialize variables
         MyBase.Rewind()
         _TimeNum = 0
-        _SegmentNum = 0
+        If mActiveStationIDSet Then
+            _SegmentNum = StationIDs.IndexOf(ActiveStationID)
+        Else
+            _SegmentNum = 0
+        End If
     End Sub
 
     Public Overrides Function PercentComplete() As Double
@@ -384,8 +388,24 @@ Public Class clsDataBMD2
             ElseIf AggregateFunction = enumAggregateFunction.Num Then
                 'A simply valid date range was specified
                 For Each id As String In StationIDList
-                    ' Count is the step difference: index2 = 4 and index3 = 10 give 6.
-                    Result.Add(id, index3 - index2)
+                    ' Count is the number of steps aggregated: index2 = 4 and index3 = 10 give 7.
+                    Dim index As Integer = -1
+                    Dim KeyValue As String = ""
+                    Select Case LinkageType
+                        Case enumLinkageType.SegmentNum
+                            index = Val(id) - 1
+                        Case enumLinkageType.ParseIJK, enumLinkageType.IJtoIJ
+                            If dictIJK_StationID.TryGetValue(id, KeyValue) Then index = .SegmentIndex(KeyValue)
+                        Case enumLinkageType.StationID
+                            index = .SegmentIndex(id)
+                        Case enumLinkageType.Metadata
+                            If dictMetadata_StationID.TryGetValue(id, KeyValue) Then index = .SegmentIndex(KeyValue)
+                    End Select
+                    If index >= 0 AndAlso index <= .NumSegments - 1 Then
+                        Result.Add(id, index3 - index2 + 1)
+                    Else
+                        Result.Add(id, -1)
+                    End If
                 Next
             Else
                 Dim data As Single(,)
@@ -433,16 +453,17 @@ Public Class clsDataBMD2
                 Next
 
                 For Each id As String In dict.Keys
-                    If LinkageType = enumLinkageType.SegmentNum AndAlso id = -1 Then
+                    If LinkageType = enumLinkageType.SegmentNum AndAlso (CInt(Val(id) - 1) < 0 OrElse CInt(Val(id) - 1) > .NumSegments - 1) Then
                         Result(id) = -1
-                    ElseIf LinkageType = enumLinkageType.ParseIJK AndAlso Not dictIJK_StationID.ContainsKey(id) Then
+                    ElseIf (LinkageType = enumLinkageType.ParseIJK OrElse LinkageType = enumLinkageType.IJtoIJ) AndAlso Not dictIJK_StationID.ContainsKey(id) Then
+                        Result(id) = -1
+                    ElseIf LinkageType = enumLinkageType.Metadata AndAlso Not dictMetadata_StationID.ContainsKey(id) Then
                         Result(id) = -1
                     ElseIf LinkageType = enumLinkageType.StationID AndAlso .SegmentIndex(id) = -1 Then
                         Result(id) = -1
                     Else
                         Dim KeepVal As Double = -1
                         Dim keepsum As Double = 0
-                        ' With no values collected, Min and Max return these seeds unchanged.
                         Dim keepmin As Double = Double.MaxValue
                         Dim keepmax As Double = Double.MinValue
                         Dim keeplogsum As Double = 0
@@ -584,7 +605,8 @@ Public Class clsDataBMD2
             ElseIf AggregateFunction = enumAggregateFunction.Num Then
                 'A simply valid date range was specified
                 For Each id As String In StationIDList
-                    Result.Add(id, New Tuple(Of Single, Single)(index5 - index4, 0))
+                    Dim index3 As Integer = If(IsInteger, CInt(Val(id) - 1), .SegmentIndex(id))
+                    Result.Add(id, If(index3 >= 0 AndAlso index3 <= .NumSegments - 1, New Tuple(Of Single, Single)(index5 - index4 + 1, 0), New Tuple(Of Single, Single)(-1, -1)))
                 Next
             Else
                 For Each id As String In StationIDList
@@ -645,7 +667,7 @@ Public Class clsDataBMD2
                     If Result.ContainsKey(str) Then
                         ' Ids that matched no segment are reset to (-1,-1), overwriting their
                         ' seed.
-                        If IsInteger And str = -1 Then
+                        If IsInteger AndAlso (CInt(Val(str) - 1) < 0 OrElse CInt(Val(str) - 1) > .NumSegments - 1) Then
                             Result(str) = New Tuple(Of Single, Single)(-1, -1)
                         ElseIf Not IsInteger AndAlso .SegmentIndex(str) = -1 Then
                             Result(str) = New Tuple(Of Single, Single)(-1, -1)

@@ -28,7 +28,7 @@ Public Class clsDataCuahsiSta
         Next
 
         'Pull data from XML file
-        Using fileStream As New FileStream(mFilename, FileMode.Open)
+        Using fileStream As New FileStream(mFilename, FileMode.Open, FileAccess.Read)
             mDataSet.ReadXml(fileStream)
 
             ' If ReadXml builds no tables, the station table stays empty and Read returns False at

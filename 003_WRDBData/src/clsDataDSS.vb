@@ -63,6 +63,7 @@ Public Class clsDataDSS
         End Select
 
         If (istat <> 0) Then
+            Call FORTRANCLOSEFILE(10)
             Throw New System.IO.IOException(ErrString & ": " & Trim(Filename) & "; operation aborted.")
         End If
 
@@ -120,6 +121,8 @@ Public Class clsDataDSS
             ' Only codes above 10 abort; lower nonzero codes fall through, and a code not listed
             ' above leaves an empty message.
             If istat > 10 Then 'fatal error
+                Call ZCLOSE(iinflg(1))
+                Call FORTRANCLOSEFILE(10)
                 Throw New System.IO.InvalidDataException(ErrString & ": " & Trim(part_a) & "; operation aborted.")
             End If
 
@@ -144,6 +147,8 @@ Public Class clsDataDSS
             ElseIf frequency.EndsWith("YEAR") Then
                 timeInterval = CSng(Val(frequency.Substring(0, Len(frequency) - 4)) * 365)
             Else
+                Call ZCLOSE(iinflg(1))
+                Call FORTRANCLOSEFILE(10)
                 Throw New System.IO.InvalidDataException("Invalid time interval: " & frequency)
             End If
             For i As Integer = 0 To nvals - 1
@@ -154,10 +159,10 @@ Public Class clsDataDSS
             mUnits = mUnit.Value
         End If
 
-        If badcommand Then Throw New System.IO.InvalidDataException("The selected data path does not contain Regular Time Series data.")
-
         Call ZCLOSE(iinflg(1))
         Call FORTRANCLOSEFILE(10)
+
+        If badcommand Then Throw New System.IO.InvalidDataException("The selected data path does not contain Regular Time Series data.")
     End Sub
 
     Private Function getCatalog() As Boolean

@@ -96,7 +96,7 @@ Public Class clsDataLspcAir
                 mItems.Add(d.ToString("MM/dd/yyyy HH:mm"))
             Else
                 ' added hour & min below to allow concatnation in table structure for loading data warehouse
-                mItems.Add($"{splits(2)}/{splits(3)}/{splits(1)} {hour:00}:{splits(5):00}")
+                mItems.Add($"{splits(2)}/{splits(3)}/{splits(1)} {hour:00}:{CInt(splits(5)):00}")
             End If
             For i As Integer = 6 To splits.Length - 1
                 mItems.Add(splits(i))
@@ -121,8 +121,8 @@ Public Class clsDataLspcAir
 
             'Get next record
             mLastLineRead = .ReadLine
-            ' Unlike Read, only spaces separate tokens here.
-            Dim splits As String() = mLastLineRead.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            ' As in Read, spaces and tabs separate tokens here.
+            Dim splits As String() = mLastLineRead.Split(New Char() {" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
             If (splits.Length <> (mFieldNames.Count + 4)) Then Throw New Exception("The AIR file has an invalid format; the last line read was: " & mLastLineRead)
             Dim hour As Integer = CInt(splits(4))
             If hour = 24 Then

@@ -85,7 +85,7 @@ Public Class clsDataSDB
                         mItems.Add("")
                     Else
                         ' Line breaks and tabs are removed so each value stays on one line.
-                        mItems.Add(dr.GetValue(i).ToString().Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbTab, ""))
+                        mItems.Add(dr.GetValue(i).ToString().Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbLf, "").Replace(vbTab, ""))
                     End If
                 End If
             Next
@@ -106,7 +106,11 @@ Public Class clsDataSDB
 
         MyBase.Rewind()
 
-        ActiveTable = MyBase.ActiveTable
+        Dim tableName As String = RemoveBrackets(MyBase.ActiveTable)
+        Dim stationID As String = mActiveStationID
+        mActiveTable = Nothing
+        ActiveTable = tableName
+        If mActiveStationIDSet Then ActiveStationID = stationID
 
     End Sub
 
@@ -149,7 +153,7 @@ Public Class clsDataSDB
         Set(value As String)
 
             ' Setting the same name again keeps the current reader and its position.
-            If mActiveTable = value Then Return
+            If mActiveTable = String.Format("[{0}]", value) Then Return
 
             ' The name is wrapped in square brackets so names with spaces can appear in the SQL,
             ' e.g. "My Data" becomes "[My Data]".
@@ -273,7 +277,9 @@ Public Class clsDataSDB
             mPCodes.Clear()
             ' Unlike the table-wide list, this list is not sorted.
             Do While dr IsNot Nothing And dr.Read()
-                mPCodes.Add(CStr(dr.GetValue(0)))
+                If Not dr.IsDBNull(0) Then
+                    mPCodes.Add(CStr(dr.GetValue(0)))
+                End If
             Loop
             dr.Close()
             dtCommand.Dispose()
@@ -310,6 +316,7 @@ Public Class clsDataSDB
         End If
 
         Dim dt As DataTable = SetupDataTable(enumDataTableColumns.Station_Result)
+        If mConnection.State = ConnectionState.Closed Then mConnection.Open()
         Dim drCommand As DbCommand = mConnection.CreateCommand()
         AddParameter(drCommand, "@StationID", StationID)
         ' Long form is used whenever PCODE and RESULT both exist, even if PCode also names a

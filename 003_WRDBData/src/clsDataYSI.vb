@@ -81,7 +81,7 @@ Public Class clsDataYSI
             mFieldNames.AddRange({"Temp", "Cond", "SpCond", "DO", "pH", "Site", "Salinity", "TDS", "DOPctSat"})
 
         Catch ex As Exception
-            _br.Close()
+            If _br IsNot Nothing Then _br.Close()
             Throw New Exception(YSIErrorText, ex)
 
         End Try

@@ -118,10 +118,13 @@ Partial Public Class clsProject
                         ' When there are no rows, SUM gives NULL, which TestNull turns into 0.
                         forCoords = TestNull(Await dbTbl.ExecuteScalarAsync($"SELECT SUM(Latitude)+SUM(Longitude) FROM {dbTbl.AddBrackets(BaseName)}"), 0)
 
-                        Using dbRdr As DbDataReader = Await dbTbl.ExecuteReaderAsync($"SELECT Station_ID, Stat_Type FROM {BaseName} ORDER BY Station_ID", dbCN)
-                            While dbRdr IsNot Nothing AndAlso Await dbRdr.ReadAsync
-                                strForWhat &= Trim(TestNull(dbRdr.Item(0), "")) & Trim(TestNull(dbRdr.Item(1), ""))
-                            End While
+                        Using dbfCN As DbConnection = dbTbl.CreateConnection()
+                            Await dbfCN.OpenAsync()
+                            Using dbRdr As DbDataReader = Await dbTbl.ExecuteReaderAsync($"SELECT Station_ID, Stat_Type FROM {BaseName} ORDER BY Station_ID", dbfCN)
+                                While dbRdr IsNot Nothing AndAlso Await dbRdr.ReadAsync
+                                    strForWhat &= Trim(TestNull(dbRdr.Item(0), "")) & Trim(TestNull(dbRdr.Item(1), ""))
+                                End While
+                            End Using
                         End Using
                     Else
                         Return False
@@ -145,7 +148,7 @@ Partial Public Class clsProject
 
         ' The two coordinate sums must agree within 0.01. For example, 5000.004 and 5000.010
         ' differ by 0.006 and pass.
-        Return Math.Abs(forWhat - forCoords) < 0.01
+        Return Math.Abs(forWhat - forCoords) < 0.01 AndAlso strForWhat = strForCoords
     End Function
 
     ''' <summary>

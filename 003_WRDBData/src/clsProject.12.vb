@@ -133,7 +133,7 @@ Partial Public Class clsProject
 
         End If
 
-        Return True
+        Return RetVal
 
     End Function
 

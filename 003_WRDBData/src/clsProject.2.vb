@@ -395,7 +395,7 @@ Partial Public Class clsProject
     End Property
 
     ''' <summary>Path to required temp directory for WRDB</summary>
-    ''' <remarks>This path will be a sub directory of the Windows Temp directory</remarks>
+    ''' <remarks>This path will be a sub directory of the Windows Temp directory unless another path has been assigned</remarks>
     Public Shared Property TempPathRoot As String
         Get
             ' A failure to create the folder is swallowed, so callers can get back a path that
@@ -403,7 +403,7 @@ Partial Public Class clsProject
             Dim Temp As String = ""
 
             Try
-                Temp = Path.Combine(Path.GetTempPath, "WRDB")
+                Temp = If(_TempPath <> "", _TempPath, Path.Combine(Path.GetTempPath, "WRDB"))
                 CreateDirectoryIfNotExists(Temp)
             Catch ex As Exception
             End Try
@@ -710,7 +710,7 @@ Partial Public Class clsProject
                 Not NewTableName.Equals(SelectedData, StringComparison.InvariantCultureIgnoreCase) And
                 Not NewTableName.Equals(RptData, StringComparison.InvariantCultureIgnoreCase) _
             Then
-                UpdateTrackingRecord(NewTableName, HasBeenUpdated:=True)
+                UpdateTrackingRecord(strTableName, HasBeenUpdated:=True)
 
             ElseIf TableType = enumTableTypes.FIPSCodes Then      ' Import default FIPSCODE data to table
                 ' Default rows are loaded from text files in the application folder, and only when

@@ -447,10 +447,13 @@ AndAlso DB.TableExists(TableName) AndAlso SchemaVersion <> enumSchemaVersion.Unk
 
           LatLongSum = CDbl(TestNull(.ExecuteScalar($"SELECT SUM(Latitude)+SUM(Longitude) FROM {.AddBrackets(FileName)}"), 0))
 
-          Using DBRDR As DbDataReader = .ExecuteReader($"SELECT Station_ID, Stat_Type FROM {FileName} ORDER BY Station_ID", DBConx)
-            Do While DBRDR IsNot Nothing AndAlso DBRDR.Read
-              PCodeLength &= Trim(CStr(TestNull(DBRDR(0), ""))) & Trim(CStr(TestNull(DBRDR(1), "")))
-            Loop
+          Using ShapeConx As DbConnection = .CreateConnection
+            ShapeConx.Open()
+            Using DBRDR As DbDataReader = .ExecuteReader($"SELECT Station_ID, Stat_Type FROM {FileName} ORDER BY Station_ID", ShapeConx)
+              Do While DBRDR IsNot Nothing AndAlso DBRDR.Read
+                PCodeLength &= Trim(CStr(TestNull(DBRDR(0), ""))) & Trim(CStr(TestNull(DBRDR(1), "")))
+              Loop
+            End Using
           End Using
 
         End With

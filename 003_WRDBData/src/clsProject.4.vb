@@ -34,7 +34,7 @@ Partial Public Class clsProject
             ' "\Data\a.mdb".
             Return Path.Replace("{MyDocs}", MyDocumentsPath)
         ElseIf Path.StartsWith(MyDocumentsPath, StringComparison.OrdinalIgnoreCase) Then
-            Return Path.Replace(MyDocumentsPath, "{MyDocs}")
+            Return "{MyDocs}" & Path.Substring(MyDocumentsPath.Length)
         Else
             Return Path
         End If
@@ -104,7 +104,7 @@ Partial Public Class clsProject
 
                         Catch ex As Exception
                             If Me.DB.DatabaseType <> clsDB.enumDBType.Oracle Then
-                                s &= String.Format("\n{0} ({1})", clTemplate.Caption, clTemplate.MaxLength)
+                                s &= String.Format(vbCrLf & "{0} ({1})", clTemplate.Caption, clTemplate.MaxLength)
                             End If
                         End Try
                     End If
@@ -116,7 +116,7 @@ Partial Public Class clsProject
         Next
 
         If s <> "" Then
-            Throw New ApplicationException(String.Format("One or more entries in the following columns of the table '{0}' were had more than the maximum allowable number of characters\n{1}\n\nPlease edit the data to conform to the maximum limits. This may also be related to the use of Preferences | Use Extended Fields.", ltbl.TableName, s))
+            Throw New ApplicationException(String.Format("One or more entries in the following columns of the table '{0}' were had more than the maximum allowable number of characters" & vbCrLf & "{1}" & vbCrLf & vbCrLf & "Please edit the data to conform to the maximum limits. This may also be related to the use of Preferences | Use Extended Fields.", ltbl.TableName, s))
         End If
 
         ltbl = Nothing

@@ -24,12 +24,12 @@ Partial Public Class clsProject : Implements IDisposable
     If colnames.Count = 1 Then
       uniquecolnames = colnames.Item(0)
     Else
-      ' Several columns are combined into one expression so a single COUNT(DISTINCT) covers them
-      ' together.
-      uniquecolnames = $"CONCAT({String.Join(",", colnames)})"
+      ' Several columns are counted together as distinct combinations of their values.
+      uniquecolnames = String.Join(",", colnames)
     End If
+    Dim distinctcount As String = If(colnames.Count = 1, $"COUNT(DISTINCT {uniquecolnames})", $"(SELECT COUNT(*) FROM (SELECT DISTINCT {uniquecolnames} FROM {Tablename}) d)")
     ' Example: 10 rows with 9 distinct values gives 1, so the names are reported.
-    Dim duplicates As Boolean = CType(Await DB.ExecuteScalarAsync($"SELECT CASE WHEN COUNT(*) > COUNT(DISTINCT {uniquecolnames}) THEN 1 ELSE 0 END FROM {Tablename}"), Boolean)
+    Dim duplicates As Boolean = CType(Await DB.ExecuteScalarAsync($"SELECT CASE WHEN COUNT(*) > {distinctcount} THEN 1 ELSE 0 END FROM {Tablename}"), Boolean)
     If duplicates Then
       Return $"{String.Join(",", colnames)}"
     Else

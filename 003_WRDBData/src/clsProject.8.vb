@@ -29,7 +29,7 @@ Partial Public Class clsProject
         Dim TableName As String
         If TableType = enumTableTypes.Working Then
             TableName = DB.SQLGetValidTableName(NewTableName)
-            If TableName = "" Then Return False
+            If TableName = "" Then Return ""
         ElseIf TableType = enumTableTypes.Master Then
             If NewTableName <> "" Then
                 TableName = NewTableName
@@ -70,7 +70,7 @@ Partial Public Class clsProject
                 ' TableName.
                 If Not NewTableName.Equals(SelectedData, StringComparison.InvariantCultureIgnoreCase) Then  'True is equals
                     If Not NewTableName.Equals(RptData, StringComparison.InvariantCultureIgnoreCase) Then  'True is equals
-                        UpdateTrackingRecord(NewTableName, Integer.MinValue, True, Integer.MinValue)
+                        UpdateTrackingRecord(TableName, Integer.MinValue, True, Integer.MinValue)
                     End If
                 End If
             End If

@@ -88,9 +88,9 @@ Partial Public Class clsProject : Implements IDisposable
                 .DB.ExecuteNonQuery($"DELETE FROM {.FullTableName(enumTableTypes.Settings)} WHERE SectionName IN ('{SectionName(enumSection.UserInfo)}','{SectionName(enumSection.UserMsg)}')")
             Else
                 ' Otherwise only the current login's rows go: its UserInfo row by exact key, and
-                ' the messages whose key begins with the login name. Doubling single quotes keeps
+                ' the messages whose key begins with the login name and a tab. Doubling single quotes keeps
                 ' a name with an apostrophe inside the SQL literal.
-                .DB.ExecuteNonQuery($"DELETE FROM {.FullTableName(enumTableTypes.Settings)} WHERE (SectionName = '{SectionName(enumSection.UserInfo)}' AND KeyName = '{GetLoginName().Replace("'", "''")}') OR (SectionName = '{SectionName(enumSection.UserMsg)}' AND KeyName LIKE '{GetLoginName().Replace("'", "''")}%')")
+                .DB.ExecuteNonQuery($"DELETE FROM {.FullTableName(enumTableTypes.Settings)} WHERE (SectionName = '{SectionName(enumSection.UserInfo)}' AND KeyName = '{GetLoginName().Replace("'", "''")}') OR (SectionName = '{SectionName(enumSection.UserMsg)}' AND KeyName LIKE '{GetLoginName().Replace("'", "''")}{vbTab}%')")
             End If
         End With
     End Sub
@@ -130,7 +130,7 @@ Partial Public Class clsProject : Implements IDisposable
             ' name, not FullTableName.
             Using dr As DbDataReader = DB.ExecuteReader($"SELECT {keyfieldname},{valuefieldname} FROM {tabletype.ToString()}", cn)
                 While dr IsNot Nothing AndAlso dr.Read
-                    KeyValue = TestNull(dr.GetString(0), "")
+                    KeyValue = If(dr.IsDBNull(0), "", dr.GetValue(0).ToString())
                     Value = dr.GetValue(1)
 
                     ' Rows with an empty key are skipped, and for a repeated key the first row

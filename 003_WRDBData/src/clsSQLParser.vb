@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Text
 Imports WRDB.Data.Extensions_String
 
@@ -12,9 +13,9 @@ Public Class clsSQLParser
       Dim i As Integer = SQLString.IndexOf("--")
       If i = -1 Then Exit Do
 
-      Dim j As Integer = SQLString.IndexOf(vbCrLf, i)
+      Dim j As Integer = SQLString.IndexOf(vbLf, i)
       If j <> -1 Then
-        SQLString = SQLString.Remove(i, j - i + 2)
+        SQLString = SQLString.Remove(i, j - i)
       Else
         SQLString = SQLString.Remove(i)
       End If
@@ -33,6 +34,7 @@ Public Class clsSQLParser
     Loop
 
     SQLString = SQLString.Replace(vbCrLf, " ")
+    SQLString = SQLString.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ")
 
     'hack
     If SQLString.ToUpper.StartsWith("SELECT DTA.* FROM (SELECT") Then
@@ -82,6 +84,7 @@ Public Class clsSQLParser
       If Not Ignored.Contains(SQLTokens(tokenNum).ToUpper) Then
         strPhrase &= IIf(strPhrase = "", "", " ") & SQLTokens(tokenNum)
       End If
+      nestingLevel += SQLTokens(tokenNum).Count(Function(c) c = "("c) - SQLTokens(tokenNum).Count(Function(c) c = ")"c)
 
       If tokenNum >= SQLTokens.Length - 1 Then
         Exit Do
@@ -109,7 +112,7 @@ Public Class clsSQLParser
     For tokenNum = 0 To lstSQLTokens(UnionClause).Length - 1
       Select Case lstSQLTokens(UnionClause)(tokenNum).ToUpper
         Case "SELECT"
-          Me.Fields = Me.ParsePhrase(lstSQLTokens(UnionClause), tokenNum, {"DISTINCT", "UNIQUE", "ALL"}, {"FROM"})
+          Me.Fields = Me.ParsePhrase(lstSQLTokens(UnionClause), tokenNum, {"DISTINCT", "UNIQUE", "ALL"}, {"INTO", "FROM"})
 
           If Me.Fields = "" Then
             Me.LastParseError = "Unable to parse field list."
@@ -119,6 +122,7 @@ Public Class clsSQLParser
 
         Case "INTO"
           Me.LastParseError = "SELECT INTO queries are not supported."
+          Return False
 
         Case "FROM"
           ' Stopping at JOIN leaves any join out of From. The JOIN tokens match no case below and
@@ -129,10 +133,10 @@ Public Class clsSQLParser
             Return False
           End If
 
-          ' A parenthesised source is treated as a derived table. Its first and last characters
-          ' are dropped and the inner query's table is used.
+          ' A parenthesised source is treated as a derived table. The text inside the outer
+          ' parentheses is parsed and the inner query's table is used.
           If Me.From.StartsWith("(") Then
-            Dim sql = New clsSQLParser(Me.From.Substring(1, Me.From.Length - 2))
+            Dim sql = New clsSQLParser(Me.From.Substring(1, Me.From.LastIndexOf(")"c) - 1))
             sql.ParseSelect()
             Me.Table = sql.Table
           Else
@@ -341,7 +345,8 @@ Public Class clsSQLParser
 
   ''' <summary>
   ''' The first AS wins. Otherwise the last token is taken as an implicit alias unless the token
-  ''' before it is an operator, so "Price * Qty" has no alias. A single token never has one.
+  ''' before it is an operator or it is the END of a CASE, so "Price * Qty" has no alias. A single
+  ''' token never has one.
   ''' </summary>
   Private Shared Function ExtractAliasName(expression As String) As String
     Dim tokens = GetTopLevelTokens(expression)
@@ -354,7 +359,7 @@ Public Class clsSQLParser
     If tokens.Count >= 2 Then
       Dim last = tokens(tokens.Count - 1)
       Dim prev = tokens(tokens.Count - 2)
-      If Not IsSqlOperator(prev) AndAlso IsSimpleIdentifier(last) Then
+      If Not IsSqlOperator(prev) AndAlso IsSimpleIdentifier(last) AndAlso Not String.Equals(last, "END", StringComparison.InvariantCultureIgnoreCase) Then
         Return CleanupIdentifier(last)
       End If
     End If
@@ -368,10 +373,10 @@ Public Class clsSQLParser
       Return trimmed
     End If
 
-    ' Only the part after the last dot is kept, so "dbo.T.Value" gives "Value" and "t.*" gives
-    ' "*". A trailing dot leaves the text whole.
+    ' Outside function calls only the part after the last dot is kept, so "dbo.T.Value" gives
+    ' "Value" and "t.*" gives "*". A trailing dot leaves the text whole.
     Dim lastDotIndex = trimmed.LastIndexOf("."c)
-    If lastDotIndex >= 0 AndAlso lastDotIndex < trimmed.Length - 1 Then
+    If lastDotIndex >= 0 AndAlso lastDotIndex < trimmed.Length - 1 AndAlso trimmed.IndexOf("("c) = -1 Then
       trimmed = trimmed.Substring(lastDotIndex + 1)
     End If
 

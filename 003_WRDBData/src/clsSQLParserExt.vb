@@ -558,9 +558,12 @@ Public Class clsSQLParserExt
 
             Subqueries.Add(subInfo)
 
+            Dim savedDepth = _querySpecificationDepth
+            _querySpecificationDepth = 0
             _nestingLevel += 1
             MyBase.Visit(codeObject)
             _nestingLevel -= 1
+            _querySpecificationDepth = savedDepth
         End Sub
 
         Public Overrides Sub Visit(codeObject As SqlExistsBooleanExpression)
@@ -579,9 +582,12 @@ Public Class clsSQLParserExt
                 Subqueries.Add(subInfo)
             End If
 
+            Dim savedDepth = _querySpecificationDepth
+            _querySpecificationDepth = 0
             _nestingLevel += 1
             MyBase.Visit(codeObject)
             _nestingLevel -= 1
+            _querySpecificationDepth = savedDepth
         End Sub
 
         Public Overrides Sub Visit(codeObject As SqlInBooleanExpression)

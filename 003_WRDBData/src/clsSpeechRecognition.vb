@@ -58,7 +58,8 @@ Public Class clsSpeechRecognition
         Catch ex As Exception
             recognizer.SetInputToNull()
             WarningMsg("No microphone detected. Speech recognition will not work until a microphone is connected and set as the default audio input device.")
-            ' Rethrown after the warning, so construction fails and the caller must catch it.
+            ' The engine is released and the error rethrown after the warning, so construction fails and the caller must catch it.
+            Dispose()
             Throw
         End Try
 
@@ -195,10 +196,10 @@ Public Class clsSpeechRecognition
             If String.IsNullOrEmpty(desc) = False Then
                 Dim words = desc.Split(" "c)
                 For Each w In words
-                    ' Every description word is added, short ones included, lowercased and
+                    ' Every non-empty description word is added, short ones included, lowercased and
                     ' stripped of periods and commas; "Water samples." gives "water" and
                     ' "samples".
-                    table_words.Add(w.ToLower.Trim("."c, ","c))
+                    If w.Trim("."c, ","c).Length > 0 Then table_words.Add(w.ToLower.Trim("."c, ","c))
                 Next
             End If
             'add field names
@@ -210,7 +211,7 @@ Public Class clsSpeechRecognition
                 If String.IsNullOrEmpty(fieldDesc) = False Then
                     Dim words = fieldDesc.Split(" "c)
                     For Each w In words
-                        field_words.Add(w.ToLower.Trim("."c, ","c))
+                        If w.Trim("."c, ","c).Length > 0 Then field_words.Add(w.ToLower.Trim("."c, ","c))
                     Next
                 End If
             Next

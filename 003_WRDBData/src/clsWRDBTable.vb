@@ -339,11 +339,17 @@ Public Class clsWRDBTable
         cmdInsert.Transaction = ActiveTran
 
         Dim tmpltDataRecord As DataTable = Project.GetTableTemplate(clsProject.enumTableTypes.Working)
-        For I = 0 To tmpltDataRecord.Columns.Count - 1
+        Dim I As Integer = -1
+        For C = 0 To tmpltDataRecord.Columns.Count - 1
+            ' Columns skipped when the command was built have no parameter, so I counts only the
+            ' bound columns.
+            If tmpltDataRecord.Columns(C).ColumnName.ToUpper = "RECID" AndAlso tmpltDataRecord.Columns(C).AutoIncrement Then Continue For
+            If tmpltDataRecord.Columns(C).ColumnName.ToUpper.StartsWith("BLOB") Then Continue For
+            I += 1
             With DataRecord
                 Select Case Project.SchemaVersion
                     Case clsProject.enumSchemaVersion.WRDB_8
-                        Select Case tmpltDataRecord.Columns(I).ColumnName.ToUpper
+                        Select Case tmpltDataRecord.Columns(C).ColumnName.ToUpper
                             Case "PQUAL"
                                 If Not IsDBNull(.PQual) AndAlso Not .PQual Is Nothing Then
                                     cmdInsert.Parameters(I).Value = .PQual
@@ -382,9 +388,9 @@ Public Class clsWRDBTable
                                 End If
                         End Select
                     Case Else
-                        Select Case tmpltDataRecord.Columns(I).ColumnName.ToUpper
+                        Select Case tmpltDataRecord.Columns(C).ColumnName.ToUpper
                             Case "RECID"
-                                If Not tmpltDataRecord.Columns(I).AutoIncrement Then
+                                If Not tmpltDataRecord.Columns(C).AutoIncrement Then
                                     ' A negative RecID or Integer.MinValue means no ID was
                                     ' supplied, so NextRecID is used and advanced. These IDs stay
                                     ' unique only while this object is the sole writer after
@@ -401,7 +407,7 @@ Public Class clsWRDBTable
             End With
 
             With DataRecord
-                Select Case tmpltDataRecord.Columns(I).ColumnName.ToUpper
+                Select Case tmpltDataRecord.Columns(C).ColumnName.ToUpper
                     Case "STATION_ID"
                         If Not IsDBNull(.StationID) AndAlso .StationID IsNot Nothing AndAlso Not String.IsNullOrEmpty(.StationID) Then
                             ' Text codes are cut to fixed widths: 25 for Station_ID, 10 for PCode,
@@ -560,8 +566,8 @@ Public Class clsWRDBTable
                 ' Callers must Close with Commit before disposing to keep their inserts.
                 Close(UpdateCreateUpdateField:=False)
                 ActiveTran?.Rollback()
-                ActiveTran?.Connection().Close()
-                ActiveTran?.Connection().Dispose()
+                conn?.Close()
+                conn?.Dispose()
                 ActiveTran?.Dispose()
                 cmdInsert?.Dispose()
             End If

@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Arrays here are 1-based; element 0 is never used. The period reaches the model only through the
-''' shared SineCurvePeriod field, so only one fit can run at a time.
+''' Arrays here are 1-based; element 0 is never used. The period reaches the model only through
+''' shared module fields, so only one fit can run at a time.
 ''' </summary>
 Public Module modNLFit 'Copied from Modeling Tools on 1/13/10
 
@@ -18,6 +18,7 @@ Public Module modNLFit 'Copied from Modeling Tools on 1/13/10
     'PU, PL UPPER AND LOWER BOUNDARIES ON THE ACCEPTABLE SOLUTION
 
     Public SineCurvePeriod As Integer
+    Private SineCurvePeriodExact As Double
     ''' <summary>
     ''' ComputeSineCurve treats reaching exactly this count as non-convergence.
     ''' </summary>
@@ -83,8 +84,9 @@ Public Module modNLFit 'Copied from Modeling Tools on 1/13/10
         Minimum(3) = 0
         Maximum(3) = Math.PI * 2
 
-        ' Assigning to the Integer field rounds Period to a whole number for the model function.
+        ' The Integer field holds Period rounded; the model function uses the unrounded copy.
         SineCurvePeriod = Period
+        SineCurvePeriodExact = Period
 
         NLFIT(3, NumData, x, y, Suggested, Maximum, Minimum, Estimate, StandardError, NumIterations)
 
@@ -194,7 +196,7 @@ Public Module modNLFit 'Copied from Modeling Tools on 1/13/10
         a0 = p(1)
         a1 = p(2)
         a2 = p(3)
-        delta = Math.PI * 2 / SineCurvePeriod
+        delta = Math.PI * 2 / SineCurvePeriodExact
         y = a0 + a1 * Math.Sin(delta * x(n) + a2)
     End Sub
 

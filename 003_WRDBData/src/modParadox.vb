@@ -19,14 +19,14 @@ Public Module modParadox
         Public indexFieldNumber As Byte             ' u-8
         Public primaryIndexWorkspace As Integer     ' u-32
         Public unknownPtr1A As Integer              ' u-32
-        Public unknown1Ex1F As Integer              ' u-32
+        Public unknown1Ex1F As Short                ' u-16
         Public unknown20 As Byte                    ' u-8
-        Public numFields As Integer                 ' u-16 Number of fields in the table
-        Public primaryKeyFields As Integer          ' u-16 Primary key fields
+        Public numFields As Short                   ' u-16 Number of fields in the table
+        Public primaryKeyFields As Short            ' u-16 Primary key fields
         Public encryption1 As Integer               ' u-32 Reserved (encryption status)
         Public sortOrder As Byte                    ' u-8 Sort order ID
         Public modifiedFlags2 As Byte               ' u-8 Modified flags
-        Public unknown2Bx2C As Integer              ' u-16
+        Public unknown2Bx2C As Short                ' u-16
         Public changeCount1 As Byte                 ' u-8
         Public changeCount2 As Byte                 ' u-8
         Public unknown2F As Byte                    ' u-8
@@ -37,28 +37,28 @@ Public Module modParadox
         Public maxBlocks As UInteger                ' u-16
         Public unknown3C As Byte                    ' u-8
         Public auxPassuintegers As Byte             ' u-8
-        Public unknown3Ex3F As Integer              ' u-16
+        Public unknown3Ex3F As Short                ' u-16
         Public cryptInfoStartPtr As Integer         ' u-32
         Public cryptInfoEndPtr As Integer           ' u-32
         Public unknown48 As Byte                    ' u-8
         Public autoIncVal As Integer                ' s-32
-        Public unknown4Dx4E As Integer              ' u-16
+        Public unknown4Dx4E As Short                ' u-16
         Public indexUpdateRequired As Byte          ' u-8
         Public unknown50x53 As Integer              ' u-32
         Public unknown54 As Byte                    ' u-8
         Public refIntegrity As Byte                 ' u-8 Referential integrity
-        Public unknown56x57 As Integer              ' u-16
-        Public fileVerID2 As Integer                ' u-16
-        Public fileVerID3 As Integer                ' u-16
+        Public unknown56x57 As Short                ' u-16
+        Public fileVerID2 As Short                  ' u-16
+        Public fileVerID3 As Short                  ' u-16
         Public encryption2 As Integer               ' u-32
         Public fileUpdateTime As Integer            ' u-16
         Public hiFieldID As UInteger                ' u-16
         Public hiFieldIDinfo As UInteger            ' u-16
-        Public sometimesNumFields As Integer        ' u-16
+        Public sometimesNumFields As Short          ' u-16
         Public dosCodePage As UInteger              ' u-16 MS-DOS Code Page
         Public unknown6Cx6F As Integer              ' u-32
-        Public changeCount4 As Integer              ' u-16
-        Public unknown72x73 As Integer              ' u-16
+        Public changeCount4 As Short                ' u-16
+        Public unknown72x73 As Short                ' u-16
         Public unknown74x77 As Integer              ' u-16
     End Structure
 
@@ -358,7 +358,7 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                 enumFieldType.pxfLong, enumFieldType.pxfCurrency, enumFieldType.pxfAutoInc,
                 enumFieldType.pxfTime, enumFieldType.pxfTimestamp, enumFieldType.pxfLogical
 
-                If Fmt.fType = enumFieldType.pxfNumber Then
+                If Fmt.fType = enumFieldType.pxfNumber Or Fmt.fType = enumFieldType.pxfCurrency Then
                     IsNegative = Not ((b(0) And &H80) = &H80)
                     If IsNegative Then
                         For bp As Integer = 0 To fsize - 1
@@ -381,7 +381,7 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
         Select Case Fmt.fType
                 ' <-- all of these are stored as a null terminated string
             Case enumFieldType.pxfAlpha, enumFieldType.pxfMemoBLOb
-                Return System.Text.Encoding.UTF8.GetString(b).TrimEnd(Chr(0))
+                Return System.Text.Encoding.Default.GetString(b).TrimEnd(Chr(0))
 
             Case enumFieldType.pxfShort
                 Return System.BitConverter.ToInt16(b, 0)    ' Short
@@ -390,7 +390,10 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                 Return System.BitConverter.ToInt32(b, 0)    ' Long
 
             Case enumFieldType.pxfCurrency
-                Return System.BitConverter.ToDouble(b, 0)   ' "Money"
+                Dim M As Double = System.BitConverter.ToDouble(b, 0)   ' "Money"
+                If Not IsNegative Then M *= -1
+                If IsNull Then M = 0.0
+                Return M
 
             Case enumFieldType.pxfNumber
                 Dim V As Double = System.BitConverter.ToDouble(b, 0)
@@ -405,6 +408,8 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                 Dim DateField As New DateTime(1, 1, 1)  ' Date value!
                 If IsNull Then
                     DateField = New DateTime(1900, 1, 1)
+                ElseIf Fmt.fType = enumFieldType.pxfDate Then
+                    DateField = DateField.AddDays(System.BitConverter.ToInt32(b, 0)).AddDays(-1)
                 Else
                     DateField = DateField.AddMilliseconds(System.BitConverter.ToDouble(b, 0)).AddDays(-1)
                 End If
@@ -459,7 +464,7 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
             bw.Write(CByte(0))
         Next
         For f As Integer = 0 To Hdr.numFields - 1
-            bw.Write(Hdr2.fieldNumber(f))
+            bw.Write(CShort(Hdr2.fieldNumber(f)))
         Next
 
         For c As Integer = 0 To Hdr2.sortOrderStr.Length - 1
@@ -513,9 +518,9 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
         Block.nextBlock = IIf(IsLastBlock, 0, BlockNum + 1)
         Block.prevBlock = BlockNum - 1
 
-        bw.Write(Block.nextBlock)
-        bw.Write(Block.prevBlock)
-        bw.Write(Block.lastRecOffset)
+        bw.Write(CUShort(Block.nextBlock))
+        bw.Write(CUShort(Block.prevBlock))
+        bw.Write(CShort(Block.lastRecOffset))
         bw.Write(Block.fileData)
 
         Hdr.fileBlocks = BlockNum
@@ -583,8 +588,12 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                     If Not IsDate(Value) Then
                         Value = "1/1/1900"
                     End If
-                    b = System.BitConverter.GetBytes(CDate(Value).Subtract(DateField).TotalMilliseconds +
-                                                     CDbl(24) * 60 * 60 * 1000)  ' one day offset, as subtracted in GetField
+                    If Fmt.fType = enumFieldType.pxfDate Then
+                        b = System.BitConverter.GetBytes(CDate(Value).Date.Subtract(DateField).Days + 1)  ' one day offset, as subtracted in GetField
+                    Else
+                        b = System.BitConverter.GetBytes(CDate(Value).Subtract(DateField).TotalMilliseconds +
+                                                         CDbl(24) * 60 * 60 * 1000)  ' one day offset, as subtracted in GetField
+                    End If
                 Case Else
                     Return False
 
@@ -608,7 +617,7 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                 If (Not IsZero) Or (Fmt.fType = enumFieldType.pxfNumber) Then
                     Array.Reverse(b)
 
-                    If Fmt.fType = enumFieldType.pxfNumber Then
+                    If Fmt.fType = enumFieldType.pxfNumber Or Fmt.fType = enumFieldType.pxfCurrency Then
                         If IsNegative Then
                             For bp As Integer = 0 To fsize - 1
                                 b(bp) = b(bp) Xor &HFF
@@ -631,7 +640,11 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
     Public Sub WriteStructure(ByRef bw As BinaryWriter, ByRef struct As Object)
 
         For Each f As System.Reflection.FieldInfo In struct.GetType.GetFields
-            bw.Write(f.GetValue(struct))
+            If f.FieldType Is GetType(UInteger) Then
+                bw.Write(CUShort(f.GetValue(struct)))
+            Else
+                bw.Write(f.GetValue(struct))
+            End If
         Next
 
     End Sub
@@ -662,7 +675,7 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                 ElseIf fields(f).FieldType Is GetType(ULong) Then
                     fields(f).SetValue(x, br.ReadUInt64)
 
-                ElseIf fields(f).FieldType Is GetType(Integer) Then
+                ElseIf fields(f).FieldType Is GetType(Short) Then
                     fields(f).SetValue(x, br.ReadInt16)
 
                 ElseIf fields(f).FieldType Is GetType(Integer) Then
@@ -737,7 +750,7 @@ ByRef Hdr As PDoxHeader, ByRef Hdr2 As PDoxHeader2)
                 mFS = New FileStream(PDoxFilename, FileMode.Open, FileAccess.Read, FileShare.Read, 1024)
 
             Catch ex As Exception
-                Return 0
+                Throw
 
 
             End Try

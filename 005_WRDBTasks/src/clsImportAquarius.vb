@@ -262,7 +262,7 @@ Public Class clsImportAquarius
 					wc = New WebClientEx With {.Timeout = 5 * 60 * 1000}
 					Dim dd() As Byte
 					Try
-						dd = wc.DownloadData($"{baseURL()}GetAuthToken?userName={UserName}&encryptedPassword={Password}")
+						dd = wc.DownloadData($"{baseURL()}GetAuthToken?userName={Uri.EscapeDataString(UserName)}&encryptedPassword={Uri.EscapeDataString(Password)}")
 					Catch ex As WebException
 						WarningMsg($"Unable to connect to Aquarius; check server name and username/password.", "", ex)
 						ErrorsOccurred = True
@@ -338,7 +338,7 @@ Public Class clsImportAquarius
 				wc = New WebClientEx With {.Timeout = 5 * 60 * 1000}
 				Dim dd() As Byte
 				Try
-					dd = wc.DownloadData($"{baseURL()}GetAuthToken?userName={UserName}&encryptedPassword={Password}")
+					dd = wc.DownloadData($"{baseURL()}GetAuthToken?userName={Uri.EscapeDataString(UserName)}&encryptedPassword={Uri.EscapeDataString(Password)}")
 					Return True
 				Catch ex1 As Exception
 					ex = ex1
@@ -466,7 +466,7 @@ Public Class clsImportAquarius
 		Try
 			For Each item In ret
 				i += 1
-				prog.Report(New clsProgress("Getting Aquarius location list...", i, ret.Count <> 0))
+				prog.Report(New clsProgress("Getting Aquarius location list...", i, ret.Count, True))
 				Try
 					ds = Await DownloadXMLAsync(wc, $"{baseURL()}GetLocationData?LocationIdentifier={item.Key}&Format=xml", (APIVer >= enumAPIVer.V2021_1))
 					Dim dt1 As DataTable
@@ -643,7 +643,7 @@ Public Class clsImportAquarius
 						Case enumAPIVer.V2, enumAPIVer.V2021_1
 							wc = New WebClientEx With {.Timeout = 5 * 60 * 1000}
 							Try
-								Dim dd() As Byte = wc.DownloadData(New Uri($"{baseURL()}GetAuthToken?userName={UserName}&encryptedPassword={Password}"))
+								Dim dd() As Byte = wc.DownloadData(New Uri($"{baseURL()}GetAuthToken?userName={Uri.EscapeDataString(UserName)}&encryptedPassword={Uri.EscapeDataString(Password)}"))
 								ct.ThrowIfCancellationRequested()
 							Catch ex As Exception
 								AppendError("Unable to connect to Aquarius; check server name and username/password.", ex)
@@ -709,7 +709,7 @@ Public Class clsImportAquarius
 									tran = db.BeginTransaction
 									For Each drv2 As DataRow In dtV2.Rows
 										ct.ThrowIfCancellationRequested()
-										Dim d As Double = TestNull(Double.Parse(drv2("Value"), CultureInfo.InvariantCulture), Double.NaN)
+										Dim d As Double = If(String.IsNullOrEmpty(TestNull(drv2("Value"), "")), Double.NaN, Double.Parse(drv2("Value"), CultureInfo.InvariantCulture))
 										Dim dt As Date = TestNull(Date.Parse(drv2.GetChildRows("TimeSeriesPoint_Timestamp")(0)("DateTime"), CultureInfo.InvariantCulture), Date.MinValue)
 										Dim grade As String = TestNull(drv2("Grade"), "")
 										Dim approval As String = TestNull(drv2("Approval"), "")
@@ -800,7 +800,7 @@ Public Class clsImportAquarius
 											Next
 											For Each xdr2 As DataRow In xdt.Rows
 												ct.ThrowIfCancellationRequested()
-												Dim d As Double = TestNull(Double.Parse(xdr2.GetChildRows("TimeSeriesPoint_Value")(0)("Numeric"), CultureInfo.InvariantCulture), Double.NaN)
+												Dim d As Double = If(String.IsNullOrEmpty(TestNull(xdr2.GetChildRows("TimeSeriesPoint_Value")(0)("Numeric"), "")), Double.NaN, Double.Parse(xdr2.GetChildRows("TimeSeriesPoint_Value")(0)("Numeric"), CultureInfo.InvariantCulture))
 												Dim dt As Date = TestNull(Date.Parse(xdr2.GetChildRows("TimeSeriesPoint_Timestamp")(0).GetChildRows("Timestamp_DateTimeOffset")(0)("DateTime"), CultureInfo.InvariantCulture), Date.MinValue)
 												'Add only one point per hour if resampling is true. 
 												'Don't worry about shifting from UTC to other time zones; EQuIS point selection is based on UTC time.
@@ -969,7 +969,7 @@ Public Class clsImportAquarius
 								$"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Validation)} (Field_Name,Valid_Value,Description){vbCrLf}" &
 								$"VALUES ({vbCrLf}" &
 								$"{Project.DB.SQLTextString("SCODE")},{vbCrLf}" &
-								$"{Project.DB.SQLTextString(item.Value.Code, 120)},{vbCrLf}" &
+								$"{Project.DB.SQLTextString(item.Value.Code, 3)},{vbCrLf}" &
 								$"{Project.DB.SQLTextString(item.Value.Description, 120)})"
 						Await Project.DB.ExecuteNonQueryAsync(sql, tran)
 					Next
@@ -998,9 +998,11 @@ Public Class clsImportAquarius
 				Catch ex As System.Net.WebException
 					AppendError("Error occurred while trying to import from Aquarius; it is likely that the mapping file contains an invalid location identifier.", ex)
 					ErrorsOccurred = True
+					Return False
 				Catch ex As Exception
 					AppendError("Error occurred while trying to import from Aquarius.", ex)
 					ErrorsOccurred = True
+					Return False
 				Finally
 					prog.Report(Nothing)
 				End Try
@@ -1010,7 +1012,7 @@ Public Class clsImportAquarius
 			If tran IsNot Nothing Then tran.Rollback()
 			ErrorsOccurred = True
 			AppendError($"Error occurred while trying to import. Last SQL statement was: {sql}", ex)
-			Return True
+			Return False
 		Finally
 			If ct.IsCancellationRequested Then AppendError("Cancellation was requested")
 			If tran IsNot Nothing Then tran.Dispose()

@@ -101,7 +101,7 @@ Public Class frmBuildMapping
                 End If
 
                 If strStationID = "" Then
-                    strStationID = Strings.Left(strKey.Split(".")(1), 25).Trim.ToUpper.Replace(" ", "_")
+                    strStationID = Strings.Left(strKey.Split(".")(0), 25).Trim.ToUpper.Replace(" ", "_")
                 End If
             ElseIf strKey.Contains("/") Then
                 If strPCode = "" Then

@@ -118,6 +118,7 @@ Public Class frmConfig
                 .EnableEMails = chkActivate.Checked
                 .FromEMail = txtMailUsername.Text
                 .FromName = "WRDB Tasks Error Reporting"
+                SetKey(enumTaskKey.EMailUsername, txtMailUsername.Text, Nothing)
                 .FromAddress = GetKey(enumTaskKey.EMailUsername, "reports@mailhost.example", Nothing)
 
                 .URL = txtMailURL.Text

@@ -158,7 +158,10 @@ Public Class frmDashboard
         ' Each high-level report clears the detail bar, so a new stage starts from an empty
         ' detail.
         ProgressBarDetail.Value = 0
+        prevDetailPct = -1
     End Sub)
+
+    Private prevDetailPct As Integer = -1
 
     Friend progDashboardDetail As New Progress(Of clsProgress)(
     Sub(p As clsProgress)
@@ -215,15 +218,14 @@ Public Class frmDashboard
             lblProgressDetail.Text = ProgressText
         Else
             ProgressBarDetail.Style = ProgressBarStyle.Blocks
-            Static prevPct As Integer = -1
             Dim p As Integer = CInt(Value * 100 / Math.Max(1, MaxValue))    'Min of 1 is to prevent divison by zero
             lblProgressDetail.Text = ProgressText  'The label is always updated (in case the text is the same for two different values - so it always shows as updating - at least # of seconds remaining)
-            If p <> prevPct Then
+            If p <> prevDetailPct Then
                 ProgressBarDetail.Value = Math.Max(0, Math.Min(ProgressBarDetail.Maximum, p))
                 If cts IsNot Nothing Then
                     ProgressCancelled = cts.IsCancellationRequested
                 End If
-                prevPct = p
+                prevDetailPct = p
             End If
         End If
         lblProgressDetail.Visible = True

@@ -72,7 +72,7 @@ Partial Public Class frmImportScheduled
         Else
             'Import from an FTP server
             Dim frm As New frmSelect(False)
-            Dim conn As New FtpClient(txtServerNameHydrolynx.Text, txtUserNameHydrolynx.Text, txtPswdHydrolynx.Text, 0, Nothing, Nothing)
+            Using conn As New FtpClient(txtServerNameHydrolynx.Text, txtUserNameHydrolynx.Text, txtPswdHydrolynx.Text, 0, Nothing, Nothing)
             Try
                 ' AutoConnect tries combinations of connection settings until one succeeds. If
                 ' every attempt fails, nothing is changed on the form.
@@ -109,6 +109,7 @@ Partial Public Class frmImportScheduled
                     txtFolderHydrolynx.Text &= IIf(txtFolderHydrolynx.Text = "", "", "/") & frm.lstItems.Text
                 End If
             Loop
+            End Using
         End If
     End Sub
     Private Sub btnFolder_Click(sender As Object, e As EventArgs) Handles btnFolder.Click
@@ -186,7 +187,8 @@ Partial Public Class frmImportScheduled
                         If Not impSCADA.Load(sect, ini) Then
                             WarningMsg($"An error occurred while reading the import settings in section '{sect}' from {ini.FileName}. Using the Import form, reload the settings from a backup file.", "", Nothing, False, "WRDB Warning")
                             ' Stopping here leaves the sections already copied in place and the
-                            ' count already set to n. Activation and LoadForm below still run.
+                            ' count set to the number of sections before this one. Activation and LoadForm below still run.
+                            SetKey(enumTaskKey.NumConnections, i, Nothing)
                             Exit For
                         End If
 

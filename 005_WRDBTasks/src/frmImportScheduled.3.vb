@@ -208,7 +208,6 @@ Partial Public Class frmImportScheduled
         clsConnections.ResetProjectList()
         cboProjectDest.Items.Clear()
         cboProjectDest.Items.AddRange(clsConnections.GetProjectList.Keys.ToArray())
-        cboDatabaseType.Items.AddRange([Enum].GetNames(GetType(clsDB.enumDBType)))
         Dim strLastConnection As String = GetKey(enumTaskKey.LastConnection, "", Nothing)
         ' The last used connection is restored only if it still exists; otherwise the first entry
         ' is selected.
@@ -266,7 +265,8 @@ Partial Public Class frmImportScheduled
                 ErrorMsg("Unable to connect to database.", ex)
                 Return False
             Catch ex As Exception
-                ' Errors other than DbSqlException are not reported here.
+                ' Errors other than DbSqlException are reported the same way.
+                ErrorMsg("Unable to connect to database.", ex)
                 Return False
             End Try
 
@@ -282,6 +282,8 @@ Partial Public Class frmImportScheduled
             End Select
             Dim strPortMsg As String = $"Note: this provider communicates with the database server using TCP/IP port number {Port} by default. You may have to configure your computer (and workgroup's) firewall to allow traffic through this port.{PortMsg}"
             ' conn is created from the first provider, before objDB is replaced below.
+            Dim objConnDB As clsDB = objDB
+            Try
             Using conn As Common.DbConnection = objDB.CreateConnection
                 Select Case objDB.DatabaseType
                     Case clsDB.enumDBType.SQL_Server
@@ -339,6 +341,10 @@ Partial Public Class frmImportScheduled
                 ' Returning inside Using still disposes conn.
                 Return True
             End Using
+            Finally
+                If objDB IsNot Nothing Then objDB.Dispose()
+                If objConnDB IsNot Nothing AndAlso objConnDB IsNot objDB Then objConnDB.Dispose()
+            End Try
         Catch ex As Exception
             frmError.ErrorMsg("", ex, Nothing)
             Return False
@@ -488,7 +494,7 @@ Handles txtTime.Validating
             Next i
         Else
             Dim dblTime As Double = Val(txtTime.Text)
-            If dblTime <= 0 Then
+            If CInt(dblTime) <= 0 Then
                 e.Cancel = True
             End If
         End If

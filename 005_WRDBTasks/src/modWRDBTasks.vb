@@ -608,7 +608,7 @@ Module modWRDBTasks
 
             With Mail
 
-                Dim msg As New MailMessage
+                Using msg As New MailMessage
 
                 'Build list of recipients
                 If .ToList.Trim = "" Then Return False
@@ -629,7 +629,7 @@ Module modWRDBTasks
                 msg.IsBodyHtml = False
 
                 'Set default service and enable SSL
-                Dim client As New SmtpClient
+                Using client As New SmtpClient
                 ' 15 seconds, in milliseconds; SSL is always on.
                 client.Timeout = 15000
                 client.Host = Mail.URL
@@ -651,6 +651,9 @@ Module modWRDBTasks
                 client.Send(msg)
 
                 Return True
+
+                End Using
+                End Using
 
             End With
 
@@ -1007,7 +1010,8 @@ Module modWRDBTasks
             ' Stored items are restored only into an empty combo. Items are joined with ";", so an
             ' item containing ";" comes back as several items.
             If c.Items.Count = 0 Then
-                Dim list As String() = GetSetting(RegAppName, Cntl.FindForm.Name, Cntl.Name & "_Items", "").Split(";")
+                Dim savedItems As String = GetSetting(RegAppName, Cntl.FindForm.Name, Cntl.Name & "_Items", "")
+                Dim list As String() = If(savedItems = "", New String() {}, savedItems.Split(";"))
                 For Each l As String In list
                     c.Items.Add(l)
                 Next
@@ -1048,10 +1052,10 @@ Module modWRDBTasks
 
     Public Sub GetControlValues(RegAppName As String, ByRef Container As Control) 'Fill all control values based on form name and control name
 
-        ' Controls are visited in TabIndex order by matching each TabIndex against 0 to Count-1. A
-        ' control whose TabIndex is not below the container's control count is never visited.
+        ' Controls are visited in TabIndex order by matching each TabIndex against 0 to the highest
+        ' TabIndex in the container.
         ' Children are handled recursively right after their parent.
-        For i = 0 To Container.Controls.Count - 1
+        For i = 0 To Container.Controls.Cast(Of Control).Select(Function(c) c.TabIndex).DefaultIfEmpty(-1).Max()
             For Each ctl As Control In Container.Controls
 
                 'Use tabindex to index in order of tabs, so any array controls will show up in the order they were created.
@@ -1105,7 +1109,7 @@ Module modWRDBTasks
 
         ' Uses the same TabIndex ordering as GetControlValues, so values are saved and restored in
         ' the same order.
-        For i = 0 To Container.Controls.Count - 1
+        For i = 0 To Container.Controls.Cast(Of Control).Select(Function(c) c.TabIndex).DefaultIfEmpty(-1).Max()
             For Each ctl As Control In Container.Controls
 
                 'Use tabindex to index in order of tabs, so any array controls will show up in the order they were created.

@@ -46,7 +46,7 @@ Public Module Extensions_DataTable
 
             ' MaxLength is applied only to String columns; for any other DataType the argument is
             ' ignored.
-            If DataType Is GetType(String) Then
+            If DataType Is GetType(String) AndAlso MaxLength > 0 Then
                 .MaxLength = MaxLength
             End If
 

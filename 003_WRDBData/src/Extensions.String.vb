@@ -223,8 +223,8 @@ Public Module Extensions_String
                                 Optional RemoveEmptyEntries As Boolean = False,
                                 Optional TrimEntries As Boolean = True) As String()
 
-        ' Replaces SeparatorString with a char that is unlikely to be in the string
-        Dim tilde() As String = s.Replace(SeparatorString, "`").Split(New Char() {"`"c}, IIf(RemoveEmptyEntries, StringSplitOptions.RemoveEmptyEntries, StringSplitOptions.None))
+        ' Splits on SeparatorString as a whole string
+        Dim tilde() As String = s.Split(New String() {SeparatorString}, IIf(RemoveEmptyEntries, StringSplitOptions.RemoveEmptyEntries, StringSplitOptions.None))
         ' Trimming runs after empty entries are removed. With ";" as separator, "a; b;;c" gives
         ' {"a","b","","c"}, or {"a","b","c"} with RemoveEmptyEntries.
         If TrimEntries Then

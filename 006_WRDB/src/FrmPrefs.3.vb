@@ -47,6 +47,7 @@ Partial Public Class frmPrefs
                 ' Clearing the selection raises SelectedIndexChanged again. That nested call stops
                 ' at the -1 check.
                 cboDatabaseType.SelectedIndex = -1
+                Return
             End If
 
 
@@ -108,6 +109,8 @@ Partial Public Class frmPrefs
                         port = 1433
                     Case clsDB.enumDBType.PostgreSQL
                         port = 5432
+                    Case clsDB.enumDBType.MySQL
+                        port = 3306
                 End Select
                 lblNotes.Text = String.Format(My.Resources.frmPrefs_cboDatabaseType_SelectedIndexChanged_NoteThisProviderCommunicatesWithTheDatabaseServerUsingTCPIPPortNumberPortByDefaultYouMayHaveToConfigureYourComputerAndWorkgroupSFirewallToAllowTrafficThroughThisPortInfo, port)
             End If
@@ -138,9 +141,9 @@ Partial Public Class frmPrefs
             End If
 
             If username_password_enabled And Not p.DB Is Nothing Then
-                ' For SQL Server and PostgreSQL, an empty stored user name means Windows security.
+                ' For SQL Server, an empty stored user name means Windows security.
                 ' In that case the stored credentials are not copied into the boxes.
-                If (SelectedDatabaseType() = clsDB.enumDBType.SQL_Server OrElse SelectedDatabaseType() = clsDB.enumDBType.PostgreSQL) AndAlso String.IsNullOrEmpty(p.DB.UserName) Then
+                If SelectedDatabaseType() = clsDB.enumDBType.SQL_Server AndAlso String.IsNullOrEmpty(p.DB.UserName) Then
                     chkWindowsSecurity.Checked = True
                 Else
                     txtUserName.Text = p.DB.UserName
@@ -324,11 +327,15 @@ Partial Public Class frmPrefs
 
         ' This lists DSN names from the machine-wide ODBC key. Names starting with "(" are
         ' skipped.
-        For Each s In My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\ODBC\ODBC.INI\ODBC Data Sources").GetValueNames
-            If Not s.ToString.StartsWith("(") Then
-                output.Add(s)
+        Using key = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\ODBC\ODBC.INI\ODBC Data Sources")
+            If key IsNot Nothing Then
+                For Each s In key.GetValueNames
+                    If Not s.ToString.StartsWith("(") Then
+                        output.Add(s)
+                    End If
+                Next
             End If
-        Next
+        End Using
 
         Return output
     End Function
@@ -473,6 +480,7 @@ Partial Public Class frmPrefs
                 ' The default-role combo and the role column share the same enum names, so values
                 ' copied between them match.
                 UserRoleNames.AddRange(System.Enum.GetNames(GetType(clsProject.enumRoles)))
+                cboDefaultRole.Items.Clear()
                 For Each value In UserRoleNames
                     cboDefaultRole.Items.Add(value)
                 Next
@@ -527,7 +535,7 @@ Partial Public Class frmPrefs
     'User changed the data source after opening the project
     Private Sub txtDataSource_Validated(sender As Object, e As EventArgs) Handles txtDataSource.Validated
         Select Case SelectedDatabaseType()
-            Case clsDB.enumDBType.Access, clsDB.enumDBType.SQLite, clsDB.enumDBType.ODBC
+            Case clsDB.enumDBType.Access, clsDB.enumDBType.SQLite
                 ' This applies only to file-based providers. Only the directory of the absolute
                 ' path is stored.
                 If Project?.DB Is Nothing Then Exit Sub
@@ -550,7 +558,7 @@ Partial Public Class frmPrefs
         If txtProjectPassword.Text = "" Then
         Else
 
-            Dim frmX As New frmLogin
+            Using frmX As New frmLogin
             frmX.lblInfo.Text = My.Resources.frmPrefs_txtProjectPassword_Validating_PleaseReenterThePasswordToConfirm
 
             If frmX.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -566,6 +574,7 @@ Partial Public Class frmPrefs
                 ' Cancelling the confirmation dialog keeps focus in the password box.
                 e.Cancel = True
             End If
+            End Using
         End If
 
     End Sub

@@ -128,7 +128,7 @@ Module modWRDBImport
         r = Split(List, ";")
         If Sorted Then
             i = Array.BinarySearch(r, Target)
-            If i = -1 Then
+            If i < 0 Then
                 ListItemSlow = 0
             Else
                 ListItemSlow = i + 1
@@ -163,9 +163,8 @@ Module modWRDBImport
         Dim c As New StringComparer
 
         If Sorted Then
-            ' List must be sorted by this comparer, otherwise the result can be wrong or even
-            ' negative.
-            Return Array.BinarySearch(r, Target, c) + 1
+            ' List must be sorted by this comparer, otherwise the result can be 0.
+            Return Math.Max(-1, Array.BinarySearch(r, Target, c)) + 1
         Else
             ' A duplicate entry returns its first position. List entries are not trimmed.
             Return Array.FindIndex(r, Function(f) f.Equals(Target, StringComparison.OrdinalIgnoreCase)) + 1

@@ -102,7 +102,7 @@ Friend Class clsFilter
 
 			' A point is kept only when one of these tests passes and the deviation also exceeds
 			' _Deviation.
-			If CurrentdTMax > _dTMax OrElse CurrentdTMax > _dTMin OrElse CurrentdValue > _dValue Then
+			If CurrentdTMax > _dTMax OrElse (CurrentdTMax > _dTMin AndAlso CurrentdSlope > _dSlope) OrElse CurrentdValue > _dValue Then
 				If MaxDeviation > _Deviation Then
 					If CurrentdTMax > _dTMax Then
 						Reason = enumReason.GTdTMax

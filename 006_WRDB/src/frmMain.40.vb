@@ -78,7 +78,7 @@ Partial Public Class frmMain
                 Dim sid As String = Data.modCommon.TestNull(dr("SumFld"), "")
 
 
-                If ShowProgBars Then Progress.Report(New clsProgress(String.Format("Compiling data for {0};", sid), Iteration, StatsTable.Rows.Count - 1 <> 0))
+                If ShowProgBars Then Progress.Report(New clsProgress(String.Format("Compiling data for {0};", sid), Iteration, StatsTable.Rows.Count - 1, True))
                 Iteration += 1
 
                 If ShowProgBars Then

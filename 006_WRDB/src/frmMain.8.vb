@@ -64,7 +64,7 @@ Partial Public Class frmMain
                     If (Await ProjectOld.DB.GetViewListAsync).Contains(lstTables(i), System.StringComparer.OrdinalIgnoreCase) Then Continue For
                     If OtherProject.GetTableType(lstTables(i)) = clsProject.enumTableTypes.HiddenData Then Continue For   ' the database's own tables (Sqlite_Sequence) and temporary ones
 
-                    progAll.Report(New clsProgress($"Copying from {sProject};", i, lstTables.Count - 1 <> 0))
+                    progAll.Report(New clsProgress($"Copying from {sProject};", i, lstTables.Count - 1, True))
                     prog.Report(New clsProgress("Importing " & lstTables(i), CLng(i), CLng(lstTables.Count), True))
 
                     ' Cancellation is checked before each table, so the table already being copied

@@ -54,4 +54,25 @@ Public Class GraphFormTests
                                      End Function)
     End Sub
 
+    <Fact>
+    Public Sub SeriesFilters_TakeAnOpenBracket()
+        GraphJobTests.RunWithProject(Async Function(Project)
+                             Dim g As New clsGraph
+                             Assert.True(Await g.ShowTable(GraphJobTests.OpenTable(Project), enumGraphType.TimeSeries, True))
+                             GraphForm.ManageSeries(False)
+                             Application.DoEvents()
+                             Dim fs As frmSeries = GraphForm.OwnedForms.OfType(Of frmSeries).Single
+                             GraphJobTests.PumpUntil(Function() fs.lstPCodes.Items.Count >= 2)
+                             ' An unmatched "[" is no Like pattern; the filters take it as plain text, which no PCode or
+                             ' station holds.
+                             fs.txtPCodes.Text = "["
+                             GraphJobTests.PumpUntil(Function() fs.btnAddLeft.Enabled)
+                             Assert.Equal(0, fs.lstPCodes.Items.Count)
+                             fs.txtStations.Text = "["
+                             GraphJobTests.PumpUntil(Function() fs.lstStations.Tag Is Nothing AndAlso fs.btnAddLeft.Enabled)
+                             Assert.Equal(0, fs.lstStations.Items.Count)
+                             fs.Close()
+                                     End Function)
+    End Sub
+
 End Class

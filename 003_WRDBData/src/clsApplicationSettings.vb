@@ -219,10 +219,8 @@ Public Class clsApplicationSettings
             Return _UserName
         End Get
         Set(value As String)
-            ' The cache keeps the value exactly as passed, while the registry gets the
-            ' three-character upper-case form. Within the same session the getter returns the
-            ' untruncated text.
-            _UserName = value
+            ' The cache and the registry both get the three-character upper-case form.
+            _UserName = Left(value.ToUpper, 3)
             SetKey(modSettings.enumKey.UserName, Left(value.ToUpper, 3))
             ' Setting the initials also records the Windows account name as the last login, with
             ' "_Debug" appended under a debugger, so "user1" becomes "user1_Debug".
@@ -571,8 +569,9 @@ Public Class clsApplicationSettings
         ' "3" is Bold Or Italic.
         Dim gfontstyle As FontStyle = Val(clsApplicationSettings.GetKey(modSettings.enumKey.GridFontStyle, CStr(FontStyle.Regular)))
         Me.GridFont = New System.Drawing.Font(clsApplicationSettings.GetKey(modSettings.enumKey.GridFontName, "Segoe UI"), CSng(clsApplicationSettings.GetKey(modSettings.enumKey.GridFontSize, "9")), gfontstyle)
-        Me.GridForeColor = Color.FromName(clsApplicationSettings.GetKey(modSettings.enumKey.GridForeColor, Color.Blue.Name))
-        Me.GridBackColor = Color.FromName(clsApplicationSettings.GetKey(modSettings.enumKey.GridBackColor, Color.White.Name))
+        ' A colour built from ARGB saves as a hex name, which is read back as its ARGB value.
+        Me.GridForeColor = ColorFromName(clsApplicationSettings.GetKey(modSettings.enumKey.GridForeColor, Color.Blue.Name))
+        Me.GridBackColor = ColorFromName(clsApplicationSettings.GetKey(modSettings.enumKey.GridBackColor, Color.White.Name))
         Me.RepositoryOption = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.RepositoryOption, CStr(clsApplicationSettings.enumRepositoryOptions.Shared)))
         Me.EnableMessaging = CBool(clsApplicationSettings.GetKey(modSettings.enumKey.EnableMessaging, "True"))
         Me.TimeoutOverride = CInt(clsApplicationSettings.GetKey(modSettings.enumKey.TimeoutOverride, CStr(0)))
@@ -644,6 +643,11 @@ Public Class clsApplicationSettings
         Me.ReportScaling = CInt(Val(clsApplicationSettings.GetKey(modSettings.enumKey.Rpt_Scaling, "3")))
         Me.ReportLanguage = CInt(Val(clsApplicationSettings.GetKey(modSettings.enumKey.Rpt_Language, "0")))
     End Sub
+    Private Shared Function ColorFromName(Name As String) As Color
+        Dim Argb As Integer
+        If Not Color.FromName(Name).IsKnownColor AndAlso Integer.TryParse(Name, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, Argb) Then Return Color.FromArgb(Argb)
+        Return Color.FromName(Name)
+    End Function
 
     Private _UserName As Object = ""
     Private ReadOnly _LoginName As Object = ""

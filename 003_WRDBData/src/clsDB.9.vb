@@ -60,9 +60,7 @@ Partial Public MustInherit Class clsDB
                 If ColumnTypes(i) = enumColType.Double Then
                     Select Case dbType
                         Case enumDBType.Access, enumDBType.Text, enumDBType.DBase, enumDBType.Excel, enumDBType.CSV
-                            ' These file formats get a SINGLE column, so Double values are stored
-                            ' at single precision.
-                            Column &= "SINGLE"
+                            Column &= "DOUBLE"
                         Case enumDBType.Oracle
                             Column &= "BINARY_DOUBLE"
                         Case Else

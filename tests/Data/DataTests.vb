@@ -113,4 +113,36 @@ Public Class DataTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub IsSqlValid_LeavesTheRowsOfADeleteWithAnOrInItsWhere()
+        Dim fn As String = TempFile(".sdb")
+        Try
+            Dim db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, fn)
+            db.ExecuteNonQuery("CREATE TABLE T (A INT, B INT)")
+            db.ExecuteNonQuery("INSERT INTO T VALUES (1, 1)")
+            db.ExecuteNonQuery("INSERT INTO T VALUES (2, 2)")
+            Assert.True(db.IsSqlValid("DELETE FROM T WHERE A=1 OR B=2"))
+            Assert.Equal(2, CInt(db.ExecuteScalar("SELECT COUNT(*) FROM T")))
+        Finally
+            GraphJobTests.DeleteProject(fn)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveTableAsync_KeepsANullTextCellNull()
+        Dim fn As String = TempFile(".sdb")
+        Try
+            Dim db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, fn)
+            Dim dt As New DataTable
+            dt.Columns.Add("Name", GetType(String))
+            dt.Columns.Add("Val", GetType(Double))
+            dt.Rows.Add(DBNull.Value, 1.5)
+            dt.Rows.Add("x", 2.5)
+            Assert.True(db.SaveTableAsync("T", dt, Nothing, System.Threading.CancellationToken.None).GetAwaiter.GetResult)
+            Assert.Equal(1, CInt(db.ExecuteScalar("SELECT COUNT(*) FROM T WHERE Name IS NULL")))
+        Finally
+            GraphJobTests.DeleteProject(fn)
+        End Try
+    End Sub
+
 End Class

@@ -21,14 +21,21 @@ Public Class DataTests
 
                 Dim tbl As New clsWRDBTable(Project, "Data1")
                 Assert.True(tbl.InsertRecord(New clsDataRecord("ST1", New Date(2020, 1, 2, 10, 30, 0), "DO", 5.5F)))
+                Assert.True(tbl.InsertRecordFast(New clsDataRecord("ST2", New Date(2020, 1, 3, 11, 0, 0), "TEMP", 7.5F)))
                 tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
                 Dim recs As List(Of clsDataRecord) = tbl.SelectRecords("Dta.Station_ID='ST1'")
+                Dim fast As List(Of clsDataRecord) = tbl.SelectRecords("Dta.Station_ID='ST2'")
                 tbl.Close()
 
                 Assert.Single(recs)
                 Assert.Equal("DO", CStr(recs(0).PCode))
                 Assert.Equal(5.5, CDbl(recs(0).Result), 3)
                 Assert.Equal(New Date(2020, 1, 2, 10, 30, 0), CDate(recs(0).DateTime))
+                'the fast insert puts each value in its own column
+                Assert.Single(fast)
+                Assert.Equal("TEMP", CStr(fast(0).PCode))
+                Assert.Equal(7.5, CDbl(fast(0).Result), 3)
+                Assert.Equal(New Date(2020, 1, 3, 11, 0, 0), CDate(fast(0).DateTime))
             End Using
         Finally
             GraphJobTests.DeleteProject(fn)
@@ -84,6 +91,40 @@ Public Class DataTests
         Assert.Equal("COUNT(*) > 2", p.Having)
         Assert.Equal("Station_ID", p.OrderBy)
         Assert.Equal(clsSQLParser.enumQueryType.Select, p.QueryType)
+    End Sub
+
+    <Fact>
+    Public Sub SQLParser_ReadsLfQueriesWithACommentAndASubquery()
+        Dim p As New clsSQLParser("SELECT Station_ID" & vbLf & "-- only DO" & vbLf & "FROM Data1" & vbLf & "WHERE PCode IN (SELECT PCode FROM PCodes WHERE Units = 'mg/L')" & vbLf & "ORDER BY Station_ID")
+        Assert.True(p.ParseSelect())
+        Assert.Equal("Station_ID", p.Fields)
+        Assert.Equal("Data1", p.From)
+        Assert.Equal("PCode IN (SELECT PCode FROM PCodes WHERE Units = 'mg/L')", CStr(p.Where))
+        Assert.Equal("Station_ID", p.OrderBy)
+    End Sub
+
+    <Fact>
+    Public Sub Paradox_ImportedRecordsReadBack()
+        Dim fn As String = TempFile(".db"), txt As String = TempFile(".txt"), outFile As String = ""
+        Try
+            Dim dt As New DataTable
+            dt.Columns.Add(New DataColumn("Station_ID", GetType(String)) With {.MaxLength = 10})
+            dt.Columns.Add("Result", GetType(Double))
+            Assert.True(clsDBParadox.CreateParadoxFile(fn, dt))
+            Dim hdr As Byte() = File.ReadAllBytes(fn)
+            Assert.Equal(2, CInt(hdr(&H21)))                                ' the field count sits at 0x21
+            Assert.Equal(CInt(modParadox.enumFieldType.pxfAlpha), CInt(hdr(120)))  ' the field list starts at fldInfoPtr (120)
+            File.WriteAllLines(txt, {"Station_ID" & vbTab & "Result", "ST1" & vbTab & "5.5", "ST2" & vbTab & "-2.25"})
+            Dim n As Integer
+            Assert.True(clsDBParadox.ImportFromText(fn, txt, n))
+            Assert.Equal(2, n)
+            Assert.Equal(2, modParadox.NumRecords(fn))
+            Assert.True(clsDBParadox.ExportToText(fn, outFile))
+            Assert.Equal({"STATION_ID" & vbTab & "RESULT", "ST1" & vbTab & "5.5", "ST2" & vbTab & "-2.25"}, File.ReadAllLines(outFile))
+        Finally
+            File.Delete(fn) : File.Delete(txt)
+            If outFile <> "" Then File.Delete(outFile)
+        End Try
     End Sub
 
     <Fact>

@@ -32,7 +32,7 @@ Public Class clsDataStoretStaXML
         Next
 
         ' read data into the dataset:
-        Using fsXML As New FileStream(mFilename, FileMode.Open)
+        Using fsXML As New FileStream(mFilename, FileMode.Open, FileAccess.Read)
             mDataSet.ReadXml(fsXML)
 
             ' A file with no tables leaves mDataTable empty, and Read then returns False at once.

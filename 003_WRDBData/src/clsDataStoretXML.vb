@@ -34,7 +34,7 @@ Public Class clsDataStoretXML
         Next
 
         ' read data into the dataset:
-        Using fsXML As New FileStream(mFilename, FileMode.Open)
+        Using fsXML As New FileStream(mFilename, FileMode.Open, FileAccess.Read)
 
             mDataSet.ReadXml(fsXML)
 

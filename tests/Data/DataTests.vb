@@ -55,6 +55,52 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub ImportTable_AppendUpdatesTheRowWhenTheFileListsTheKeysInAnotherOrder()
+        Dim fn As String = TempFile(".sdb")
+        Dim txt As String = TempFile(".txt")
+        Try
+            Dim db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, fn)
+            Assert.NotEqual(-2, db.ExecuteNonQuery("CREATE TABLE Keys1 (Station_ID VARCHAR(20) NOT NULL, PCode VARCHAR(20) NOT NULL, Result FLOAT)"))
+            Assert.NotEqual(-2, db.ExecuteNonQuery("CREATE UNIQUE INDEX Keys1_Key ON Keys1 (Station_ID, PCode)"))
+            Assert.NotEqual(-2, db.ExecuteNonQuery("INSERT INTO Keys1 (Station_ID, PCode, Result) VALUES ('ST1', 'DO', 5)"))
+            Dim dtTemplate As New DataTable("Keys1")
+            For Each col As String In {"Station_ID", "PCode"}
+                dtTemplate.Columns.Add(col, GetType(String)).MaxLength = 20
+                dtTemplate.Columns(col).AllowDBNull = False
+            Next
+            dtTemplate.Columns.Add("Result", GetType(Double))
+            dtTemplate.PrimaryKey = {dtTemplate.Columns("Station_ID"), dtTemplate.Columns("PCode")}
+            File.WriteAllLines(txt, {"PCode" & vbTab & "Station_ID" & vbTab & "Result", "DO" & vbTab & "ST1" & vbTab & "7"})
+
+            Assert.True(db.ImportTableAsync("Keys1", txt, dtTemplate, True).Result)
+
+            Dim rows = db.GetRecordList("SELECT Station_ID, PCode, Result FROM Keys1")
+            Assert.Single(rows)
+            Assert.Equal(7.0, CDbl(rows(0)(2)))
+        Finally
+            File.Delete(txt)
+            GraphJobTests.DeleteProject(fn)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SQLDateTime_KeepsItsSeparatorsUnderACultureWithOtherSeparators()
+        Dim fn As String = TempFile(".sdb")
+        Dim before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Dim culture As New Globalization.CultureInfo("en-US")
+            culture.DateTimeFormat.DateSeparator = "."
+            culture.DateTimeFormat.TimeSeparator = "."
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            Dim db As clsDB = clsDB.GetDataProvider(clsDB.enumDBType.SQLite, fn)
+            Assert.Equal("'2020-01-02 03:04:05'", db.SQLDateTime(New Date(2020, 1, 2, 3, 4, 5)))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+            GraphJobTests.DeleteProject(fn)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub IniFile_WritesAndReadsBackSectionsAndKeys()
         Dim fn As String = TempFile(".ini")
         Try

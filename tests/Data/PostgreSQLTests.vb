@@ -22,25 +22,28 @@ Public Class PostgreSQLTests
         Dim server As clsDB = Provider("postgres")
         Assert.True(server.CreateDatabase(dbName))
         Try
-            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Date_Time" & vbTab & "Result",
-                                    "ST1" & vbTab & "2020-01-02 10:30:00" & vbTab & "5.5",
-                                    "ST\2" & vbTab & "2020-01-03 11:00:00" & vbTab & ""})
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Date_Time" & vbTab & "Result" & vbTab & "Note",
+                                    "ST1" & vbTab & "2020-01-02 10:30:00" & vbTab & "5.5" & vbTab & """a" & vbTab & "b" & vbLf & "c""",
+                                    "ST\2" & vbTab & "2020-01-03 11:00:00" & vbTab & ""})   'a short row: no Note
             Dim dtTemplate As New DataTable("Import1")
             dtTemplate.Columns.Add("Station_ID", GetType(String))
             dtTemplate.Columns.Add("Date_Time", GetType(Date))
             dtTemplate.Columns.Add("Result", GetType(Double))
+            dtTemplate.Columns.Add("Note", GetType(String))
 
             Dim db As clsDB = Provider(dbName)
             Assert.IsType(Of clsDBPostgreSQL)(db)
             Assert.True(db.ImportTableAsync("Import1", fn, dtTemplate).Result)
 
-            Dim rows = db.GetRecordList("SELECT Station_ID, Date_Time, Result FROM Import1 ORDER BY Station_ID")
+            Dim rows = db.GetRecordList("SELECT Station_ID, Date_Time, Result, Note FROM Import1 ORDER BY Station_ID")
             Assert.Equal(2, rows.Count)
             Assert.Equal("ST1", CStr(rows(0)(0)))
             Assert.Equal(New Date(2020, 1, 2, 10, 30, 0), CDate(rows(0)(1)))
             Assert.Equal(5.5, CDbl(rows(0)(2)))
+            Assert.Equal("a" & vbTab & "b" & vbLf & "c", CStr(rows(0)(3)))
             Assert.Equal("ST\2", CStr(rows(1)(0)))
             Assert.True(IsDBNull(rows(1)(2)))
+            Assert.True(IsDBNull(rows(1)(3)))
         Finally
             File.Delete(fn)
             server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")

@@ -566,7 +566,7 @@ Partial Public Class frmGIS
             .SuspendLayout()
             .Layers.SuspendEvents()
             For ii = 0 To .Layers.Count - 1
-                WriteProgress("Refreshing map", ii, (.Layers.Count - 1) <> 0)
+                WriteProgress("Refreshing map", ii, .Layers.Count - 1, False)
                 ' Layers become visible only when a Show All item was clicked. Either Hide All
                 ' item hides them.
                 .Layers(ii).IsVisible = sender Is mnuLayerShowAll Or sender Is mnuLayerShowAll2

@@ -304,6 +304,23 @@ Public Class GraphJobTests
                        End Function)
     End Sub
 
+    <Fact>
+    Public Sub PCodeTable_OfAllStations_ListsThePCodesWithData()
+        RunWithProject(Async Function(Project)
+                           Assert.True(Project.CreateTable(clsProject.enumTableTypes.PCodes))
+                           Dim pc As String = Project.FullTableName(clsProject.enumTableTypes.PCodes)
+                           For Each row In {"'DO','Dissolved Oxygen','mg/L'", "'TEMP','Temperature','deg C'"}
+                               Project.DB.ExecuteNonQuery($"INSERT INTO {pc} (PCode,Anal_Name,Units) VALUES ({row})")
+                           Next
+                           ' No station selected asks for the PCodes of every station.
+                           Dim dt As DataTable = Await OpenTable(Project).GetPCodeTable(New List(Of String))
+                           Assert.Equal({"DO", "TEMP"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+                           Assert.Equal("Dissolved Oxygen", dt.Rows(0)(1))
+                           dt = Await OpenTable(Project).GetPCodeTable(New List(Of String) From {"ST2"})
+                           Assert.Equal({"TEMP"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+                       End Function)
+    End Sub
+
     ''' <summary>Pumps messages until Done holds (at most 10 s): for the window's Async Sub handlers, which nothing awaits.</summary>
     Friend Shared Sub PumpUntil(Done As Func(Of Boolean))
         Dim limit As Date = Now.AddSeconds(10)

@@ -596,7 +596,7 @@ Public Module modCommon
     ''' <summary>Restores the saved values of all controls in the container, in tab order.</summary>
     Public Sub GetControlValues(RegAppName As String, ByRef Container As Control)
 
-        For i = 0 To Container.Controls.Count - 1
+        For i = 0 To Container.Controls.Cast(Of Control).Select(Function(c) c.TabIndex).DefaultIfEmpty(-1).Max()
             For Each ctl As Control In Container.Controls
                 If ctl.TabIndex = i Then
                     GetControlValue(RegAppName, ctl, "")
@@ -641,7 +641,7 @@ Public Module modCommon
     ''' <summary>Saves the values of all controls in the container, in tab order.</summary>
     Public Sub SetControlValues(RegAppName As String, ByRef Container As Control)
 
-        For i = 0 To Container.Controls.Count - 1
+        For i = 0 To Container.Controls.Cast(Of Control).Select(Function(c) c.TabIndex).DefaultIfEmpty(-1).Max()
             For Each ctl As Control In Container.Controls
                 If ctl.TabIndex = i Then
                     SetControlValue(RegAppName, ctl)

@@ -423,7 +423,7 @@ Public Class frmMacro
         If Me.Mode <> enumMode.Recording Then Exit Sub
 
         ' First step is to scan the current forms control objects to see which ones are "in-play"
-        For intJx = 0 To Container.Controls.Count - 1
+        For intJx = 0 To Container.Controls.Cast(Of Control).Select(Function(c) c.TabIndex).DefaultIfEmpty(-1).Max()
             Dim ctl As Control
             For Each ctl In Container.Controls
                 ' A disabled control is skipped together with everything nested inside it. An

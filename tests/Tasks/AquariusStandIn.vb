@@ -18,6 +18,7 @@ Namespace Tasks
 
         Public Class Point
             Public TimeStamp As DateTimeOffset
+            ''' <summary>NaN is sent as an empty Value element.</summary>
             Public Value As Double
         End Class
 
@@ -104,7 +105,7 @@ Namespace Tasks
                     sb.Append("<TimeSeriesDataServiceResponse><Points>")
                     For Each p In Series(q("TimeSeriesIdentifier")).Where(Function(x) x.TimeStamp >= First AndAlso x.TimeStamp <= Last)
                         sb.Append($"<TimeSeriesPoint><Timestamp><DateTime>{p.TimeStamp.ToString("yyyy-MM-ddTHH:mm:ss.fffzzz", CultureInfo.InvariantCulture)}</DateTime></Timestamp>" &
-                                  $"<Value>{p.Value.ToString(CultureInfo.InvariantCulture)}</Value><Grade>1</Grade><Approval>2</Approval></TimeSeriesPoint>")
+                                  $"<Value>{If(Double.IsNaN(p.Value), "", p.Value.ToString(CultureInfo.InvariantCulture))}</Value><Grade>1</Grade><Approval>2</Approval></TimeSeriesPoint>")
                     Next
                     sb.Append("</Points></TimeSeriesDataServiceResponse>")
                 Case "GetGradeList"

@@ -127,6 +127,7 @@ Namespace Tasks
                 srv.Series.Add("Stage.Working@LOC1", New List(Of AquariusStandIn.Point) From {
                     New AquariusStandIn.Point With {.TimeStamp = t0, .Value = 1.25},
                     New AquariusStandIn.Point With {.TimeStamp = t0.AddMinutes(15), .Value = 1.5},
+                    New AquariusStandIn.Point With {.TimeStamp = t0.AddMinutes(30), .Value = Double.NaN},
                     New AquariusStandIn.Point With {.TimeStamp = t0.AddHours(1), .Value = 2.0}})
                 Dim MapFile As String = Path.Combine(ws.Folder, "aq.txt")
                 Dim imp As New clsImportAquarius("Aquarius") With {.WRDBProjectName = TasksWorkspace.ProjectName, .WRDBTable = "Data1",

@@ -219,7 +219,11 @@ Partial Public Class frmGIS
             mru.RemoveFile(fileName)
             Return
         End If
-        Await OpenGroupAsync(fileName, True)
+        Try
+            Await OpenGroupAsync(fileName, True)
+        Catch ex As Exception
+            frmError.ErrorMsg("", ex, Nothing)
+        End Try
     End Sub
 
     ''' <summary>Loads a map file (clearing the map first, or appending its layers) and brings the animation and stations up to date.</summary>

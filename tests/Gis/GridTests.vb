@@ -89,6 +89,26 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub Raster_FromAWidePointLayer_KeepsItsShapeAndContoursStayOnIt()
+        ' stations 0 on the left and 10 on the right of a 20 x 10 extent; 5-unit cells give 5 columns and 3 rows
+        Dim fs As New PointShapefile
+        fs.DataTable.Columns.Add("AvgResult", GetType(Double))
+        For Each s In {Tuple.Create(0.0, 0.0, 0.0), Tuple.Create(20.0, 1.0, 10.0), Tuple.Create(1.0, 10.0, 0.0), Tuple.Create(19.0, 9.0, 10.0)}
+            fs.AddFeature(New Point(s.Item1, s.Item2)).DataRow("AvgResult") = s.Item3
+        Next
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath, "WRDBRasterTest" & Guid.NewGuid.ToString("N") & ".bgd")
+        Dim obj As New clsRaster(New MapPointLayer(fs), "AvgResult", file, 5, 4, 1000, 1)
+        Dim r = obj.CreateRaster
+        Assert.Equal(5, r.NumColumns)
+        Assert.Equal(3, r.NumRows)
+        Dim contours = obj.CreateContours(r)
+        Assert.True(contours.Features.Count > 0)
+        ' every contour vertex lies between the lowest and highest row of cell centres
+        Dim top = r.Yllcenter + (r.NumRows - 1) * r.CellHeight
+        Assert.All(contours.Features.SelectMany(Function(f) f.Geometry.Coordinates), Sub(c) Assert.InRange(c.Y, r.Yllcenter - 0.000001, top + 0.000001))
+    End Sub
+
+    <Fact>
     Public Sub LayerClipWithPolygon_DropsCellsOutsideThePolygon()
         Dim g = NewGrid(10)
         g.Create(Nothing, CancellationToken.None)

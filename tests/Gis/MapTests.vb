@@ -180,6 +180,39 @@ Public Class MapTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub GisFile_NestedGroupLoadsInsideItsParentGroup()
+        Dim dir = TempDir()
+        Dim gisFile = Path.Combine(dir, "groups.gis")
+        RunSta(Sub()
+                   Dim file = WriteSquares(dir)
+                   Dim gis = OpenMap()
+                   Try
+                       Dim outer As New MapGroup With {.LegendText = "Outer"}
+                       gis.GISMap.Layers.Add(outer)
+                       Dim inner As New MapGroup With {.LegendText = "Inner"}
+                       outer.Layers.Add(inner)
+                       inner.Layers.Add(file)
+                       Assert.True(CBool(Invoke(gis, "SettingsSave", gisFile, False)))
+                   Finally
+                       gis.Close()
+                   End Try
+
+                   Dim gis2 = OpenMap()
+                   Try
+                       Dim t = CType(Invoke(gis2, "SettingsLoadAsync", gisFile, True, gis2.prog, CancellationToken.None), Task)
+                       Assert.True(PumpUntil(Function() t.IsCompleted))
+                       If t.IsFaulted Then Throw t.Exception
+                       Dim top = gis2.GISMap.Layers.OfType(Of IMapGroup).Select(Function(g) g.LegendText).ToList
+                       Assert.Equal({"Outer"}, top)
+                       Dim outer2 = gis2.GISMap.Layers.OfType(Of IMapGroup).First
+                       Assert.Equal({"Inner"}, outer2.Layers.OfType(Of IMapGroup).Select(Function(g) g.LegendText).ToList)
+                   Finally
+                       gis2.Close()
+                   End Try
+               End Sub)
+    End Sub
+
     ''' <summary>A layer added to a new map keeps its own projection, so that a basemap (Web Mercator) reprojects it, and the map saved so opens again in Web Mercator, with its basemap.</summary>
     <Fact>
     Public Sub Basemap_ReprojectsTheLayers_AndASavedMapOpensWithThem()

@@ -450,16 +450,9 @@ Partial Public Class frmGraph
               End With
             End If
 
-            ' A cancelled build skips the remaining series and the annotation, but the menus,
-            ' tab dropdown and tab control are restored first. Leaving the Using block this way
-            ' still disposes the token source.
-            If _IsBuildCancelled Then
-              WriteProgress()
-              UpdateTabDropdown()
-              EnableMenus()
-              TabGraph.Visible = True
-              GoTo Done
-            End If
+            ' A cancelled build skips the remaining series and the annotation; the menus, tab
+            ' dropdown and tab control are still restored after Done.
+            If _IsBuildCancelled Then GoTo Done
 
           Next
 
@@ -473,6 +466,8 @@ Partial Public Class frmGraph
 
       Next
 
+      _IsModified = True
+
       If bolNotPlottedCalibration Then WarningMsg("One or more series from a calibration dataset were not plotted because either the measured or simulated data were missing.", "", Nothing, False, "WRDB Warning")
 
       WriteProgress("Annotating graphs...")
@@ -480,16 +475,15 @@ Partial Public Class frmGraph
       ' The annotation menu handlers are reused so that all graphs are annotated the same way.
       If blnAnnotateStats Then mnuToolsAnnotateStats.PerformClick()
       If blnAnnotateLimits Then mnuToolsAnnotateLimits.PerformClick()
+
+Done:
       WriteProgress()
 
       UpdateTabDropdown()
       EnableMenus()
-      _IsModified = True
       TabGraph.Visible = True
 
     End Using
-
-Done:
 
   End Sub
 

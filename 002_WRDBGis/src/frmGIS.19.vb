@@ -87,32 +87,27 @@ Partial Public Class frmGIS
                     Await RefreshStationsAsync(prog, CTSrc.Token)
                 End If
 
-                mnuMain.Enabled = True
-                tbMain.Enabled = True
-                GISLegend.Enabled = True
-                tblSelect.Enabled = True
-                ' Animation is only offered when an aggregation other than Period of Record and a
-                ' real variable are chosen.
-                tblAnim.Enabled = (cboAggregation.Text <> "Period of Record" And
-                                   cboVariable.Text <> "None")
-                IsLoading = False
                 Focus()
 
             End Using
 
         Catch ex As Exception
-            ' Clears the loading flag and re-enables the controls so a failed or cancelled load
-            ' leaves the form usable; errors other than cancellation are shown to the user.
-            IsLoading = False
+            ' Errors other than cancellation are shown to the user.
+            If Not TypeOf ex Is OperationCanceledException Then
+                frmError.ErrorMsg("", ex, WRDBProject)
+            End If
+        Finally
+            ' Whether loading finished, failed or was cancelled, the controls are enabled again
+            ' and the loading flag is cleared, so the form stays usable.
             mnuMain.Enabled = True
             tbMain.Enabled = True
             GISLegend.Enabled = True
             tblSelect.Enabled = True
+            ' Animation is only offered when an aggregation other than Period of Record and a
+            ' real variable are chosen.
             tblAnim.Enabled = (cboAggregation.Text <> "Period of Record" And
                                cboVariable.Text <> "None")
-            If Not TypeOf ex Is OperationCanceledException Then
-                frmError.ErrorMsg("", ex, WRDBProject)
-            End If
+            IsLoading = False
         End Try
 
     End Sub

@@ -47,7 +47,7 @@ Public Class clsImportICIS
         End Get
         Set(value As String)
             ' Adds a trailing separator so OpenCSV can append the file name directly.
-            If UrlIsFTP() Then
+            If value.StartsWith("//") Then
                 If Not value.EndsWith("/") Then value += "/"
             Else
                 If Not value.EndsWith("\") Then value += "\"
@@ -81,16 +81,15 @@ Public Class clsImportICIS
         sr.ReadLine() 'Read field names
 
         Dim lenLines As Integer = 0
-        Dim j As Integer = 1
-        Do
+        Dim j As Integer = 0
+        Do Until sr.EndOfStream OrElse j >= 100
             lenLines += sr.ReadLine().Length + 2
-            If sr.EndOfStream Then Exit Do
             j += 1
-        Loop Until j > 100
+        Loop
         ' Estimates the record count from the mean length of up to 100 lines, adding 2 for CR/LF.
         ' For example, 100 lines of 150 characters give 15200, so a 1,520,000-byte file is
         ' estimated at 10000 records. The estimate only sets the progress maximum.
-        NumRecords = CInt(sr.BaseStream.Length / (lenLines / 100))
+        NumRecords = If(j = 0, 0, CInt(sr.BaseStream.Length / (lenLines / j)))
         sr.Close()
         ' The first reader has already consumed lines, so the file is reopened for CsvReader to
         ' start at the header.
@@ -325,6 +324,7 @@ Public Class clsImportICIS
                     Using sr As New StreamWriter(strNewFile)
                         'Write headers to new file
                         sr.WriteLine("PCODE\tANAL_NAME\tUNITS\tTEST_METHOD".Replace("\t", vbTab))
+                        dictPCodes.Clear()
 
                         'Write data records to new file
                         Do While .ReadNextRecord
@@ -640,10 +640,6 @@ Public Class clsImportICIS
                                     sr.WriteLine($"{FldName}\t{.Item(0)}\t{.Item(1)}".Replace("\t", vbTab))
                                 End If
                             Loop
-                            ' The old rows for this field are deleted only after the file's
-                            ' headers and records were read. A failure earlier leaves them in
-                            ' place.
-                            Await _Project.DB.ExecuteNonQueryAsync($"DELETE FROM {_Project.FullTableName(clsProject.enumTableTypes.Validation)} Validation WHERE Field_Name='{FldName}'")
                         End With
                     End Using
                 Next
@@ -654,6 +650,12 @@ Public Class clsImportICIS
                     sr.WriteLine($"WaterBodyType\t{waterbodyType}\t{waterbodyType}".Replace("\t", vbTab))
                 Next
             End Using
+
+            ' The old rows for these fields are deleted only after both files' headers and
+            ' records were read. A failure earlier leaves them in place.
+            For Each fieldName In {"SCode", "LCode", "WaterBodyType"}
+                Await _Project.DB.ExecuteNonQueryAsync($"DELETE FROM {_Project.FullTableName(clsProject.enumTableTypes.Validation)} Validation WHERE Field_Name='{fieldName}'")
+            Next
 
             If Not Await _Project.ImportTableAsync("Validation", strNewFile, True, False, MainForm.prog, tokenSrc.Token) Then
                 Throw New IOException($"Unable to import {strNewFile} to {"Validation"} table")

@@ -8,8 +8,10 @@ Public Class frmAIConfig
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
 
         ' save current prompt text
-        ApplicationSettings.AISystemPrompts(GetAIType) = txtSystemPrompts.Text
-        ApplicationSettings.SaveSettings()
+        If cboPromptType.SelectedIndex = 0 Then
+            ApplicationSettings.AISystemPrompts(GetAIType) = txtSystemPrompts.Text
+            ApplicationSettings.SaveSettings()
+        End If
         Close()
     End Sub
 

@@ -12,7 +12,7 @@ Partial Public Class frmBrowser
     ''' Each Blob menu item is handled here by testing sender. Blob_Type, the blob type and
     ''' Date_Time are read from the current row before any branch runs.
     ''' </summary>
-    Private Sub mnuBlob_Click(sender As Object, e As EventArgs) Handles mnuBlobDisplay.Click, mnuBlobImportFile.Click, mnuBlobImportTimeSeries.Click, mnuBlobPasteTimeSeries.Click, mnuBlobSaveAs.Click, mnuBlobRemove.Click
+    Private Sub mnuBlob_Click(sender As Object, e As EventArgs) Handles mnuBlobDisplay.Click, mnuBlobImportFile.Click, mnuBlobImportTimeSeries.Click, mnuBlobPasteTimeSeries.Click, mnuBlobSaveAs.Click, mnuBlobRemove.Click, mnuBlobProperties.Click
 
         With dgBrowser
             Dim Val As String = TestNull(.Item("Blob_Type", .CurrentRow.Index).Value, "")
@@ -34,7 +34,7 @@ Partial Public Class frmBrowser
 
                 Dim FilePath As String = ""
 
-                If IsDBNull(.CurrentRow.Cells("Blob")) Then
+                If IsDBNull(.CurrentRow.Cells("Blob").Value) Then
                     .CurrentRow.Cells("Blob_Type").Value = DBNull.Value
                     WarningMsg("Binary data not found in record; Blob_Type has been reset to Null.")
                     Exit Sub
@@ -159,24 +159,24 @@ Partial Public Class frmBrowser
                             'warning: decimal symbol is locale specific.
                             TimeStep = TimeStep.Replace(",", ".")
 
-                            Dim tw As New StreamWriter(TempPath)
+                            Using tw As New StreamWriter(TempPath)
                             tw.WriteLine("Date_Time" & vbTab & "Result")
 
                             ' CRLF is folded to CR so one split handles both line endings.
                             st = st.Replace(vbCrLf, vbCr)
                             Dim strs() As String = st.Split(vbCr)
 
-                            ' The last element is skipped. For text ending in a line break, that
+                            ' Every element is visited. For text ending in a line break, the last
                             ' element is the empty piece after it: "1\r\n2\r\n" splits into "1",
                             ' "2", "" and writes two rows.
-                            For i As Integer = 0 To strs.Length - 2
+                            For i As Integer = 0 To strs.Length - 1
                                 ' The index still advances past non-numeric lines, so each value
                                 ' keeps its position: with a step of 3600, element 2 is stamped t
                                 ' plus 2 hours.
                                 If IsNumeric(strs(i)) Then tw.WriteLine(String.Format("{0:yyyy-MM-dd HH:mm:ss}" & vbTab & "{1}", t.AddSeconds(TimeStep * i), strs(i)))
                             Next
                             tw.Close()
-                            tw.Dispose()
+                            End Using
                             'set blob type to import from clipboard
                             tempBlobType = clsBlob.enumBlobType.TimeSeriesOffset
                             .Item("Blob", .CurrentCell.RowIndex).Value = clsBlob.LoadBlob(tempBlobType, TempPath, t, c, avgValue)
@@ -188,6 +188,8 @@ Partial Public Class frmBrowser
                                 ' layout written in the single-column case.
                                 st = "Date_Time" & vbTab & "Result" & vbCr & st
                             End If
+                            ' LoadBlob reads rows up to the last line break, so text that ends without one gets one.
+                            If Not st.EndsWith(vbCr) AndAlso Not st.EndsWith(vbLf) Then st &= vbCr
                             My.Computer.FileSystem.WriteAllText(TempPath, st, False)
                             'set blob type to import from clipboard
                             tempBlobType = clsBlob.enumBlobType.TimeSeriesDates
@@ -279,14 +281,19 @@ Partial Public Class frmBrowser
                         ' The zip is written to a temp file so its entries can be counted.
                         Dim TempPath As String = Path.Combine(clsProject.TempPathRoot, String.Format("BLOB_{0}.{1}", .CurrentRow.Index, Val))
                         clsBlob.SaveBlob(tempBlobType, TempPath, DataBlob, t)
-                        Dim mZip As New ZipArchive(New FileStream(TempPath, FileMode.Open), ZipArchiveMode.Read)
-                        Prop &= vbCr & String.Format("Files in Zip: {0:N0}", mZip.Entries.Count)
+                        Using mZip As New ZipArchive(New FileStream(TempPath, FileMode.Open), ZipArchiveMode.Read)
+                            Prop &= vbCr & String.Format("Files in Zip: {0:N0}", mZip.Entries.Count)
+                        End Using
                     End If
                 Else
 
                     Dim tsList As List(Of Tuple(Of Date, Single)) = clsBlob.GetBlobTimeSeries(tempBlobType, DataBlob, .CurrentRow.Cells("Date_Time").Value)
                     ' First and Last need at least one time series record in tsList.
-                    Prop = String.Format("Attachment Type: {0}{2}File Size: {1:N0} B{2}Number of variable-step time series records: {3:N0}{2}First value:{4}{5}, {6:N3}{2}Last value: {7}{8}, {9:N3}", Val, DataBlob.Length, vbCrLf, tsList.Count, vbTab, tsList.First.Item1.ToString(MyDateTimeFormat), tsList.First.Item2, vbTab, tsList.Last.Item1.ToString(MyDateTimeFormat), tsList.Last.Item2)
+                    If tsList.Count = 0 Then
+                        Prop = String.Format("Attachment Type: {0}{2}File Size: {1:N0} B{2}Number of variable-step time series records: {3:N0}", Val, DataBlob.Length, vbCrLf, tsList.Count)
+                    Else
+                        Prop = String.Format("Attachment Type: {0}{2}File Size: {1:N0} B{2}Number of variable-step time series records: {3:N0}{2}First value:{4}{5}, {6:N3}{2}Last value: {7}{8}, {9:N3}", Val, DataBlob.Length, vbCrLf, tsList.Count, vbTab, tsList.First.Item1.ToString(MyDateTimeFormat), tsList.First.Item2, vbTab, tsList.Last.Item1.ToString(MyDateTimeFormat), tsList.Last.Item2)
+                    End If
 
                 End If
 

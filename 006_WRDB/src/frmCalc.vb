@@ -102,13 +102,14 @@ Public Class frmCalc
             If cboCalcType.SelectedIndex = 1 Then
                 Dim tbl2 As New clsDataTable(Project, clsDB.TempData)
                 lstExistData2 = tbl2.SelectRecords(String.Format("PCode='{0}' AND Selected_By='{1}'", Project.GetPickList(cboPCodeIn2).Replace("'", "''"), ApplicationSettings.UserName))
+                tbl2.Close(, True)
             End If
 
             'Open output table
             Dim strTableName As String = cboTableName.Text
-            ' Index 0 is "(Current Table)" when the active table is a Working table, and it maps
+            ' "(Current Table)", listed only when the active table is a Working table, maps
             ' to the active browser's table.
-            If cboTableName.SelectedIndex = 0 Then strTableName = ActiveBrowser.FullTableName
+            If cboTableName.Text = "(Current Table)" Then strTableName = ActiveBrowser.FullTableName
             tbl = New clsDataTable(Project, strTableName)
 
             MainForm.ProgressComplete()
@@ -119,6 +120,7 @@ Public Class frmCalc
             If BatchMode Then
                 MainForm.WriteProgress("Deleting records", Windows.Forms.ProgressBarStyle.Marquee)
                 tbl.DeleteRecords(String.Format("PCode='{0}' AND CCode='{1}'", pcode.Replace("'", "''"), ccode.Replace("'", "''")))
+                Deleted = True
             Else
                 If Count > 0 Then
                     ' Option0 deletes and replaces, Option1 keeps and appends, and Canceled leaves
@@ -165,7 +167,7 @@ Public Class frmCalc
                 Project.UpdateOwnerField(strTableName)
                 frmJournal.AddJournalEntry(strTableName, frmJournal.enumJournalEntry.Calculate, NumAdded, , String.Format("Calculate: {0}", cboCalcType.Text))
                 MainForm.OpenDataTable(strTableName)
-                Me.Close()
+                If Not BatchMode Then Me.Close()
             End If
 
         Catch ex As Exception
@@ -278,6 +280,7 @@ Public Class frmCalc
                         .RCode = ""
                         ' # takes the first value and $ takes the Single value as text.
                         .Result = txtEquation.Text.Replace("#", .Result.ToString).Replace("$", sngPCode2Result.ToString)
+                        .Result = .Result.Replace(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, ".")
                         .Validated = False
                         NumAdded += 1
                         If Not tbl.InsertRecord(lstExistData(i)) Then
@@ -458,7 +461,7 @@ Public Class frmCalc
             NumAdded = 0
 
             ' Val gives 0 for text that does not start with a number.
-            Dim threshDev As Single = Val(txtThreshDev.Text)
+            Dim threshDev As Single = Val(txtThreshDev.Text.Replace(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, "."))
             Dim filter As New clsFilter(threshDev)
             For i = 0 To lstExistData.Count - 1
 
@@ -807,6 +810,15 @@ Public Class frmCalc
         With cboTableName
             iniSaved.SetKeyText(strName, .Name, .Text, "alwayscreate")
         End With
+        With cboConvert
+            iniSaved.SetKeyText(strName, .Name, .Text, "alwayscreate")
+        End With
+        With cboOperation
+            iniSaved.SetKeyText(strName, .Name, .Text, "alwayscreate")
+        End With
+        With txtThreshDev
+            iniSaved.SetKeyText(strName, .Name, .Text, "alwayscreate")
+        End With
         iniSaved.Save()
     End Sub
 
@@ -874,6 +886,15 @@ Public Class frmCalc
         End With
         With cboTableName
             .Text = iniSaved.GetKeyText(SectionName, .Name, "")
+        End With
+        With cboConvert
+            .Text = iniSaved.GetKeyText(SectionName, .Name, .Text)
+        End With
+        With cboOperation
+            .Text = iniSaved.GetKeyText(SectionName, .Name, .Text)
+        End With
+        With txtThreshDev
+            .Text = iniSaved.GetKeyText(SectionName, .Name, .Text)
         End With
     End Sub
     Private Sub txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtEquation.KeyPress, txtThreshDev.KeyPress

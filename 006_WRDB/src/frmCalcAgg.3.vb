@@ -58,6 +58,7 @@ Partial Public Class frmCalcAgg
                 ' Median sorts the caller's list in place, so the caller sees its order changed.
                 ' Median uses the raw list count, not lngCount.
                 lst.Sort()
+                If (lst.Count = 0) Then Return 0
                 If (lst.Count Mod 2 = 0) Then
                     ' For an even count, average the two middle values. With 4 values, indx = 4 /
                     ' 2 - 1 = 1, so it averages lst(1) and lst(2).

@@ -121,7 +121,9 @@ Partial Public Class frmCalcAgg
 
             End Using
 
+        Catch ex As OperationCanceledException
         Catch ex As Exception
+            WarningMsg("Unable to load the form: " & ex.Message, "", Nothing, False, "WRDB Warning")
         End Try
 
     End Sub

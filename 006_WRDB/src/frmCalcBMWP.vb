@@ -80,6 +80,8 @@ Public Class frmCalcBMWP
 
                 .SelectedIndex += 1
 
+                MainForm.MessageTimerEnabled = True
+
             Else
 
                 ' This local source is linked to the form-level Cancellation, so the timeout and a
@@ -102,6 +104,7 @@ Public Class frmCalcBMWP
                         Dim strPCode As String = Project.GetPickList(cboBWMP)
                         Dim strCCode As String = Project.GetPickList(cboCCode)
                         Dim RecordCount As Integer
+                        Dim blnDelete As Boolean = False
 
                         ' Quotes are doubled because both codes are placed inside SQL string
                         ' literals. The same filter is reused for the delete.
@@ -119,10 +122,13 @@ Public Class frmCalcBMWP
                                        "Calculate Trophic State Index", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 
                                 Case DialogResult.Yes
-                                    'Delete the existing values from the table
-                                    Await DataTable.DeleteRecordsAsync(String.Format("PCode='{0}' AND CCode='{1}'", Replace(strPCode, "'", "''"), Replace(strCCode, "'", "''")), Cancellation.Token)
+                                    'Delete the existing values from the table once the append is confirmed
+                                    blnDelete = True
 
                                 Case DialogResult.Cancel
+                                    frmJournal.ClearJournalDescription()
+                                    MainForm.WriteProgress()
+                                    MainForm.MessageTimerEnabled = True
                                     Exit Sub
 
                                 Case DialogResult.No
@@ -149,72 +155,84 @@ Public Class frmCalcBMWP
 
                         If Response = DialogResult.OK Then
 
-                            ' The timer restarts here, so time spent in the dialogs does not count
-                            ' against the inserts.
-                            Cancellation.CancelAfter(Project.DB.CommandTimeout * 1000)
+                            ' A new timer starts here, so time spent in the dialogs does not count
+                            ' against the delete and the inserts.
+                            Using SaveCancellation As New CancellationTokenSourceEx(Me.Cancellation)
 
-                            Dim intLastRow As Integer = dgRecords.Rows.Count - 1
-                            Dim intRow As Integer = 0
-                            Dim dgvrow As DataGridViewRow
+                                SaveCancellation.CancelAfter(Project.DB.CommandTimeout * 1000)
 
-                            Do While intRow <= intLastRow
-
-                                ' A PCode starting with "(" matches pick-list entries such as
-                                ' "(Create New)". Then no row is inserted, but progress still
-                                ' advances.
-                                If Not strPCode.StartsWith("(") Then
-
-                                    dgvrow = dgRecords.Rows(intRow)
-
-                                    ' Cell 0 is Station_ID, cell 1 is Date_Time, and the last
-                                    ' column is the summed BMWP score.
-                                    Dim Record As New clsDataRecord(dgvrow.Cells(0).Value,
-                                                            dgvrow.Cells(1).Value,
-                                                            strPCode,
-                                                            dgvrow.Cells(dgRecords.ColumnCount - 1).Value,
-                                                            Project.GetPickList(cboCCode),
-                                                            Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
-                                                            Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
-                                                            Nothing, Nothing, Nothing, Nothing, Nothing)
-
-                                    ' Leaving here skips the commit and all of the bookkeeping
-                                    ' below.
-                                    If Not Await DataTable.InsertRecordAsync(Record, Cancellation.Token) Then
-                                        WarningMsg("Unable to update table.", "", Nothing, False, "WRDB Warning")
-                                        Exit Sub
-                                    End If
-
-                                    Cancellation.Token.ThrowIfCancellationRequested()
-
+                                If blnDelete Then
+                                    'Delete the existing values from the table
+                                    Await DataTable.DeleteRecordsAsync(String.Format("PCode='{0}' AND CCode='{1}'", Replace(strPCode, "'", "''"), Replace(strCCode, "'", "''")), SaveCancellation.Token)
                                 End If
 
-                                MainForm.WriteProgress("Saving computed values...", intRow, dgRecords.Rows.Count - 1, False)
+                                Dim intLastRow As Integer = dgRecords.Rows.Count - 1
+                                Dim intRow As Integer = 0
+                                Dim dgvrow As DataGridViewRow
 
-                                intRow += 1
+                                Do While intRow <= intLastRow
 
-                            Loop
+                                    ' A PCode starting with "(" matches pick-list entries such as
+                                    ' "(Create New)". Then no row is inserted, but progress still
+                                    ' advances.
+                                    If Not strPCode.StartsWith("(") Then
 
-                            Await DataTable.CloseAsync(clsWRDBTable.enumEndTransaction.Commit, True, Cancellation.Token)
+                                        dgvrow = dgRecords.Rows(intRow)
 
-                            ApplicationSettings.ResetEditTime()
+                                        ' Cell 0 is Station_ID, cell 1 is Date_Time, and the last
+                                        ' column is the summed BMWP score.
+                                        Dim Record As New clsDataRecord(dgvrow.Cells(0).Value,
+                                                                dgvrow.Cells(1).Value,
+                                                                strPCode,
+                                                                dgvrow.Cells(dgRecords.ColumnCount - 1).Value,
+                                                                Project.GetPickList(cboCCode),
+                                                                Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
+                                                                Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
+                                                                Nothing, Nothing, Nothing, Nothing, Nothing)
 
-                            With Project
+                                        ' Leaving here skips the commit and the journal and refresh
+                                        ' steps below.
+                                        If Not Await DataTable.InsertRecordAsync(Record, SaveCancellation.Token) Then
+                                            WarningMsg("Unable to update table.", "", Nothing, False, "WRDB Warning")
+                                            frmJournal.ClearJournalDescription()
+                                            MainForm.WriteProgress()
+                                            MainForm.MessageTimerEnabled = True
+                                            Exit Sub
+                                        End If
 
-                                ' The tracking record gets the table's full record count, not just
-                                ' the number appended.
-                                .UpdateTrackingRecord(strTableName, Await .GetRecordCountAsync(strTableName, "", Nothing), True, Integer.MinValue)
+                                        SaveCancellation.Token.ThrowIfCancellationRequested()
 
-                            End With
+                                    End If
 
-                            Await Project.UpdateOwnerFieldAsync(strTableName)
+                                    MainForm.WriteProgress("Saving computed values...", intRow, dgRecords.Rows.Count - 1, False)
 
-                            frmJournal.AddJournalEntry(Project, strTableName, frmJournal.enumJournalEntry.Calculate, intAppendRecords, "", "Calculate LSI", "", DateTime.MinValue, False)
+                                    intRow += 1
 
-                            Await RefreshAllFormsAsync(ProgressReporter)
+                                Loop
 
-                            ' The crosstab is dropped from the shared DataSet only after a
-                            ' confirmed save.
-                            Project.DataSet.Tables.Remove("CrossTab")
+                                Await DataTable.CloseAsync(clsWRDBTable.enumEndTransaction.Commit, True, SaveCancellation.Token)
+
+                                ApplicationSettings.ResetEditTime()
+
+                                With Project
+
+                                    ' The tracking record gets the table's full record count, not just
+                                    ' the number appended.
+                                    .UpdateTrackingRecord(strTableName, Await .GetRecordCountAsync(strTableName, "", Nothing), True, Integer.MinValue)
+
+                                End With
+
+                                Await Project.UpdateOwnerFieldAsync(strTableName)
+
+                                frmJournal.AddJournalEntry(Project, strTableName, frmJournal.enumJournalEntry.Calculate, intAppendRecords, "", "Calculate LSI", "", DateTime.MinValue, False)
+
+                                Await RefreshAllFormsAsync(ProgressReporter)
+
+                                ' The crosstab is dropped from the shared DataSet only after a
+                                ' confirmed save.
+                                Project.DataSet.Tables.Remove("CrossTab")
+
+                            End Using
 
                         End If
 

@@ -87,6 +87,8 @@ Public Class frmCalcFlow
 
     Private Sub frmLowFlow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
+        ' Rolls back results that were calculated but not confirmed with Finish.
+        WRDBTable?.Dispose()
         SetControlValues("WRDB6", Me)
         SaveWindowPos("WRDB6", Me)
 
@@ -205,6 +207,8 @@ Public Class frmCalcFlow
                 If Not Await MainForm.CheckDataTableSchemaAsync(TableName, Progress) Then Return False
 
                 With Me
+                    ' A previous run left unconfirmed is rolled back before the table is opened again.
+                    WRDBTable?.Dispose()
                     WRDBTable = Await clsWRDBTable.CreateAsync(Project, TableName, TokenSource.Token)
                 End With
                 With WRDBTable
@@ -242,6 +246,7 @@ Public Class frmCalcFlow
                                               $"and CCode ({CCodeOut.Trim})?", "Calculate Low Flow", MessageBoxButtons.YesNoCancel,
                                               MessageBoxIcon.Question)
                         If Ans = DialogResult.Cancel Then
+                            WRDBTable.Close(clsWRDBTable.enumEndTransaction.Rollback, True)
                             Return False
                         ElseIf Ans = DialogResult.Yes Then
                             Await WRDBTable.DeleteRecordsAsync($"PCode='{PCodeOut.Replace("'", "''")}' AND CCode{CCodeOutWhere}", TokenSource.Token)
@@ -258,7 +263,10 @@ Public Class frmCalcFlow
                     Dim mts As TimeSpan, mhr As Double
                     Dim LatestValue As Double
                     ' The scan starts at index 1, so at least two records are needed.
-                    If lstDataRecord.Count <= 1 Then Return False
+                    If lstDataRecord.Count <= 1 Then
+                        WRDBTable.Close(clsWRDBTable.enumEndTransaction.Rollback, True)
+                        Return False
+                    End If
                     ' Each pass compares record i with record i-1. Steps under about 24 hours
                     ' (0.001 h is 3.6 s of tolerance) drop record i without moving i forward, so
                     ' the next record is compared with the same predecessor. Steps over 24 hours
@@ -352,6 +360,7 @@ Public Class frmCalcFlow
 
                     If FirstYearWholeIndex = -1 Or LastYearWholeIndex = -1 Then
                         WarningMsg("Less than one year of data is available, unable to perform low flow analysis.", "", Nothing, False, "WRDB Warning")
+                        WRDBTable.Close(clsWRDBTable.enumEndTransaction.Rollback, True)
                         Return False
                     End If
 
@@ -363,6 +372,7 @@ Public Class frmCalcFlow
                                                "do you want to include this year in the annual series even though some data are missing?",
                                                "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                         If Ans1 = DialogResult.Cancel Then
+                            WRDBTable.Close(clsWRDBTable.enumEndTransaction.Rollback, True)
                             Return False
                         ElseIf Ans1 = DialogResult.Yes Then
                             FirstYearWholeIndex = 0
@@ -376,6 +386,7 @@ Public Class frmCalcFlow
                                                "do you want to include this year in the annual series even though some data are missing?",
                                                "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                         If Ans2 = DialogResult.Cancel Then
+                            WRDBTable.Close(clsWRDBTable.enumEndTransaction.Rollback, True)
                             Return False
                         ElseIf Ans2 = DialogResult.Yes Then
                             LastYearWholeIndex = lstDataRecord.Count - 1
@@ -404,16 +415,18 @@ Public Class frmCalcFlow
                             If d1.Year + IIf(FirstMonth > LastMonth And d1.Month >= FirstMonth, 1, 0) > CurYear Or i = LastYearWholeIndex Then
                                 With lstMovingAvg(MinMaxIndex)
                                     ' This is the class-level AlreadyWarned, not the Static local
-                                    ' in cboExtractFor_SelectedIndexChanged. The substitution and
-                                    ' its warning happen only while it is False.
-                                    If .Result = 0 And Not AlreadyWarned Then
+                                    ' in cboExtractFor_SelectedIndexChanged. The warning is
+                                    ' shown only while it is False.
+                                    If .Result = 0 Then
                                         .Result = 0.005
-                                        WarningMsg("One or more years in the annual series had values of 0.00; " &
-                                                   "for the purposes of the low flow analysis and graphing these " &
-                                                   "have been changed to 0.005. The user should evaluate these data " &
-                                                   "and consider a more advanced frequency analysis which better accounts " &
-                                                   "for zero flows.", "", Nothing, False, "WRDB Warning")
-                                        AlreadyWarned = True
+                                        If Not AlreadyWarned Then
+                                            WarningMsg("One or more years in the annual series had values of 0.00; " &
+                                                       "for the purposes of the low flow analysis and graphing these " &
+                                                       "have been changed to 0.005. The user should evaluate these data " &
+                                                       "and consider a more advanced frequency analysis which better accounts " &
+                                                       "for zero flows.", "", Nothing, False, "WRDB Warning")
+                                            AlreadyWarned = True
+                                        End If
                                     End If
                                     .Result = Math.Round(.Result, 2)
                                     .PCode = PCodeOut
@@ -455,6 +468,7 @@ Public Class frmCalcFlow
                         lstAnnualSeries(i).RecID = Nothing
                         If Not Await WRDBTable.InsertRecordAsync(lstAnnualSeries(i), TokenSource.Token) Then
                             WarningMsg("Unable to insert computed value.", "", Nothing, False, "WRDB Warning")
+                            WRDBTable.Close(clsWRDBTable.enumEndTransaction.Rollback, True)
                             Return False
                         End If
                     Next
@@ -477,7 +491,6 @@ Public Class frmCalcFlow
                         ' Mono sizes the row headers of an empty grid below its minimum width and throws.
                         If dgv.DataGridView.RowCount > 0 Then dgv.DataGridView.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders)
                     Next
-                    Await WRDBTable.CloseAsync(clsWRDBTable.enumEndTransaction.Commit, True, TokenSource.Token)
                     With Me
                         .TabMain.Enabled = True
                         .dgDaily.PerformLayout()
@@ -596,6 +609,8 @@ Public Class frmCalcFlow
             End Using
             Me.Enabled = True
         Catch ex As Exception
+            frmError.ErrorMsg("", ex, Nothing)
+            Me.Enabled = True
         End Try
     End Sub
 

@@ -123,6 +123,7 @@ Partial Public Class frmCalcNew
                 iniSaved.DeleteSection(SectionName)
             Next
         End If
+        list.Dispose()
         list = Nothing
 
         ' The file is written even when the list dialog was cancelled.
@@ -207,9 +208,9 @@ Partial Public Class frmCalcNew
 
     Private Sub mnuSaved_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuSaved.ItemClicked
 
-        ' Only items from position 5 onward are restored as saved calculations; clicks on the
+        ' Only items from position 7 onward are restored as saved calculations; clicks on the
         ' fixed commands above them are ignored.
-        If mnuSaved.Items.IndexOf(e.ClickedItem) >= 5 Then
+        If mnuSaved.Items.IndexOf(e.ClickedItem) >= 7 Then
             Restore(e.ClickedItem.Text)
         End If
 

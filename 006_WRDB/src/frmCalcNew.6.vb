@@ -145,10 +145,11 @@ Partial Public Class frmCalcNew
                 Dim stationID = lstExistData(0).StationID
                 Await g.AddSeries(stationID, Project.GetPickList(cboPCodeIn), True, False, "")
                 Await g.AddSeries(Project.Name, TableName, stationID, Project.GetPickList(cboPCodeOut), False, True,
-                                  ToFmt($"Deviation Threshold: {DevThresh}%\n{(numFiltered + 1) * 100.0 / lstExistData.Count:0}% of values filtered out").Replace(vbCr, vbCrLf))
+                                  ToFmt($"Deviation Threshold: {DevThresh}%\n{numFiltered * 100.0 / lstExistData.Count:0}% of values filtered out").Replace(vbCr, vbCrLf))
                 g = Nothing
             Else
                 Await newTable.CloseAsync(clsWRDBTable.enumEndTransaction.Rollback, True, Nothing)
+                Return False
             End If
         End Using
 

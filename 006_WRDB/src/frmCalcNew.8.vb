@@ -48,8 +48,11 @@ Partial Public Class frmCalcNew
                 Me.btnCalc.Enabled = True
             End Using
             Me.Enabled = True
-        Catch ex As Exception
+        Catch ex As OperationCanceledException
             Exit Sub
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "WRDB Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Enabled = True
         End Try
 
     End Sub

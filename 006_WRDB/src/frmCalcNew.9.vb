@@ -9,15 +9,16 @@ Partial Public Class frmCalcNew
             ' The end date is inclusive. If start is after endd, nothing is added and True is
             ' returned.
             Dim t As Date = start
+            Dim rnd As New Random
             ' loop through time steps
             Do While t <= endd
                 ' generate the value
                 Dim v As Double = offset + amp1 * Math.Sin(2 * Math.PI / frq1 * t.ToOADate + phs1)
-                v += trend * noise
+                v += trend * t.Subtract(start).TotalDays + noise * (2 * rnd.NextDouble() - 1)
                 ' add the record
                 Dim rec As New clsDataRecord(loc, t, param, Math.Round(v, 3), intvl, Nothing, Nothing, Nothing, tzCode)
                 ' A failed insert stops generation, and records already saved stay in the table.
-                If Not Await tbl.InsertRecordAsync(rec, New Threading.CancellationToken) Then Return False
+                If Not Await tbl.InsertRecordAsync(rec, ct) Then Return False
                 ' Counts only inserts that succeeded.
                 frm.NumAdded += 1
                 ' stepHours must be positive; at zero or below t never passes endd and the loop

@@ -48,7 +48,7 @@ Public Class frmCalcSynth
         ' Saves the control values so GetControlValues in frmCalc_Load can restore them next
         ' session.
         SetControlValues("WRDB6", Me)
-        iniSaved.Save()
+        If iniSaved IsNot Nothing Then iniSaved.Save()
     End Sub
 
     Private Sub txt_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
@@ -84,6 +84,11 @@ Public Class frmCalcSynth
                 Exit Sub
             End If
 
+            If HoursPerTimeStep <= 0 Then
+                WarningMsg("You must enter a Time Step greater than zero before continuing.", "", Nothing, False, "WRDB Warning")
+                Exit Sub
+            End If
+
             Dim Span = EndDate.Subtract(StartDate)
             ' The end must be strictly after the start, so equal dates are rejected.
             If Span.TotalHours <= 0 Then
@@ -98,7 +103,7 @@ Public Class frmCalcSynth
             End If
 
             Dim TableName = cboTableName.Text
-            If cboTableName.SelectedIndex = 0 Then TableName = ActiveBrowser.FullTableName
+            If cboTableName.Text = "(Current Table)" Then TableName = ActiveBrowser.FullTableName
 
             Using OutTable = Await clsWRDBTable.CreateAsync(Project, TableName, ct.Token)
 
@@ -224,7 +229,7 @@ Public Class frmCalcSynth
                 ' Each value depends only on the one before it, which is what gives the series its
                 ' lag-one persistence.
                 OldValue = NewValue
-                ct.ThrowIfCancellationRequested()
+                If ct.IsCancellationRequested Then Return False
             Loop While CurDate < EndDate.Date.AddDays(1)
 
             Reporter.Report(Nothing)
@@ -331,7 +336,7 @@ Public Class frmCalcSynth
             End Using
 
         Catch ex As Exception
-
+            WarningMsg($"Unable to load the form: {ex.Message}", "", Nothing, False, "WRDB Warning")
         End Try
     End Sub
 

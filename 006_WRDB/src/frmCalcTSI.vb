@@ -135,7 +135,7 @@ Partial Public Class frmCalcTSI
         End If
     End Function
     ''' <summary>
-    ''' Method 1 scales the mg/L input by 1000 before the log, while method 2 takes mg/L directly.
+    ''' Methods 1 and 2 both take the mg/L input directly.
     ''' </summary>
     Private Function TSI_TN(ByVal TN As Double) As Double
         'Returns Trophic State Index based on Total Nitrogen 
@@ -146,7 +146,7 @@ Partial Public Class frmCalcTSI
                 Case 0
                     TSI_TN = Double.MinValue
                 Case 1
-                    TSI_TN = 59.6 + 21.5 * Math.Log(TN * 1000) 'log is natural logarithm
+                    TSI_TN = 59.6 + 21.5 * Math.Log(TN) 'log is natural logarithm
                 Case 2
                     TSI_TN = 56 + 19.8 * Math.Log(TN)
             End Select
@@ -178,7 +178,7 @@ Partial Public Class frmCalcTSI
     ''' </summary>
     Private Function TSI_TN_B(ByVal TN As Double) As Double
         'Returns Trophic State Index based on Total Nitrogen MDEQ version
-        TSI_TN_B = 56 + 19.8 * Math.Log(TN * 1000)
+        TSI_TN_B = 56 + 19.8 * Math.Log(TN)
     End Function
     ''' <summary>
     ''' TP * 1000 turns the mg/L input into µg/L before the log. Example: under Carlson, TP=0.02
@@ -376,6 +376,7 @@ NormExit:
         Me.Close()
 
 ErrorExit:
+        MainForm.MessageTimerEnabled = True
 
     End Sub
     Private Async Sub cboCCode_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboCCode.SelectionChangeCommitted

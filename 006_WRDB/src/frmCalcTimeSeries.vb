@@ -40,17 +40,20 @@ Public Class frmCalcTimeSeries
         Dim dStart As Date
         Dim dEnd As Date
         Dim dTimeStep As Double
+        Dim Out As clsDataTable = Nothing
         Try
             ' The message timer stays off during the run; Finally turns it back on on every exit
             ' path.
             MainForm.MessageTimerEnabled = False
             'get all the parameters 
-            dMean = Val(txtMean.Text)
-            dStdDev = Val(txtStdDev.Text)
-            dLagOne = Val(txtLagOne.Text)
+            ' The culture's decimal separator is read as ".", so "0,5" and "0.5" both give 0.5.
+            Dim sSeparator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+            dMean = Val(txtMean.Text.Replace(sSeparator, "."))
+            dStdDev = Val(txtStdDev.Text.Replace(sSeparator, "."))
+            dLagOne = Val(txtLagOne.Text.Replace(sSeparator, "."))
             dStart = dtStart.Value
             dEnd = dtEnd.Value
-            dTimeStep = Val(txtTimeStep.Text)
+            dTimeStep = Val(txtTimeStep.Text.Replace(sSeparator, "."))
             Dim sStationID As String = Project.GetPickList(cboStationID)
             Dim sPCodeOut As String = Project.GetPickList(cboPCodeOut)
             Dim sCCodeOut As String = Project.GetPickList(cboCCodeOut)
@@ -73,6 +76,10 @@ Public Class frmCalcTimeSeries
                            "Lag One Coefficient, and Time Step before continuing.")
                 Exit Sub
             End If
+            If dTimeStep <= 0 Then
+                WarningMsg("You must enter a Time Step greater than zero before continuing.")
+                Exit Sub
+            End If
             ' End must be later than start; equal dates are rejected.
             If dEnd.Subtract(dStart).TotalHours <= 0 Then
                 WarningMsg("You must enter a valid date range before continuing.")
@@ -85,12 +92,12 @@ Public Class frmCalcTimeSeries
                 Exit Sub
             End If
             Dim sTableOut As String = cboTableName.Text
-            ' Index 0 is "(Current Table)" when RefreshTableList added it, which sends results to
-            ' the active browser's table.
-            If cboTableName.SelectedIndex = 0 Then
+            ' "(Current Table)", listed only when the active table is a Working table, sends
+            ' results to the active browser's table.
+            If cboTableName.Text = "(Current Table)" Then
                 sTableOut = ActiveBrowser.FullTableName
             End If
-            Dim Out As New clsDataTable(Project, sTableOut)
+            Out = New clsDataTable(Project, sTableOut)
             ' An SQL comparison with = never matches NULL, so the "<Null>" CCode is matched with
             ' IS NULL instead. Quotes are doubled for the literal.
             Dim CCodeWhereClause As String = String.Format("='{0}'", sCCodeOut.Replace("'", "''"))
@@ -144,6 +151,7 @@ Public Class frmCalcTimeSeries
         Catch ex As Exception
             frmError.ErrorMsg("", ex)
         Finally
+            If Out IsNot Nothing Then Out.Close()
             ' The journal description is cleared whether or not records were added.
             frmJournal.ClearJournalDescription()
             MainForm.ProgressComplete()

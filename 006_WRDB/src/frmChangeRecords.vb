@@ -222,7 +222,7 @@ Public Class frmChangeRecords
         })
 
         Dim cell As DataGridViewCell = dgv(e.ColumnIndex, e.RowIndex)
-        If CBool(cell.EditedFormattedValue Is DBNull.Value Or cell.Value.ToString = "") Then
+        If CBool(cell.EditedFormattedValue Is DBNull.Value OrElse cell.Value Is Nothing OrElse cell.Value.ToString = "") Then
             Exit Sub
         End If
 
@@ -244,11 +244,19 @@ Public Class frmChangeRecords
                     Dim sValues As String = ""
                     If StringValue.Contains(";") Then
                         For Each s As String In StringValue.Split(";")
+                            Dim Number As Double
+                            If dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then
+                                If s.Trim = "" Then Continue For
+                                If Not Double.TryParse(s, Number) Then
+                                    cell.Value = Nothing
+                                    Exit Sub
+                                End If
+                            End If
                             If sValues <> "" Then sValues &= ","
                             If dc.DataType Is GetType(String) Or dc.DataType Is GetType(Date) Then
                                 sValues &= $"'{s}'"
                             Else
-                                sValues &= Double.Parse(s).ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
+                                sValues &= Number.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
                             End If
                         Next
                         cell.Value = $"In ({sValues})"
@@ -426,7 +434,7 @@ Public Class frmChangeRecords
             dt.Columns.Add(NewColumn("New_Value", "New Value", GetType(String), 255))
             btnHint.Visible = True
             cboCopyOption.Visible = True
-            cboCopyOption.SelectedIndex = Math.Min(0, Val(GetSetting("WRDB6", Name, cboCopyOption.Name, 0)))
+            cboCopyOption.SelectedIndex = Math.Max(0, Val(GetSetting("WRDB6", Name, cboCopyOption.Name, 0)))
         Else
             btnHint.Visible = False
             cboCopyOption.Visible = False
@@ -571,11 +579,11 @@ Public Class frmChangeRecords
                 Return False
             End Try
 
-            If RecordCount = 0 Then
-                MessageBox.Show("No records that are under your control match the criteria you specified.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Return False
-            ElseIf RecordCount Is Nothing Then
+            If RecordCount Is Nothing Then
                 ' canceled
+                Return False
+            ElseIf RecordCount = 0 Then
+                MessageBox.Show("No records that are under your control match the criteria you specified.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             ElseIf RecordCount < 0 Then
                 WarningMsg($"Unable to select records. The SQL statement and resulting error message were:\n\n{SqlSelect}\n\n{Project.DB.LastException.Message}", "", Nothing, False, "WRDB Warning")
@@ -595,7 +603,14 @@ Public Class frmChangeRecords
                     Using TempPath As New clsTempPath()
                         Dim BackupFile As String = System.IO.Path.Combine(TempPath.Path, TableName & ".txt")
                         Dim bSuccess As Boolean = Await Project.ExportTableAsync(Project.FullTableName(TableName), BackupFile, SQLExportWhereClause, progress, ct.Token, False)
-                        If bSuccess AndAlso Await Project.DB.ExecuteNonQueryAsync(SqlUpdate, ct.Token) <> -2 Then
+                        If Not bSuccess Then
+                            ct.Token.ThrowIfCancellationRequested()
+                            progress.Report(Nothing)
+                            WarningMsg("Unable to copy the selected records.", "", Nothing, False, "WRDB Warning")
+                            Return False
+                        End If
+                        RecordCount = Await Project.DB.ExecuteNonQueryAsync(SqlUpdate, ct.Token)
+                        If RecordCount <> -2 Then
                             Await Project.ImportTableAsync(Project.FullTableName(TableName), BackupFile, True, False, progress, ct.Token)
                         End If
                     End Using

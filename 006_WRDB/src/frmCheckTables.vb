@@ -255,7 +255,8 @@ Public Class frmCheckTables
             Return True
 
         Catch ex As Exception
-            ' Errors are swallowed here; the caller only sees False and stops without a message.
+            ' Errors are reported here; the caller then sees False and stops the check.
+            frmError.ErrorMsg(, ex)
             Return False
         End Try
     End Function

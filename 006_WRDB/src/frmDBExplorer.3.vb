@@ -119,7 +119,7 @@ Partial Public Class frmDBExplorer
                 btnInfo.Enabled = .Count = 1
                 mnuInfo.Enabled = .Count = 1
                 btnRename.Enabled = (.Count = 1 And Not cboTableType.Text.Contains("Support") And Project.HasTablePermissions())
-                mnuRename.Enabled = .Count = 1 And Project.HasTablePermissions()
+                mnuRename.Enabled = (.Count = 1 And Not cboTableType.Text.Contains("Support") And Project.HasTablePermissions())
                 btnView.Enabled = .Count = 1
                 mnuView.Enabled = .Count = 1
                 btnSchema.Enabled = .Count >= 1 And Project.HasTablePermissions()
@@ -330,8 +330,8 @@ Partial Public Class frmDBExplorer
                     .AutoSize = True
                 End With
             End Using
-            Me.TaskEnd()
         End If
+        Me.TaskEnd()
     End Sub
 
     ''' <summary>
@@ -492,7 +492,10 @@ Partial Public Class frmDBExplorer
                                                           "",
                                                           Me.prog,
                                                           Cnc.Token,
-                                                          False) Then Exit Sub
+                                                          False) Then
+                        TaskEnd()
+                        Exit Sub
+                    End If
                 End Using 'CTS
             Next
 
@@ -501,17 +504,20 @@ Partial Public Class frmDBExplorer
             If My.Computer.FileSystem.FileExists(ArchiveName) Then
                 Dim zip As ICSharpCode.SharpZipLib.Zip.ZipFile =
                     New ICSharpCode.SharpZipLib.Zip.ZipFile(ArchiveName)
-                zip.BeginUpdate()
-                For Each FileName As String In My.Computer.FileSystem.GetFiles(TempPath.Path)
-                    ' Entry names are made relative to the temporary folder, so the archive stores
-                    ' bare "table.txt" names rather than full temporary paths.
-                    zip.NameTransform = New ICSharpCode.SharpZipLib.Zip.ZipNameTransform(TempPath.Path)
-                    zip.Add(FileName)
-                Next
-                ' Changes made since BeginUpdate are written only here. Close then releases the
-                ' file.
-                zip.CommitUpdate()
-                zip.Close()
+                Try
+                    zip.BeginUpdate()
+                    For Each FileName As String In My.Computer.FileSystem.GetFiles(TempPath.Path)
+                        ' Entry names are made relative to the temporary folder, so the archive stores
+                        ' bare "table.txt" names rather than full temporary paths.
+                        zip.NameTransform = New ICSharpCode.SharpZipLib.Zip.ZipNameTransform(TempPath.Path)
+                        zip.Add(FileName)
+                    Next
+                    ' Changes made since BeginUpdate are written only here. Close then releases the
+                    ' file.
+                    zip.CommitUpdate()
+                Finally
+                    zip.Close()
+                End Try
             Else
                 ' Creates a new archive from every file directly in the temporary folder. Empty
                 ' filters select all files, and subfolders are not included.

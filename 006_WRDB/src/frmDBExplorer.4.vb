@@ -39,6 +39,7 @@ Partial Public Class frmDBExplorer
                         Await .DB.RepairDatabaseAsync(prog, ts.Token, clean)
                     End Using
                 End If
+                TaskEnd()
             End With
         End If
 
@@ -55,7 +56,8 @@ Partial Public Class frmDBExplorer
     Private Async Sub btnCopyFrom_Click(sender As Object, e As EventArgs) Handles btnCopyFrom.Click, mnuCopyFrom.Click
         If Await MainForm.CheckDataTableSchemaAsync(lstTables.SelectedItem, prog) Then
             If HasTablePermissions(Project) Then
-                With New frmCopyTables
+                Using frmCopy As New frmCopyTables
+                With frmCopy
                     If .ShowDialog(Me) = DialogResult.OK Then
                         If .lstTables.SelectedItems.Count > 0 Then
                             If MessageBox.Show("Are you sure to want to copy all tables, and rename them in the process? Note that any existing table in your project with the new name will not be overwritten or updated; rather, a new table with the prefix 'Copy_of_' will be created.", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.Cancel Then
@@ -92,11 +94,13 @@ Partial Public Class frmDBExplorer
                                                     OtherProject = New clsProject(.cboProject.Text)
                                                 Catch ex As DbSqlException
                                                     WarningMsg(ex.Message)
+                                                    TaskEnd()
                                                     Exit Sub
                                                 End Try
                                             Else
                                                 ' If the other project's data provider is
                                                 ' unavailable, copying stops without a message.
+                                                TaskEnd()
                                                 Exit Sub
                                             End If
                                             If Await Project.CopyTableAsync(t2, t, OtherProject, False, False, "", prog, ts.Token) Then
@@ -112,6 +116,7 @@ Partial Public Class frmDBExplorer
                         End If
                     End If
                 End With
+                End Using
             End If
         End If
     End Sub

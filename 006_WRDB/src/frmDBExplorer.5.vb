@@ -10,7 +10,7 @@ Partial Public Class frmDBExplorer
 #Region " Menu Event Handlers and Support Routines and Functions "
 
     Private Async Sub btnCopy_Click(sender As Object, e As EventArgs) Handles btnCopy.Click, mnuCopy.Click
-        If Await MainForm.CheckDataTableSchemaAsync(CStr(Me.lstTables.SelectedItem), prog) AndAlso HasTablePermissions(Project) Then
+        If HasTablePermissions(Project) Then
             Dim strTable As String = CStr(Me.lstTables.SelectedItem)
             If Project.GetTableType(strTable) > clsProject.enumTableTypes.Working Then
                 If Not Await MainForm.CheckTableSchema(strTable, prog) Then Exit Sub

@@ -27,7 +27,7 @@ Partial Public Class frmDBExplorer
                 Dim strTable As String = lstTables.SelectedItem
 
                 'prompt for fields
-                Dim frm As New frmSelectFields(strTable, $"{IIf(Delete, "Delete", "Display")} Duplicate Records", "&Fields (checked to use in comparison):", "&Round Result field when comparing")
+                Using frm As New frmSelectFields(strTable, $"{IIf(Delete, "Delete", "Display")} Duplicate Records", "&Fields (checked to use in comparison):", "&Round Result field when comparing")
                 Dim ignoreFields As New List(Of String)
                 ' These fields start unchecked, so they are left out of the comparison unless the
                 ' user checks them.
@@ -129,7 +129,11 @@ Partial Public Class frmDBExplorer
                                     frmx.ShowDialog(Me)
                                     ' Display mode ends after the first batch is viewed and never
                                     ' deletes.
-                                    If Not Delete Then Exit For
+                                    If Not Delete Then
+                                        frmx.Dispose()
+                                        dtDuplicates.Dispose()
+                                        Exit For
+                                    End If
                                 End If
                                 frmx.Dispose()
                                 dtDuplicates.Dispose()
@@ -157,8 +161,7 @@ Partial Public Class frmDBExplorer
                         prog.Report(Nothing)
                     End If
                 End If
-                frm.Dispose()
-                frm = Nothing
+                End Using
             End Using
             Return True
         Catch ex As DbSqlException

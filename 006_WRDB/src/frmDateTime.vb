@@ -89,7 +89,7 @@ Public Class frmDateTime
             .Items.AddRange(Project.DB.GetRecordList("Criteria", "RegGroup", "").ToArray)
         End With
 
-        cboWtdAvgField.SelectedIndex = 0
+        If cboWtdAvgField.SelectedIndex = -1 Then cboWtdAvgField.SelectedIndex = 0
 
         ' The group list is only filled above, so its saved value is restored here. With no match,
         ' the project default entry is used.

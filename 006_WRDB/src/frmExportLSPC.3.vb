@@ -541,7 +541,7 @@ Partial Public Class frmExportLSPC
 
                     ' update progress bar
                     MainForm.WriteProgress("Applying table style...", row, .RowCount - 1, True)
-                    If Not Cancellation.IsCancellationRequested Then Exit Sub
+                    If Cancellation.IsCancellationRequested Then Exit Sub
                 Next
 
                 ' make selected cell visible

@@ -62,7 +62,7 @@ Partial Public Class frmExportLSPC
                                 ' Each missing station is listed once, however many rows or
                                 ' parameters refer to it.
                                 If Not lstMissingStations.Contains(StaID) Then lstMissingStations.Add(StaID)
-                            ElseIf CBool(row(ColName)) Then
+                            ElseIf CBool(TestNull(row(ColName), False)) Then
                                 Dim LoadVal As Double = CDbl(TestNull(.Item(c, rw).Value, 0) * txtLoadMult.Text)
                                 ' The header without "-Load" must be a ModelParm LABEL, or the
                                 ' lookup throws.
@@ -86,7 +86,7 @@ Partial Public Class frmExportLSPC
                     End If
                 Next
                 modWRDB.MainForm.WriteProgress("Creating timeseries...", rw, .RowCount - 1, True)
-                If Not Cancellation.IsCancellationRequested() Then Exit For
+                If Cancellation.IsCancellationRequested() Then Exit For
             Next
             modWRDB.MainForm.WriteProgress()
 

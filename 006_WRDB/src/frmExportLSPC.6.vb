@@ -39,7 +39,7 @@ Partial Public Class frmExportLSPC
 
         ElseIf TabMain.SelectedIndex = 3 Then 'Site File
             For I As Integer = 2 To dgStations.ColumnCount - 2
-                dgStations.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                dgStations.Columns(I).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
             Next
             dgStations.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             dgStations.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells

@@ -240,7 +240,7 @@ Partial Public Class frmExportLSPC
                         txtMult.Text = GetSettingTbl("Multiplier", 3.7854)
                         txtFlowMult.Text = GetSettingTbl("FlowMult", 1.5472)
                         txtLoadMult.Text = GetSettingTbl("LoadMult", 0.4087)
-                        chkAddMissing.Checked = GetSettingTbl("AddMissing", False)
+                        chkAddMissing.Checked = GetSettingTbl("AddMissing", True)
                         txtMaxMissing.Text = GetSettingTbl("MaxMissing", 3)
                         chkOutlier.Checked = GetSettingTbl("chkOutlier", True)
                         txtOutlier.Text = GetSettingTbl("Outlier", 3)
@@ -289,16 +289,16 @@ Partial Public Class frmExportLSPC
 
             Catch ex As Exception
                 ' Errors starting with "LSPC" were already reported when the timeseries table
-                ' could not be dropped, so they are rethrown rather than shown again; all other
-                ' errors get the generic dialog.
+                ' could not be dropped, so the load ends quietly rather than showing them again;
+                ' all other errors get the generic dialog.
                 If ex.Message.StartsWith("LSPC") Then
-                    Throw New ApplicationException
+                    Exit Sub
                 Else
                     Call frmError.ErrorMsg("", ex)
                 End If
             End Try
         Finally
-            ' Runs on every exit path, including the early Exit Sub and a rethrow.
+            ' Runs on every exit path, including the early Exit Subs.
             MainForm.WriteProgress()
         End Try
 

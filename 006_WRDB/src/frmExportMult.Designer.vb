@@ -202,7 +202,7 @@ Partial Class frmExportMult
         ' dtRefDate
         ' 
         dtRefDate.Anchor = AnchorStyles.Left Or AnchorStyles.Right
-        dtRefDate.CustomFormat = "d"
+        dtRefDate.CustomFormat = "MM/dd/yyyy"
         dtRefDate.Format = DateTimePickerFormat.Custom
         HelpProvider1.SetHelpString(dtRefDate, "If the date format is specified as Julian, then enter here the gregorian data associated with a julian value of 0.0.")
         dtRefDate.Location = New Point(115, 180)

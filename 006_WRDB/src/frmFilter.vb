@@ -42,7 +42,7 @@ Public Class frmFilter
                 ' operator ("> 5" gives "Val > 5").
                 curFilter &= String.Format("{0} {1} {2}", curColumn, IIf(IsNumeric(txtSearchString.Text), "=", ""), txtSearchString.Text)
             ElseIf Me.DataGrid.Columns(curColumn).ValueType Is GetType(System.DateTime) Then
-                curFilter &= String.Format("{0} {1} {2}", curColumn, IIf(IsDate(txtSearchString.Text), "=", ""), txtSearchString.Text)
+                curFilter &= String.Format("{0} {1} {2}", curColumn, IIf(IsDate(txtSearchString.Text), "=", ""), If(IsDate(txtSearchString.Text), "#" & CDate(txtSearchString.Text).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#", txtSearchString.Text))
             Else
                 curFilter &= String.Format("{0} = {1}", curColumn, txtSearchString.Text)
             End If

@@ -546,7 +546,7 @@ Partial Class frmImportLSPC
         Me.SqFeetToSqMetersToolStripMenuItem.Name = "SqFeetToSqMetersToolStripMenuItem"
         Me.SqFeetToSqMetersToolStripMenuItem.Size = New System.Drawing.Size(191, 22)
         Me.SqFeetToSqMetersToolStripMenuItem.Text = "Sq. Feet to Sq. Meters"
-        Me.SqFeetToSqMetersToolStripMenuItem.ToolTipText = "0.02832"
+        Me.SqFeetToSqMetersToolStripMenuItem.ToolTipText = "0.0929"
         '
         'AcresToHectaresToolStripMenuItem
         '

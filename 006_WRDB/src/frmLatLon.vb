@@ -80,7 +80,7 @@ Public Class frmLatLon
         Handles txtLatD.Validated
         ' Only the size is kept here, since the sign comes from cboLat. Non-numeric text becomes
         ' 0.
-        txtLatD.Text = CStr(Math.Min(89, Math.Max(0, CInt(Val(txtLatD.Text)))))
+        txtLatD.Text = CStr(Math.Min(90, Math.Max(0, CInt(Val(txtLatD.Text)))))
         ComputeLatLon()
     End Sub
     Private Sub txtLatM_Validated(sender As Object, e As EventArgs) _

@@ -48,7 +48,7 @@ Public Class frmLowFlow
 
             ' Records are sorted by Date_Time because the gap scan compares each record only with
             ' the one before it.
-            lstDataRecord = DataTable.SelectRecords(String.Format("PCode='{0}' AND CCode {1} AND Date_Time BETWEEN {2} AND {3}", EscapeQuotes(Project.GetPickList(cboPCodeIn)), sqlCCodeIn, Project.DB.SQLDateTime(txtMinDate.Text), Project.DB.SQLDateTime(txtMaxDate.Text)), "Date_Time")
+            lstDataRecord = DataTable.SelectRecords(String.Format("PCode='{0}' AND CCode {1} AND Date_Time BETWEEN {2} AND {3} AND Station_ID='{4}' AND Selected_By='{5}'", EscapeQuotes(Project.GetPickList(cboPCodeIn)), sqlCCodeIn, Project.DB.SQLDateTime(txtMinDate.Text), Project.DB.SQLDateTime(txtMaxDate.Text), EscapeQuotes(StationID), EscapeQuotes(ApplicationSettings.UserName)), "Date_Time")
             ' The source table is closed once the records are in memory, and DataTable is then
             ' reused for the output table.
             DataTable.Close()
@@ -88,6 +88,7 @@ Public Class frmLowFlow
                 Dim r As DialogResult
                 r = MessageBox.Show(StringFormat("Before computing all values, do you want to delete all {0} existing records in this Working table that have the specified PCode ({1}) and CCode ({2})?", Count, PCode.Trim, CCode.Trim), "Calculate Low Flow", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If r = DialogResult.Cancel Then
+                    DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                     Return False
                 ElseIf r = DialogResult.Yes Then
                     DataTable.DeleteRecords(String.Format("PCode='{0}' AND CCode{1}", EscapeQuotes(PCode), sqlCCode))
@@ -112,7 +113,7 @@ Public Class frmLowFlow
                 Dim i As Integer = 1
                 ' The scan compares each record with the one before it from index 1, so fewer than
                 ' two records ends the calculation without a message.
-                If lstDataRecord.Count <= 1 Then Return False
+                If lstDataRecord.Count <= 1 Then DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True) : Return False
 
                 Do
                     Dim d1, d2 As Date
@@ -162,6 +163,7 @@ Public Class frmLowFlow
                             AvgValue = 0
                         End If
                         If Not MainForm.WriteProgress(i, lstDataRecord.Count - 1, "Scanning for missing data...", ProgressBarStyle.Blocks, True) Then
+                            DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                             Return False
                         End If
                         i += 1
@@ -193,6 +195,7 @@ Public Class frmLowFlow
                     Dim r As clsDataRecord = lstDataRecord(i)
                     lstMovingAvg.Add(New clsDataRecord(r.StationID, r.DateTime, r.PCode, avg / Count1, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
                     If Not MainForm.WriteProgress(i, lstDataRecord.Count - 1, "Computing moving averages...", ProgressBarStyle.Blocks, True) Then
+                        DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                         Return False
                     End If
                 Next i
@@ -221,6 +224,7 @@ Public Class frmLowFlow
                 ' Not finding either boundary day means no complete period exists in the data.
                 If FirstIndex = -1 Or LastIndex = -1 Then
                     WarningMsg("Less than one year of data is available, unable to perform low flow analysis.", "", Nothing, False, "WRDB Warning")
+                    DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                     Return False
                 End If
 
@@ -232,6 +236,7 @@ Public Class frmLowFlow
                 If FirstIndex > 0 Then
                     R3 = MessageBox.Show(String.Format("The first record available in the first year of data is {0:d}; do you want to include this year in the annual series even though some data are missing?", lstDataRecord(0).DateTime), "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
                     If R3 = DialogResult.Cancel Then
+                        DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                         Return False
                     ElseIf R3 = DialogResult.Yes Then
                         FirstIndex = 0
@@ -241,6 +246,7 @@ Public Class frmLowFlow
                 If LastIndex < lstDataRecord.Count - 1 Then
                     R3 = MessageBox.Show(String.Format("The last record available in the last year of data is {0:d}; do you want to include this year in the annual series even though some data are missing?", lstDataRecord(lstDataRecord.Count - 1).DateTime), "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
                     If R3 = DialogResult.Cancel Then
+                        DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                         Return False
                     ElseIf R3 = DialogResult.Yes Then
                         LastIndex = lstDataRecord.Count - 1
@@ -254,7 +260,7 @@ Public Class frmLowFlow
                 FirstYear = CDate(lstMovingAvg.Item(FirstIndex).DateTime).Year
                 ' When the range wraps, a year is labelled by the calendar year in which it ends,
                 ' matching the key used in the loop.
-                If FirstMonth > LastMonth Then FirstYear += 1
+                If FirstMonth > LastMonth And CDate(lstMovingAvg.Item(FirstIndex).DateTime).Month >= FirstMonth Then FirstYear += 1
                 LastYear = CDate(lstMovingAvg.Item(LastIndex).DateTime).Year
 
                 lstAnnualSeries = New List(Of clsDataRecord)
@@ -276,9 +282,9 @@ Public Class frmLowFlow
                     'minimum (or maximum) and reset the Year counter and extreme value
                     If d1.Year + CInt(IIf(FirstMonth > LastMonth And d1.Month >= FirstMonth, 1, 0)) > Year Or i = LastIndex Then
                         Dim c As clsDataRecord = lstMovingAvg(AvgValueIndex)
-                        If c.Result = 0 And Not Message1 Then
+                        If c.Result = 0 Then
                             c.Result = 0.005
-                            WarningMsg("One or more years in the annual series had values of 0.00; for the purposes of the low flow analysis and graphing these have been changed to 0.005. The user should evaluate these data and consider a more advanced frequency analysis which better accounts for zero flows.", "", Nothing, False, "WRDB Warning")
+                            If Not Message1 Then WarningMsg("One or more years in the annual series had values of 0.00; for the purposes of the low flow analysis and graphing these have been changed to 0.005. The user should evaluate these data and consider a more advanced frequency analysis which better accounts for zero flows.", "", Nothing, False, "WRDB Warning")
                             Message1 = True
                         End If
                         c.Result = Math.Round(c.Result, 2)
@@ -301,6 +307,7 @@ Public Class frmLowFlow
                     End If
 
                     If Not MainForm.WriteProgress(i, lstMovingAvg.Count - 1, "Computing annual series...", ProgressBarStyle.Blocks, True) Then
+                        DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                         Return False
                     End If
                 Next
@@ -320,6 +327,7 @@ Public Class frmLowFlow
                     lstAnnualSeries(i).RecID = Nothing
                     If Not DataTable.InsertRecord(lstAnnualSeries(i)) Then
                         WarningMsg("Unable to insert computed value.", "", Nothing, False, "WRDB Warning")
+                        DataTable.Close(clsDataTable.enumEndTransaction.Rollback, True)
                         Return False
                     End If
                 Next

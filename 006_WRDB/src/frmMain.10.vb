@@ -163,11 +163,12 @@ Partial Public Class frmMain
 
     Private Async Function MgmtSupportCopy() As Task(Of Boolean)
         Dim Cancel As CancellationTokenSourceEx = New CancellationTokenSourceEx(Me.Cancellation)
+        Dim f As frmProject = Nothing
 
         Try
 
             'Get the Source Project
-            Dim f As frmProject = New frmProject
+            f = New frmProject
             f.Text = "Select Source Project"
             f.btnWorkspace.Visible = False
             f.btnCreate.Visible = False
@@ -257,6 +258,8 @@ CleanUp:
 
         Finally
             If Cancel IsNot Nothing Then Cancel.Dispose()
+            If f IsNot Nothing Then f.Dispose()
+            Me.EnableMenus(True)
         End Try
 
     End Function
@@ -291,13 +294,12 @@ CleanUp:
 
             Finally
                 If Cancel IsNot Nothing Then Cancel.Dispose()
+                ' The importer is disposed only after the import has finished.
+                .Dispose()
+                Me.EnableMenus(True)
             End Try
 
-            ' The importer is disposed only after the import has finished.
-            .Dispose()
         End With
-
-        Me.EnableMenus(True)
 
         Return True
 

@@ -39,9 +39,9 @@ WHERE
 
             prog.Report(Nothing)
 
-            ' Limit violations block only when all records are checked. When CheckOnlyValidated is
-            ' True the count is ignored and the criteria check still runs.
-            If Not CheckOnlyValidated And result > 0 Then
+            ' Limit violations in the checked records always block validation, whether or not
+            ' CheckOnlyValidated is True.
+            If result > 0 Then
                 WarningMsg($"A total of {result} value(s) were found in the records selected for batch validation which were " &
                         "outside the allowable range of values (Min/Max Limit) as indicated in the PCodes Support table. " &
                         "These limits are intended to identify the physically allowable minimum and maximum for each PCode. " &

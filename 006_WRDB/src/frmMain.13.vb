@@ -48,12 +48,12 @@ Partial Public Class frmMain
                     ' be selected.
                     Dim SourceProjectName As String = .lvwProjects.SelectedItems(0).Text
 
-                    If Not MainWRDB.DataProviderAvailable(SourceProjectName) Then Return False
+                    If Not MainWRDB.DataProviderAvailable(SourceProjectName) Then .Dispose() : Return False
 
                     Using SourceProject As New clsProject(SourceProjectName, False)
                         ' The source project must share the current project's schema before any
                         ' table is offered.
-                        If Not IsSameSchema(Project, SourceProject) Then Return False
+                        If Not IsSameSchema(Project, SourceProject) Then .Dispose() : Return False
 
                         Dim SelectTableForm As New frmOpen(SourceProject, False, prog, "", enumTableTypes.Working)
 
@@ -86,6 +86,7 @@ Partial Public Class frmMain
                             ApplicationSettings.ResetEditTime()
                         End If
 
+                        SelectTableForm.Dispose()
                         SelectTableForm = Nothing
                     End Using
 
@@ -160,6 +161,8 @@ Partial Public Class frmMain
                     Return True
                 End If
             End If
+
+            DeleteFileIfExists(OutputFileName)
         End Using
 
         Return False

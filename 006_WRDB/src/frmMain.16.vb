@@ -84,10 +84,10 @@ GROUP BY
                 ' Builds a comma-joined list such as "ann,bob". A null owner appears as "???".
                 Owners &= IIf(Owners = "", "", ",") & TestNull(row(0), "???")
                 Dim d As Date
-                d = TestNull(row(1), Date.MinValue) : If d < dtMinDate Then dtMinDate = d
-                d = TestNull(row(2), Date.MaxValue) : If d > dtMaxDate Then dtMaxDate = d
-                d = TestNull(row(3), Date.MinValue) : If d < dtMinCreateDate Then dtMinCreateDate = d
-                d = TestNull(row(4), Date.MaxValue) : If d > dtMaxCreateDate Then dtMaxCreateDate = d
+                d = TestNull(row(1), Date.MaxValue) : If d < dtMinDate Then dtMinDate = d
+                d = TestNull(row(2), Date.MinValue) : If d > dtMaxDate Then dtMaxDate = d
+                d = TestNull(row(3), Date.MaxValue) : If d < dtMinCreateDate Then dtMinCreateDate = d
+                d = TestNull(row(4), Date.MinValue) : If d > dtMaxCreateDate Then dtMaxCreateDate = d
             Next
             ' This summary is built before the UPDATE because afterwards the selected records
             ' are validated and the grouping query would return no rows.

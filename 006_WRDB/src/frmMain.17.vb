@@ -24,24 +24,25 @@ Partial Public Class frmMain
 			' The temporary folder, and the downloaded files in it, are removed once the import
 			' finishes.
 			Using tmp As New clsTempPath
-				Dim frmDownload As New Download.frmDownload(Project, tmp.Path)
-				If frmDownload.ShowDialogEx(Me) = System.Windows.Forms.DialogResult.OK Then
-					If (WRDB.Data.modCommon.WarningMsg(String.Format("Do you want to import and append the {0} stations, {1} parameter codes, and {2:N0} data observations just downloaded?", frmDownload.StationCount, frmDownload.PCodeCount, frmDownload.DataCount))) = Windows.Forms.DialogResult.OK Then
-						'Do the import
-						Await Project.ImportTableAsync("Stations", IO.Path.Combine(tmp.Path, "Stations.txt"), True, True, Me.prog, Cancellation.Token)
-						Await Project.ImportTableAsync("PCodes", IO.Path.Combine(tmp.Path, "PCodes.txt"), True, True, Me.prog, Cancellation.Token)
-						Await Project.ImportTableAsync("Agencies", IO.Path.Combine(tmp.Path, "Agencies.txt"), True, True, Me.prog, Cancellation.Token)
-						Await Project.ImportTableAsync("Validation", IO.Path.Combine(tmp.Path, "Validation.txt"), True, True, Me.prog, Cancellation.Token)
-						' Count is taken before the data import so the journal records only the
-						' rows this download added: 1,000 before and 1,250 after logs 250.
-						Dim Count = Project.GetRecordCount(ActiveTableName)
-						Await Project.ImportTableAsync(ActiveBrowser.TableName, IO.Path.Combine(tmp.Path, "Data.txt"), True, False, Me.prog, Cancellation.Token)
-						Await ActiveBrowser.FillGridAsync()
-						Project.UpdateTrackingRecord(ActiveTableName, Count, True)
-						Dim Description = String.Format("Date Range: {0:d}-{1:d}; Source: {2}; No. Stations: {3}; No. Parms: {4}; No. Series: {5}", frmDownload.dtStart.Value, frmDownload.dtEnd.Value, frmDownload.lstDataSource.Text, frmDownload.lvStations.CheckedItems.Count, frmDownload.lvParameters.CheckedItems.Count, frmDownload.lvSeries.CheckedItems.Count)
-						frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Download, Project.GetRecordCount(ActiveTableName) - Count, , Description)
+				Using frmDownload As New Download.frmDownload(Project, tmp.Path)
+					If frmDownload.ShowDialogEx(Me) = System.Windows.Forms.DialogResult.OK Then
+						If (WRDB.Data.modCommon.WarningMsg(String.Format("Do you want to import and append the {0} stations, {1} parameter codes, and {2:N0} data observations just downloaded?", frmDownload.StationCount, frmDownload.PCodeCount, frmDownload.DataCount))) = Windows.Forms.DialogResult.OK Then
+							'Do the import
+							Await Project.ImportTableAsync("Stations", IO.Path.Combine(tmp.Path, "Stations.txt"), True, True, Me.prog, Cancellation.Token)
+							Await Project.ImportTableAsync("PCodes", IO.Path.Combine(tmp.Path, "PCodes.txt"), True, True, Me.prog, Cancellation.Token)
+							Await Project.ImportTableAsync("Agencies", IO.Path.Combine(tmp.Path, "Agencies.txt"), True, True, Me.prog, Cancellation.Token)
+							Await Project.ImportTableAsync("Validation", IO.Path.Combine(tmp.Path, "Validation.txt"), True, True, Me.prog, Cancellation.Token)
+							' Count is taken before the data import so the journal records only the
+							' rows this download added: 1,000 before and 1,250 after logs 250.
+							Dim Count = Project.GetRecordCount(ActiveTableName)
+							Await Project.ImportTableAsync(ActiveBrowser.TableName, IO.Path.Combine(tmp.Path, "Data.txt"), True, False, Me.prog, Cancellation.Token)
+							Await ActiveBrowser.FillGridAsync()
+							Project.UpdateTrackingRecord(ActiveTableName, Count, True)
+							Dim Description = String.Format("Date Range: {0:d}-{1:d}; Source: {2}; No. Stations: {3}; No. Parms: {4}; No. Series: {5}", frmDownload.dtStart.Value, frmDownload.dtEnd.Value, frmDownload.lstDataSource.Text, frmDownload.lvStations.CheckedItems.Count, frmDownload.lvParameters.CheckedItems.Count, frmDownload.lvSeries.CheckedItems.Count)
+							frmJournal.AddJournalEntry(Project, ActiveTableName, frmJournal.enumJournalEntry.Download, Project.GetRecordCount(ActiveTableName) - Count, , Description)
+						End If
 					End If
-				End If
+				End Using
 			End Using
 			frmJournal.ClearJournalDescription()
 			' Returns True even if either dialog was cancelled and nothing was imported.

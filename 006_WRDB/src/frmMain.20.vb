@@ -44,6 +44,7 @@ Partial Public Class frmMain
                                     Await ActiveBrowser.FillGridAsync
                                 End If
                         End Select
+                        .Dispose()
                     End With
                 Loop While Result = DialogResult.Retry
             Case mnuEditBackup.Name, tbEditBackup.Name

@@ -54,6 +54,7 @@ Partial Public Class frmMain
                     SQLShort = SQLShort.Substring(0, DataPos) & "[Fields]" & SQLShort.Substring(FromPos)
                 End If
                 results = frm.ShowDialogEx(Me)
+                frm.Dispose()
 
                 ' OK selects all records and Retry keeps the current selection. Both then fall
                 ' through to the count checks without the later prompt. Yes opens the advanced
@@ -188,11 +189,13 @@ Partial Public Class frmMain
                     If frm.ShowDialogEx(Me) <> DialogResult.Cancel Then
 
                         frm.Close()
+                        frm.Dispose()
 
                         Return True
 
                     End If
 
+                    frm.Dispose()
                     Return False
 
                 Case frmSelectOption.enumResult.Cancel

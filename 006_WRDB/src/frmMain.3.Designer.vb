@@ -9,7 +9,7 @@ Partial Public Class frmMain
         Me.mnuUserMsg.ToolTipText = "Send a message to other users"
         Me.mnuUserCheck.Image = CType(resources.GetObject("mnuUserCheck.Image"), System.Drawing.Image)
         Me.mnuUserCheck.Name = "mnuUserCheck"
-        Me.mnuUserCheck.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.mnuUserCheck.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.mnuUserCheck.Size = New System.Drawing.Size(235, 22)
         Me.mnuUserCheck.Text = "Check &Messages"
         Me.mnuUserCheck.ToolTipText = "Immediately check for new messages."

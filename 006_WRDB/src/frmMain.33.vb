@@ -221,6 +221,7 @@ ORDER BY
                                         ' Checking on each record lets a long read stop as soon as
                                         ' cancellation is requested.
                                         Cache.Token.ThrowIfCancellationRequested()
+                                        If dbDR.IsDBNull(3) Then Continue Do
                                         SegName = dbDR.GetString(0)
                                         VarName = dbDR.GetString(1)
                                         SampDate = dbDR.GetDateTime(2)
@@ -242,7 +243,7 @@ ORDER BY
                             End If
                             prog.Report(New clsProgress("Initiating export", False))
 
-                            Dim dteStartTime As DateTime = CDate(Await Project.DB.ExecuteScalarAsync($"SELECT MIN(Date_Time) FROM {ExportTable}", Cache.Token))
+                            Dim dteStartTime As DateTime = CDate(Await Project.DB.ExecuteScalarAsync($"SELECT MIN(Date_Time) FROM {Project.FullTableName(ExportTable)}", Cache.Token))
 
                             'Export the table to a BMD2 file:
                             Dim lstStations As List(Of String) = Project.DB.GetRecordList(ExportTable, "Station_ID", "")
@@ -255,18 +256,18 @@ ORDER BY
                             For s As Integer = 0 To lstStations.Count - 1
                                 bmd2.SegmentName(s) = lstStations(s)
                             Next
-                            For v As Integer = 0 To lstVars.Count - 1
-                                bmd2.VariableName(v) = lstVars(v)
-                            Next
-
                             'Must sort the parameter codes alphabetically
                             '(other dates/times are seemingly sorted by the SQL queries generating the output):
                             lstVars.Sort()
+                            For v As Integer = 0 To lstVars.Count - 1
+                                bmd2.VariableName(v) = lstVars(v)
+                            Next
 
                             ' Frames must be written between BeginFrames and EndFrames, one per
                             ' distinct date in date order.
                             bmd2.BeginFrames()
 
+                            Try
                             Dim dtaSum As New DataTable
                             With dtaSum
                                 .Columns.Add("Date-Time", GetType(DateTime))
@@ -358,7 +359,9 @@ ORDER BY
                                 dtaSum.Dispose()
                                 bmd2.EndFrames()
                             End With
-                            bmd2.Close()
+                            Finally
+                                bmd2.Close()
+                            End Try
                         Case 6
                             'Export the table to R format (using the WRDB format from previous versions):
                             If Not AutoFileName Then
@@ -412,7 +415,7 @@ ORDER BY
                                             dteSampDate = dbDR.GetDateTime(0)
                                             strStationID = dbDR.GetString(1)
                                             strVarName = dbDR.GetString(2)
-                                            dblResult = CDbl(dbDR.GetValue(3))
+                                            If Not dbDR.IsDBNull(3) Then dblResult = CDbl(dbDR.GetValue(3))
                                             'Summarize the records into a datatable.
                                             'Add a new row whenever the SampDate or 
                                             'Station_ID change:
@@ -424,7 +427,7 @@ ORDER BY
                                             End If
                                             NewRow("Date-Time") = dteSampDate
                                             NewRow("Station_ID") = strStationID
-                                            NewRow(strVarName) = dblResult
+                                            If Not dbDR.IsDBNull(3) Then NewRow(strVarName) = dblResult
                                         Loop
                                         ' Adds the row for the final station/date pair.
                                         If NewRow IsNot Nothing Then .Rows.Add(NewRow)

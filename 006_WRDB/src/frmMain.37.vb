@@ -139,6 +139,8 @@ Partial Public Class frmMain
             ' The flag is set only when every check passed, so a failure means the checks run
             ' again on the next call.
             prj.SupportTableSchemasChecked = True
+        Else
+            Return False
         End If
         Return True
     End Function

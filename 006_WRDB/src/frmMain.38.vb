@@ -113,7 +113,7 @@ Partial Public Class frmMain
                             If dt.Columns.Contains("Transfer_Init") AndAlso Not IsDBNull(row.Item("Transfer_Init")) Then
                                 frmJournal.AddJournalEntry(Project, row.Item("Temp_DB_Name"), frmJournal.enumJournalEntry.Transfer, 0, JournalInfo, TestNull(row.Item("Source"), ""), Strings.Left(TestNull(row.Item("Transfer_Init"), ""), 3), TestNull(row.Item("Transfer_Date"), Nothing), True)
                             End If
-                            If dt.Columns.Contains("Transfer_Init") AndAlso Not IsDBNull(row.Item("Create_Init")) Then
+                            If dt.Columns.Contains("Create_Init") AndAlso Not IsDBNull(row.Item("Create_Init")) Then
                                 frmJournal.AddJournalEntry(Project, row.Item("Temp_DB_Name"), frmJournal.enumJournalEntry.Import, 0, JournalInfo, TestNull(row.Item("Master_DB_Name"), ""), Strings.Left(TestNull(row.Item("Create_Init"), ""), 3), TestNull(row.Item("Create_Date"), Nothing), True)
                             End If
                         Next

@@ -81,7 +81,7 @@ Partial Public Class frmMain
                 If ShowProgBars Then Progress.Report(New clsProgress(String.Format("Compiling data for {0};", sid), Iteration, StatsTable.Rows.Count - 1, True))
                 Iteration += 1
 
-                If ShowProgBars Then
+                If Not String.IsNullOrEmpty(SumField) Then
                     ' Only this branch limits the data to stations whose SumField equals sid; the
                     ' other query returns every station and leaves SumFld blank.
                     Project.DB.CreateDataTable(ResultsTable, String.Format("SELECT  
@@ -209,7 +209,7 @@ ORDER BY
                     Dim sPCode As String = dr_p("PCode")
                     ' The row filter must be set before the station list is taken, so that the
                     ' list holds only stations having this PCode.
-                    ResultsTable.DefaultView.RowFilter = String.Format("PCode='{0}'", sPCode)
+                    ResultsTable.DefaultView.RowFilter = String.Format("PCode='{0}'", sPCode.Replace("'", "''"))
 
                     Token.ThrowIfCancellationRequested()
                     Progress.Report(New clsProgress(String.Format("Summarizing for PCode={0}", sPCode), iP, drPCodes.Rows.Count - 1, True))
@@ -222,7 +222,7 @@ ORDER BY
                     Dim dStd As Double = 0
                     ' The totals row stores the four statistics in the same positions that the
                     ' station rows use.
-                    MainForm.CalcCritStats(ResultsTable.Select(String.Format("PCode='{0}'", sPCode)), [iN], iNe, dCritMin, dCritMax, dStd, dAvg)
+                    MainForm.CalcCritStats(ResultsTable.Select(String.Format("PCode='{0}'", sPCode.Replace("'", "''"))), [iN], iNe, dCritMin, dCritMax, dStd, dAvg)
 
                     'Create the totals row for station
                     OutTable.Rows.Add(sid, sPCode, "(Totals)", "Totals for parameter", [iN], iNe, dAvg, dCritMin, dCritMax, dStd)
@@ -246,7 +246,7 @@ ORDER BY
                         Dim dMeds As Double = 0
 
                         'Calc Station Stats
-                        MainForm.CalcCritStats(ResultsTable.Select(String.Format("Station_ID='{0}' AND PCode='{1}'", iStaID, sPCode)), iNs, iNes, dCrits, dMeds, dStds, dMeans)
+                        MainForm.CalcCritStats(ResultsTable.Select(String.Format("Station_ID='{0}' AND PCode='{1}'", iStaID.Replace("'", "''"), sPCode.Replace("'", "''"))), iNs, iNes, dCrits, dMeds, dStds, dMeans)
 
                         'If we have data then put it in
                         If iNs > 0 Then OutTable.Rows.Add(DBNull.Value, DBNull.Value, iStaID, sStaName, iNs, iNes, dMeans, dCrits, dMeds, dStds)
@@ -254,7 +254,7 @@ ORDER BY
                         'Add Exceedances to table if requested
                         If ShowExceedances Then
 
-                            For Each dr_e As DataRow In ResultsTable.Select(String.Format("IsExceedance = 1 AND Station_ID='{0}' AND PCode='{1}'", iStaID, sPCode))
+                            For Each dr_e As DataRow In ResultsTable.Select(String.Format("IsExceedance = 1 AND Station_ID='{0}' AND PCode='{1}'", iStaID.Replace("'", "''"), sPCode.Replace("'", "''")))
 
                                 Token.ThrowIfCancellationRequested()
                                 Dim sRC As String = Data.modCommon.TestNull(dr_e("RCode"), "")
@@ -306,11 +306,12 @@ ORDER BY
         End Sub
 
         ''' <summary>
-        ''' All reports are sent at once with no delay between them, and nothing is reported when
+        ''' One report is sent after each minute of waiting, and nothing is reported when
         ''' MessageSnoozeMinutes is below 1.
         ''' </summary>
         Friend Sub ReportMinutes()
             For iP As Integer = 1 To MessageSnoozeMinutes
+                Threading.Thread.Sleep(TimeSpan.FromMinutes(1))
                 Progress.Report(iP)
             Next
         End Sub

@@ -125,6 +125,7 @@ Partial Public Class frmMain
 				End If
 				defaultProjName = frm.txtProjectName.Text
 				descr = frm.txtDescription.Text
+				frm.Dispose()
 				frm = Nothing
 				If clsConnections.GetProjectList.ContainsKey(defaultProjName) Then
 					WarningMsg("This project name already exists; please enter a unique project name.", "", Nothing, False, "WRDB Warning")
@@ -147,7 +148,7 @@ Partial Public Class frmMain
 			' If preferences are cancelled, the project has still been created and True is
 			' returned.
 			If Extensions_Forms.ShowDialogEx(frmPref, Me) = DialogResult.OK Then
-				If Not SetProject(defaultProjName, False, True) Then Return False
+				If Not SetProject(defaultProjName, False, True) Then frmPref.Dispose() : Return False
 
 				If (Await Project.GetTableListAsync(WorkingItems)).Count = 0 Then
 					If MessageBox.Show("No Working tables were found. Do you want To create a new, empty Working table and open it?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then

@@ -62,7 +62,7 @@ Partial Public Class frmMain
                                 ' Do nothing
                             Else
                                 ' Select the data to import
-                                If Not Await ImportFile("", prog) Then Return ""
+                                Await ImportFile("", prog)
                             End If
 
                             ' Record the journal entry
@@ -71,6 +71,7 @@ Partial Public Class frmMain
                         End If
                     Else
                         ' The user cancelled the action
+                        FormTracking.Dispose()
                         Return ""
                     End If
                 End If
@@ -122,7 +123,7 @@ Partial Public Class frmMain
                 ' Progress is cleared before the modal dialog takes over.
                 prog.Report(Nothing)
                 If OpenAlt.ShowDialogEx(Me) = DialogResult.OK Then
-                    Await OpenDataTableAsync(OpenAlt.SelectedTable, prog, OpenAlt.SelectedProject, "")
+                    If Not Await OpenDataTableAsync(OpenAlt.SelectedTable, prog, OpenAlt.SelectedProject, "") Then Return False
                 Else
                     Return False
                 End If
@@ -134,9 +135,10 @@ Partial Public Class frmMain
                            "This feature is only available for projects utilizing client/server data providers SQL Server, Oracle, " & _
                            "and Postgre SQL. Because the current project is not using one of these database types, this " & _
                            "feature is not available to you.", "", Nothing, False, "WRDB Warning")
+                Return False
         End Select
-        ' Reached both after opening a table and after the unsupported-type warning; only
-        ' cancelling the dialog returns False.
+        ' Reached only after opening a table; cancelling the dialog, a failed open or the
+        ' unsupported-type warning returns False.
         EnableMenus(True)
         AddMruTable()
         Return True
@@ -180,7 +182,7 @@ Partial Public Class frmMain
                     'Get name from user
                     Dim frm As frmTracking = New frmTracking(frmTracking.enumTrackingMode.Create, NewTableName, "")
                     frm.txtTableName.Text = NewTableName
-                    If frm.ShowDialogEx(Me) = DialogResult.OK Then NewTableName = GetValidTableName(frm.txtTableName.Text) Else Return False
+                    If frm.ShowDialogEx(Me) = DialogResult.OK Then NewTableName = GetValidTableName(frm.txtTableName.Text) Else frm.Dispose() : Return False
                     ' The name is normalised twice, first by the generic rule and then by the
                     ' database-specific one.
                     NewTableName = Project.DB.SQLGetValidTableName(NewTableName)
@@ -234,14 +236,14 @@ Partial Public Class frmMain
                     End If
                 Else
                     Dim frm As New frmOpen(Project, True, prog, tableName, clsProject.enumTableTypes.Master)
-                    If frm.ShowDialogEx(Me) <> DialogResult.OK Then Return False
+                    If frm.ShowDialogEx(Me) <> DialogResult.OK Then frm.Dispose() : Return False
                     For Each Tbl In frm.SelectedTables
                         ' A cancellation request throws here. The Catch rethrows it, so the caller
                         ' must handle it.
                         cts.Token.ThrowIfCancellationRequested()
                         ' Opening stops at the first failure, and tables opened before it stay
                         ' open.
-                        If Not Await OpenDataTableAsync(Tbl, prog, Nothing, "") Then Return False
+                        If Not Await OpenDataTableAsync(Tbl, prog, Nothing, "") Then frm.Dispose() : Return False
                     Next
                     frm.Dispose()
                     EnableMenus(True)

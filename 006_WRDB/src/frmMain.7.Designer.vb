@@ -163,7 +163,7 @@ Partial Class frmMain
         ' 
         StatusTextOverall.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         StatusTextOverall.Name = "StatusTextOverall"
-        StatusTextOverall.Size = New System.Drawing.Size(MessageSnoozeMinutes, 17)
+        StatusTextOverall.Size = New System.Drawing.Size(10, 17)
         StatusTextOverall.Text = " "
         StatusTextOverall.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         ' 

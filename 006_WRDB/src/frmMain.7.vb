@@ -266,7 +266,7 @@ Skip:
                     End If
                 Else
                     If WarningMsg($"The Working table '{ActiveTableName.Replace("\", "\\")}' has been successfully archived to '{temp.Replace("\", "\\")}'; do you want to permanently delete all records in the table?") = DialogResult.OK Then
-                        Await ExportPrj.DB.ExecuteNonQueryAsync($"DELETE FROM {ActiveTableName}", CancellationTokenSourceEx.Token)
+                        Await ExportPrj.DB.ExecuteNonQueryAsync($"DELETE FROM {ExportPrj.FullTableName(ActiveTableName)}", CancellationTokenSourceEx.Token)
                         mnuEditRefresh.PerformClick() 'manually refresh
                     End If
                 End If

@@ -131,9 +131,13 @@ Partial Public Class frmMain
 
                                             Data.clsConnections.SetProjectInfo(p)
                                             modWRDB.SetProject(ProjectName, False, False)
+                                        Else
+                                            Return False
                                         End If
 
                                     End With
+                                Else
+                                    Return False
                                 End If
                             End With
 
@@ -197,6 +201,7 @@ Partial Public Class frmMain
                                 Next
                             End If
 
+                            Dim ImportedCount As Integer = 0
                             For Each File As String In DataFiles
                                 If tcs.IsCancellationRequested Then Return False
 
@@ -269,6 +274,7 @@ Partial Public Class frmMain
                                 If CurrentProject.IsDataTable(TableName) OrElse CurrentProject.IsSupportTable(TableName) OrElse CurrentProject.IsSettingsTable(TableName) Then
                                     If Await CurrentProject.ImportTableAsync(TableName, File, mergeCode, True, prog, tcs.Token) Then
                                         frmJournal.AddJournalEntry(modWRDB.Project, TableName, frmJournal.enumJournalEntry.Restore, 0, "")
+                                        ImportedCount += 1
                                     Else
                                         Exit For
                                     End If
@@ -299,11 +305,12 @@ Partial Public Class frmMain
                                         If Not Await CurrentProject.ImportTableAsync(TableName, File, False, True, prog, tcs.Token) Then
                                             Exit For
                                         End If
+                                        ImportedCount += 1
                                     End If
                                 End If
                             Next File
 
-                            RestoredTables = DataFiles.Count
+                            RestoredTables = ImportedCount
 
                             Try
                                 'Update the sync records

@@ -70,12 +70,16 @@ Public Class frmNewProject
     End Sub
     Private Sub mnuOpenProject_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles mnuOpenProject.ItemClicked
         Enabled = False
-        Dim fCancel = New CancellationTokenSourceEx(Cancellation)
-        If SetProject(e.ClickedItem.Text, False, True) Then
-            MainForm.AddMruProject()
-            AddProjects()
-            Close()
-        End If
+        Using fCancel = New CancellationTokenSourceEx(Cancellation)
+            If SetProject(e.ClickedItem.Text, False, True) Then
+                MainForm.AddMruProject()
+                AddProjects()
+            Else
+                Enabled = True
+                Return
+            End If
+        End Using
+        Close()
     End Sub
     Private Async Sub btnEditPrefs_Click(sender As Object, e As EventArgs) Handles btnPrefs.Click
         If Await SupervisorEnabled Then
@@ -98,7 +102,13 @@ Public Class frmNewProject
                     Await RefreshAllFormsAsync(mProg)
                     Enabled = True
                     Close()
+                Else
+                    Enabled = True
+                    Visible = True
                 End If
+            Else
+                Enabled = True
+                Visible = True
             End If
         End If
     End Sub

@@ -51,17 +51,20 @@ Public Class frmOpenAlternate
         Try
             With lstTables
                 .BeginUpdate()
-                .Items.Clear()
-                ' A new project object is built every time the selected project changes.
-                SelectedProject = New clsProject(lstProjects.Text, False)
-                SelectedProject.CreateTableTemplates()
+                Try
+                    .Items.Clear()
+                    ' A new project object is built every time the selected project changes.
+                    SelectedProject = New clsProject(lstProjects.Text, False)
+                    SelectedProject.CreateTableTemplates()
 
-                For Each TableName As String In SelectedProject.GetTableList(clsProject.enumTableTypes.Working _
-                                                                             , clsProject.enumTableTypes.Master)
-                    .Items.Add(TableName)
-                Next
+                    For Each TableName As String In SelectedProject.GetTableList(clsProject.enumTableTypes.Working _
+                                                                                 , clsProject.enumTableTypes.Master)
+                        .Items.Add(TableName)
+                    Next
 
-                .EndUpdate()
+                Finally
+                    .EndUpdate()
+                End Try
                 If .Items.Count > 0 Then lstTables.SelectedIndex = 0
             End With
 

@@ -628,6 +628,7 @@ Partial Public Class frmPrefs
                 ' Cancel returns the incoming value, leaving the property unchanged.
                 EditValue = value
             End If
+            dlg.Dispose()
         End Function
 
         ''' <summary>
@@ -672,6 +673,7 @@ Partial Public Class frmPrefs
                 ' Cancel leaves the property's current value in place.
                 EditValue = value
             End If
+            dlg.Dispose()
         End Function
 
         ''' <summary>

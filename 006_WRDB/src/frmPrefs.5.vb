@@ -104,8 +104,8 @@ Partial Public Class frmPrefs
             With dlgFolder
                 .Description = "Select folder where these files will be found."
                 .UseDescriptionForTitle = True
-                .SelectedPath = AbsolutePath(CStr(value), "") & "\"
-                If .SelectedPath = "" Then .SelectedPath = WRDBPath()
+                .SelectedPath = AbsolutePath(CStr(value), "")
+                If .SelectedPath = "" Then .SelectedPath = WRDBPath() Else .SelectedPath &= "\"
                 ' Cancel returns the incoming value as a string, so the property keeps its
                 ' previous folder.
                 If .ShowDialog = DialogResult.OK Then
@@ -484,10 +484,10 @@ Partial Public Class frmPrefs
         <Editor(GetType(clsTrackbarEditor), GetType(UITypeEditor))>
         Public Property GisContourOpacity As Integer
             Get
-                Return ApplicationSettings.GisContourLabelOpacity
+                Return ApplicationSettings.GisContourOpacity
             End Get
             Set
-                ApplicationSettings.GisContourLabelOpacity = Math.Max(0, Math.Min(100, Value))
+                ApplicationSettings.GisContourOpacity = Math.Max(0, Math.Min(100, Value))
             End Set
         End Property
 

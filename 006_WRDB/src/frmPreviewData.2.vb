@@ -93,7 +93,7 @@ Partial Friend Class frmPreviewData
                 w.CCode = UCase(w.WRDBDataSource.Items(3))
                 w.Multiplier = Val(w.WRDBDataSource.Items(4))
                 If Not w.WRDBDataSource.Read() Then Return False
-                w.NumCols = w.WRDBDataSource.NumItems + 1
+                w.NumCols = w.WRDBDataSource.NumItems
                 For I As Integer = 0 To w.NumCols - 1
                     w.Columns(I) = "Hour " & w.WRDBDataSource.Items(I)
                     w.CCodes(I) = ""
@@ -232,6 +232,7 @@ Partial Friend Class frmPreviewData
                         If Comments And CurLine.Trim = "#" Then Comments = False        ' End of comments section
                         If CurLine.StartsWith("# The following parameters", StringComparison.OrdinalIgnoreCase) Then Comments = True
                     Loop While CurLine.StartsWith("#")
+                    If CurLine Is Nothing Then Return False
 
                     ' Processes the column definitions
                     Dim FileCols() As String = CurLine.Split({vbTab}, StringSplitOptions.None)
@@ -340,6 +341,7 @@ Partial Friend Class frmPreviewData
         ' Saved settings overwrite everything parsed above, including Description and NumCols.
         ' When the file has no NumCols key, NumCols becomes 0 and no per-column values are loaded.
         If HeaderFile <> "" Then
+            If Key Is Nothing Then Key = New clsIniFile(HeaderFile, True)
             w.CCode = GetKey(Key, "General", "CCode", "")   ' 6/30/04 Import convention was not making it to data preview
 
             w.Description = GetKey(Key, "General", "Description", "")   ' 6/20/16

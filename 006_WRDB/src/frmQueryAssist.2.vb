@@ -83,6 +83,7 @@ Partial Public Class frmQueryAssist
             ' Exit Sub still runs the Finally block, so the progress message is cleared.
             If frm.ListBox1.Items.Count = 0 Then
                 WarningMsg("No values were found in the table for this field, so you cannot select from a list.", "", Nothing, False, "WRDB Warning")
+                frm.Dispose()
                 Exit Sub
             End If
             MainForm.WriteProgress()
@@ -99,13 +100,14 @@ Partial Public Class frmQueryAssist
                 If optList.Checked Then
                     ' Each selected item is appended after a "; " separator.
                     For Each item As String In frm.ListBox1.SelectedItems
-                        LastTxt.Text &= IIf(txt1.Text = "", "", "; ") & item
+                        LastTxt.Text &= IIf(LastTxt.Text = "", "", "; ") & item
                     Next
                 Else
                     LastTxt.Text = frm.ListBox1.SelectedItem
                 End If
             End If
 
+            frm.Dispose()
             frm = Nothing
             If LastTxt IsNot Nothing Then LastTxt.Focus()
         Catch ex As Exception
@@ -217,7 +219,8 @@ Partial Public Class frmQueryAssist
         Dim ColNo As Integer = 0
         If Not dgSupport.Columns(0).Visible Then ColNo = 1
         If dgSupport.CurrentRow IsNot Nothing Then
-            lstSelected.Items.Add(dgSupport.Item(ColNo, dgSupport.CurrentRow.Index).Value)
+            Dim val As Object = dgSupport.Item(ColNo, dgSupport.CurrentRow.Index).FormattedValue
+            If Not lstSelected.Items.Contains(val) Then lstSelected.Items.Add(val)
             UpdateSelected()
         End If
     End Sub

@@ -55,6 +55,7 @@ Partial Public Class frmQueryAssist
     End Select
 
     Dim selectForm As New frmSelect(True)
+    Try
     selectForm.lstItems.Sorted = True
     With selectForm.lstItems.Items
       .AddRange((Await ActiveProject.DB.GetRecordListAsync(iField, iGroups, "", Nothing)).ToArray)
@@ -79,7 +80,11 @@ Partial Public Class frmQueryAssist
       End Using
       UpdateSelected()
     End If
-    selectForm = Nothing
+    Catch ex As Exception
+      frmError.ErrorMsg("", ex, Nothing)
+    Finally
+      selectForm.Dispose() : selectForm = Nothing
+    End Try
   End Sub
 
   Private Async Sub frmQueryAssist_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -98,7 +103,8 @@ Partial Public Class frmQueryAssist
           With ActiveProject
             If .DataSet Is Nothing Then .DataSet = New DataSet
             ' The table stays cached in the project DataSet. It is loaded, and its null row added,
-            ' only the first time.
+            ' only the first time, except Validation, whose rows depend on the field and are reloaded.
+            If AssistType = enumAssist.Validate AndAlso .DataSet.Tables.IndexOf(sTable) <> -1 Then .DataSet.Tables.Remove(sTable)
             If .DataSet.Tables.IndexOf(sTable) = -1 Then
               If AssistType = enumAssist.Validate Then
                 ' Upper-casing both sides makes the field-name match case-insensitive. Quotes are

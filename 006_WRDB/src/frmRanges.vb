@@ -222,6 +222,12 @@ Public Class frmRanges
         Me.btnSelectAll.PerformClick()
         Me.cboOption.SelectedIndex = 0
         Me.cboOption.SelectedIndex = 0
+        RemoveHandler chkAvail.CheckedChanged, AddressOf chkAvail_CheckedChanged
+        If ActiveProject.SelectAvailable Then Me.chkAvail.Checked = True
+        AddHandler chkAvail.CheckedChanged, AddressOf chkAvail_CheckedChanged
+        For i As Integer = 1 To 3
+            RefreshList(i)
+        Next
 
         ' Each combo is restored before its list so the list holds the same kind of items as the
         ' saved selection.
@@ -239,7 +245,6 @@ Public Class frmRanges
         dtStart.CustomFormat = modCommon.MyDateFormat
         dtEnd.Format = DateTimePickerFormat.Custom
         dtEnd.CustomFormat = modCommon.MyDateFormat
-        If ActiveProject.SelectAvailable Then Me.chkAvail.Checked = True
         MainForm.WriteProgress()
 
     End Sub
@@ -419,6 +424,7 @@ Public Class frmRanges
             End If
         Finally
             ' The token source is disposed whether the query succeeds or throws.
+            If Not Me.IsDisposed Then Me.btnExecute.Enabled = True
             CancellationEx?.Dispose()
         End Try
 

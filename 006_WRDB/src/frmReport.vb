@@ -599,7 +599,7 @@ Public Class frmReport
                         Await sw.WriteAsync(modCommon.TestNull(dt.Rows(i).Item(j), ""))
                     Next
                     Await sw.WriteLineAsync()
-                    MainForm.WriteProgress("Saving report", CInt(i * 100 / dt.Rows.Count - 1), False)
+                    MainForm.WriteProgress("Saving report", CInt((i + 1) * 100 / dt.Rows.Count), False)
                 Next
             End Using
             MainForm.WriteProgress()

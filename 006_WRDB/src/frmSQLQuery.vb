@@ -25,6 +25,7 @@ Public Class frmSQLQuery
     Private WhereClause As String
     Private JoinClause As String
     Private Prog As IProgress(Of clsProgress) = Nothing
+    Private FillVersion As Integer = 0
 
     Friend Property FullTableName() As String
         Get
@@ -140,6 +141,8 @@ Public Class frmSQLQuery
                 ' PriorWhere, which already holds it, and they rely on the " And "/" Or " prefix
                 ' added from cboCombine.
                 If PriorWhere = "" Then WhereClause = " WHERE " & WhereClause Else WhereClause = PriorWhere & WhereClause
+            Else
+                WhereClause = PriorWhere
             End If
 
             If lstTables.SelectedIndex > 0 Then 'Need to create join clause
@@ -366,7 +369,11 @@ Public Class frmSQLQuery
 
     Private Async Sub chkAvail_Click(sender As Object, e As EventArgs) Handles chkAvail.Click
         'Handles['chkAvail.click] When checked, make value drop-down display all available values of the selected table
-        Await FillConditionLists()
+        Try
+            Await FillConditionLists()
+        Catch ex As Exception
+            ErrorMsg(, ex)
+        End Try
     End Sub
     
     Private Async Function FillConditionLists() As Task(Of Boolean)
@@ -427,6 +434,8 @@ Public Class frmSQLQuery
         End If
 
         cboCondition1.Items.Clear() : cboCondition2.Items.Clear()
+        FillVersion += 1
+        Dim MyVersion As Integer = FillVersion
         ' With no source table, the condition lists stay empty.
         If FromClause = "" Then Return True
         cboCondition1.Text = "Filling list..." : cboCondition2.Text = "Filling list..."
@@ -441,6 +450,7 @@ Public Class frmSQLQuery
             Using Dr As DbDataReader = Await ActiveProject.DB.ExecuteReaderAsync(SQL, Cn)
                 Dim V As String
                 While Dr IsNot Nothing AndAlso Await Dr.ReadAsync()
+                    If MyVersion <> FillVersion Then Return False
                     If Not Dr.IsDBNull(0) Then
                         V = "" 'Item being queried may be date or other data-type that cannot be simply concatenated
                         ' Dates are formatted with MyDateTimeFormat; other values are converted to

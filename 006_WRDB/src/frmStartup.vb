@@ -106,6 +106,7 @@ Public Class frmStartup
 			'can't SetProject because of events--values entered in dialog are passed to form, but not Project object
 		Else : If Not SetProject(lstProjects.Text, False, False) Then
 				Project = Nothing
+				Me.Enabled = True
 				Return
 			End If
 		End If
@@ -179,6 +180,7 @@ Public Class frmStartup
 			MainForm.mnuFileOpenProject.PerformClick() 'invoke FileOpen Project dialog box for user
 			'can't SetProject because of events--values entered in dialog are passed to form, but not Project object
 		Else : If Not SetProject(lstProjects.Text, False, False) Then
+				Me.Enabled = True
 				Return
 			End If
 		End If
@@ -196,6 +198,7 @@ Public Class frmStartup
 			End If
 		End If
 
+		dlg.Dispose()
 		dlg = Nothing
 
 		Me.Close()
@@ -204,7 +207,11 @@ Public Class frmStartup
 
 		Me.Enabled = False
 
-		Await OpenTemp()
+		If Not Await OpenTemp() Then
+			Me.Enabled = True
+			Me.Show()
+			Return
+		End If
 		Dim ExpertMode = ApplicationSettings.ExpertMode
 		' ExpertMode is forced on only for the export call, and the caller's setting is restored
 		' afterwards.
@@ -220,7 +227,11 @@ Public Class frmStartup
 
 		Me.Enabled = False
 
-		Await OpenTemp()
+		If Not Await OpenTemp() Then
+			Me.Enabled = True
+			Me.Show()
+			Return
+		End If
 		Await MainForm.ImportFile("", mProg)
 
 		Me.Close()
@@ -265,12 +276,15 @@ Public Class frmStartup
                                 MainForm.mruMenuTable.SaveToRegistry(MRUREGISTRY & "\" & lstProjects.Text)
                                 AddTables()
                             End With
+                            Return
 						End If
 					End If
 				End If
 			End With
 
 			Me.Close()
+		Else
+			Me.Enabled = True
 		End If
 
 	End Sub
@@ -294,10 +308,11 @@ Public Class frmStartup
                     MainForm.mruMenuTable.SaveToRegistry(MRUREGISTRY & "\" & lstProjects.Text)
                     AddTables()
                 End With
+				Return False
 			End If
 
-			' Returns True whenever the project was set, even if the table could not be opened and
-			' was dropped from the recent list.
+			' Returns True only when the project was set and the table was opened; a table that
+			' cannot be opened is dropped from the recent list and False is returned.
 			Return True
 		End If
 

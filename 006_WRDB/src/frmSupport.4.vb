@@ -205,7 +205,7 @@ Partial Public Class frmSupport
             For Each row As Object() In Project.DB.GetRecordList(String.Format("Select PCode FROM {0} WHERE PCodeGroup='{1}' AND PCode IS NOT NULL", Project.FullTableName(clsProject.enumTableTypes.PCodes), cboPCodeGrpFilter.Text.Replace("'", "''")))
                 s &= IIf(s = "", "", ",") & String.Format("'{0}'", row(0).ToString.Replace("'", "''"))
             Next
-            bsPCodes.Filter = String.Format("PCode IN ({0})", s)
+            bsPCodes.Filter = If(s = "", "1=0", String.Format("PCode IN ({0})", s))
         End If
 
     End Sub
@@ -222,7 +222,7 @@ Partial Public Class frmSupport
             For Each row As Object() In Project.DB.GetRecordList(String.Format("SELECT Station_ID FROM {0} WHERE StationGroup='{1}' AND Station_ID IS NOT NULL", Project.FullTableName(clsProject.enumTableTypes.Stations), cboStationGrpFilter.Text.Replace("'", "''")))
                 s &= IIf(s = "", "", ",") & String.Format("'{0}'", row(0).ToString.Replace("'", "''")) 'Station_ID in (........) for Access and Oracle
             Next
-            bsStations.Filter = String.Format("Station_ID IN ({0})", s)
+            bsStations.Filter = If(s = "", "1=0", String.Format("Station_ID IN ({0})", s))
         End If
     End Sub
 

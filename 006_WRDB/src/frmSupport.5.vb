@@ -148,7 +148,7 @@ Partial Public Class frmSupport
 
         Select Case TableType
             Case enumTableTypes.Tracking
-                GetFilter = FilterString & IIf(FilterString = "", "", " AND ")
+                GetFilter = FilterString
                 If cboTableGroup.SelectedIndex <> 0 AndAlso cboTableGroup.Enabled Then
 
                     ' A quote would end the quoted literal early; the function then returns the

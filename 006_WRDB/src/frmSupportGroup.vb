@@ -198,7 +198,7 @@ Public Class frmSupportGroup
                             If Project.DB.ExecuteNonQuery($"DELETE FROM {Project.FullTableName(GroupTable)} WHERE {GroupField}='{LastGroupName.Replace("'", "''")}'") = -2 Then Exit Sub
                             For Each Item As String In .Items
                                 If Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(GroupTable)} ({GroupField},{SupportField}) " &
-                                    $"VALUES ('{LastGroupName.Replace("'", "''")}','{Item.Replace("'", "''")}')") = -2 Then Exit For
+                                    $"VALUES ('{LastGroupName.Replace("'", "''")}','{Item.Replace("'", "''")}')") = -2 Then Exit Sub
                             Next
                         End If
                     End With

@@ -73,9 +73,8 @@ Partial Public Class frmTimeSeriesEditor
             WRDB.Controls.frmInfoMsg.ShowInfoMsg("Time Series Editor", FormHelp)
 
         Catch ex As Exception
-            ' Every failure during initialization, including a False result being impossible here,
-            ' is rethrown as OperationCanceledException without the original exception attached.
-            Throw New OperationCanceledException
+            ' Every failure during initialization is reported with the original exception.
+            frmError.ErrorMsg("", ex, Project)
         End Try
     End Sub
 

@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports System.Drawing.Drawing2D
 ' In namespace WRDB, which every part's files sit in, so that callers in all parts see it without an import.
 Namespace Global.WRDB
@@ -134,9 +135,19 @@ Public Module modHighDpiHelper
     End Sub
 
     Private Sub AdjustTabControlDpiScale(ByVal tab As TabControl, ByVal dpiScale As Single)
-        If tab.ImageList IsNot Nothing Then
-            For Each image In tab.ImageList.Images
-                ScaleImage(image, dpiScale)
+        If tab.ImageList IsNot Nothing AndAlso tab.ImageList.Images.Count > 0 Then
+            Dim scaledImages As New List(Of Image)
+            Dim imageKeys As New List(Of String)
+            For i = 0 To tab.ImageList.Images.Count - 1
+                Using original As Image = tab.ImageList.Images(i)
+                    scaledImages.Add(ScaleImage(original, dpiScale))
+                End Using
+                imageKeys.Add(tab.ImageList.Images.Keys(i))
+            Next
+            tab.ImageList.ImageSize = ScaleSize(tab.ImageList.ImageSize, dpiScale)
+            tab.ImageList.Images.Clear()
+            For i = 0 To scaledImages.Count - 1
+                tab.ImageList.Images.Add(imageKeys(i), scaledImages(i))
             Next
         End If
     End Sub

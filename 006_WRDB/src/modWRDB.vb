@@ -328,32 +328,33 @@ Module modWRDB
                 Return False
             End If
 
-            Dim PasswordForm = New frmLogin
-            If PasswordForm.ShowDialog(MainForm) = DialogResult.OK Then
-                ' Leading and trailing spaces are ignored, and the comparison is case-insensitive.
-                If PasswordForm.txtPassword.Text.Trim.Equals(Project.Password, StringComparison.InvariantCultureIgnoreCase) Then
-                    Project.IsLoggedIn = True
-                    MainForm.SetTitlebarText()
+            Using PasswordForm = New frmLogin
+                If PasswordForm.ShowDialog(MainForm) = DialogResult.OK Then
+                    ' Leading and trailing spaces are ignored, and the comparison is case-insensitive.
+                    If PasswordForm.txtPassword.Text.Trim.Equals(Project.Password, StringComparison.InvariantCultureIgnoreCase) Then
+                        Project.IsLoggedIn = True
+                        MainForm.SetTitlebarText()
 
-                    MainForm.EnableBrowserMenus()
+                        MainForm.EnableBrowserMenus()
 
-                    For Each frm In Controls.WRDBForms
-                        If Not TypeOf frm.Value Is frmBrowser Then Continue For
-                        Dim b = DirectCast(frm.Value, frmBrowser)
-                        ' Only persistent browsers are reloaded, now showing records of all
-                        ' owners.
-                        If b.TableType <> enumTableTypes.Working Then Continue For
-                        b.ShowAllOwnerRecords = True
-                        ' ReSharper disable once MethodSupportsCancellation
-                        b.CloseSelectedRecordsBrowser()
-                        Await b.FillGridAsync
-                        b = Nothing
-                    Next
-                    Return True
+                        For Each frm In Controls.WRDBForms
+                            If Not TypeOf frm.Value Is frmBrowser Then Continue For
+                            Dim b = DirectCast(frm.Value, frmBrowser)
+                            ' Only persistent browsers are reloaded, now showing records of all
+                            ' owners.
+                            If b.TableType <> enumTableTypes.Working Then Continue For
+                            b.ShowAllOwnerRecords = True
+                            ' ReSharper disable once MethodSupportsCancellation
+                            b.CloseSelectedRecordsBrowser()
+                            Await b.FillGridAsync
+                            b = Nothing
+                        Next
+                        Return True
+                    End If
+                    WarningMsg("The password you supplied is invalid; Project Supervisor mode cannot be activated.", "", Nothing, False, "WRDB Warning")
+                    Return False
                 End If
-                WarningMsg("The password you supplied is invalid; Project Supervisor mode cannot be activated.", "", Nothing, False, "WRDB Warning")
-                Return False
-            End If
+            End Using
             ' A cancelled login dialog leaves supervisor mode off.
             Return False
         End If

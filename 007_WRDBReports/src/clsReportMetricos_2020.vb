@@ -249,6 +249,8 @@ Public Class clsReportMetricos_2020
                     Dim cnt As Integer = 0
                     Dim num As Integer = 0
                     Dim exceed As Integer = 0
+                    Dim flrMin As Double = 0
+                    Dim flrMax As Double = 0
 
                     For Each dr As clsDataRecord In kvp.Value
                         With dr
@@ -280,6 +282,8 @@ Public Class clsReportMetricos_2020
                                     If row.PCodeGrp.ToUpper = "GRUPO III-2020" OrElse row.PCodeGrp.ToUpper = "ASEP_C-2020" Then
                                         cnt += 1
                                         sum += .Result
+                                        flrMin = CriteriaMin
+                                        flrMax = CriteriaMax
                                         Continue For
                                     End If
                                 End If
@@ -301,9 +305,9 @@ Public Class clsReportMetricos_2020
                         ' The fluoride average counts as one sample, however many fluoride results
                         ' the month has.
                         num += 1
-                        ' The average is compared against CriteriaMin and CriteriaMax as left by
-                        ' the most recent TryGetCriteria call in this month.
-                        If average < CriteriaMin Or average > CriteriaMax Then
+                        ' The average is compared against the limits from the most recent
+                        ' fluoride record in this month.
+                        If average < flrMin Or average > flrMax Then
                             exceed += 1
                         End If
                     End If

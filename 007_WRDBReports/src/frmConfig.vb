@@ -135,6 +135,8 @@ Public Class frmConfig
                 End With
             End If
 
+        Else
+            f.Dispose()
         End If
 
     End Sub
@@ -247,6 +249,7 @@ Public Class frmConfig
             WarningMsg(String.Format("A total of {0} reports have been added and have been assigned default names.", f.SafeFileNames.Length), "", Nothing, False, "WRDB Reports")
 
         End If
+        f.Dispose()
         f = Nothing
 
     End Sub
@@ -256,7 +259,7 @@ Public Class frmConfig
         ' allow the user to open the currently selected report for viewing
         Dim RDLFile As String = dgReports(1, dgReports.CurrentCellAddress.Y).Value
         If Not String.IsNullOrEmpty(RDLFile) Then
-            Call New frmReporting(txtDirectory.Text, CInt(txtTimeout.Text), RDLFile, Project, False).ShowDialog(Me)
+            Call New frmReporting(txtDirectory.Text, CInt(Val(txtTimeout.Text)), RDLFile, Project, False).ShowDialog(Me)
         End If
 
     End Sub

@@ -54,7 +54,7 @@ Public Class frmConfigWRDB
         ' The browser reopens until the chosen folder holds a top-level .rdl file or the user
         ' cancels. Each pass opens a new dialog starting at the textbox path.
         Do
-            Dim dlg As New VistaFolderBrowserDialog
+            Using dlg As New VistaFolderBrowserDialog
             dlg.SelectedPath = txtReportDir.Text
 
             If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
@@ -71,8 +71,7 @@ Public Class frmConfigWRDB
                 Exit Do
             End If
 
-            dlg.Dispose()
-            dlg = Nothing
+            End Using
         Loop
     End Sub
 
@@ -82,7 +81,7 @@ Public Class frmConfigWRDB
     ''' </summary>
     Private Sub btnWRDBDir_Click(sender As Object, e As EventArgs) Handles btnWRDBDir.Click
         Do
-            Dim dlg As New VistaFolderBrowserDialog
+            Using dlg As New VistaFolderBrowserDialog
             dlg.SelectedPath = txtWRDBDir.Text
 
             If (dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
@@ -101,8 +100,7 @@ Public Class frmConfigWRDB
                 Exit Do
             End If
 
-            dlg.Dispose()
-            dlg = Nothing
+            End Using
         Loop
     End Sub
 
@@ -154,9 +152,10 @@ Public Class frmConfigWRDB
 
     Private Sub txtWRDBDir_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtWRDBDir.Validating
         If My.Computer.FileSystem.DirectoryExists(txtWRDBDir.Text) AndAlso My.Computer.FileSystem.FileExists(txtWRDBDir.Text & "\WRDB.ini") Then
-            ' Accept returns False while no project is selected, and then the project list is not
-            ' refilled from the new folder.
-            If Accept() Then ResetWRDBDir(txtWRDBDir.Text)
+            ' Accept returns False while no project is selected; the project list is refilled
+            ' from the new folder either way.
+            Accept()
+            ResetWRDBDir(txtWRDBDir.Text)
         Else
             WarningMsg("You must select a folder containing WRDB.ini.", "", Nothing, False, "WRDB Warning")
             e.Cancel = True

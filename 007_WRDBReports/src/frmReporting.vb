@@ -608,6 +608,8 @@ Public Class frmReporting
                     .ReportPath = Path.Combine(ReportDir, _ReportName)
 
                     If GetParameters() Then     'prompt user for parameters.  if cancel was clicked, no data is loaded.
+                        ' Sources added while resolving parameter defaults are replaced by the loaders below.
+                        .DataSources.Clear()
                         For Each dsName As String In .GetDataSourceNames
                             Dim Results As DataTable = Nothing
                             Select Case dsName

@@ -20,7 +20,7 @@ Module modParameters
         psi.CreateNoWindow = True
         psi.RedirectStandardOutput = True
         psi.RedirectStandardError = True
-        Dim p As New Process
+        Using p As New Process
         p.StartInfo = psi
         p.Start()
         Dim standardOutput As IO.StreamReader = p.StandardOutput
@@ -37,6 +37,7 @@ Module modParameters
         Else
           Return output
         End If
+        End Using
       Catch ex As Exception
         MessageBox.Show(ex.ToString)
         Return ""

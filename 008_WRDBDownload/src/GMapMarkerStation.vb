@@ -13,8 +13,10 @@ Public Class GMapMarkerStation
         _ImageName = ImageName
         ' Hit size comes from blue_MarkerA, not this marker's image. Example: a 32x40 image at
         ' 0.75 gives 24x30.
-        Size = New System.Drawing.Size(CInt(My.Resources.blue_MarkerA.Size.Width * ScaleFactor),
-                                       CInt(My.Resources.blue_MarkerA.Size.Height * ScaleFactor))
+        Using Mark As Image = My.Resources.blue_MarkerA
+            Size = New System.Drawing.Size(CInt(Mark.Size.Width * ScaleFactor),
+                                           CInt(Mark.Size.Height * ScaleFactor))
+        End Using
         ' The bottom centre sits on the point: (-12, -30) for 24x30.
         Offset = New Point(CInt((-Size.Width) / 2), -Size.Height)
         ToolTipText = ToolTip
@@ -28,6 +30,7 @@ Public Class GMapMarkerStation
         If NewMark IsNot Nothing Then
             Dim Loc As Point = LocalPosition
             g.DrawImage(NewMark, Loc.X, Loc.Y, NewMark.Width * _ScaleFactor, NewMark.Height * _ScaleFactor)
+            NewMark.Dispose()
         End If
     End Sub
 

@@ -123,7 +123,7 @@ Public Class clsNwisDv
 
             Dim URL As String = "https://waterservices.usgs.gov/nwis/site/?bbox={0},{1},{2},{3}" &
                                 "&startDT={4}&endDT={5}" &
-                                "&siteStatus=all&hasDataTypeCd=iv&format=rdb"
+                                "&siteStatus=all&hasDataTypeCd=" & IIf(isIV, "iv", "dv") & "&format=rdb"
 
             ' Only the date part of each date is sent, as yyyy-MM-dd.
             URL = String.Format(URL, Math.Min(endAOI.Left, endAOI.Right), Math.Min(endAOI.Bottom,

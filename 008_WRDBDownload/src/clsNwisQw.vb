@@ -90,7 +90,7 @@ Public Class clsNwisQw
 
             For Each strParameter As String In lstParameters
                 ' One station search is sent for each characteristic type.
-                SetProgress(lstParameters.IndexOf(strParameter), lstParameters.Count - 1, String.Format("Getting stations having {0} data... ({1} so far)", strParameter, dictStations.Count))
+                If Not SetProgress(lstParameters.IndexOf(strParameter), lstParameters.Count - 1, String.Format("Getting stations having {0} data... ({1} so far)", strParameter, dictStations.Count)) Then Return False
                 Dim aoi As RectangleF = AreaOfInterest
 
                 ' The box is sent as smaller x, larger y, larger x, smaller y, whatever way up the
@@ -229,11 +229,11 @@ Public Class clsNwisQw
                 For intParameter As Integer = 0 To intStart
                     ' If SetProgress returns False, the download stops with False. Records already
                     ' added stay in lstData.
-                    If Not SetProgress(intCounter, intMaxCtr, String.Format("Getting results for {0} ({1}); {2} values so far...", SelectedStations(intStation), IIf(blnAllParams, "All Parameters", SelectedParameters(intParameter)), DataCount)) Then Return False
+                    If Not SetProgress(intCounter, intMaxCtr, String.Format("Getting results for {0} ({1}); {2} values so far...", SelectedStations(intStation), If(blnAllParams, "All Parameters", SelectedParameters(intParameter)), DataCount)) Then Return False
 
                     intCounter += 1
 
-                    Dim strParam As String = IIf(blnAllParams, "", "&characteristicType=" & SelectedParameters(intParameter))
+                    Dim strParam As String = If(blnAllParams, "", "&characteristicType=" & SelectedParameters(intParameter))
                     Dim strURL As String = String.Format("{0}/Result/search?siteid={1}{2}&startDateLo={3:MM-dd-yyyy}&startDateHi={4:MM-dd-yyyy}&mimeType=xml", BaseURL, SelectedStations(intStation), strParam, StartDate, EndDate)
 
                     Dim ds As DataSet = Nothing

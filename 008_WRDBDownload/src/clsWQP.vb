@@ -184,7 +184,7 @@ Public Class clsWQP
                             oName = Me.GetValue(rowDesc, "ResultSampleFractionText", "")
                             oDetCond = Me.GetValue(rowDesc, "ResultDetectionConditionText", "")
                             ' Non-detect wordings become "<" and above-quantification wordings
-                            ' become ">". Any other text, including "*Text", is kept as it is.
+                            ' become ">". "*Text" is cleared, and any other text is kept as it is.
                             If oDetCond.Trim().ToUpper().Contains("NON-DETECT") Then
                                 oDetCond = "<"
                             ElseIf oDetCond.Trim().ToUpper().Contains("NOT DETECTED") Then
@@ -199,6 +199,7 @@ Public Class clsWQP
                                 'I don't want "*Passed", "*Text"
                             ElseIf oDetCond.Trim().ToUpper = "*TEXT" Then
                                 'I don't want "*Passed", "*Text"
+                                oDetCond = ""
                             End If
 
                             For Each rowMsr As System.Data.DataRow In rowDesc.GetChildRows("ResultDescription_ResultMeasure")

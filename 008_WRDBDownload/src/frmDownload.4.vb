@@ -58,6 +58,7 @@ Partial Public Class frmDownload
       ' Setting Checked on other items raises ItemCheck again, so this flag keeps those nested
       ' calls from redoing the work.
       SuspendCheckEvent = True
+      Try
 
       For Each itm As ListViewItem In lvNetworks.CheckedItems
         If itm.Index <> e.Index Then itm.Checked = False
@@ -93,7 +94,11 @@ Partial Public Class frmDownload
         e.NewValue = e.CurrentValue
       End If
 
-      SuspendCheckEvent = False
+      Catch ex As Exception
+        WRDB.Controls.frmError.ErrorMsg("", ex)
+      Finally
+        SuspendCheckEvent = False
+      End Try
 
     End If
 

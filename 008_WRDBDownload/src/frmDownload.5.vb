@@ -163,6 +163,7 @@ Partial Public Class frmDownload
                 bSuccess = Await .GetParametersAsync(cboParmGroup.Text.Split(":"c)(0), txtFilterParmName.Text)
 
                 If bSuccess = False Then
+                    lvParameters.Visible = True
                     If .LastException IsNot Nothing Then
                         ' Progress is closed before the message box so it doesn't stay up behind
                         ' the modal dialog.
@@ -344,6 +345,7 @@ Partial Public Class frmDownload
             ErrorMsg("Unable to connect to database server; you may not have permission to view these data.", ex)
         Finally
             lvNetworks.Enabled = True
+            lvStations.Visible = True
 
             ShowProgress(False)
         End Try

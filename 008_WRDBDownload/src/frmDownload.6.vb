@@ -158,7 +158,7 @@ Partial Public Class frmDownload
                     End If
                 End If
 
-                lyrStations.Markers.Add(New GMapMarkerStation(New PointLatLng(CDbl(ST.Latitude), CDbl(ST.Longitude)), 0.75F, ST.StationID + vbNewLine + ST.StationName, ImageName))
+                lyrStations.Markers.Add(New GMapMarkerStation(New PointLatLng(CDbl(Val(ST.Latitude)), CDbl(Val(ST.Longitude))), 0.75F, ST.StationID + vbNewLine + ST.StationName, ImageName))
                 lyrStations.Markers(k).ToolTipMode = CType(IIf(chkTooltips.Checked, MarkerTooltipMode.OnMouseOver, MarkerTooltipMode.Never), MarkerTooltipMode)
 
                 If ST.Latitude <> "" Then
@@ -176,7 +176,7 @@ Partial Public Class frmDownload
 
                 Await WebProvider.SetAreaOfInterest(New RectangleF(CSng(MaxLon), CSng(MaxLat), CSng(MinLon - MaxLon), CSng(MinLat - MaxLat)))
 
-                Map.SetZoomToFitRect(New RectLatLng(MaxLat, MaxLon, MinLon - MaxLon, MaxLat - MinLat))
+                Map.SetZoomToFitRect(New RectLatLng(MinLat, MaxLon, MinLon - MaxLon, MinLat - MaxLat))
 
             End If
 

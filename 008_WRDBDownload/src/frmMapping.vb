@@ -238,7 +238,7 @@ Public Class frmMapping
                 ElseIf e.ColumnIndex = 4 Then
                     ' "(Create New)" is the extra entry FillPickListAsync adds to the list in
                     ' InitializeAsync.
-                    If .Item(e.ColumnIndex, e.RowIndex).Value.startswith("(Create") Then
+                    If TestNull(.Item(e.ColumnIndex, e.RowIndex).Value, "").startswith("(Create") Then
                         Dim OldID As String = .Item(1, e.RowIndex).Value
                         Dim TableName As String = IIf(sender Is dgStations, "Stations", "PCodes")
                         Dim LookUpField As String = IIf(sender Is dgStations, "Station_ID", "PCode")
@@ -271,7 +271,7 @@ Public Class frmMapping
                             .Item(e.ColumnIndex, e.RowIndex).Value = newID
                         End If
                     End If
-                    .Item(0, e.RowIndex).Value = Not String.IsNullOrEmpty(.Item(2, e.RowIndex).Value)
+                    .Item(0, e.RowIndex).Value = Not String.IsNullOrEmpty(TestNull(.Item(4, e.RowIndex).Value, ""))
                 End If
             End With
         Catch ex As Exception

@@ -37,7 +37,7 @@ Module modPCS
         ' Figure the new Degs/Mins/Secs Value For Return
         If DecimalDegrees < 0 Then
             ' Negative values get three degree digits and 9 characters, e.g. -84.25 gives
-            ' "-0841500"; DMSToDeg reads the sign only from this length.
+            ' "-0841500"; DMSToDeg reads three degree digits from this length.
             DegToDMS = String.Format("-{0:000}{1:00}{2:00}{3:0}", iDegrees, iMinutes, iSeconds, iSeconds10th)
         Else
             ' Positive values get 8 characters, e.g. 38.5 gives "+3830000".
@@ -56,7 +56,7 @@ Module modPCS
         Dim iSeconds10th As Integer
 
 
-        ' Position 0 holds the sign character and is skipped.
+        ' Position 0 holds the sign character; 9-character strings take their sign from it.
         Select Case DMSDegrees.Length
             Case 8
 
@@ -73,7 +73,7 @@ Module modPCS
             Case 9
 
                 ' Figure out if the DMS is pos or neg
-                PlusMinus = -1
+                PlusMinus = If(DMSDegrees.StartsWith("+"), 1, -1)
 
                 ' Get the Degrees, Minutes, Seconds, and 10ths if the string is 9 digits long.
                 iDegrees = Val(DMSDegrees.Substring(1, 3))

@@ -221,7 +221,7 @@ Public Class clsExternalData : Implements IDisposable
                         ' malformed time gives NULL.
                         If strTimeFieldNumber <> "(None)" And strTimeField <> "(None)" Then
                             'Use both the date and time fields
-                            TableMapInfo.alFieldNames(i) = String.Format("CONVERT(DATETIME, CASE WHEN ISNUMERIC(SUBSTRING({0},1,2))=1 AND ISNUMERIC(SUBSTRING({0},4,2))=1 AND LEN({0})=5 AND ISNUMERIC({2}) THEN DATEADD(HOUR,  CONVERT(INT,SUBSTRING({0},1,2)), DATEADD(MINUTE,CONVERT(INT,SUBSTRING({0},4,2)), CONVERT(DATETIME,{1}+RIGHT('00'+CONVERT(CHAR(2),{2}),2),112))) ELSE NULL END)",
+                            TableMapInfo.alFieldNames(i) = String.Format("CONVERT(DATETIME, CASE WHEN ISNUMERIC(SUBSTRING({0},1,2))=1 AND ISNUMERIC(SUBSTRING({0},4,2))=1 AND LEN({0})=5 AND ISNUMERIC({2})=1 THEN DATEADD(HOUR,  CONVERT(INT,SUBSTRING({0},1,2)), DATEADD(MINUTE,CONVERT(INT,SUBSTRING({0},4,2)), CONVERT(DATETIME,{1}+RIGHT('00'+CONVERT(CHAR(2),{2}),2),112))) ELSE NULL END)",
                                 strDateTimeField, strTimeFieldNumber, strTimeField)
                         ElseIf strDateField <> "(None)" Then
                             'Use only the string date field
@@ -249,7 +249,7 @@ Public Class clsExternalData : Implements IDisposable
                     Dim val As String = ""
                     If i = 0 AndAlso TableMapInfo.alSelectedStations.Count > 0 Then
                         val = CStr(TableMapInfo.alSelectedStations.Item(0))
-                    ElseIf TableMapInfo.alSelectedParameters.Count > 0 Then
+                    ElseIf i = 1 AndAlso TableMapInfo.alSelectedParameters.Count > 0 Then
                         val = CStr(TableMapInfo.alSelectedParameters.Item(0))
                     End If
                     strFieldSelection &= String.Format("{0}'{1}' AS {2}", IIf(strFieldSelection = "", "", ", "), Replace(val, "'", "''"), astrWRDBFields(i))
@@ -339,7 +339,7 @@ Public Class clsExternalData : Implements IDisposable
                 ' The outside table is used as it is, with no mapping or filter.
                 strSelect = String.Format("SELECT * FROM {0}.dbo.{1}", DB.AddBrackets(DatabaseName), DB.AddBrackets(TableMapInfo.TableName))
             Case enumSQLType.Direct 'Return select on data
-                strSelect = String.Format("SELECT * FROM {0} {1}", DB.AddBrackets(TableMapInfo.TableName), strWhereClause)
+                strSelect = String.Format("SELECT * FROM {0} Dta {1}", DB.AddBrackets(TableMapInfo.TableName), strWhereClause)
             ' Returns an empty string; file data sources are read row by row in GetData instead.
             Case enumSQLType.ImportDatasource
                 'Do nothing
@@ -404,7 +404,8 @@ Public Class clsExternalData : Implements IDisposable
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
-                ActiveProject.Dispose()
+                ' Callers pass a clone of their project (Project.Clone()), which is released here.
+                ActiveProject?.Dispose()
                 ActiveDataSource?.Dispose()
             End If
         End If
@@ -548,7 +549,7 @@ Public Class clsExternalData : Implements IDisposable
                                                         If Me.ActiveDataSource.IsWRDBField(ParameterName) Or ParameterName.StartsWith("Distance", StringComparison.OrdinalIgnoreCase) Then
                                                             Continue For
                                                         End If
-                                                        If Not TableMap.alSelectedStations.Contains(StationIDName) Then Continue For
+                                                        If Not TableMap.alSelectedStations.Contains(CStr(GetItem(Me.ActiveDataSource, dctFields, "Station_ID"))) Then Continue For
                                                         If Not TableMap.alSelectedParameters.Contains(ParameterName) Then Continue For
                                                         If Me.ActiveDataSource.DataType = enumDataType.GWDB Then
                                                             ' For GWDB the station is reduced to its first
@@ -780,7 +781,7 @@ Public Class clsExternalData : Implements IDisposable
                                 Await Me.ActiveProject.DeleteTableAsync(Tablename, True)
 
                                 'Create table in current project
-                                Await Me.ActiveProject.CreateTableAsync(Tablename)
+                                Tablename = Await Me.ActiveProject.CreateTableAsync(Tablename)
                             End If
                         End If
                     End If
@@ -844,7 +845,7 @@ Public Class clsExternalData : Implements IDisposable
                                                         If Me.ActiveDataSource.IsWRDBField(ParameterName) Or ParameterName.StartsWith("Distance", StringComparison.OrdinalIgnoreCase) Then
                                                             Continue For
                                                         End If
-                                                        If Not TableMap.alSelectedStations.Contains(StationIDName) Then Continue For
+                                                        If Not TableMap.alSelectedStations.Contains(CStr(GetItem(Me.ActiveDataSource, dctFields, "Station_ID"))) Then Continue For
                                                         If Not TableMap.alSelectedParameters.Contains(ParameterName) Then Continue For
                                                         If Me.ActiveDataSource.DataType = enumDataType.GWDB Then
                                                             StationIDName = StationIDName.Split(" ")(0).Trim.ToUpper

@@ -126,6 +126,12 @@ Public Class clsMarkdownToRtf
         ' First escape any existing backslashes and braces for RTF
         text = EscapeRtf(text)
 
+        ' Process inline code (`text`)
+        ' Using light gray highlighted monospace for better visibility
+        ' Underscores and asterisks inside code are written as RTF hex escapes so that the
+        ' bold and italic patterns below leave them alone.
+        text = Regex.Replace(text, "`(.+?)`", Function(m) "\f1\fs18\highlight2  " & m.Groups(1).Value.Replace("_", "\'5f").Replace("*", "\'2a") & " \highlight0\f0\fs20 ")
+
         ' Process bold (**text** or __text__)
         text = Regex.Replace(text, "\*\*(.+?)\*\*", "\b $1\b0 ")
         text = Regex.Replace(text, "__(.+?)__", "\b $1\b0 ")
@@ -134,9 +140,6 @@ Public Class clsMarkdownToRtf
         text = Regex.Replace(text, "(?<!\*)\*(?!\*)(.+?)(?<!\*)\*(?!\*)", "\i $1\i0 ")
         text = Regex.Replace(text, "(?<!_)_(?!_)(.+?)(?<!_)_(?!_)", "\i $1\i0 ")
 
-        ' Process inline code (`text`)
-        ' Using light gray highlighted monospace for better visibility
-        text = Regex.Replace(text, "`(.+?)`", "\f1\fs18\highlight2  $1 \highlight0\f0\fs20 ")
 
         ' Process links [text](url) - convert to underlined text with color
         text = Regex.Replace(text, "\[(.+?)\]\((.+?)\)", "\cf3\ul $1\ul0\cf1 ")
@@ -157,7 +160,21 @@ Public Class clsMarkdownToRtf
         text = text.Replace("{", "\{")
         text = text.Replace("}", "\}")
 
-        Return text
+        ' Characters outside ASCII are written as RTF unicode escapes (signed 16-bit values)
+        Dim sb As New StringBuilder()
+        For Each c As Char In text
+            Dim code As Integer = AscW(c)
+            If code > 127 Then
+                If code > 32767 Then
+                    code -= 65536
+                End If
+                sb.Append("\u" & code.ToString() & "?")
+            Else
+                sb.Append(c)
+            End If
+        Next
+
+        Return sb.ToString()
     End Function
 
     ''' <summary>

@@ -28,7 +28,7 @@ Public Class clsUpdates
             If UpdateLocation.Contains("/") Then
                 'http case
                 Dim UpdateLocationWebsite As String = UpdateLocation
-                If Not UpdateLocationWebsite.ToUpper.StartsWith("HTTPS://") Then UpdateLocationWebsite = "https://" & UpdateLocationWebsite
+                If Not UpdateLocationWebsite.ToUpper.StartsWith("HTTPS://") AndAlso Not UpdateLocationWebsite.ToUpper.StartsWith("HTTP://") Then UpdateLocationWebsite = "https://" & UpdateLocationWebsite
                 If Not UpdateLocationWebsite.EndsWith("/") Then UpdateLocationWebsite &= "/"
                 Dim ServerStream As Stream = CType(CType(WebRequest.Create(UpdateLocationWebsite), HttpWebRequest).GetResponse, HttpWebResponse).GetResponseStream()
                 Dim SR As New StreamReader(ServerStream)
@@ -92,7 +92,7 @@ Public Class clsUpdates
                                 InstallerVersion = InstallerVersion1
                                 NewInstaller = Item
                             End If
-                            If InstallerVersion1.CompareTo(UpgradeVersion) > 0 AndAlso InstallerVersion1.ToString(2) > CurrentVersion.ToString(2) Then
+                            If InstallerVersion1.CompareTo(UpgradeVersion) > 0 AndAlso New Version(InstallerVersion1.ToString(2)) > New Version(CurrentVersion.ToString(2)) Then
                                 UpgradeVersion = InstallerVersion1
                                 UpgradeAvailable = True
                             End If
@@ -188,7 +188,7 @@ Public Class clsUpdates
             If SourcePath.Contains("/") Then
                 'http case
                 Dim CloudPath As String = SourcePath
-                If Not CloudPath.ToUpper.StartsWith("HTTPS://") Then CloudPath = "https://" & CloudPath
+                If Not CloudPath.ToUpper.StartsWith("HTTPS://") AndAlso Not CloudPath.ToUpper.StartsWith("HTTP://") Then CloudPath = "https://" & CloudPath
                 If Not CloudPath.EndsWith("/") Then CloudPath &= "/"
                 Dim request As HttpWebRequest = WebRequest.Create(CloudPath & FileName)
                 request.Method = "HEAD"
@@ -254,7 +254,7 @@ Public Class clsUpdates
             If UpdateLocation.Contains("/") Then
                 'http case
                 Dim UpdateLocationWebsite As String = UpdateLocation
-                If Not UpdateLocationWebsite.ToUpper.StartsWith("HTTPS://") Then UpdateLocationWebsite = "https://" & UpdateLocationWebsite
+                If Not UpdateLocationWebsite.ToUpper.StartsWith("HTTPS://") AndAlso Not UpdateLocationWebsite.ToUpper.StartsWith("HTTP://") Then UpdateLocationWebsite = "https://" & UpdateLocationWebsite
                 If Not UpdateLocationWebsite.EndsWith("/") Then UpdateLocationWebsite &= "/"
                 Dim ServerStream As Stream = CType(CType(WebRequest.Create(UpdateLocationWebsite), HttpWebRequest).GetResponse, HttpWebResponse).GetResponseStream()
                 Dim SR As New StreamReader(ServerStream)
@@ -324,7 +324,7 @@ Public Class clsUpdates
                                 InstallerVersion = InstallerVersion1
                                 NewInstaller = Item
                             End If
-                            If InstallerVersion1.CompareTo(UpgradeVersion) > 0 AndAlso InstallerVersion1.ToString(2) > CurrentVersion.ToString(2) Then
+                            If InstallerVersion1.CompareTo(UpgradeVersion) > 0 AndAlso New Version(InstallerVersion1.ToString(2)) > New Version(CurrentVersion.ToString(2)) Then
                                 UpgradeVersion = InstallerVersion1
                                 UpgradeAvailable = True
                             End If
@@ -332,7 +332,7 @@ Public Class clsUpdates
                     End If
                 Next
             Next
-            If AvailableUpdates.Count > 0 AndAlso Not InstallerVersion.CompareTo(CurrentVersion) = 0 Then
+            If AvailableUpdates.Count > 0 AndAlso NewInstaller <> "" AndAlso Not InstallerVersion.CompareTo(CurrentVersion) = 0 Then
                 Dim AlertString As String = ""
                 If CurrentVersion < InstallerVersion Then
                     'Version is going to increase by upgrading

@@ -55,10 +55,10 @@ Public Class clsWord
         End If
 
 
-        ' A supplied name that already exists is opened with its content kept; otherwise CreateNew
+        ' A supplied name that already exists is opened and emptied; otherwise CreateNew
         ' throws if the file appears in between.
         If My.Computer.FileSystem.FileExists(mFileName) Then
-            fs = New System.IO.FileStream(mFileName, IO.FileMode.Open)
+            fs = New System.IO.FileStream(mFileName, IO.FileMode.Truncate)
         Else
             fs = New System.IO.FileStream(mFileName, IO.FileMode.CreateNew)
         End If
@@ -70,9 +70,12 @@ Public Class clsWord
         StartProcess(mFileName, Nothing)
     End Sub
     Public Sub Save()
-        Doc.Write(fs)
-        fs.Close()
-        fs.Dispose()
+        Try
+            Doc.Write(fs)
+        Finally
+            fs.Close()
+            fs.Dispose()
+        End Try
     End Sub
 
 

@@ -84,6 +84,8 @@ Public Class frmConnect
             frmError.ErrorMsg("Unable to connect to database.", ex, Nothing)
             Return False
         Catch ex As Exception
+            WriteProgress()
+            frmError.ErrorMsg("Unable to connect to database.", ex, Nothing)
             Return False
         End Try
 

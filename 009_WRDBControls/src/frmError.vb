@@ -37,7 +37,7 @@ Public Class frmError
                 ' Backslashes are doubled before ToFmt, which is also used to expand the \n
                 ' sequences in these strings, so paths in the exception text keep their
                 ' backslashes.
-                Me._ErrorText = IIf(ErrorText = "", "", ErrorText & "\n\n") & Ex.ToString().Replace("\", "\\") & ": " & Ex.Message.Replace("\", "\\").ToFmt()
+                Me._ErrorText = IIf(ErrorText = "", "", ErrorText & "\n\n") & Ex.ToString().Replace("\", "\\") & ": " & Ex.Message.Replace("\", "\\")
             End If
 
             Me._Ex = Ex
@@ -136,7 +136,7 @@ Public Class frmError
                     Me._Ex = Me._Ex.InnerException
                     Me._ErrorDetails &= $"{px2}\n\nThe next level inner exception was:\n\n{Me._Ex.Message.Replace("\", "\\")}\n\n".ToFmt
                     If Me._Ex.StackTrace IsNot Nothing Then
-                        Me._ErrorDetails &= "Stack trace information:\n\n" & $"{ParseStackTrace(Me._Ex.StackTrace)}\n\n".ToFmt
+                        Me._ErrorDetails &= ("Stack trace information:\n\n" & $"{ParseStackTrace(Me._Ex.StackTrace)}\n\n").ToFmt
                     End If
                 End While
 

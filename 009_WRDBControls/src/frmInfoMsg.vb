@@ -65,7 +65,7 @@ Public Class frmInfoMsg
             Dim MsgTestHeight = TextRenderer.MeasureText(txtInfo.Text, txtInfo.Font, New Size(MsgTestWidth, Integer.MaxValue), TextFormatFlags.WordBreak Or
                 TextFormatFlags.WordEllipsis).Height
 
-            If MsgTestWidth < MsgWidth AndAlso MsgTestHeight < WorkArea.Height * 0.75 Then
+            If MsgTestWidth < MsgWidth AndAlso (MsgTestHeight < WorkArea.Height * 0.75 OrElse (ScreenFraction = 5 AndAlso MsgWidth = Integer.MaxValue)) Then
                 MsgWidth = MsgTestWidth
                 MsgHeight = MsgTestHeight
             End If

@@ -20,7 +20,9 @@ Public Class frmSelect
         btnOK.PerformClick()
     End Sub
 
-    Private Sub frmSelect_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    ' Shown, not Load: before the form is shown btnSelectAll reports not visible. Callers may hide
+    ' Select All to ask for a single item, so its visibility decides the wording.
+    Private Sub frmSelect_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Dim sp As String = ""
         If btnSelectAll.Visible Then sp = "(s)"
         If Text = "" Then Text = $"Select Item{sp} from List"

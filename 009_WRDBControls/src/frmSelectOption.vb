@@ -97,7 +97,9 @@ Public Class frmSelectOption
             If DoThisFromNowOn.ContainsKey(FormCaption) Then DoThisFromNowOn.Remove(FormCaption)
             DoThisFromNowOn.Add(FormCaption, oForm.Result)
         End If
-        Return oForm.Result
+        Dim SelectedResult As enumResult = oForm.Result
+        oForm.Dispose()
+        Return SelectedResult
     End Function
 
     ''' <summary>

@@ -150,7 +150,7 @@ Public Class frmTableViewer
                 frm.Text = "Select field containing file names"
                 ' Any grid column can be picked. Its values are read as file names relative to the
                 ' folder chosen next.
-                If frm.ShowDialog() = Windows.Forms.DialogResult.Cancel OrElse frm.lstItems.SelectedItem Is Nothing Then Exit Sub
+                If frm.ShowDialog() = Windows.Forms.DialogResult.Cancel OrElse frm.lstItems.SelectedItem Is Nothing Then frm.Dispose() : Exit Sub
                 colName = frm.lstItems.SelectedItem.ToString
                 frm.Dispose()
                 frm = Nothing
@@ -161,8 +161,9 @@ Public Class frmTableViewer
                     .Description = "Select the folder containing all the files to be imported"
                     .ShowNewFolderButton = False
                 End With
-                If fbd.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If fbd.ShowDialog <> Windows.Forms.DialogResult.OK Then fbd.Dispose() : Exit Sub
                 imgFolder = fbd.SelectedPath
+                fbd.Dispose()
                 fbd = Nothing
 
                 ' AllowUserToAddRows is False, so every row here is a data row. Rows with a blank
@@ -225,6 +226,8 @@ Public Class frmTableViewer
                         ' Caps only wider columns. With a 600 px grid, a 900 px column becomes 300
                         ' and a 200 px column stays as it is.
                         .Width = Math.Min(.Width, dgTable.Width * 0.5)
+                    ElseIf .ValueType Is GetType(String) Then
+                        .DefaultCellStyle.WrapMode = DataGridViewTriState.NotSet
                     End If
                 End With
             Next

@@ -44,7 +44,7 @@ Partial Class frmToolbar
         TableLayoutPanel1.Controls.Add(Label1, 0, 0)
         TableLayoutPanel1.Controls.Add(chkTextVisible, 0, 3)
         TableLayoutPanel1.Controls.Add(lstToolbarButtons, 0, 1)
-        TableLayoutPanel1.Controls.Add(TableLayoutPanel2, 0, 3)
+        TableLayoutPanel1.Controls.Add(TableLayoutPanel2, 0, 2)
         TableLayoutPanel1.Controls.Add(btnClose, 2, 4)
         TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         TableLayoutPanel1.Location = New System.Drawing.Point(8, 8)

@@ -79,6 +79,21 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub ShowInfoMsg_AMessageTallerThanTheScreenAtEveryWidth_IsShown()
+        RunSta(Sub()
+                   Dim shown As Boolean = False
+                   ActOn(Of frmInfoMsg)(Sub(f)
+                                            shown = True
+                                            f.Close()
+                                        End Sub)
+                   ' One short line per row, many more rows than three quarters of the screen can hold.
+                   Dim msg As String = String.Join("\n", Enumerable.Range(1, 300).Select(Function(i) $"Line {i}"))
+                   frmInfoMsg.ShowInfoMsg("Long " & Guid.NewGuid.ToString("N"), msg)
+                   Assert.True(shown)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DGVEditor_ColoursValuesOutsideTheLimitsAndRanges()
         RunSta(Sub()
                    Using f As New Form With {.Width = 400, .Height = 300}

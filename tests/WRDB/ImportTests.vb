@@ -282,6 +282,18 @@ Public Class ImportTests
                                                Assert.Equal({"S1", "S2"}, recs.Select(Function(r) CStr(r(0))).ToArray)
                                                Assert.Equal(6.25, CDbl(recs(1)(2)), 4)
                                            Next
+                                           ' Station_ID left unmapped, with no station but a parameter selected: the parameter code is no station
+                                           clsConnections.TableMappingInfo("ExtConn", "NoSite") = New clsTableMapping("NoSite", "Samples", False, New ArrayList({"(None)", "Param", "Sampled", "Val"}.Concat(Enumerable.Repeat("(None)", 16)).ToList), New ArrayList, New ArrayList, New ArrayList, New ArrayList({"DO"}), Date.MinValue, Date.MaxValue)
+                                           MainWindow.Answer(Of WRDB.Controls.frmConnect)(Sub(d)
+                                                                                              d.Controls.Find("cboConnectionName", True).OfType(Of ComboBox).Single.Text = "ExtConn"
+                                                                                              d.Controls.Find("cboTables", True).OfType(Of ComboBox).Single.Text = "NoSite"
+                                                                                              d.Controls.Find("chkPermanent", True).OfType(Of CheckBox).Single.Checked = False
+                                                                                              d.DialogResult = DialogResult.OK
+                                                                                          End Sub)
+                                           MainWindow.Click(f.mnuFileOpenExternal)
+                                           Dim Stations As Func(Of String()) = Function() p.DB.GetRecordList($"SELECT Station_ID FROM {p.FullTableName(clsProject.ExtData)}").Select(Function(r) CStr(TestNull(r(0), ""))).ToArray
+                                           Await ExportTests.JobDone(f, Function() Not Stations().Any(Function(s) s.StartsWith("S")))
+                                           Assert.DoesNotContain("DO", Stations())
                                            Assert.Equal(clsProject.enumTableTypes.Working, p.GetTableType("Samples1"))
                                        End Function)
         Finally

@@ -190,6 +190,11 @@ Public Class EditRecordsTests
                                         Await MainWindow.Until(Function() Clipboard.ContainsText, 20)
                                         Dim Lines = Clipboard.GetText.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
                                         Assert.Equal(4, Lines.Length)
+                                        ' the same copy from the key the menu item shows, Ctrl+Shift+C, pressed in the browser
+                                        Clipboard.Clear()
+                                        GetType(Form).GetMethod("ProcessCmdKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(b, {Message.Create(b.Handle, &H100, New IntPtr(Keys.C), IntPtr.Zero), Keys.Control Or Keys.Shift Or Keys.C})
+                                        Await MainWindow.Until(Function() Clipboard.ContainsText, 20, "Copy from Ctrl+Shift+C")
+                                        Assert.Equal(4, Clipboard.GetText.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Length)
                                         Await f.OpenDataTableAsync("W2", f.prog)
                                         Await MainWindow.Until(Function() f.ActiveMdiChild IsNot b, 20)
                                         MainWindow.Click(f.mnuEditPaste)

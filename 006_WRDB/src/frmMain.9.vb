@@ -118,6 +118,7 @@ Partial Public Class frmMain
 
                                             Dim p As New clsProject(ProjectName, False)
                                             p.Description = .txtDescription.Text
+                                            .Dispose()
 
                                             'We are gambling that the user did not modify the restored database file name when prompted to enter the name of the file
                                             Dim DBType As Data.clsDB.enumDBType

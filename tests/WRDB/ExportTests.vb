@@ -84,6 +84,66 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Save > Export > Data File as Binary Modeling Data (versions 1 and 2) and as R Data Frame, with a PCode (pH) that the
+    ''' database orders after TEMP but a sort puts before it, and a result left blank.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportFile_ToBmdBmd2AndR_KeepsEachPCodesValues_AndABlankResult()
+        Dim bmd As String = TempFile(".bmd"), bmd2 As String = TempFile(".bmd2"), rtxt As String = TempFile(".txt")
+        Try
+            MainWindow.Run("ExportBmd2", Async Function(f As frmMain)
+                                             Dim p = Await OpenData1(f)
+                                             Dim txt As String = TempFile(".txt")
+                                             File.WriteAllLines(txt, {"Station_ID" & vbTab & "Date_Time" & vbTab & "PCode" & vbTab & "Result",
+                                                                      "ST2" & vbTab & "2020-05-02 09:30:00" & vbTab & "pH" & vbTab & "7.1",
+                                                                      "ST1" & vbTab & "2020-05-01 08:00:00" & vbTab & "pH" & vbTab & ""})
+                                             Assert.True(Await p.ImportTableAsync("Data1", txt, True, False, f.prog, CancellationToken.None))
+                                             File.Delete(txt)
+                                             clsApplicationSettings.SetKey(modSettings.enumKey.PriorSelectSQL, "")
+                                             MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                             MainWindow.AnswerFile(bmd2, 5)
+                                             MainWindow.Click(f.mnuExportFile)
+                                             Await JobDone(f, Function() File.Exists(bmd2) AndAlso f.mnuMain.Enabled)
+                                             Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                                             MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) DirectCast(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                             MainWindow.AnswerFile(rtxt, 6)
+                                             MainWindow.Click(f.mnuExportFile)
+                                             Await JobDone(f, Function() File.Exists(rtxt) OrElse MainWindow.Messages.Any(Function(m) m.StartsWith("frmError:")))
+                                             MainWindow.Answer(Of WRDB.Controls.frmSelectOption)(Sub(d) DirectCast(d.Controls.Find("btn1", True)(0), Button).PerformClick())
+                                             MainWindow.AnswerFile(bmd, 4)
+                                             MainWindow.Click(f.mnuExportFile)
+                                             Await JobDone(f, Function() File.Exists(bmd) OrElse MainWindow.Messages.Any(Function(m) m.StartsWith("frmError:")))
+                                         End Function)
+
+            Dim r As New BMD2Net.clsBMD2(bmd2, False)
+            Try
+                Assert.Equal(2, r.NumMoments)
+                Assert.Equal(21.25F, r.DataAtTime(0)(r.VariableIndex("TEMP"), r.SegmentIndex("ST1")))
+                Assert.Equal(7.1F, r.DataAtTime(1)(r.VariableIndex("pH"), r.SegmentIndex("ST2")))
+                Assert.Equal(-999.0F, r.DataAtTime(0)(r.VariableIndex("pH"), r.SegmentIndex("ST1")))
+            Finally
+                r.Close()
+            End Try
+
+            Dim v1 As New clsBMD(bmd, False, 0, True, 0, 0, 0)
+            Try
+                Assert.Equal(21.25F, v1.Conc("TEMP", "ST1", 0))
+                Assert.True(Single.IsNaN(v1.Conc("pH", "ST1", 0)))
+            Finally
+                v1.Close()
+            End Try
+
+            Assert.Equal({"Date-Time" & vbTab & "Station_ID" & vbTab & "DO" & vbTab & "pH" & vbTab & "TEMP",
+                          "05/01/2020 08:00" & vbTab & "ST1" & vbTab & "7.50000" & vbTab & "" & vbTab & "21.25000",
+                          "05/02/2020 09:30" & vbTab & "ST2" & vbTab & "6.00000" & vbTab & "7.10000" & vbTab & ""}, File.ReadAllLines(rtxt))
+        Finally
+            File.Delete(bmd)
+            File.Delete(bmd2)
+            File.Delete(rtxt)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ProjectStatus_ListsEachTableWithItsRecordCount()
         Dim Text As String = Nothing

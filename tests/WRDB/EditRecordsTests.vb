@@ -13,6 +13,17 @@ Public Class EditRecordsTests
         dt.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Field_Name")).Equals(Field, StringComparison.OrdinalIgnoreCase))(Column) = Value
     End Sub
 
+    ''' <summary>The grid row of a field in frmChangeRecords.</summary>
+    Private Shared Function FieldRow(d As frmChangeRecords, Field As String) As Integer
+        Return DirectCast(d.dgv.DataSource, DataTable).Rows.Cast(Of DataRow).ToList.FindIndex(Function(r) CStr(r("Field_Name")).Equals(Field, StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    ''' <summary>Criteria typed into a field's Where cell of frmChangeRecords and the cell left: the value is pushed, then its CellValidated runs (as .NET raises them; Mono raises it before the push).</summary>
+    Private Shared Sub TypeCell(d As frmChangeRecords, Field As String, Value As String)
+        SetCell(d, Field, "Where", Value)
+        GetType(DataGridView).GetMethod("OnCellValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.dgv, {New DataGridViewCellEventArgs(1, FieldRow(d, Field))})
+    End Sub
+
     ''' <summary>Change Selected Records and Delete Selected Records, with criteria entered in frmChangeRecords (jobs 39, 41).</summary>
     <Fact>
     Public Sub ChangeAndDelete_TouchOnlyTheRecordsOfTheCriteria()
@@ -45,6 +56,19 @@ Public Class EditRecordsTests
                                      Assert.Equal(0, Count("Station_ID = 'S2'"))
                                      Assert.Equal(2, Count("1=1"))
                                      Await MainWindow.Until(Function() b.dgBrowser.RowCount = 2, 20)
+                                     ' a list of results typed in the grid, ending in a semicolon, selects the records of its values
+                                     MainWindow.Answer(Of frmChangeRecords)(Async Function(d)
+                                                                                d.optNewSelection.Checked = True
+                                                                                TypeCell(d, "Result", "15;99;")
+                                                                                Assert.Equal("In (15.000,99.000)", CStr(d.dgv(1, FieldRow(d, "Result")).Value))
+                                                                                MainWindow.AnswerMessage(DialogResult.Yes)
+                                                                                d.btnOK.PerformClick()
+                                                                                Await MainWindow.Until(Function() MainWindow.Messages.Where(Function(m) m.Contains("1 records were deleted")).Count = 2, 20)
+                                                                                d.Close()
+                                                                            End Function)
+                                     MainWindow.Click(f.mnuEditDelete)
+                                     Assert.Equal(0, Count("Result = 15"))
+                                     Assert.Equal(1, Count("1=1"))
                                  End Function)
     End Sub
 

@@ -39,6 +39,22 @@ Public Class BrowserTests
                                  End Function)
     End Sub
 
+    ''' <summary>The attachment menu's Properties shows the size of a record's attachment.</summary>
+    <Fact>
+    Public Sub AttachmentProperties_ShowsItsSize()
+        MainWindow.Run("BlobProp", Async Function(f As frmMain)
+                                       MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                       Project.DB.ExecuteNonQuery("UPDATE W1 SET Blob_Type = 'PDF', Blob = X'255044462D31'")
+                                       Project.WRDB8Visible = True     ' (a project that shows the attachment column)
+                                       Dim b = Await OpenW1(f)
+                                       b.dgBrowser.CurrentCell = b.dgBrowser.Rows(0).Cells("Blob_Type")
+                                       MainWindow.AnswerMessage(DialogResult.OK)
+                                       MainWindow.Click(b.mnuBlobProperties)
+                                       Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.StartsWith("MessageBox: Attachment Properties")), 20)
+                                       Assert.Contains("File Size: 6 B", MainWindow.Messages.Last)
+                                   End Function)
+    End Sub
+
     Friend Shared Function Count(Optional Where As String = "", Optional Table As String = "W1") As Integer
         Return CInt(Project.DB.ExecuteScalar($"SELECT COUNT(*) FROM {Table}{If(Where = "", "", " WHERE " & Where)}"))
     End Function

@@ -125,6 +125,18 @@ Public Class SelectTests
                                                                                                                    Next
                                                                                                                    a.btnAdd.PerformClick()
                                                                                                                End Sub))
+                                        ' the valid values of one field (Validation table), then those of another
+                                        db.ExecuteNonQuery($"INSERT INTO {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Validation)} (Field_Name, Valid_Value) VALUES ('Units', 'mg/L'), ('Sample_Type', 'Grab')")
+                                        Dim PickValid = Sub(a As frmQueryAssist, Value As String)
+                                                            For Each row As DataGridViewRow In a.dgSupport.Rows
+                                                                row.Selected = CStr(row.Cells("Valid_Value").FormattedValue) = Value
+                                                            Next
+                                                            a.btnAdd.PerformClick()
+                                                            If a.lstSelected.Items.Count = 0 Then a.DialogResult = DialogResult.Cancel
+                                                        End Sub
+                                        Assert.Equal("= 'mg/L'", Assist(q.btnUnits, q.txtUnits, Sub(a) PickValid(a, "mg/L")))
+                                        Assert.Equal("= 'Grab'", Assist(q.btnSampleType, q.txtSampleType, Sub(a) PickValid(a, "Grab")))
+                                        q.txtUnits.Text = "ALL" : q.txtSampleType.Text = "ALL"
                                         q.txtResult.Text = "ALL" : q.txtDepthM.Text = "ALL" : q.txtComment.Text = "ALL" : q.txtOwner.Text = "ALL"
                                         q.btnExecute.PerformClick()
                                         Assert.Equal(2, Await SelectedRows())

@@ -381,7 +381,8 @@ Public Class ImportTests
 
     ''' <summary>
     ''' Edit > Import > LSPC/EFDC Files, multipliers typed in and their cells left: an emptied one shows "1.0" and imports the
-    ''' values unchanged, a code typed in lower case shows upper-cased and converts.
+    ''' values unchanged, a code typed in lower case shows upper-cased and converts; one picked from Constants (Sq. Feet to Sq.
+    ''' Meters) converts by its factor.
     ''' </summary>
     <Fact>
     Public Sub ImportLSPC_AnEmptiedMultiplierIsOne_AndATypedCodeIsUpperCased()
@@ -389,8 +390,8 @@ Public Class ImportTests
         Directory.CreateDirectory(Folder)
         Dim air As String = Path.Combine(Folder, "MET2.air"), Shown As String() = Nothing
         File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description", "  FLOW                    Flow (cfs)",
-                                 "  WTMP                    Water temperature (C)", "", "  DATE/TIME       VALUES", "  ----------------------",
-                                 "  1 2020 5 1 1 0 10.5 20", "  1 2020 5 1 2 0 12 25"})
+                                 "  WTMP                    Water temperature (C)", "  AREA                    Area (sq ft)", "", "  DATE/TIME       VALUES", "  ----------------------",
+                                 "  1 2020 5 1 1 0 10.5 20 100", "  1 2020 5 1 2 0 12 25 200"})
         Try
             MainWindow.Run("LSPCMult", Async Function(f As frmMain)
                                            Dim p = Await OpenData1(f)
@@ -403,12 +404,14 @@ Public Class ImportTests
                                                                                        d.dgParameters.EditingControl.Text = t.Item2
                                                                                        d.dgParameters.CurrentCell = Row(t.Item1).Cells(3)     ' the cell left, as a click on another does
                                                                                    Next
+                                                                                   d.dgParameters.CurrentCell = Row("AREA").Cells(2)
+                                                                                   d.SqFeetToSqMetersToolStripMenuItem.PerformClick()
                                                                                    Shown = {CStr(Row("FLOW").Cells(2).Value), CStr(Row("WTMP").Cells(2).Value)}
                                                                                    d.OK_Button.PerformClick()
                                                                                End Sub)
                                            MainWindow.Click(f.mnuImportLSPC)
-                                           Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 4)
-                                           Assert.Equal({"FLOW 10.5", "FLOW 12", "WTMP 68", "WTMP 77"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 ORDER BY PCode, Date_Time").Select(Function(r) $"{r(0)} {Math.Round(CDbl(r(1)), 4)}"))
+                                           Await ExportTests.JobDone(f, Function() p.GetRecordCount("Data1") = 6)
+                                           Assert.Equal({"AREA 9.29", "AREA 18.58", "FLOW 10.5", "FLOW 12", "WTMP 68", "WTMP 77"}, p.DB.GetRecordList("SELECT PCode, Result FROM Data1 ORDER BY PCode, Date_Time").Select(Function(r) $"{r(0)} {Math.Round(CDbl(r(1)), 4)}"))
                                        End Function)
             Assert.Equal({"1.0", "C2F"}, Shown)
         Finally

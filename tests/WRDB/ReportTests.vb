@@ -286,10 +286,12 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Sort by > Date-Time: the cross-tab that frmDateTime sets, months down and stations across listing the results (an
-    ''' excursion shown red), then years down and parameters across giving their averages.
+    ''' excursion shown red), then years down and parameters across giving their averages; the weighting field chosen the
+    ''' first time is still chosen the second.
     ''' </summary>
     <Fact>
     Public Sub DateTimeCrossTab_ListsOrAveragesEachPeriodsResults()
+        Dim WtdField As String = Nothing
         MainWindow.Run("RptDate", Async Function(f As frmMain)
                                       Await SelectAllData(f)
                                       AddPCodeLimits()
@@ -300,6 +302,7 @@ Public Class ReportTests
                                                                                 d.optStations.Checked = c.Item1 : d.optPCodes.Checked = Not c.Item1
                                                                                 d.cboAggregate.Text = c.Item2 : d.cboDisplay.Text = c.Item3
                                                                                 d.chkAddRows.Checked = False : d.chkHighlightExcursions.Checked = True
+                                                                                If c.Item1 Then d.cboWtdAvgField.Text = "Latitude" Else WtdField = d.cboWtdAvgField.Text
                                                                                 d.btnOK.PerformClick()
                                                                             End Sub)
                                           MainWindow.Click(f.mnuRptSortDate)
@@ -309,6 +312,7 @@ Public Class ReportTests
                                           rpt.Close()
                                       Next
                                   End Function)
+        Assert.Equal("Latitude", WtdField)
     End Sub
 
     ''' <summary>

@@ -586,8 +586,8 @@ ORDER BY
 
                 'Get the selected table from the active browser or the dropdown combo box...
                 Dim DestTable As String = cboTableName.Text
-                ' Index 0 stands for the table open in the active browser.
-                If cboTableName.SelectedIndex = 0 Then DestTable = ActiveBrowser.FullTableName
+                ' "(Current Table)" stands for the table open in the active browser.
+                If cboTableName.Text = "(Current Table)" Then DestTable = ActiveBrowser.FullTableName
 
                 'Confirm operation with user...
                 If MessageBox.Show(String.Format("You are about to append {0} computed values to the selected Working table ({1}). The calculated values will use the specified CCode ({2}), QCode ({3}), SCode ({4}), and LCode ({5}). The Depth field will contain the number of records aggregated.\n\nBecause the table will be permanently modified, it may be difficult to undo this operation. Are you sure you want to continue?", Result.Count, DestTable, CCode, QCode, SCode, LCode).ToFmt, "Aggregate Data", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then Exit Sub

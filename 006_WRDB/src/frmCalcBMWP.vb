@@ -94,9 +94,9 @@ Public Class frmCalcBMWP
 
                     Dim strTableName As String = cboTableName.Text
 
-                    ' Item 0 stands for the table open in the active browser, so its full name is
-                    ' used instead of the displayed text.
-                    If cboTableName.SelectedIndex = 0 Then strTableName = ActiveBrowser.FullTableName
+                    ' "(Current Table)" stands for the table open in the active browser, so its full
+                    ' name is used instead of the displayed text.
+                    If cboTableName.Text = "(Current Table)" Then strTableName = ActiveBrowser.FullTableName
 
                     Using DataTable As clsWRDBTable = Await clsWRDBTable.CreateAsync(
                                                               Project, strTableName, Cancellation.Token)

@@ -202,8 +202,8 @@ Public Class frmCalcFlow
                 End Using
 
                 TableName = cboTableName.Text
-                ' Index 0 of the table list means the table in the active browser.
-                If cboTableName.SelectedIndex = 0 Then TableName = ActiveBrowser.FullTableName
+                ' "(Current Table)" means the table in the active browser.
+                If cboTableName.Text = "(Current Table)" Then TableName = ActiveBrowser.FullTableName
                 If Not Await MainForm.CheckDataTableSchemaAsync(TableName, Progress) Then Return False
 
                 With Me

@@ -58,8 +58,8 @@ Partial Public Class frmCalcNew
                 End If
 
                 Dim strDestTable As String = cboTableName.Text
-                ' The first entry stands for the table shown in the active browser.
-                If cboTableName.SelectedIndex = 0 Then
+                ' "(Current Table)" stands for the table shown in the active browser.
+                If cboTableName.Text = "(Current Table)" Then
                     strDestTable = ActiveBrowser.FullTableName
                 End If
                 Using DestTable As clsWRDBTable = Await clsWRDBTable.CreateAsync(Project, strDestTable, CancelEx.Token)

@@ -252,9 +252,9 @@ Partial Public Class frmCalcTSI
                 '----------------------------------
 
                 SourceTable = cboTableName.Text
-                ' List index 0 stands for the table open in the active browser, not for a table
-                ' name.
-                If cboTableName.SelectedIndex = 0 Then SourceTable = ActiveBrowser.FullTableName
+                ' "(Current Table)" stands for the table open in the active browser, not for a
+                ' table name.
+                If cboTableName.Text = "(Current Table)" Then SourceTable = ActiveBrowser.FullTableName
 
                 Using table As clsWRDBTable = Await clsWRDBTable.CreateAsync(Project, SourceTable, Cts.Token())
 

@@ -55,8 +55,8 @@ Public Class frmLowFlow
 
             'Verify that this TableName is appropriate
             TableName = Me.cboTableName.Text
-            ' Choosing the first item uses the active browser's table instead of the item's text.
-            If Me.cboTableName.SelectedIndex = 0 Then TableName = ActiveBrowser.FullTableName
+            ' Choosing "(Current Table)" uses the active browser's table instead of the item's text.
+            If Me.cboTableName.Text = "(Current Table)" Then TableName = ActiveBrowser.FullTableName
             If Not MainForm.CheckDataTableStructure(TableName, Nothing) Then
                 Return False
             End If

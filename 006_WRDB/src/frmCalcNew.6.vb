@@ -88,8 +88,9 @@ Partial Public Class frmCalcNew
             NumAdded = 0
 
             ' Val yields 0 for blank or non-numeric text, so an empty box gives a zero threshold.
-            ' The Double result is narrowed to Single.
-            Dim DevThresh As Single = Val(txtThreshDev.Text)
+            ' The Double result is narrowed to Single. txt_KeyPress types the culture's decimal
+            ' separator, which Val reads only as ".".
+            Dim DevThresh As Single = Val(txtThreshDev.Text.Replace(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, "."))
             Dim ss As New clsFilter(DevThresh)
             Dim success As Boolean = Await Task.Run(Async Function() As Task(Of Boolean)
                                                         For i = 0 To lstExistData.Count - 1

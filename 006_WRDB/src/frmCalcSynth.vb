@@ -64,12 +64,14 @@ Public Class frmCalcSynth
             ' becomes 30000 ms.
             ct.CancelAfter(Project.DB.CommandTimeout * 1000)
             MainForm.MessageTimerEnabled = False
-            Dim DesMean As Double = Val(txtMean.Text)
-            Dim StdDev As Double = Val(txtStdDev.Text)
-            Dim LagOneCoef As Double = Val(txtLagOne.Text)
+            ' IsNumeric below accepts the culture's decimal separator, which Val reads only as ".".
+            Dim Separator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+            Dim DesMean As Double = Val(txtMean.Text.Replace(Separator, "."))
+            Dim StdDev As Double = Val(txtStdDev.Text.Replace(Separator, "."))
+            Dim LagOneCoef As Double = Val(txtLagOne.Text.Replace(Separator, "."))
             Dim StartDate As Date = dtStart.Value
             Dim EndDate As Date = dtEnd.Value
-            Dim HoursPerTimeStep As Double = Val(txtTimeStep.Text)
+            Dim HoursPerTimeStep As Double = Val(txtTimeStep.Text.Replace(Separator, "."))
             Dim StationID As String = Project.GetPickList(cboStationID)
             Dim PCodeOut As String = Project.GetPickList(cboPCodeOut)
             Dim CCodeOut As String = Project.GetPickList(cboCCodeOut)

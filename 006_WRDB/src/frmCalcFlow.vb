@@ -395,8 +395,8 @@ Public Class frmCalcFlow
 
                     Dim FirstYear As Integer = CDate(lstMovingAvg(FirstYearWholeIndex).DateTime).Year
                     ' A period that wraps the year end is labelled by the year it ends in. For a
-                    ' water year starting 1 Oct 2000 the label is 2001.
-                    If FirstMonth > LastMonth Then FirstYear += 1
+                    ' water year starting 1 Oct 2000 the label is 2001, the key used in the loop.
+                    If FirstMonth > LastMonth And CDate(lstMovingAvg(FirstYearWholeIndex).DateTime).Month >= FirstMonth Then FirstYear += 1
 
                     Dim LastYear As Integer = CDate(lstMovingAvg(LastYearWholeIndex).DateTime).Year
 

@@ -275,6 +275,9 @@ Partial Public Class frmCalcTSI
 
                     Cts.Token.ThrowIfCancellationRequested()
 
+                    ' The timeout is held while the dialogs below wait for the user.
+                    Cts.CancelAfter(System.Threading.Timeout.Infinite)
+                    Dim DoDelete As Boolean = False
                     If records > 0 Then
 
                         ' No keeps the existing records and appends beside them. Cancel leaves
@@ -282,7 +285,8 @@ Partial Public Class frmCalcTSI
                         Select Case MessageBox.Show($"Before computing all values, do you want to delete all {records:N0} existing records in this Working table that have the specified PCode ({TSIpcode.Trim}) and CCode ({TSIccode.Trim})?", "Calculate Trophic State Index",
                                 MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                             Case DialogResult.Yes
-                                Await table.DeleteRecordsAsync($"PCode='{TSIpcode.Replace("'", "''")}' AND CCode{If(TSIccode.ToUpper = "<NULL>", " IS NULL", $"='{TSIccode.Replace("'", "''")}'")}", Cts.Token())
+                                ' The existing values are deleted once the append is confirmed.
+                                DoDelete = True
                             Case DialogResult.Cancel
                                 GoTo ErrorExit
                             Case DialogResult.No
@@ -310,6 +314,7 @@ Partial Public Class frmCalcTSI
                         ' Called again so the timeout counts from after the confirmation dialogs,
                         ' not from the first call before them.
                         Cts.CancelAfter(Project.DB.CommandTimeout * 1000)
+                        If DoDelete Then Await table.DeleteRecordsAsync($"PCode='{TSIpcode.Replace("'", "''")}' AND CCode{If(TSIccode.ToUpper = "<NULL>", " IS NULL", $"='{TSIccode.Replace("'", "''")}'")}", Cts.Token())
                         For row = 0 To dgv.Rows.Count - 1
 
                             If TSIpcode.StartsWith("(") Then GoTo End2

@@ -70,11 +70,11 @@ Partial Public Class frmCalcNew
                     ' records were replaced.
                     nExistingRecords = Await DestTable.GetCountAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode{CCodeWhere}", CancelEx.Token)
                     Dim bDelete As Boolean = False
-                    ' Batch mode deletes without asking and leaves bDelete False, so no delete
-                    ' journal entry is written.
+                    ' Batch mode deletes without asking.
                     If BatchMode Then
                         Prog.Report(New clsProgress("Deleting records"))
                         Await DestTable.DeleteRecordsAsync($"PCode='{strPCodeOut.Replace("'", "''")}' AND CCode{CCodeWhere}", CancelEx.Token)
+                        bDelete = True
                     ElseIf nExistingRecords > 0 Then
                         ' Cancel stops before anything is calculated; the append choice falls
                         ' through and keeps the existing records.

@@ -174,6 +174,15 @@ Partial Public Class frmCalcNew
             With cboTableName
                 iniSaved.SetKeyText(sSectionName, .Name, .Text, "alwayscreate")
             End With
+            With cboConvert
+                iniSaved.SetKeyText(sSectionName, .Name, .Text, "alwayscreate")
+            End With
+            With cboOperation
+                iniSaved.SetKeyText(sSectionName, .Name, .Text, "alwayscreate")
+            End With
+            With txtThreshDev
+                iniSaved.SetKeyText(sSectionName, .Name, .Text, "alwayscreate")
+            End With
 
             iniSaved.Save("")
 
@@ -279,6 +288,16 @@ Partial Public Class frmCalcNew
         End With
         With cboTableName
             .Text = iniSaved.GetKeyText(SectionName, .Name, "")
+        End With
+        ' Calculations saved without these keys keep the values on the form.
+        With cboConvert
+            .Text = iniSaved.GetKeyText(SectionName, .Name, .Text)
+        End With
+        With cboOperation
+            .Text = iniSaved.GetKeyText(SectionName, .Name, .Text)
+        End With
+        With txtThreshDev
+            .Text = iniSaved.GetKeyText(SectionName, .Name, .Text)
         End With
 
     End Sub

@@ -831,6 +831,7 @@ Public Class frmCalc
                 iniSaved.DeleteSection(strItem)
             Next
         End If
+        frm.Dispose()
         frm = Nothing
         iniSaved.Save()
     End Sub

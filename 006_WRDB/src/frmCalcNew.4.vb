@@ -77,7 +77,9 @@ Partial Public Class frmCalcNew
                         bDelete = True
                     ElseIf nExistingRecords > 0 Then
                         ' Cancel stops before anything is calculated; the append choice falls
-                        ' through and keeps the existing records.
+                        ' through and keeps the existing records. The timeout is held while the
+                        ' dialog waits for the user.
+                        CancelEx.CancelAfter(System.Threading.Timeout.Infinite)
                         Select Case frmSelectOption.SelectOption(Me, "Calculate New Records", $"WARNING! {nExistingRecords:N0} records were found in the Working table ({strDestTable}) that have the specified PCode ({strPCodeOut.Trim}) And CCode ({strCCodeOut.Trim}). Before computing all values And adding them to the Working table, what do you want to do?".ToFmt, "Use this option for remainder of session", "DELETE the existing records and REPLACE them with the new ones", "RETAIN the existing records and APPEND the new ones")
                             Case frmSelectOption.enumResult.Cancel
                                 MainForm.MessageTimerEnabled = True

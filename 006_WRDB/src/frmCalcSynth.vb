@@ -121,7 +121,9 @@ Public Class frmCalcSynth
                 Dim DoDelete As Boolean = False
                 If count > 0 Then
                     ' Button1 deletes the matching records before any are generated. Button2
-                    ' appends with no action. Cancel leaves without changing the table.
+                    ' appends with no action. Cancel leaves without changing the table. The
+                    ' timeout is held while the dialog waits for the user.
+                    ct.CancelAfter(Timeout.Infinite)
                     Select Case frmSelectOption.SelectOption(Me, "Calculate New Records", $"WARNING! {count:N0} records were found in the Working table ({TableName}) that have the specified PCode ({PCodeOut.Trim}) and CCode ({CCodeOut.Trim}). Before computing all values and adding them to the Working table, what do you want to do?", "Use this option for remainder of session", "DELETE the existing records and REPLACE them with the new ones", "RETAIN the existing records and APPEND the new ones")
                         Case frmSelectOption.enumResult.Button1
                             Reporter.Report(New clsProgress("Deleting records"))

@@ -125,9 +125,9 @@ Public Class CalcTests
 
     ''' <summary>
     ''' Calculate > Annual (Low Flow) Series from the menu on three calendar years of daily flows at one
-    ''' station, 100 cfs except ten days of 20, 30 and 40 cfs: the 7-day annual minima 20, 30 and 40
-    ''' (dated at the first centred window inside each dip) are appended, and the graph of the series gives
-    ''' the 7Q10 of the fitted normal distribution, 30 − 1.2816 × 10 = 17.18.
+    ''' station, 100 cfs except ten days of 20, 30 and 40 cfs, calculated twice (Next, back to Step 1, Next): the
+    ''' 7-day annual minima 20, 30 and 40 (dated at the first centred window inside each dip) are appended once,
+    ''' and the graph of the series gives the 7Q10 of the fitted normal distribution, 30 − 1.2816 × 10 = 17.18.
     ''' </summary>
     <Fact>
     Public Sub LowFlow_FromTheCalcMenu_AppendsThe7DayAnnualMinima_AndGraphsThe7Q10()
@@ -153,6 +153,9 @@ Public Class CalcTests
                                                                              Pick(d.cboTableName, "(Current Table)")
                                                                              d.btnCalc.PerformClick()
                                                                              Await MainWindow.Until(Function() d.dgAnnual.Rows.Count = 3)
+                                                                             d.TabMain.SelectedIndex = 0     ' back to Step 1 and Next again: the first results are not kept
+                                                                             d.btnCalc.PerformClick()
+                                                                             Await MainWindow.Until(Function() d.TabMain.SelectedIndex = 1 AndAlso d.dgAnnual.Rows.Count = 3)
                                                                              MainWindow.AnswerMessage(DialogResult.OK)
                                                                              d.btnCalc.PerformClick()
                                                                          End Sub)

@@ -253,6 +253,17 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
+    ''' <summary>TSI of total nitrogen takes mg/L: 1 mg/L gives the intercepts, 59.6 (method 2, Sigua et al.) and 56 (its nutrient term with chlorophyll, Secchi, TP and TN).</summary>
+    <Fact>
+    Public Sub TSI_OfTotalNitrogen_TakesMilligramsPerLitre()
+        Using f As New frmCalcTSI(New Progress(Of clsProgress))
+            f.cboMethod.SelectedIndex = 1
+            Dim TSI = Function(Name As String, TN As Double) CDbl(GetType(frmCalcTSI).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {TN}))
+            Assert.Equal(59.6, TSI("TSI_TN", 1), 6)
+            Assert.Equal(56.0, TSI("TSI_TN_B", 1), 6)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of, and Cancel at the
     ''' replace/append question leaves it, both to be clicked again (the message check back on); with # * 1.8 + 32 and the CCode "&lt;Null&gt;", temperatures of 20 and 25 °C become 68 and 77 °F, replacing the

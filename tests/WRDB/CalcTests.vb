@@ -264,6 +264,33 @@ Public Class CalcTests
         End Using
     End Sub
 
+    ''' <summary>Calculate > TSI from the menu, Carlson from chlorophyll, onto an earlier TSI value: Yes to deleting it, then Cancel at the append keeps it.</summary>
+    <Fact>
+    Public Sub TSI_DeleteThenCancelTheAppend_KeepsTheEarlierValue()
+        MainWindow.Run("CalcTSIKeep", Async Function(f As frmMain)
+                                          Await OpenDataAsync(f, ("ST1", "2020-05-01 08:00", "CHLA", 10), ("ST1", "2020-04-01 08:00", "TSI", 50))
+                                          MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                          MainWindow.Answer(Of frmCalcTSI)(Async Sub(d)
+                                                                               Await MainWindow.Until(Function() d.Enabled AndAlso d.cboCCode.Items.Count > 1)
+                                                                               Pick(d.cboMethod, "Carlson")
+                                                                               Pick(d.cboChl, "CHLA" & ChrW(160))
+                                                                               d.cboSecchi.SelectedIndex = 0
+                                                                               d.cboTP.SelectedIndex = 0
+                                                                               Pick(d.cboTSI, "TSI" & ChrW(160))
+                                                                               Pick(d.cboCCode, "<Null>")
+                                                                               Pick(d.cboTableName, "(Current Table)")
+                                                                               d.btnNext.PerformClick()
+                                                                               Await MainWindow.Until(Function() d.dgRecords.Rows.Count = 1)
+                                                                               MainWindow.AnswerMessage(DialogResult.Yes)      ' delete the 1 existing record?
+                                                                               MainWindow.AnswerMessage(DialogResult.Cancel)   ' append 1 computed value?
+                                                                               d.btnNext.PerformClick()
+                                                                           End Sub)
+                                          MainWindow.Click(f.mnuCalcTSI)
+                                          Await MainWindow.Until(Function() MainWindow.Messages.Where(Function(m) m.StartsWith("MessageBox: Calculate Trophic State Index")).Count = 2 AndAlso MainWindow.OpenForm(Of frmCalcTSI)() Is Nothing)
+                                          Assert.Equal({(#2020-04-01 08:00#, 50.0)}, Results("PCode='TSI'").ToArray)
+                                      End Function)
+    End Sub
+
     ''' <summary>
     ''' Calculate > New Data from the menu, one PCode: Calculate without an equation is warned of, and Cancel at the
     ''' replace/append question leaves it, both to be clicked again (the message check back on); with # * 1.8 + 32 and the CCode "&lt;Null&gt;", temperatures of 20 and 25 °C become 68 and 77 °F, replacing the

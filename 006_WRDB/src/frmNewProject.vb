@@ -99,6 +99,7 @@ Public Class frmNewProject
             If Await MainForm.CheckSupportTablesExistAsync(mProg) Then
                 If Await MainForm.CheckSupportTableSchemasAsync(mProg) Then
                     DBExplorer.ShowDialog(MainForm)
+                    DBExplorer.Dispose()
                     Await RefreshAllFormsAsync(mProg)
                     Enabled = True
                     Close()

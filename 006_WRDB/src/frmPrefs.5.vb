@@ -66,24 +66,25 @@ Partial Public Class frmPrefs
         Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext,
                                             ByVal provider As System.IServiceProvider,
                                             ByVal value As Object) As Object
-            Dim dlgOpenFile As New OpenFileDialog
-            dlgOpenFile.AddExtension = True
-            dlgOpenFile.CheckFileExists = True
-            dlgOpenFile.DefaultExt = "shp"
-            dlgOpenFile.Filter = "Shape Files (*.shp)|*.shp"
-            ' Browsing starts in the folder of the current clipping file so a replacement is easy
-            ' to find. With no file set, it falls back to WRDBPath().
-            If String.IsNullOrEmpty(ApplicationSettings.GisClippingLayerFilename) Then
-                dlgOpenFile.InitialDirectory = WRDBPath()
-            Else
-                dlgOpenFile.InitialDirectory = System.IO.Path.GetDirectoryName(ApplicationSettings.GisClippingLayerFilename)
-            End If
-            ' Cancel hands back the incoming value, so the stored filename stays as it was.
-            If dlgOpenFile.ShowDialog = DialogResult.OK Then
-                Return dlgOpenFile.FileName
-            Else
-                Return value
-            End If
+            Using dlgOpenFile As New OpenFileDialog
+                dlgOpenFile.AddExtension = True
+                dlgOpenFile.CheckFileExists = True
+                dlgOpenFile.DefaultExt = "shp"
+                dlgOpenFile.Filter = "Shape Files (*.shp)|*.shp"
+                ' Browsing starts in the folder of the current clipping file so a replacement is easy
+                ' to find. With no file set, it falls back to WRDBPath().
+                If String.IsNullOrEmpty(ApplicationSettings.GisClippingLayerFilename) Then
+                    dlgOpenFile.InitialDirectory = WRDBPath()
+                Else
+                    dlgOpenFile.InitialDirectory = System.IO.Path.GetDirectoryName(ApplicationSettings.GisClippingLayerFilename)
+                End If
+                ' Cancel hands back the incoming value, so the stored filename stays as it was.
+                If dlgOpenFile.ShowDialog = DialogResult.OK Then
+                    Return dlgOpenFile.FileName
+                Else
+                    Return value
+                End If
+            End Using
         End Function
 
         Public Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle

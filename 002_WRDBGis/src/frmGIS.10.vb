@@ -337,7 +337,7 @@ Partial Public Class frmGIS
                 Case clsApplicationSettings.enumGISContourColor.White : labelcolor = Color.White
                 Case clsApplicationSettings.enumGISContourColor.Black : labelcolor = Color.Black
             End Select
-            contouropacity = .GisContourLabelOpacity
+            contouropacity = .GisContourOpacity
             labelopacity = .GisContourLabelOpacity
             labeldigits = .GisContourLabelDigits
         End With

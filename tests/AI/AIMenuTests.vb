@@ -192,10 +192,13 @@ Public Class AIMenuTests
         Assert.Equal("Anthropic_Claude", Saved)
     End Sub
 
-    ''' <summary>AI › Edit Prompts: the prompt edited for a type is saved as that type's system prompt; Reset brings back its default.</summary>
+    ''' <summary>
+    ''' AI › Edit Prompts: the prompt edited for a type is saved as that type's system prompt, and closing the dialog on the
+    ''' read-only fixed prompts keeps it; Reset brings back its default.
+    ''' </summary>
     <Fact>
     Public Sub EditPrompts_SavesTheEditedPromptAndResetRestoresTheDefault()
-        Dim Edited As String = "", Reset As String = ""
+        Dim Edited As String = "", Kept As String = "", Reset As String = ""
         RunOnData1("AIPrompts", clsAIAssistant.enumProvider.OpenAI_ChatGPT,
             Async Function(f As frmMain)
                 MainWindow.Answer(Of frmAIConfig)(
@@ -209,6 +212,14 @@ Public Class AIMenuTests
                 MainWindow.Answer(Of frmAIConfig)(
                     Sub(d)
                         d.cboAssistantType.SelectedItem = clsAIAssistant.enumAIType.SavedQuery.ToString
+                        d.cboPromptType.SelectedIndex = 1      ' the fixed prompts
+                        d.btnClose.PerformClick()
+                    End Sub)
+                MainWindow.Click(f.mnuAIPrompts)
+                Kept = clsApplicationSettings.GetKey("AI Prompts", clsAIAssistant.enumAIType.SavedQuery.ToString, "")
+                MainWindow.Answer(Of frmAIConfig)(
+                    Sub(d)
+                        d.cboAssistantType.SelectedItem = clsAIAssistant.enumAIType.SavedQuery.ToString
                         d.btnResetPrompts.PerformClick()
                         d.btnClose.PerformClick()
                     End Sub)
@@ -217,6 +228,7 @@ Public Class AIMenuTests
                 Await Task.Yield()
             End Function)
         Assert.Equal("- Always sort by Date_Time.", Edited)
+        Assert.Equal("- Always sort by Date_Time.", Kept)
         Assert.Contains("Include text surrounded in brackets", Reset)
     End Sub
 

@@ -402,6 +402,28 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
+    ''' <summary>Support Tables, Stations: the station group filter set to a group that no station of the Stations table names shows no station (job 17).</summary>
+    <Fact>
+    Public Sub SupportStations_AGroupThatNoStationNamesShowsNone()
+        MainWindow.Run("GrpNone", Async Function(f As frmMain)
+                                      Await MainWindow.Until(Function() Project IsNot Nothing)
+                                      Assert.True(Project.CreateAllSupportTables())
+                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID) VALUES ('S1'), ('S2')")
+                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.StaGrp)} (StationGroup, Station_ID) VALUES ('G1', 'S1')")
+                                      MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
+                                      MainWindow.Click(f.mnuFileOpenSupport)
+                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
+                                      Dim sup = MainWindow.OpenForm(Of frmSupport)()
+                                      Dim Shown = Function() sup.dgStations.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Count
+                                      Await MainWindow.Until(Function() Shown() = 2, 20)
+                                      ' as the user picks the group in the list
+                                      sup.cboStationGrpFilter.SelectedItem = "G1"
+                                      GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(sup.cboStationGrpFilter, {EventArgs.Empty})
+                                      Assert.Equal(0, Shown())
+                                      sup.Close()
+                                  End Function)
+    End Sub
+
     ''' <summary>The tables selected in the DB Explorer's list (File > Explore Database).</summary>
     Private Shared Sub PickTables(d As frmDBExplorer, ParamArray Names() As String)
         d.lstTables.ClearSelected()

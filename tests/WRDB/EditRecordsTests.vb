@@ -424,6 +424,35 @@ Public Class EditRecordsTests
                                   End Function)
     End Sub
 
+    ''' <summary>Support Tables, Tracking: a filter made with Filter... holds when Apply refreshes the tracking list (job 17).</summary>
+    <Fact>
+    Public Sub SupportTracking_AFilterHoldsThroughApply()
+        MainWindow.Run("TrkFilter", Async Function(f As frmMain)
+                                        Await MainWindow.Until(Function() Project IsNot Nothing)
+                                        Assert.True(Project.CreateAllSupportTables())
+                                        MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
+                                        Assert.True(Await f.CheckSupportTablesExistAsync(f.prog))
+                                        Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Tracking)} (Temp_DB_Name, Master_DB_Name, TableGroup) VALUES ('T1', 'M1', 'G1'), ('T2', 'M1', 'G2')")
+                                        MainWindow.Click(f.mnuFileOpenSupport)
+                                        Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
+                                        Dim sup = MainWindow.OpenForm(Of frmSupport)()
+                                        sup.tabMain.SelectedIndex = 6
+                                        Dim Shown = Function() sup.dgTracking.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) $"{r.Cells("Temp_DB_Name").Value}").ToArray
+                                        Await MainWindow.Until(Function() Shown().Length = 2, 20)
+                                        MainWindow.Answer(Of frmFilter)(Sub(d)
+                                                                            ' as the user types the filter and leaves the box
+                                                                            d.txtFilterString.Text = "Temp_DB_Name = 'T1'"
+                                                                            GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.txtFilterString, {EventArgs.Empty})
+                                                                            d.btnClose.PerformClick()
+                                                                        End Sub)
+                                        sup.btnFilter.PerformClick()
+                                        Assert.Equal({"T1"}, Shown())
+                                        sup.btnApply.PerformClick()
+                                        Assert.Equal({"T1"}, Shown())
+                                        sup.Close()
+                                    End Function)
+    End Sub
+
     ''' <summary>The tables selected in the DB Explorer's list (File > Explore Database).</summary>
     Private Shared Sub PickTables(d As frmDBExplorer, ParamArray Names() As String)
         d.lstTables.ClearSelected()

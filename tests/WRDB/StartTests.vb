@@ -111,4 +111,24 @@ Public Class StartTests
                                   End Function, ShowStartup:=True)
     End Sub
 
+    <Fact>
+    Public Sub Welcome_AProjectThatFailsToOpenLeavesTheScreenUsable()
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(modWRDB.MRUREGISTRY)
+            k.SetValue("File1", "Gone")
+        End Using
+        Dim Usable As Boolean = False
+        MainWindow.Answer(Of frmStartup)(Sub(d)
+                                             ' the project leaves the workspace once the list is shown (File Management on another machine)
+                                             Assert.True(clsConnections.DeleteProject("Gone"))
+                                             clsConnections.ResetProjectList()
+                                             d.btnProject.PerformClick()
+                                             Usable = d.Enabled AndAlso d.Visible
+                                             ' closed as the form's own Close does (enabled first)
+                                             d.Enabled = True
+                                             DirectCast(d, Form).Close()
+                                         End Sub)
+        MainWindow.Run("Gone", Function(f As frmMain) Task.CompletedTask, ShowStartup:=True)
+        Assert.True(Usable)
+    End Sub
+
 End Class

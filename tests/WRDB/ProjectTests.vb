@@ -267,6 +267,33 @@ Public Class ProjectTests
                                 End Function)
     End Sub
 
+    ''' <summary>frmNewProject: a recent project picked from the Open Project list that fails to open leaves the form usable for another choice.</summary>
+    <Fact>
+    Public Sub NewProjectForm_ARecentProjectThatFailsToOpenLeavesTheFormUsable()
+        MainWindow.Run("Recent", Async Function(f As frmMain)
+                                     Await MainWindow.Until(Function() modWRDB.Project IsNot Nothing)
+                                     modSettings.ApplicationSettings.ShowNewProject = True
+                                     Try
+                                         Dim Usable As Boolean = False
+                                         MainWindow.Answer(Of frmProject)(Sub(d) d.btnOpen.PerformClick())
+                                         MainWindow.Answer(Of frmNewProject)(Sub(d)
+                                                                                 ' the project leaves the workspace once the list is shown (File Management on another machine)
+                                                                                 Dim Item = d.mnuOpenProject.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Recent")
+                                                                                 Assert.True(clsConnections.DeleteProject("Recent"))
+                                                                                 clsConnections.ResetProjectList()
+                                                                                 GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.mnuOpenProject, {New ToolStripItemClickedEventArgs(Item)})
+                                                                                 Usable = d.Enabled AndAlso d.Visible
+                                                                                 d.Enabled = True
+                                                                                 d.Close()
+                                                                             End Sub)
+                                         MainWindow.Click(f.mnuFileOpenProject)
+                                         Assert.True(Usable)
+                                     Finally
+                                         modSettings.ApplicationSettings.ShowNewProject = False
+                                     End Try
+                                 End Function)
+    End Sub
+
     ''' <summary>Project Management > Change Schema Version changes every table of the project to the version picked, keeping its records.</summary>
     <Fact>
     Public Sub ChangeSchema_ChangesEveryTableToTheVersionPicked()

@@ -221,13 +221,13 @@ Public Class DownloadFormTests
             SpinWait.SpinUntil(Function() MainWindow.Opened.Any, 30000)     ' (the opener is a process of its own)
             Assert.Equal({Saved}, MainWindow.Opened())
 
-            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisDV, Nothing, 1, 2).GetAwaiter.GetResult(),
+            WithWindow(Nothing, TempPath, Sub(frm) PickAndDownload(frm, clsWebProvider.enumProviderType.NwisDV, Nothing, 2, 2).GetAwaiter.GetResult(),
                        Sub(f) If f.Text = "Save Downloaded Data" Then MainWindow.FillFileDialog(f, Workbook, 2) Else f.DialogResult = DialogResult.Cancel)
             Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(Workbook))
                 Dim ws = pkg.Workbook.Worksheets("Data")
                 Dim Rows = Enumerable.Range(2, ws.Dimension.End.Row - 1).ToList
                 ' Station_ID, PCode and SCode are text; Result a number
-                Assert.All(Rows, Sub(r) Assert.Equal("02336000", ws.Cells(r, 1).Value))
+                Assert.All(Rows, Sub(r) Assert.Contains(CStr(ws.Cells(r, 1).Value), {"02336000", "02336300"}))
                 Assert.Contains(("00060", "00003"), Rows.Select(Function(r) (ws.Cells(r, 3).Value, ws.Cells(r, 6).Value)))
                 Assert.All(Rows, Sub(r) Assert.IsType(Of Double)(ws.Cells(r, 9).Value))
             End Using

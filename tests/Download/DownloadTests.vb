@@ -73,8 +73,8 @@ Public Class DownloadTests
     Public Sub NwisDaily_ListsStationsParametersAndDownloadsDailyValues()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.NwisDV)
         Run(wp.SetAreaOfInterest(Atlanta))
-        ' The site service is asked for sites with instantaneous data.
-        Assert.Equal({"02336000"}, StationIDs(wp, #1/1/2020#, #1/31/2020#))
+        ' The site service is asked for sites with daily values (02336300 has no instantaneous data).
+        Assert.Equal({"02336000", "02336300"}, StationIDs(wp, #1/1/2020#, #1/31/2020#))
         Assert.True(Run(wp.GetParametersAsync()), wp.LastException?.ToString)
         Assert.Equal({"00010", "00060"}, wp.dictParameters.Keys.ToArray)
         Assert.Equal("ft3/s", wp.dictParameters("00060").Units)

@@ -156,6 +156,7 @@ Public Class clsReportMetricos
                 Dim numMean As Integer = 0
                 Dim numSamp As Integer = 0
                 Dim numExceed As Integer = 0
+                Dim flrMin As Double = 0, flrMax As Double = 0
 
                 For Each data As clsDataRecord In Lista
                     Dim Crit As Boolean = Criteria.TryGetCriteria(data.StationID, data.PCode, data.DateTime, data.RCode, data.Result, Min, Max, "", InvalidCrit, True, Double.MinValue)
@@ -175,6 +176,8 @@ Public Class clsReportMetricos
                             If row.PCodeGrp.StartsWith("GRUPO III") OrElse row.PCodeGrp.ToUpper.StartsWith("ASEP_C") Then
                                 numMean += 1
                                 mean += data.Result
+                                flrMin = Min
+                                flrMax = Max
                             Else
                                 numSamp += 1
                                 If data.Result < Min Or data.Result > Max Then numExceed += 1
@@ -188,7 +191,7 @@ Public Class clsReportMetricos
                 If numMean > 0 Then
                     mean /= numMean
                     numSamp += 1
-                    If mean < Min Or mean > Max Then numExceed += 1
+                    If mean < flrMin Or mean > flrMax Then numExceed += 1
                 End If
 
                 Dim Value As Double = 0

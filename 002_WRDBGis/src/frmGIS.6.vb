@@ -85,8 +85,6 @@ Partial Public Class frmGIS
                             sw.WriteLine(f.DataRow(IDField(ActiveFeatureLayer)))
                         Next
                     End If
-                    sw.Close()
-                    sw.Dispose()
                     End Using
                 End If
             End If

@@ -308,10 +308,6 @@ Partial Public Class frmGIS
                     .DataArrowLength = arrowlen / .DataLayer.DataSet.Features.Count
                 End If
 
-                If Not .DataLayer.DataSet.AttributesPopulated Then
-                    .DataLayer.DataSet.FillAttributes()
-                End If
-
                 ' The Result column is added once and saved with the layer's data, so later loads
                 ' find it already there.
                 If Not .DataLayer.DataSet.DataTable.Columns.Contains("Result") Then

@@ -118,6 +118,8 @@ Public Class frmSelectLayer
 
 
 
+        ' Setting the layer first fires its SelectedIndexChanged, which reloads the attribute
+        ' list; the attribute restored next must exist in that list.
         If Not String.IsNullOrEmpty(GISForm.AnimationInfo.DataLayerName) Then cboLayerName.Text = GISForm.AnimationInfo.DataLayerName
 
         ' Get the existing feature set
@@ -155,9 +157,6 @@ Public Class frmSelectLayer
             cboXParm.Items.AddRange(.dsData.PCodes.ToArray())
             cboYParm.Items.AddRange(.dsData.PCodes.ToArray())
 
-            ' Setting the layer first fires its SelectedIndexChanged, which reloads the attribute
-            ' list; the attribute restored next must exist in that list.
-            If Not String.IsNullOrEmpty(.DataLayerName) Then cboLayerName.Text = .DataLayerName
             Select Case .dsData.DataType
                 Case enumDataType.BMDS
                     ' Choose is 1-based, hence the +1. It maps the stored linkage type to its

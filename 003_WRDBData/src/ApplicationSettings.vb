@@ -147,8 +147,8 @@ Public Class ApplicationSettings
         GridFont = New Font(GetKey(enumKey.GridFontName, "Segoe UI"), CSng(GetKey(enumKey.GridFontSize, "9")), Style)
         ' Known colour names resolve by name. A colour built from ARGB saves as a hex name,
         ' which is read back as its ARGB value.
-        GridForeColor = ColorFromName(GetKey(enumKey.GridForeColor, Color.Blue.Name))
-        GridBackColor = ColorFromName(GetKey(enumKey.GridBackColor, Color.White.Name))
+        GridForeColor = clsApplicationSettings.ColorFromName(GetKey(enumKey.GridForeColor, Color.Blue.Name))
+        GridBackColor = clsApplicationSettings.ColorFromName(GetKey(enumKey.GridBackColor, Color.White.Name))
 
         ScriptDir = GetKey(enumKey.Path_Script, "")
         ' Falls back to "Scripts" under WRDBPath when the key is unset or the folder is gone.
@@ -166,11 +166,6 @@ Public Class ApplicationSettings
         TimeoutOverride = GetKey(enumKey.TimeoutOverride, 0)
 
     End Sub
-    Private Shared Function ColorFromName(Name As String) As Color
-        Dim Argb As Integer
-        If Not Color.FromName(Name).IsKnownColor AndAlso Integer.TryParse(Name, NumberStyles.HexNumber, CultureInfo.InvariantCulture, Argb) Then Return Color.FromArgb(Argb)
-        Return Color.FromName(Name)
-    End Function
     Public Shared Sub ResetEditTime()
         ' Invariant culture keeps the stored time parseable under any locale.
         SetKey(enumKey.LastEditTime, Now.ToString(DateTimeFormatInfo.InvariantInfo))

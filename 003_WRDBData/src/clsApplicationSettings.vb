@@ -643,7 +643,7 @@ Public Class clsApplicationSettings
         Me.ReportScaling = CInt(Val(clsApplicationSettings.GetKey(modSettings.enumKey.Rpt_Scaling, "3")))
         Me.ReportLanguage = CInt(Val(clsApplicationSettings.GetKey(modSettings.enumKey.Rpt_Language, "0")))
     End Sub
-    Private Shared Function ColorFromName(Name As String) As Color
+    Friend Shared Function ColorFromName(Name As String) As Color
         Dim Argb As Integer
         If Not Color.FromName(Name).IsKnownColor AndAlso Integer.TryParse(Name, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, Argb) Then Return Color.FromArgb(Argb)
         Return Color.FromName(Name)

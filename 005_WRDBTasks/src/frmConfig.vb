@@ -129,8 +129,6 @@ Public Class frmConfig
                 .Password = txtMailPassword.Text
                 .ToList = txtRecipientList.Text
 
-                SetKey(enumTaskKey.EMailUsername, .FromAddress, Nothing)
-                SetKey(enumTaskKey.EMailUsername, .UserName, Nothing)
                 SetKey(enumTaskKey.EMailPassword, .Password, Nothing)
                 SetKey(enumTaskKey.EMailURL, .URL, Nothing)
                 SetKey(enumTaskKey.EMailPort, CStr(.Port), Nothing)

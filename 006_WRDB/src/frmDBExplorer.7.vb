@@ -127,13 +127,6 @@ Partial Public Class frmDBExplorer
                                     WarningMsg($"No duplicate records exist in the selected table: {strTable}.", "", Nothing, False, "WRDB Warning")
                                 Else
                                     frmx.ShowDialog(Me)
-                                    ' Display mode ends after the first batch is viewed and never
-                                    ' deletes.
-                                    If Not Delete Then
-                                        frmx.Dispose()
-                                        dtDuplicates.Dispose()
-                                        Exit For
-                                    End If
                                 End If
                                 frmx.Dispose()
                                 dtDuplicates.Dispose()

@@ -250,10 +250,7 @@ Partial Public Class frmMain
 
 CleanUp:
             ' CleanUp is reached both after a completed copy and after the project dialog is
-            ' cancelled.
-            f.Dispose()
-            f = Nothing
-            Me.EnableMenus(True)
+            ' cancelled; Finally disposes the dialog and re-enables menus.
             Return True
 
         Finally

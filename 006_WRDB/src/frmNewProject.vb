@@ -96,17 +96,12 @@ Public Class frmNewProject
             Enabled = False
             Visible = False
             Dim DBExplorer As New frmDBExplorer
-            If Await MainForm.CheckSupportTablesExistAsync(mProg) Then
-                If Await MainForm.CheckSupportTableSchemasAsync(mProg) Then
-                    DBExplorer.ShowDialog(MainForm)
-                    DBExplorer.Dispose()
-                    Await RefreshAllFormsAsync(mProg)
-                    Enabled = True
-                    Close()
-                Else
-                    Enabled = True
-                    Visible = True
-                End If
+            If Await MainForm.CheckSupportTablesExistAsync(mProg) AndAlso Await MainForm.CheckSupportTableSchemasAsync(mProg) Then
+                DBExplorer.ShowDialog(MainForm)
+                DBExplorer.Dispose()
+                Await RefreshAllFormsAsync(mProg)
+                Enabled = True
+                Close()
             Else
                 Enabled = True
                 Visible = True

@@ -175,7 +175,6 @@ Partial Public Class frmBrowser
                                 ' plus 2 hours.
                                 If IsNumeric(strs(i)) Then tw.WriteLine(String.Format("{0:yyyy-MM-dd HH:mm:ss}" & vbTab & "{1}", t.AddSeconds(TimeStep * i), strs(i)))
                             Next
-                            tw.Close()
                             End Using
                             'set blob type to import from clipboard
                             tempBlobType = clsBlob.enumBlobType.TimeSeriesOffset

@@ -653,9 +653,7 @@ Public Class clsImportICIS
 
             ' The old rows for these fields are deleted only after both files' headers and
             ' records were read. A failure earlier leaves them in place.
-            For Each fieldName In {"SCode", "LCode", "WaterBodyType"}
-                Await _Project.DB.ExecuteNonQueryAsync($"DELETE FROM {_Project.FullTableName(clsProject.enumTableTypes.Validation)} Validation WHERE Field_Name='{fieldName}'")
-            Next
+            Await _Project.DB.ExecuteNonQueryAsync($"DELETE FROM {_Project.FullTableName(clsProject.enumTableTypes.Validation)} Validation WHERE Field_Name IN ('SCode','LCode','WaterBodyType')")
 
             If Not Await _Project.ImportTableAsync("Validation", strNewFile, True, False, MainForm.prog, tokenSrc.Token) Then
                 Throw New IOException($"Unable to import {strNewFile} to {"Validation"} table")

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports System.Drawing.Drawing2D
 ' In namespace WRDB, which every part's files sit in, so that callers in all parts see it without an import.
 Namespace Global.WRDB

@@ -545,11 +545,12 @@ Public Class clsExternalData : Implements IDisposable
                                                 ' "Distance" are skipped.
                                                 Case enumDataType.Arc, enumDataType.Generic, enumDataType.GWDB, enumDataType.IonData
                                                     Dim StationIDName As String = GetItem(Me.ActiveDataSource, dctFields, "Station_ID")
+                                                    Dim FullStationID As String = StationIDName
                                                     For Each ParameterName As String In Me.ActiveDataSource.PCodes
                                                         If Me.ActiveDataSource.IsWRDBField(ParameterName) Or ParameterName.StartsWith("Distance", StringComparison.OrdinalIgnoreCase) Then
                                                             Continue For
                                                         End If
-                                                        If Not TableMap.alSelectedStations.Contains(CStr(GetItem(Me.ActiveDataSource, dctFields, "Station_ID"))) Then Continue For
+                                                        If Not TableMap.alSelectedStations.Contains(FullStationID) Then Continue For
                                                         If Not TableMap.alSelectedParameters.Contains(ParameterName) Then Continue For
                                                         If Me.ActiveDataSource.DataType = enumDataType.GWDB Then
                                                             ' For GWDB the station is reduced to its first
@@ -841,11 +842,12 @@ Public Class clsExternalData : Implements IDisposable
                                             Select Case Me.ActiveDataSource.DataType
                                                 Case enumDataType.Arc, enumDataType.Generic, enumDataType.GWDB, enumDataType.IonData
                                                     Dim StationIDName As String = GetItem(Me.ActiveDataSource, dctFields, "Station_ID")
+                                                    Dim FullStationID As String = StationIDName
                                                     For Each ParameterName As String In Me.ActiveDataSource.PCodes
                                                         If Me.ActiveDataSource.IsWRDBField(ParameterName) Or ParameterName.StartsWith("Distance", StringComparison.OrdinalIgnoreCase) Then
                                                             Continue For
                                                         End If
-                                                        If Not TableMap.alSelectedStations.Contains(CStr(GetItem(Me.ActiveDataSource, dctFields, "Station_ID"))) Then Continue For
+                                                        If Not TableMap.alSelectedStations.Contains(FullStationID) Then Continue For
                                                         If Not TableMap.alSelectedParameters.Contains(ParameterName) Then Continue For
                                                         If Me.ActiveDataSource.DataType = enumDataType.GWDB Then
                                                             StationIDName = StationIDName.Split(" ")(0).Trim.ToUpper

@@ -9,8 +9,7 @@ Public Class EditRecordsTests
     End Function
 
     Private Shared Sub SetCell(d As frmChangeRecords, Field As String, Column As String, Value As String)
-        Dim dt = DirectCast(d.dgv.DataSource, DataTable)
-        dt.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Field_Name")).Equals(Field, StringComparison.OrdinalIgnoreCase))(Column) = Value
+        DirectCast(d.dgv.DataSource, DataTable).Rows(FieldRow(d, Field))(Column) = Value
     End Sub
 
     ''' <summary>The grid row of a field in frmChangeRecords.</summary>

@@ -296,7 +296,7 @@ Partial Public Class frmDownload
             ' A fill started while this one waited (a new area, network or filter) may have listed its rows already.
             lvStations.Items.Clear()
             For Each lstData As clsWebProvider.clsStation In WebProvider.dictStations.Values
-                Dim Stn As clsWebProvider.clsStation = DirectCast(lstData, clsWebProvider.clsStation)
+                Dim Stn As clsWebProvider.clsStation = lstData
                 If WebProvider.ProviderType = enumProviderType.Ncdc Then
                     If lstData.StationID.Trim <> "" Then
                         lvStations.AddRow(Stn.StationID, Stn.StationID, Stn.StationName, Stn.AgencyName, Stn.MinDate, Stn.MaxDate)

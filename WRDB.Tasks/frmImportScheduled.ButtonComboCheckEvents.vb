@@ -450,7 +450,7 @@ Partial Public Class frmImportScheduled
                 Next
                 ' The saved table is restored if the project still has it. Otherwise the first
                 ' table is chosen, and cboTableDest_SelectedIndexChanged then stores that one.
-                Me.cboTableDest.Text = CType(dictImports(cboConnectionName.Text), clsImport).WRDBTable
+                Me.cboTableDest.Text = dictImports(cboConnectionName.Text).WRDBTable
                 If Me.cboTableDest.SelectedIndex = -1 AndAlso Me.cboTableDest.Items.Count > 0 Then
                     Me.cboTableDest.SelectedIndex = 0
                 End If
@@ -467,7 +467,7 @@ Partial Public Class frmImportScheduled
     End Sub
 
     Private Sub cboTableDest_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTableDest.SelectedIndexChanged
-        CType(dictImports(Me.cboConnectionName.Text), clsImport).WRDBTable = Me.cboTableDest.Text
+        dictImports(Me.cboConnectionName.Text).WRDBTable = Me.cboTableDest.Text
     End Sub
 
     Private Sub cboTableSCADA_DropDown(sender As Object, e As EventArgs) Handles cboTableSCADA.DropDown

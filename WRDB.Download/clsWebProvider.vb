@@ -765,8 +765,7 @@ Public MustInherit Class clsWebProvider
                 If Not Success Then
                     Return ""
                 End If
-                Dim txt As String = My.Computer.FileSystem.ReadAllText(TempPath)
-                Return txt
+                Return My.Computer.FileSystem.ReadAllText(TempPath)
             Catch ex As Exception
                 Return ""
             End Try

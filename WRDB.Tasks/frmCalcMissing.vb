@@ -82,7 +82,7 @@ Public Class frmCalcMissing
     Private Sub cboMethod_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboMethod.SelectionChangeCommitted
 
         ' Index 2 is the multiple regression method, which Calc_Missing rejects.
-        If cboMethod.SelectedIndex = 2 Then
+        If cboMethod.SelectedIndex = enumExtrapolationMethod.Mult Then
 
             WarningMsg("This method is not yet supported.", "", Nothing, False, "WRDB Warning")
             btnCalc.Enabled = False

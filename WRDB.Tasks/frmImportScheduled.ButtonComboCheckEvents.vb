@@ -384,15 +384,15 @@ Partial Public Class frmImportScheduled
     Private Sub cboAPI_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAPI.SelectedIndexChanged
         ' Index 0 is refused. Setting SelectedIndex to 2 raises this event again, so the
         ' assignment below runs twice. Both runs store 2.
-        If cboAPI.SelectedIndex = 0 Then
+        If cboAPI.SelectedIndex = clsImportAquarius.enumAPIVer.V1 Then
             'Aquarius 1 is not currently supported
             WarningMsg("Aquarius V1 API is no longer supported.", "", Nothing, False, "WRDB Warning")
-            cboAPI.SelectedIndex = 2
+            cboAPI.SelectedIndex = clsImportAquarius.enumAPIVer.V2021_1
         End If
         ' The combo index itself is stored as the API version.
         CType(dictImports(cboConnectionName.Text), clsImportAquarius).APIVer = cboAPI.SelectedIndex
         ' Resampling is available for every API index except 1.
-        Me.chkResampleAquarius.Enabled = cboAPI.SelectedIndex <> 1
+        Me.chkResampleAquarius.Enabled = cboAPI.SelectedIndex <> clsImportAquarius.enumAPIVer.V2
         Me.txtResampleAquarius.Enabled = chkResampleAquarius.Enabled
     End Sub
     Private Sub cboConnectionName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboConnectionName.SelectedIndexChanged

@@ -457,7 +457,7 @@ Handles txtServerNameHydrolynx.Validating
         DirectCast(dictImports(cboConnectionName.Text), clsImportSCADA).ServerName = txtServerSCADA.Text
     End Sub
     Private Sub txtTime_Validated(sender As Object, e As EventArgs) Handles txtTime.Validated
-        If cboTimeOption.SelectedIndex = 0 Then
+        If cboTimeOption.SelectedIndex = clsImport.enumImportTimeOption.Times Then
             ' Times may be separated by spaces, commas or semicolons and are rewritten as 24-hour
             ' "HH:mm" joined by ", ". For example, "8:00;13:30" becomes "08:00, 13:30". CDate
             ' cannot fail here because Validating splits the same way and checks each part with
@@ -484,7 +484,7 @@ Handles txtTime.Validating
             e.Cancel = True
             Return
         End If
-        If cboTimeOption.SelectedIndex = 0 Then
+        If cboTimeOption.SelectedIndex = clsImport.enumImportTimeOption.Times Then
             Dim s() As String = txtTime.Text.Split({" "c, ","c, ";"c}, StringSplitOptions.RemoveEmptyEntries)
             For i As Integer = 0 To s.Length - 1
                 If Not IsDate(s(i)) Then

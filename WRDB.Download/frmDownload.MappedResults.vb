@@ -341,14 +341,14 @@ Partial Public Class frmDownload
                         ' The factor must be read before PCode is overwritten, because the lookup
                         ' key is the downloaded PCode. For example, a factor of "0.001" turns a
                         ' result of 2500 into 2.5.
-                        Dim Res As Single = UserParametersDict(dr.PCode)(1)
+                        Dim Factor As Single = UserParametersDict(dr.PCode)(1)
                         If UserParametersDict(dr.PCode)(0).ToUpper <> "" Then
                             dr.PCode = UserParametersDict(dr.PCode)(0).ToUpper
                         End If
 
                         ' This changes the records in lstData in place. The list is cleared in
                         ' Finally anyway.
-                        If Not IsDBNull(dr.Result) Then dr.Result *= Res
+                        If Not IsDBNull(dr.Result) Then dr.Result *= Factor
 
                         ' Rows left with an empty station or PCode are not written, but they are
                         ' still counted in _DataCount.

@@ -180,11 +180,11 @@ Partial Public Class frmImportScheduled
 
                     ' A section that GetImport cannot turn into an import is skipped without a
                     ' warning.
-                    Dim impSCADA As clsImport = clsImport.GetImport(sect, ini)
-                    If Not impSCADA Is Nothing Then
+                    Dim imp As clsImport = clsImport.GetImport(sect, ini)
+                    If Not imp Is Nothing Then
 
                         'load settings
-                        If Not impSCADA.Load(sect, ini) Then
+                        If Not imp.Load(sect, ini) Then
                             WarningMsg($"An error occurred while reading the import settings in section '{sect}' from {ini.FileName}. Using the Import form, reload the settings from a backup file.", "", Nothing, False, "WRDB Warning")
                             ' Stopping here leaves the sections already copied in place and the
                             ' count set to the number of sections before this one. Activation and LoadForm below still run.
@@ -193,7 +193,7 @@ Partial Public Class frmImportScheduled
                         End If
 
                         'save this configuration
-                        impSCADA.Save(sect, Nothing)
+                        imp.Save(sect, Nothing)
                     End If
                 Next
 

@@ -51,9 +51,9 @@ Partial Public Class frmDownload
                 Select Case WebProvider.ProviderType
                     Case enumProviderType.Cuahsi
 
-                        For Each lstData As clsWebProvider.clsServiceInfo In WebProvider.dictNetworks.Values
-                            lvNetworks.AddRow(lstData.NetworkName, lstData.Title)
-                            lstData = Nothing 'just to clear the variable, otherwise it gives a warning
+                        For Each ServiceInfo As clsWebProvider.clsServiceInfo In WebProvider.dictNetworks.Values
+                            lvNetworks.AddRow(ServiceInfo.NetworkName, ServiceInfo.Title)
+                            ServiceInfo = Nothing 'just to clear the variable, otherwise it gives a warning
                         Next
                     Case enumProviderType.WQP, enumProviderType.Ncdc
                         ' These providers list plain provider names, so each name serves as both
@@ -295,15 +295,15 @@ Partial Public Class frmDownload
 
             ' A fill started while this one waited (a new area, network or filter) may have listed its rows already.
             lvStations.Items.Clear()
-            For Each lstData As clsWebProvider.clsStation In WebProvider.dictStations.Values
-                Dim Stn As clsWebProvider.clsStation = lstData
+            For Each Station As clsWebProvider.clsStation In WebProvider.dictStations.Values
+                Dim Stn As clsWebProvider.clsStation = Station
                 If WebProvider.ProviderType = enumProviderType.Ncdc Then
-                    If lstData.StationID.Trim <> "" Then
+                    If Station.StationID.Trim <> "" Then
                         lvStations.AddRow(Stn.StationID, Stn.StationID, Stn.StationName, Stn.AgencyName, Stn.MinDate, Stn.MaxDate)
 
                     End If
 
-                ElseIf lstData.StationID.Trim <> "" Then
+                ElseIf Station.StationID.Trim <> "" Then
                     lvStations.AddRow(Stn.StationID, Stn.StationID, Stn.StationName, Stn.AgencyName)
                 End If
                 If lvStations.Items.Count >= 10000 Then Exit For   'don't want to overload the list

@@ -189,7 +189,7 @@ Partial Public Class frmSeries
         '------------------
         ' Calibration criteria limits have to be added on the calibration série axes
         '
-        ' Issue 273: Append criteria limit lines to graph if series are from a Calibration table
+        ' Append criteria limit lines to graph if series are from a Calibration table
         Dim MinCriteria As Double = Double.MinValue
         ' Double.MinValue and Double.MaxValue act as "no limit" sentinels, tested below.
         Dim MaxCriteria As Double = Double.MaxValue

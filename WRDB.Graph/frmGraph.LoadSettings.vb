@@ -35,13 +35,13 @@ Partial Public Class frmGraph
                 Dim IsInvariantSettings As Boolean = CBool(ini.GetKeyText("General", "InvariantFormat", CStr(False)))
                 If FormatOnly = False Then
                     'Application Settings
-                    Creator = CStr(ini.GetKeyText("General", "Creator", "WRDB.GRAPH"))
+                    Creator = ini.GetKeyText("General", "Creator", "WRDB.GRAPH")
                     ' Creator must be read before this line because the default depends on it:
                     ' RiverMile for "EPDRIV1", Distance otherwise.
                     ActiveGraphTab.ProfileXPlot = CType(ini.GetKeyText("General", "ProfileXPlot", CStr(IIf(Creator = "EPDRIV1", clsGraphTab.enumProfileXPlot.RiverMile, clsGraphTab.enumProfileXPlot.Distance))), clsGraphTab.enumProfileXPlot)
 
                     'Layout settings
-                    ActiveLayoutName = CStr(ini.GetKeyText("Layouts", "ActiveLayoutName", "Default"))
+                    ActiveLayoutName = ini.GetKeyText("Layouts", "ActiveLayoutName", "Default")
                     ' When NumLayouts is missing, no layouts are read and the existing ones stay
                     ' unchanged.
                     For i As Integer = 0 To CInt(ini.GetKeyText("Layouts", "NumLayouts", CStr(0))) - 1
@@ -91,9 +91,9 @@ Partial Public Class frmGraph
                 Me.mnuTabGraphApplyAll.Checked = ApplyToAllTabs
 
                 'Tables
-                Dim PrevWorkspace As String = CStr(ini.GetKeyText("Tables", "WorkspacePath", Data.modSettings.ApplicationSettings.WorkspacePath))
+                Dim PrevWorkspace As String = ini.GetKeyText("Tables", "WorkspacePath", Data.modSettings.ApplicationSettings.WorkspacePath)
                 ' AppDataPath, when present, overrides WorkspacePath. The comparison ignores case.
-                PrevWorkspace = CStr(ini.GetKeyText("Tables", "AppDataPath", PrevWorkspace))
+                PrevWorkspace = ini.GetKeyText("Tables", "AppDataPath", PrevWorkspace)
                 If String.Equals(PrevWorkspace, Data.modSettings.ApplicationSettings.WorkspacePath, StringComparison.InvariantCultureIgnoreCase) = False Then
                     frmInfoMsg.ShowInfoMsg("Warning", "The Workspace (configuration) directory in use when this .graph file was created is different than the current one as specified in the main WRDB application. As a result, you may see warning messages about projects or tables missing. To correct this situation, reset the Workspace directory in WRDB and restart the Graph application.")
                 End If
@@ -120,7 +120,7 @@ Partial Public Class frmGraph
                                 .ProfileXPlot = CType(ini.GetKeyText(strSection, "ProfileXPlot", CStr(1)), clsGraphTab.enumProfileXPlot)
                                 .AnimationInfo.TimeStep = CInt(ini.GetKeyText(strSection, "TimeStep", CStr(60)))
                                 With .GraphOptions
-                                    .GraphTitle = CStr(ini.GetKeyText(strSection, "Title", ""))
+                                    .GraphTitle = ini.GetKeyText(strSection, "Title", "")
                                     .AutoGraphTitle = CBool(ini.GetKeyText(strSection, "AutoTitle", CStr(True)))
                                     Call LoadFont(.TitleFont, ini, strSection, "Title", False)
                                     .UseFontScaleFactor = CBool(ini.GetKeyText(strSection, "UseFontScaleFactor", CStr(True)))
@@ -129,7 +129,7 @@ Partial Public Class frmGraph
                                     .LegendReversed = CBool(ini.GetKeyText(strSection, "LegendReversed", CStr(False)))
                                     .LegendBorder = CBool(ini.GetKeyText(strSection, "LegendBorder", CStr(True)))
                                     Call LoadFont(.LegendFont, ini, strSection, "Legend", False)
-                                    .NoteText = CStr(ini.GetKeyText(strSection, "Notes", ""))
+                                    .NoteText = ini.GetKeyText(strSection, "Notes", "")
                                     .NoteVisible = CBool(ini.GetKeyText(strSection, "NoteVisible", CStr(True)))
                                     .NotePosition = CType(ini.GetKeyText(strSection, "NotePosition", CStr(2)), enumNotePosition)
                                     .NoteAlignment = CType(ini.GetKeyText(strSection, "NoteAlignment", CStr(1)), enumNoteAlignment)
@@ -288,8 +288,8 @@ LoadTables:
                     For i As Integer = 0 To NumTables - 1
                         strSection = "Table" & CStr(i)
                         TableType(i) = CType(ini.GetKeyText(strSection, "TableType", CStr(2)), clsTable.enumTableType)
-                        TableRelPath(i) = CStr(ini.GetKeyText(strSection, "RelativePath", ""))
-                        DataSource(i) = CStr(ini.GetKeyText(strSection, "DataSource", TableRelPath(i)))
+                        TableRelPath(i) = ini.GetKeyText(strSection, "RelativePath", "")
+                        DataSource(i) = ini.GetKeyText(strSection, "DataSource", TableRelPath(i))
                         TableDBType(i) = ini.GetKeyText(strSection, "DatabaseType")
                         TableDBName(i) = ini.GetKeyText(strSection, "DatabaseName")
                         TableName(i) = ini.GetKeyText(strSection, "TableName")
@@ -298,9 +298,9 @@ LoadTables:
                         If IsInvariantSettings Then
                             ' Val reads only the leading number with "." as the decimal point and
                             ' gives 0 for text that is not a number.
-                            TableResSum(i) = Double.Parse(CStr(ini.GetKeyText(strSection, "ResultCheckSum", CStr(0))), System.Globalization.CultureInfo.InvariantCulture)
+                            TableResSum(i) = Double.Parse(ini.GetKeyText(strSection, "ResultCheckSum", CStr(0)), System.Globalization.CultureInfo.InvariantCulture)
                         Else
-                            TableResSum(i) = Val(CStr(ini.GetKeyText(strSection, "ResultCheckSum", CStr(0))))
+                            TableResSum(i) = Val(ini.GetKeyText(strSection, "ResultCheckSum", CStr(0)))
                         End If
                         TableProject(i) = ini.GetKeyText(strSection, "ProjectName", "")
                         TableCal(i) = New clsCalibration("")
@@ -633,7 +633,7 @@ LoadTables:
                                 EnableMenus()
                                 EnableGraphMenus()
                                 With .GraphOptions
-                                    .GraphTitle = CStr(ini.GetKeyText(strSection, "Title", ""))
+                                    .GraphTitle = ini.GetKeyText(strSection, "Title", "")
                                     .AutoGraphTitle = CBool(ini.GetKeyText(strSection, "AutoTitle", CStr(True)))
                                     Call LoadFont(.TitleFont, ini, strSection, "Title", True)
                                     ' The defaults here differ from the format-only branch: a
@@ -644,7 +644,7 @@ LoadTables:
                                     .LegendVisible = CBool(ini.GetKeyText(strSection, "LegendVisible", CStr(True)))
                                     .LegendBorder = CBool(ini.GetKeyText(strSection, "LegendBorder", CStr(True)))
                                     Call LoadFont(.LegendFont, ini, strSection, "Legend", True)
-                                    .NoteText = CStr(ini.GetKeyText(strSection, "Notes", ""))
+                                    .NoteText = ini.GetKeyText(strSection, "Notes", "")
                                     .NoteVisible = CBool(ini.GetKeyText(strSection, "NoteVisible", CStr(True)))
                                     .NotePosition = CType(ini.GetKeyText(strSection, "NotePosition", CStr(2)), enumNotePosition)
                                     .NoteAlignment = CType(ini.GetKeyText(strSection, "NoteAlignment", CStr(1)), enumNoteAlignment)
@@ -724,7 +724,7 @@ LoadTables:
                                             ' lists. Each value is comma-separated, e.g. "A,B"
                                             ' adds "A" and "B"; entries are not trimmed.
                                             For sITest As Integer = 1 To 4
-                                                strMoreCodes = CStr(ini.GetKeyText(strSection, CStr(Choose(sITest, "CCodes", "LCodes", "QCodes", "SCodes")), ""))
+                                                strMoreCodes = ini.GetKeyText(strSection, CStr(Choose(sITest, "CCodes", "LCodes", "QCodes", "SCodes")), "")
                                                 If strMoreCodes.Trim <> "" Then
                                                     Dim sMoreCodes() As String = strMoreCodes.Split(",")
                                                     For Each Code As String In sMoreCodes
@@ -1000,10 +1000,10 @@ NextSeriesTag:
                                     Dim dX2 As Double = Double.MinValue
                                     Dim dY2 As Double = Double.MinValue
                                     If IsInvariantSettings Then
-                                        dX1 = CDbl(Double.Parse(CStr(ini.GetKeyText(strSection, "X1")), System.Globalization.CultureInfo.InvariantCulture))
-                                        dY1 = CDbl(Double.Parse(CStr(ini.GetKeyText(strSection, "Y1")), System.Globalization.CultureInfo.InvariantCulture))
-                                        dX2 = CDbl(Double.Parse(CStr(ini.GetKeyText(strSection, "X2")), System.Globalization.CultureInfo.InvariantCulture))
-                                        dY2 = CDbl(Double.Parse(CStr(ini.GetKeyText(strSection, "Y2")), System.Globalization.CultureInfo.InvariantCulture))
+                                        dX1 = Double.Parse(ini.GetKeyText(strSection, "X1"), System.Globalization.CultureInfo.InvariantCulture)
+                                        dY1 = Double.Parse(ini.GetKeyText(strSection, "Y1"), System.Globalization.CultureInfo.InvariantCulture)
+                                        dX2 = Double.Parse(ini.GetKeyText(strSection, "X2"), System.Globalization.CultureInfo.InvariantCulture)
+                                        dY2 = Double.Parse(ini.GetKeyText(strSection, "Y2"), System.Globalization.CultureInfo.InvariantCulture)
                                     Else
                                         dX1 = CDbl(ini.GetKeyText(strSection, "X1"))
                                         dY1 = CDbl(ini.GetKeyText(strSection, "Y1"))

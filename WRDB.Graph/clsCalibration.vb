@@ -316,8 +316,8 @@ Public Class clsCalibration
     Friend Sub SaveSettings(ini As clsIniFile, Section As String)
         Dim inv = Globalization.CultureInfo.InvariantCulture
         ini.SetKeyText(Section, "CalibrationName", Name, "")
-        ini.SetKeyText(Section, "MeasuredTable", If(tblMeasured Is Nothing, "", CStr(tblMeasured.TableName)), "")
-        ini.SetKeyText(Section, "SimulatedTable", If(tblSimulated Is Nothing, "", CStr(tblSimulated.TableName)), "")
+        ini.SetKeyText(Section, "MeasuredTable", If(tblMeasured Is Nothing, "", tblMeasured.TableName), "")
+        ini.SetKeyText(Section, "SimulatedTable", If(tblSimulated Is Nothing, "", tblSimulated.TableName), "")
         ini.SetKeyText(Section, "MinDate", MinDate.ToString("o", inv), "")
         ini.SetKeyText(Section, "MaxDate", MaxDate.ToString("o", inv), "")
         ini.SetKeyText(Section, "TimeAggregation", CInt(TimeAggregation).ToString, "")
@@ -397,7 +397,7 @@ Public Class clsCalibration
         If TableName = "" Then Return Nothing
         If GraphForm IsNot Nothing Then
             For Each t As clsTable In OpenTables
-                If CStr(t.TableName) = TableName Then Return t
+                If t.TableName = TableName Then Return t
             Next
         End If
         Return New clsTable With {.TableName = TableName}

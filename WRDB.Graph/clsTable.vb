@@ -225,7 +225,7 @@ Partial Public Class clsTable
                         xs.BranchID = .Conc(BMDFieldIndex(enumBMDField.BranchNum), i, 0)
                     End If
                     If BMDFieldIndex(enumBMDField.RiverMile) = -1 Then
-                        xs.RiverMile = CDbl(Double.NaN)
+                        xs.RiverMile = Double.NaN
                     Else
                         xs.RiverMile = .Conc(BMDFieldIndex(enumBMDField.RiverMile), i, 0)
                     End If
@@ -318,7 +318,7 @@ Partial Public Class clsTable
                         xs.RiverMile = Val(vRM.Trim)
                         BMDFieldIndex(enumBMDField.RiverMile) = 0
                     Else
-                        xs.RiverMile = CDbl(Double.NaN)
+                        xs.RiverMile = Double.NaN
                     End If
                     ' BMD2 station names never get the river mile suffix that BMD names get.
                     xs.Name = String.Format("Nd={0}", i + 1)
@@ -502,7 +502,7 @@ Partial Public Class clsTable
                     ' WRDB data files carry no branch or river mile, so these use the same "-1"
                     ' and NaN markers that BMD uses for missing fields.
                     xs.BranchID = (-1).ToString
-                    xs.RiverMile = CDbl(Double.NaN)
+                    xs.RiverMile = Double.NaN
                     xs.Name = ""
                     If Not StationSupport.ContainsKey(xs.StationID) Then StationSupport.Add(xs.StationID, xs)
                 Next StationID

@@ -202,7 +202,7 @@ Partial Public Class frmSeries
             g.Zed.Refresh()
 
             'zoom to fit
-            If g.Series.Count = 1 Then CType(ActiveGraphTab(), clsGraphTab).ZoomExtents(Nothing, Nothing)
+            If g.Series.Count = 1 Then ActiveGraphTab().ZoomExtents(Nothing, Nothing)
 
             If dgSeries.RowCount > 0 Then
                 ' Selects the last row so the newest series is visible, and scrolls back to the

@@ -87,7 +87,7 @@ Partial Public Class frmSeries
             ' one. btnAddLeft means the left axis and any other button the right.
             Dim btn As Button = CType(CType(CType(sender, ToolStripMenuItem).Owner, ContextMenuStrip).SourceControl, Button)
 
-            Await AddSeries(btn Is btnAddLeft, CBool(sender Is mnuAddCreate), CBool(sender Is mnuAddCombine), GraphForm.prog, BusyCancelToken.Token)
+            Await AddSeries(btn Is btnAddLeft, sender Is mnuAddCreate, sender Is mnuAddCombine, GraphForm.prog, BusyCancelToken.Token)
         End Using
 
     End Sub

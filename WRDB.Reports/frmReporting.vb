@@ -583,7 +583,7 @@ Public Class frmReporting
 
             ' ReportInfo is rebuilt only when the report path changes, so running the same report
             ' again keeps the parameter values entered last time.
-            If ReportInfo Is Nothing OrElse CStr(Path.Combine(ReportDir, _ReportName)) <> LastReport Then
+            If ReportInfo Is Nothing OrElse Path.Combine(ReportDir, _ReportName) <> LastReport Then
                 ReportInfo = New RdlViewer.clsReportInfo(Path.Combine(ReportDir, _ReportName))
                 ReportInfo.Initialize()
                 LastReport = Path.Combine(ReportDir, _ReportName)

@@ -91,7 +91,7 @@ Public Class frmClip
             SetControlValues("WRDB6", Me)
 
             ' update the grid if needed
-            If WRDBProject IsNot Nothing AndAlso GISForm.WRDBGridLayer Is DirectCast(RasterLayer, Layer) AndAlso GISForm.WRDBGrid IsNot Nothing Then
+            If WRDBProject IsNot Nothing AndAlso GISForm.WRDBGridLayer Is RasterLayer AndAlso GISForm.WRDBGrid IsNot Nothing Then
                 Dim grd As clsGrid = GISForm.WRDBGrid
 
                 If Await grd.GridComputeStationWeightsAsync(False, GISForm.prog, cts.Token) Then

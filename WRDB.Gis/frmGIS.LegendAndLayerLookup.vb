@@ -152,7 +152,7 @@ Partial Public Class frmGIS
                         If AnimationInfo.ScalingOption = enumScalingOption.DataLog Then
                             ' Under log scaling the range is shown as the geometric mean of its
                             ' ends, so "1-100" becomes sqrt(1*100) = 10.00.
-                            t = CStr(Math.Sqrt(Double.Parse(SplitString(t, "-", False, True)(0)) * Double.Parse(SplitString(t, "-", False, True)(1))).ToString("N2"))
+                            t = Math.Sqrt(Double.Parse(SplitString(t, "-", False, True)(0)) * Double.Parse(SplitString(t, "-", False, True)(1))).ToString("N2")
                         Else
                             ' Linear ranges show their arithmetic midpoint, so "10-20" becomes 15.
                             ' The format is N0 only when the statistic box reads "Count".
@@ -189,7 +189,7 @@ Partial Public Class frmGIS
                         If t.Contains("-") Then
                             'convert to real units from log
                             If AnimationInfo.ScalingOption = enumScalingOption.DataLog Then
-                                t = CStr(Math.Sqrt(Double.Parse(SplitString(t, "-", False, True)(0)) * Double.Parse(SplitString(t, "-", False, True)(1))).ToString("N2"))
+                                t = Math.Sqrt(Double.Parse(SplitString(t, "-", False, True)(0)) * Double.Parse(SplitString(t, "-", False, True)(1))).ToString("N2")
                             Else
                                 t = ((Double.Parse(SplitString(t, "-", False, True)(0)) + Double.Parse(SplitString(t, "-", False, True)(1))) / 2).ToString(IIf(cboStatistic.Text = "Count", "N0", "N2"))
                             End If

@@ -124,7 +124,7 @@ Partial Public Class frmGIS
             Else
                 ' Overshoot is clamped to Maximum, and the next call wraps to Minimum. Example:
                 ' Value 8, Maximum 10, SmallChange 1, NumSteps 5 gives 10, then Minimum.
-                .Value = Math.Min(.Maximum, CInt(.Value + (.SmallChange * NumSteps)))
+                .Value = Math.Min(.Maximum, .Value + (.SmallChange * NumSteps))
             End If
         End With
 

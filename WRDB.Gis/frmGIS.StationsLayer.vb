@@ -257,7 +257,7 @@ Partial Public Class frmGIS
 
                 ' Apply a custom point symbology ...
                 If WRDBStationsLayer IsNot Nothing AndAlso TypeOf WRDBStationsLayer Is MapPointLayer Then
-                    With DirectCast(WRDBStationsLayer, MapPointLayer)
+                    With WRDBStationsLayer
                         Select Case Mode
                             Case enumMode.DataAssessmentMode, enumMode.GroupedAssessmentMode
                                 SetPointStyle(WRDBStationsLayer, PointShape.Diamond, 20, PointForeColor, PointBackColor, 0, ApplicationSettings.GisPointOpacity)

@@ -161,7 +161,7 @@ Partial Public Class frmGIS
                         Await RefreshStationsAsync(prog, _fcParams.Token)
                         ' Added to the recent-files list only after loading and refreshing
                         ' finish without throwing.
-                        mru.AddFile(CStr(GISFileName))
+                        mru.AddFile(GISFileName)
                     Case ".SHP"
                         AddLayer(_filepath, Nothing, False)
                     Case Else

@@ -195,9 +195,8 @@ Partial Public Class frmGIS
             Return TryCast(GISMap.Layers.SelectedLayer, FeatureLayer)
         End Get
         Set(ByVal Value As FeatureLayer)
-            Dim aml = GISMap.Layers
             ' Reselecting the current layer is skipped.
-            If aml.SelectedLayer Is Value Then Return
+            If GISMap.Layers.SelectedLayer Is Value Then Return
             SelectLayer(Value)
         End Set
     End Property
@@ -207,8 +206,7 @@ Partial Public Class frmGIS
             Return TryCast(GISMap.Layers.SelectedLayer, RasterLayer)
         End Get
         Set(ByVal Value As RasterLayer)
-            Dim aml = GISMap.Layers
-            If aml.SelectedLayer Is Value Then Return
+            If GISMap.Layers.SelectedLayer Is Value Then Return
             SelectLayer(Value)
         End Set
     End Property

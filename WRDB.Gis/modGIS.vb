@@ -493,8 +493,7 @@ Public Module modGIS
     Friend Function GetFieldIndex(dt As DataTable, FieldName As String) As Object
         For Each ColumnName As DataColumn In dt.Columns
             If ColumnName.ColumnName.ToUpper.Equals(FieldName.ToUpper) Then
-                Dim myIndex As Integer = dt.Columns.IndexOf(ColumnName)
-                Return myIndex
+                Return dt.Columns.IndexOf(ColumnName)
             End If
         Next
         Return -1

@@ -23,7 +23,7 @@ Friend Class MapFunctionSelectPan : Inherits MapFunctionSelect
 
         _direction = 1
         Map.Cursor = HandCursor
-        CType(inMap, IBasicMap).FunctionMode = CType(7, FunctionMode)
+        CType(inMap, IBasicMap).FunctionMode = FunctionMode.None
 
         Configure()
 

@@ -38,7 +38,7 @@ Partial Public Class frmGIS
             cboAggregation.Enabled = enable
             ' The statistic box stays disabled whenever Aggregate is 0, both here and when
             ' re-enabled below.
-            cboStatistic.Enabled = If(Me.Aggregate = 0, False, enable)
+            cboStatistic.Enabled = If(Me.Aggregate = enumAggregate.None, False, enable)
             cboVariable.Enabled = enable
             cboLayer.Enabled = enable
             cboStationType.Enabled = enable
@@ -395,7 +395,7 @@ Partial Public Class frmGIS
 
             Dim enable As Boolean = True
             cboAggregation.Enabled = enable
-            cboStatistic.Enabled = If(Me.Aggregate = 0, False, enable)
+            cboStatistic.Enabled = If(Me.Aggregate = enumAggregate.None, False, enable)
             cboVariable.Enabled = enable
             cboLayer.Enabled = enable
             cboStationType.Enabled = enable

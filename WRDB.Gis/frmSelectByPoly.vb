@@ -5,12 +5,12 @@ Public Class frmSelectByPoly
         Me.Close()
     End Sub
 
-    Private Sub frmVoggRect_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmSelectByPoly_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Saved per form Name.
         SaveSetting("WRDB6", Name, "PolyLayer", cboPolygonLayer.Text)
     End Sub
 
-    Private Sub frmVoggRect_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmSelectByPoly_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         ' Setting Text on a DropDownList only selects an item that already exists, so the caller
         ' must fill the list before Load.

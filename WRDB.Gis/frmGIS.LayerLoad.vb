@@ -221,12 +221,12 @@ Partial Public Class frmGIS
                                 ' Solid.
                                 lineStroke.DashStyle = CType(IniFile.GetKeyText(
                                     catSection, enumKey.LineStipple.ToString, 0), System.Drawing.Drawing2D.DashStyle)
-                                Dim mytest = New LineSymbolizer
-                                With mytest
+                                Dim lineSymbol = New LineSymbolizer
+                                With lineSymbol
                                     .Strokes.Clear()
                                     .Strokes.Add(lineStroke)
                                 End With
-                                curFeatureCategory = New LineCategory(mytest)
+                                curFeatureCategory = New LineCategory(lineSymbol)
                                 With curFeatureCategory
                                     .FilterExpression = IniFile.GetKeyText(
                                                                            catSection, enumKey.FilterExpression.ToString, "")

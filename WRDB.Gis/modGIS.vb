@@ -491,9 +491,9 @@ Public Module modGIS
     ''' absent.
     ''' </summary>
     Friend Function GetFieldIndex(dt As DataTable, FieldName As String) As Object
-        For Each ColumnName As DataColumn In dt.Columns
-            If ColumnName.ColumnName.ToUpper.Equals(FieldName.ToUpper) Then
-                Return dt.Columns.IndexOf(ColumnName)
+        For Each Column As DataColumn In dt.Columns
+            If Column.ColumnName.ToUpper.Equals(FieldName.ToUpper) Then
+                Return dt.Columns.IndexOf(Column)
             End If
         Next
         Return -1

@@ -353,21 +353,21 @@ Partial Public Class frmGIS
                 .MaxDate = .dsData.MaxDate
 
                 'Look for any mismatches between IDs in the data file and the layer file
-                Dim dlgLayerIDs As New List(Of String)
+                Dim DataFileIDs As New List(Of String)
                 Dim layerID As String
                 Select Case .DataLinkageType
                     Case enumLinkageType.SegmentNum
                         'if segment numbers, compare # of segments to # of station IDs
                         For i As Integer = 1 To .dsData.StationIDs.Count
-                            dlgLayerIDs.Add(CStr(i))
+                            DataFileIDs.Add(CStr(i))
                         Next
                     Case enumLinkageType.StationID
                         'if station IDs, compare with list of station IDs in data file
-                        dlgLayerIDs = .dsData.StationIDs
+                        DataFileIDs = .dsData.StationIDs
                     Case enumLinkageType.Metadata
                         For Each row As Object In .dsData.GetStationTable.Rows
                             Dim StaID As String = CStr(row(.DataField))
-                            If Not dlgLayerIDs.Contains(StaID) Then dlgLayerIDs.Add(StaID)
+                            If Not DataFileIDs.Contains(StaID) Then DataFileIDs.Add(StaID)
                         Next
                     Case enumLinkageType.ParseIJK, enumLinkageType.IJKtoIJK
                         'if i,j,k, only compare i and j values in data to i and j values in layer
@@ -381,24 +381,24 @@ Partial Public Class frmGIS
                             If IDParts.Length >= 3 Then
                                 Dim newID As String = String.Format("{0},{1}", Val(IDParts(1)), Val(IDParts(2)))
                                 If cboLayer.Items.Count > 0 Then newID &= "," & CStr(Val(cboLayer.Text))
-                                If Not dlgLayerIDs.Contains(newID) Then dlgLayerIDs.Add(newID)
+                                If Not DataFileIDs.Contains(newID) Then DataFileIDs.Add(newID)
                             End If
                         Next
                 End Select
 
                 ' Mismatches are counted both ways: IDs from the data file that have no shape, and
                 ' shapes that have no data station.
-                Dim dlgMissingIDs As Integer = 0
-                For Each layerID In dlgLayerIDs
-                    If Not .StationList.Contains(layerID) Then dlgMissingIDs += 1
+                Dim NumIDsWithoutShape As Integer = 0
+                For Each layerID In DataFileIDs
+                    If Not .StationList.Contains(layerID) Then NumIDsWithoutShape += 1
                 Next
-                Dim dsgMissingIDs As Integer = 0
+                Dim NumShapesWithoutData As Integer = 0
                 For Each layerID In .StationList
-                    If Not dlgLayerIDs.Contains(layerID) Then dsgMissingIDs += 1
+                    If Not DataFileIDs.Contains(layerID) Then NumShapesWithoutData += 1
                 Next
 
-                If (dlgMissingIDs + dsgMissingIDs) > 0 Then
-                    WarningMsg(String.Format("There are some mismatches between the data layer shapefile and available Station IDs in the data file: \n\n\t\b {0} out of the total of {1} unique Station IDs in the data file are missing from the shape file\n\n\t\b {2} out of the total of {3} shapes in the data layer had no associated data stations\n\nAs a result, some shapes in the data layer will not be visible during animation.", dlgMissingIDs, dlgLayerIDs.Count, dsgMissingIDs, .StationList.Count).ToFmt, "", Nothing, False, "WRDB Warning")
+                If (NumIDsWithoutShape + NumShapesWithoutData) > 0 Then
+                    WarningMsg(String.Format("There are some mismatches between the data layer shapefile and available Station IDs in the data file: \n\n\t\b {0} out of the total of {1} unique Station IDs in the data file are missing from the shape file\n\n\t\b {2} out of the total of {3} shapes in the data layer had no associated data stations\n\nAs a result, some shapes in the data layer will not be visible during animation.", NumIDsWithoutShape, DataFileIDs.Count, NumShapesWithoutData, .StationList.Count).ToFmt, "", Nothing, False, "WRDB Warning")
                 End If
 
                 If cboVariable.Items.Count > 0 Then

@@ -11,9 +11,9 @@ Public Class ServiceProvider
     ''' </summary>
     Public Property Url As String
 
-    Public Sub New(name__1 As String, url__2 As String)
-        Url = url__2
-        Name = name__1
+    Public Sub New(name As String, url As String)
+        Me.Url = url
+        Me.Name = name
     End Sub
 
     Public Sub New()
@@ -30,13 +30,13 @@ Public Class ServiceProvider
             Dim temp As String() = provider.Split(",")
 
             Dim name = temp(0)
-            Dim url__1 = temp(1)
+            Dim url = temp(1)
             ' Case-sensitive prefix match, so every "ESRI Hydro" entry is skipped.
             If name.StartsWith("ESRI Hydro") Then
                 Continue For
             End If
 
-            providers.Add(New ServiceProvider(name, url__1))
+            providers.Add(New ServiceProvider(name, url))
 
         Next
 

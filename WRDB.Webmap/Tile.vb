@@ -74,12 +74,12 @@ Public Class Tile
     ''' <summary>
     ''' Nothing is validated; Envelope and Bitmap may be Nothing.
     ''' </summary>
-    Public Sub New(x__1 As Integer, y__2 As Integer, zoomLevel__3 As Integer, envelope__4 As Envelope, bitmap__5 As Bitmap)
-        X = x__1
-        Y = y__2
-        ZoomLevel = zoomLevel__3
-        Envelope = envelope__4
-        Bitmap = bitmap__5
+    Public Sub New(x As Integer, y As Integer, zoomLevel As Integer, envelope As Envelope, bitmap As Bitmap)
+        Me.X = x
+        Me.Y = y
+        Me.ZoomLevel = zoomLevel
+        Me.Envelope = envelope
+        Me.Bitmap = bitmap
     End Sub
 
     ''' <summary>

@@ -472,7 +472,7 @@ Public Class DGVEditor
                 ' Editing controls are reused between cells. The handler is removed before it is
                 ' added, so it is never attached twice. The grid's menu is also set on the editor,
                 ' so a right-click while editing shows the same menu.
-                With CType(e.Control, Control)
+                With e.Control
                     RemoveHandler .KeyPress, AddressOf Editor_KeyPress
                     AddHandler .KeyPress, AddressOf Editor_KeyPress
                     RemoveHandler .TextChanged, AddressOf Editor_TextChanged
@@ -694,15 +694,15 @@ Public Class DGVEditor
         ' Print item exists only when a PrintDocument was supplied.
         mnu = New ContextMenuStrip
         With mnu.Items
-            AddMnuItem("Cut", My.Resources.CutHS, "Cut", CType(Keys.Control Or System.Windows.Forms.Keys.X, System.Windows.Forms.Keys))
-            AddMnuItem("Copy", My.Resources.CopyHS, "Copy", CType(Keys.Control Or System.Windows.Forms.Keys.C, System.Windows.Forms.Keys))
-            AddMnuItem("Paste", My.Resources.PasteHS, "Paste", CType(Keys.Control Or System.Windows.Forms.Keys.V, System.Windows.Forms.Keys))
-            AddMnuItem("Delete", My.Resources.DeleteHS, "Delete", CType(Keys.Delete, System.Windows.Forms.Keys))
+            AddMnuItem("Cut", My.Resources.CutHS, "Cut", Keys.Control Or System.Windows.Forms.Keys.X)
+            AddMnuItem("Copy", My.Resources.CopyHS, "Copy", Keys.Control Or System.Windows.Forms.Keys.C)
+            AddMnuItem("Paste", My.Resources.PasteHS, "Paste", Keys.Control Or System.Windows.Forms.Keys.V)
+            AddMnuItem("Delete", My.Resources.DeleteHS, "Delete", Keys.Delete)
             AddMnuItem("Select All", My.Resources.ShowGridlinesHS, "SelectAll", CType(0, System.Windows.Forms.Keys))
-            AddMnuItem("Undo Edit", My.Resources.Edit_UndoHS, "Undo", CType(System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z, System.Windows.Forms.Keys))
+            AddMnuItem("Undo Edit", My.Resources.Edit_UndoHS, "Undo", System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z)
             .Add(New ToolStripSeparator)
-            AddMnuItem("Find...", My.Resources.FindHS, "Find", CType(Keys.Control Or System.Windows.Forms.Keys.F, System.Windows.Forms.Keys))
-            AddMnuItem("Find Next", My.Resources.FindNextHS, "FindNext", CType(Keys.F3, System.Windows.Forms.Keys))
+            AddMnuItem("Find...", My.Resources.FindHS, "Find", Keys.Control Or System.Windows.Forms.Keys.F)
+            AddMnuItem("Find Next", My.Resources.FindNextHS, "FindNext", Keys.F3)
             AddMnuItem("Search && Replace...", My.Resources.SychronizeListHS, "Replace", CType(0, System.Windows.Forms.Keys))
             AddMnuItem("Sort by Column", My.Resources.SortHS, "Sort", CType(0, System.Windows.Forms.Keys))
             .Add(New ToolStripSeparator)

@@ -112,7 +112,7 @@ Partial Public MustInherit Class clsDB
 
                         ' Create the header from the column names
                         For ColumnIdx As Integer = 0 To schema.Rows.Count - 1
-                            Dim ColumnName As String = CStr(CObj(schema.Rows(ColumnIdx).Item("ColumnName")))
+                            Dim ColumnName As String = CStr(schema.Rows(ColumnIdx).Item("ColumnName"))
                             ' RECID is left out of the header and, further down, out of every data
                             ' line.
                             If ColumnName.ToUpper = "RECID" Then

@@ -434,7 +434,7 @@ Partial Public MustInherit Class clsDB
                     Dim NameArray As New List(Of String)
                     Dim KeysArray As New List(Of String)
                     For i = 0 To dtTemplate.Columns.Count - 1
-                        With DirectCast(dtTemplate.Columns(i), DataColumn)
+                        With dtTemplate.Columns(i)
                             NameArray.Add(GetValidObjectName(.ColumnName.ToUpper()))
                             If IsPrimaryKey(dtTemplate, i) Then
                                 KeysArray.Add(.ColumnName.ToUpper())

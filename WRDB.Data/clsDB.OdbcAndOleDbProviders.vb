@@ -395,7 +395,7 @@ Public Class clsDBCsv
             If cols IsNot Nothing Then                                       'Header row
                 ' The header is split on every comma and quoting is not honoured, so each comma
                 ' starts a new column.
-                ColList.AddRange(CType(cols, String).ToUpper.Split(","))
+                ColList.AddRange(cols.ToUpper.Split(","))
                 Dim ini As New clsIniFile(DataSource & "\schema.ini", True)
                 ini.SetKeyText(FileName, "Format", "CSVDelimited", "alwayscreate")
                 ini.SetKeyText(FileName, "ColNameHeader", "True", "alwayscreate")

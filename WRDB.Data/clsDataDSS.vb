@@ -232,7 +232,7 @@ Public Class clsDataDSS
             If mRecordNum > mResult.Length - 1 Then Return False
 
             mItems.Clear()
-            mItems.Add(CStr(mDate_Time(mRecordNum).ToString(MyDateTimeFormat)))
+            mItems.Add(mDate_Time(mRecordNum).ToString(MyDateTimeFormat))
             mItems.Add(CStr(mResult(mRecordNum)))
             If mResult(mRecordNum) > -900 Then Return True
         Loop

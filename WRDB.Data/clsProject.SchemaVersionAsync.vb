@@ -84,7 +84,7 @@ Partial Public Class clsProject
             Next
         End If
 
-        lstSchemaErrors.Add($"Project schema: {CStr(SchemaVersion.ToFmt)}")
+        lstSchemaErrors.Add($"Project schema: {SchemaVersion.ToFmt}")
         lstSchemaErrors.Add("Non-matching tables and detected schemas:")
 
         Dim AllSVMatch As Boolean = True
@@ -95,7 +95,7 @@ Partial Public Class clsProject
                 Dim SV As enumSchemaVersion = GetSchemaVersion(TableName, enumTableTypes.Othr_)
                 If SV <> SchemaVersion Then
                     AllSVMatch = False
-                    lstSchemaErrors.Add($"  \b {TableName}: {CStr(SV.ToFmt)}")
+                    lstSchemaErrors.Add($"  \b {TableName}: {SV.ToFmt}")
                 End If
             End If
         Next

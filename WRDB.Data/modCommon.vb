@@ -622,7 +622,7 @@ Public Module modCommon
         ElseIf TypeOf Cntl Is ComboBox Then
             With CType(Cntl, ComboBox)
                 v = .SelectedIndex.ToString
-                SaveSetting(RegAppName, Cntl.FindForm.Name, Cntl.Name & "_Items", String.Join(";", .Items.Cast(Of Object).Select(Function(o) CStr(o.ToString))))
+                SaveSetting(RegAppName, Cntl.FindForm.Name, Cntl.Name & "_Items", String.Join(";", .Items.Cast(Of Object).Select(Function(o) o.ToString)))
             End With
         ElseIf TypeOf Cntl Is ListBox Then
             v = CType(Cntl, ListBox).SelectedIndex.ToString

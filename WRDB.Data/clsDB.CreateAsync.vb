@@ -179,9 +179,7 @@ Partial Public MustInherit Class clsDB
 	''' <returns></returns>
 	Public Async Function CreateDataTableTopAsync(SQLString As String, MaxRecords As Integer) As Task(Of DataTable)
 
-		Dim dt As DataTable = Await CreateDataTableAsync(SQLSelectTop(SQLString, MaxRecords))
-
-		Return dt
+		Return Await CreateDataTableAsync(SQLSelectTop(SQLString, MaxRecords))
 
 	End Function
 

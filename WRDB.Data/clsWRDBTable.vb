@@ -736,9 +736,7 @@ Public Class clsWRDBTable
 
         Dim strSQL As String = $"SELECT COUNT(*) FROM {TableName} Dta WHERE {WhereClause}"
 
-        Dim count = Await Project.DB.ExecuteScalarAsync(strSQL, ct)
-
-        Return count
+        Return Await Project.DB.ExecuteScalarAsync(strSQL, ct)
 
     End Function
 
@@ -748,8 +746,7 @@ Public Class clsWRDBTable
 
         Dim strSQL As String = $"SELECT COUNT(*) FROM {TableName} Dta"
 
-        Dim count = Await Project.DB.ExecuteScalarAsync(strSQL, ct)
-        Return count
+        Return Await Project.DB.ExecuteScalarAsync(strSQL, ct)
 
     End Function
 
@@ -757,9 +754,7 @@ Public Class clsWRDBTable
 
         Dim strSQL As String = $"DELETE FROM {Project.FullTableName(TableName)} WHERE {WhereClause}"
 
-        Dim rowsAffected = Await Project.DB.ExecuteNonQueryAsync(strSQL, ActiveTran, ct)
-
-        Return rowsAffected
+        Return Await Project.DB.ExecuteNonQueryAsync(strSQL, ActiveTran, ct)
 
     End Function
 
@@ -767,9 +762,7 @@ Public Class clsWRDBTable
 
         Dim strSQL As String = $"UPDATE {Project.FullTableName(TableName)} SET {UpdateClause} WHERE {WhereClause}"
 
-        Dim rowsAffected = Await Project.DB.ExecuteNonQueryAsync(strSQL, ActiveTran, ct)
-
-        Return rowsAffected
+        Return Await Project.DB.ExecuteNonQueryAsync(strSQL, ActiveTran, ct)
 
     End Function
 

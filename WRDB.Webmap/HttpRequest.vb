@@ -29,8 +29,7 @@ Friend Class HttpGetRequest
         Dim request = TryCast(WebRequest.Create([EndpointUrl] & "?" & queryParams.ToString()), HttpWebRequest)
         Try
             If request IsNot Nothing Then
-                Dim response = TryCast(request.GetResponse(), HttpWebResponse)
-                Return response
+                Return TryCast(request.GetResponse(), HttpWebResponse)
             End If
         Catch ex As Exception
             Console.[Error].WriteLine(ex.Message)

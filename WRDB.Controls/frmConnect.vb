@@ -211,7 +211,7 @@ Public Class frmConnect
             With cboDatabaseType
                 .Items.Clear()
                 'we can only connect to SQL Server and Oracle
-                For dbtype As clsDB.enumDBType = 0 To 5
+                For dbtype As clsDB.enumDBType = clsDB.enumDBType.Access To clsDB.enumDBType.SQLite
                     Select Case dbtype
                         Case clsDB.enumDBType.SQL_Server, clsDB.enumDBType.Oracle
                             Dim DataBaseProvider As String = dbtype.ToFmt

@@ -261,7 +261,7 @@ Partial Public Class clsProject
     Public Async Function UpdateBlobFields(ByVal TableName As String) As Task(Of Boolean)
 
         ' Schema versions below 3 are skipped, and the call still reports success.
-        If Me.SchemaVersion < 3 Then
+        If Me.SchemaVersion < enumSchemaVersion.WRDB_8 Then
             Return True
         End If
         ' Clears any half-set pair, so BLOB and BLOB_TYPE end up either both set or both null.

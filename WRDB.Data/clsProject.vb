@@ -578,7 +578,7 @@ Partial Public Class clsProject : Implements IDisposable
         Get
             ' This compares the enum's numeric value, so every schema version numbered 2 or above
             ' counts as having extended field sizes.
-            Return SchemaVersion >= 2
+            Return SchemaVersion >= enumSchemaVersion.WRDB_6_Extended
         End Get
     End Property
 

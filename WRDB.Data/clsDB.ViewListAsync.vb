@@ -80,42 +80,42 @@ Partial Public MustInherit Class clsDB
                 ' Scratch tables can be left behind by an earlier run that returned early, so drop
                 ' them first or the CREATE and rename would hit an existing name.
                 If Await TableExistsAsync("TEMP_WRDB1") Then
-                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB1")) = -2 Then
+                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB1")) = enumExecuteErrors.CantDropTable Then
                         Return False
                     End If
                 End If
 
                 If Await TableExistsAsync("TEMP_WRDB2") Then
-                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB2")) = -2 Then
+                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB2")) = enumExecuteErrors.CantDropTable Then
                         Return False
                     End If
                 End If
                 ' Any -2 result from ExecuteNonQueryAsync means the user lacks that right, and the
                 ' whole check reports False.
-                If Await ExecuteNonQueryAsync(String.Format("CREATE TABLE {0} (TestCol VARCHAR(255))", "TEMP_WRDB1")) = -2 Then Return False 'Permissions failure
+                If Await ExecuteNonQueryAsync(String.Format("CREATE TABLE {0} (TestCol VARCHAR(255))", "TEMP_WRDB1")) = enumExecuteErrors.CantCreateTable Then Return False 'Permissions failure
 
                 Select Case dbType
                     Case enumDBType.SQL_Server
                         ' SQL Server renames through sp_RENAME; the other engines in this branch
                         ' use ALTER TABLE ... RENAME TO.
-                        If Await ExecuteNonQueryAsync(String.Format("sp_RENAME '{0}','{1}'", "TEMP_WRDB1", "TEMP_WRDB2")) = -2 Then 'Permissions failure
+                        If Await ExecuteNonQueryAsync(String.Format("sp_RENAME '{0}','{1}'", "TEMP_WRDB1", "TEMP_WRDB2")) = enumExecuteErrors.CantAlterTable Then 'Permissions failure
                             Return False
                         End If
                     Case Else
-                        If Await ExecuteNonQueryAsync(String.Format("ALTER TABLE {0} RENAME TO {1}", "TEMP_WRDB1", "TEMP_WRDB2")) = -2 Then 'Permissions failure
+                        If Await ExecuteNonQueryAsync(String.Format("ALTER TABLE {0} RENAME TO {1}", "TEMP_WRDB1", "TEMP_WRDB2")) = enumExecuteErrors.CantAlterTable Then 'Permissions failure
                             Return False
                         End If
                 End Select
 
                 ResetSchema()
                 If Await TableExistsAsync("TEMP_WRDB1") Then
-                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB1")) = -2 Then
+                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB1")) = enumExecuteErrors.CantDropTable Then
                         Return False
                     End If
                 End If
 
                 If Await TableExistsAsync("TEMP_WRDB2") Then
-                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB2")) = -2 Then
+                    If Await ExecuteNonQueryAsync(String.Format("DROP TABLE {0}", "TEMP_WRDB2")) = enumExecuteErrors.CantDropTable Then
                         Return False
                     End If
                 End If

@@ -19,7 +19,7 @@ Partial Public MustInherit Class clsDB
                 If Await ViewExistsAsync(viewName) Then
                     ' A view left from an earlier run would make CREATE fail on the name, so it is
                     ' dropped first. A result of -2 counts as failure throughout.
-                    If Await ExecuteNonQueryAsync($"DROP VIEW {viewName}", CancellationToken.None) = -2 Then
+                    If Await ExecuteNonQueryAsync($"DROP VIEW {viewName}", CancellationToken.None) = enumExecuteErrors.CantDropTable Then
                         Return False
                     End If
                 End If
@@ -39,9 +39,9 @@ Partial Public MustInherit Class clsDB
 
         ' Only the tested database types reach here, so target is always set. If the DROP fails,
         ' the test view stays and the next call drops it first.
-        If Await ExecuteNonQueryAsync($"CREATE VIEW {viewName} AS (SELECT * FROM {target})", CancellationToken.None) = -2 Then
+        If Await ExecuteNonQueryAsync($"CREATE VIEW {viewName} AS (SELECT * FROM {target})", CancellationToken.None) = enumExecuteErrors.CantCreateTable Then
             Return False
-        ElseIf Await ExecuteNonQueryAsync($"DROP VIEW {viewName}", CancellationToken.None) = -2 Then
+        ElseIf Await ExecuteNonQueryAsync($"DROP VIEW {viewName}", CancellationToken.None) = enumExecuteErrors.CantDropTable Then
             Return False
         End If
         Return True

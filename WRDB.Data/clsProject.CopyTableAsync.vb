@@ -92,7 +92,7 @@ Partial Public Class clsProject : Implements IDisposable
             Else
               ' Without permission to drop the table, only its rows are removed and it is kept.
               Dim recs = Await DB.ExecuteNonQueryAsync($"DELETE FROM {FullTableName(DestTable)}", ct)
-              If recs = -2 Then Return False
+              If recs = enumNonQueryExceptions.SQLCommandException Then Return False
             End If
           Else
             ct.ThrowIfCancellationRequested()

@@ -88,7 +88,7 @@ Partial Public Class clsProject
         Dim sSQL As String = String.Format("INSERT INTO {0} ({1}) SELECT {2} FROM {3} {4}",
                                            DstTable, sCols.ToCSV(", ", "<NULL>"), dCols.ToCSV(", ", "<NULL>"), SrcTable, sWhere)
         ' Only -2 counts as failure, so a copy that inserts zero rows still returns True.
-        Return (Await DB.ExecuteNonQueryAsync(sSQL, ct) <> -2)
+        Return (Await DB.ExecuteNonQueryAsync(sSQL, ct) <> enumNonQueryExceptions.SQLCommandException)
 
     End Function
 

@@ -11,8 +11,8 @@ Partial Public MustInherit Class clsDB
     Public Overridable Async Function ViewExistsAsync(ViewNames() As String) As Task(Of Boolean)
         If Not SupportsViews() Then Return False
         Dim tables = Await GetViewListAsync()
-        For Each qq In ViewNames
-            If Not tables.Contains(Proper(TableName(qq))) Then Return False
+        For Each viewName In ViewNames
+            If Not tables.Contains(Proper(TableName(viewName))) Then Return False
         Next
         Return True
     End Function

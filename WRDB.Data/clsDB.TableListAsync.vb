@@ -58,10 +58,10 @@ Partial Public MustInherit Class clsDB
                     ' DatabaseName, ignoring case.
                     IsTable = Me.DatabaseName.Equals(row("Owner").ToString(), StringComparison.OrdinalIgnoreCase)
                 Case Else
-                    Dim TypeType As String = row("Table_Type").ToString.ToUpper
+                    Dim TableType As String = row("Table_Type").ToString.ToUpper
                     ' Providers report plain tables as either "TABLE" or "BASE TABLE", so both
                     ' are accepted and views are left out.
-                    IsTable = (TypeType = "TABLE" Or TypeType = "BASE TABLE")
+                    IsTable = (TableType = "TABLE" Or TableType = "BASE TABLE")
 
                     Dim SchemaName = ""
                     ' Not every provider returns a Table_Schema column; without it the schema

@@ -478,8 +478,8 @@ Public Class clsSQLParser
     If trimmed.StartsWith("[") AndAlso trimmed.EndsWith("]") AndAlso trimmed.Length >= 2 Then
       trimmed = trimmed.Substring(1, trimmed.Length - 2)
     End If
-    Dim qq As String = ControlChars.Quote
-    If trimmed.StartsWith(qq) AndAlso trimmed.EndsWith(qq) AndAlso trimmed.Length >= 2 Then
+    Dim quote As String = ControlChars.Quote
+    If trimmed.StartsWith(quote) AndAlso trimmed.EndsWith(quote) AndAlso trimmed.Length >= 2 Then
       trimmed = trimmed.Substring(1, trimmed.Length - 2)
     End If
     Return trimmed

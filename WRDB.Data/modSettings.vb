@@ -248,7 +248,7 @@ Public Module modSettings
         SQL_Reports
         SQL_NumReports
         SQL_Report_
-        ' read by 006's reports, graphs and exports (saved by name like the others)
+        ' read by WRDB's reports, graphs and exports (saved by name like the others)
         Download_AutoSaveGraphsFolder
         ReportRegGroup
         UseRegGroup

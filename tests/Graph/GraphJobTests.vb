@@ -150,7 +150,7 @@ Public Class GraphJobTests
         RunWithProject(Async Function(Project)
                    Dim g As New clsGraph
                    Assert.True(Await g.ShowTable(OpenTable(Project), enumGraphType.TimeSeries, True))
-                   ' As 006's calculation preview adds its series: symbols and line, with a note.
+                   ' As WRDB's calculation preview adds its series: symbols and line, with a note.
                    Assert.True(Await g.AddSeries("ST1", "DO", True, True, "Preview"))
                    Dim tab As clsGraphTab = GraphForm.ActiveGraphTab
                    Assert.Equal(enumGraphType.TimeSeries, tab.GraphType)
@@ -196,7 +196,7 @@ Public Class GraphJobTests
         RunWithProject(Async Function(Project)
                    Dim g As New clsGraph
                    Dim tbl As clsTable = OpenTable(Project)
-                   ' Probability (as 006's low-flow plot): plotting positions rank/(n+1) of the sorted values, and a fitted line.
+                   ' Probability (as WRDB's low-flow plot): plotting positions rank/(n+1) of the sorted values, and a fitted line.
                    Assert.True(Await g.ShowTable(tbl, enumGraphType.Probability, True))
                    Assert.True(Await g.AddSeries("ST1", "DO", enumProbOption.LessThan_Incr, enumProbFit.Normal, "Low flow"))
                    Dim tab As clsGraphTab = GraphForm.ActiveGraphTab

@@ -36,7 +36,7 @@ Partial Public Class frmMain
                         ' An empty name means the table was not created, so nothing is opened or
                         ' journaled.
                         If TempTableName = "" Then
-                            Return "" 'Bug #3663
+                            Return ""
                         Else
                             ' Store the description typed in the table's Tracking record
                             SetTableDescription(TempTableName, FormTracking.txtDescription.Text)

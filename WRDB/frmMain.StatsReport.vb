@@ -203,7 +203,7 @@ ORDER BY
                 Dim dicSummaryStations As New SortedDictionary(Of String, List(Of String))
                 Dim dtStation As List(Of Object())
 
-                dtStation = Await CType(Project.DB.GetRecordListAsync(String.Format(
+                dtStation = Await Project.DB.GetRecordListAsync(String.Format(
                                 "SELECT DISTINCT 
     Stations.{0}, 
     Dta.Station_ID 
@@ -213,7 +213,7 @@ FROM
 WHERE 
     Dta.Station_ID=Stations.Station_ID 
     AND Dta.PCode='{3}'",
-                                SummaryField, Project.FullTableName(clsProject.enumTableTypes.Selected), Project.FullTableName(clsProject.enumTableTypes.Stations), PCode.Replace("'", "''"))), Task(Of List(Of Object())))
+                                SummaryField, Project.FullTableName(clsProject.enumTableTypes.Selected), Project.FullTableName(clsProject.enumTableTypes.Stations), PCode.Replace("'", "''")))
 
                 ' The query is DISTINCT on summary and station, so each list holds a station once
                 ' and its Count is the station count.

@@ -226,7 +226,7 @@ FROM ({data_flds}) dta
     LEFT OUTER JOIN QCodes ON dta.QCode = QCodes.QCode
     LEFT OUTER JOIN Validation LCodes ON dta.LCode = LCodes.Valid_Value AND LCodes.Field_Name = 'LCODE'
     LEFT OUTER JOIN Validation SCodes ON dta.SCode = SCodes.Valid_Value AND SCodes.Field_Name = 'SCODE'
-    LEFT OUTER JOIN Criteria ON dta.PCode=Criteria.PCode AND (Criteria.RegGroup='{CStr(Project.CriteriaRegGroup).Replace("'", "''")}' OR Criteria.RegGroup IS NULL)"
+    LEFT OUTER JOIN Criteria ON dta.PCode=Criteria.PCode AND (Criteria.RegGroup='{Project.CriteriaRegGroup.Replace("'", "''")}' OR Criteria.RegGroup IS NULL)"
         ' The description sits between AS and the SELECT, so it becomes part of the CREATE VIEW
         ' text.
         sql = $"CREATE VIEW {proj.DB.AddBrackets(view_name)} AS \n\n{desc}\n{sql}".ToFmt()

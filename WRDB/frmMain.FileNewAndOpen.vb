@@ -156,8 +156,7 @@ Partial Public Class frmMain
                    "Note that data from the external database are imported to a WRDB temporary or Working table for further analysis and the " &
                    "source data will not be altered in any way.")
 
-        Using clsDW As New clsExternalData(Project.Clone())
-            Dim CDW = clsDW
+        Using CDW As New clsExternalData(Project.Clone())
 
             If CDW.ShowSelectTable(Me, True) Then
 

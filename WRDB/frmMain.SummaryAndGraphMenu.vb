@@ -191,15 +191,13 @@ Partial Public Class frmMain
     End Function
 
     Friend Async Function ShowSavedReport(ReportName As String) As Task(Of Boolean)
-        Dim total As Integer = 2
-        For i = 1 To total
+        For i = 1 To 2
             ' Choose is 1-based, so the private folder is searched before the shared one. The
             ' extension is always replaced with .rpt.
             Dim RptDir As String = Path.Combine(Choose(i, Project.PrivateDir(clsAIAssistant.enumAIType.SQLReport), Project.SharedDir(clsAIAssistant.enumAIType.SQLReport)), Path.ChangeExtension(ReportName, ".rpt"))
             If My.Computer.FileSystem.FileExists(RptDir) Then
                 Dim rpt As String = My.Computer.FileSystem.ReadAllText(RptDir)
-                Dim success As Boolean = Await ShowReportAsync(enumReportType.SavedReport, False, ReportName, rpt, prog)
-                If Not success Then Return False
+                If Not Await ShowReportAsync(enumReportType.SavedReport, False, ReportName, rpt, prog) Then Return False
                 Exit For
             End If
         Next

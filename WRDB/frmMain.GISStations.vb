@@ -12,7 +12,7 @@ Partial Public Class frmMain
         ' Await the GIS check so the map opens only after it finishes.
         Await CheckGisData(prog)
         ' Station basemap, or the general basemap when none is set.
-        Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, frmGIS.enumMode.Display, MainWRDB.WRDBStationTypes, TestNull(Project.GisBasemapStations, Project.GISBasemap), 0), Me)
+        Extensions_Forms.ShowEx(New frmGIS(Project, ActiveTableName, clsProject.SelectedData, frmGIS.enumMode.Display, MainWRDB.WRDBStationTypes, TestNull(Project.GisBasemapStations, Project.GISBasemap), clsApplicationSettings.enumGisOutputOption.Pnts), Me)
     End Sub
 
 #End Region

@@ -32,7 +32,7 @@ Partial Public Class frmMain
             ' Holds 17 names (indices 0 to 16). The loop below writes index i - Stations, so
             ' the range Stations..Settings must not span more than 17 values, or the
             ' assignment throws IndexOutOfRangeException.
-            Dim aTableTypes(19 - 3) As String ' Sized to the difference between our Show Mid and Top Valued enumerations
+            Dim aTableTypes(clsProject.enumTableTypes.Settings - clsProject.enumTableTypes.Stations) As String ' Sized to the difference between our Show Mid and Top Valued enumerations
             For i As clsProject.enumTableTypes = clsProject.enumTableTypes.Stations To clsProject.enumTableTypes.Settings
                 aTableTypes(i - clsProject.enumTableTypes.Stations) = i.ToString
             Next

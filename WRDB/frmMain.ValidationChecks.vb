@@ -55,7 +55,7 @@ WHERE
 
             WriteProgress("Checking for data excursions")
 
-            Dim Crit As clsCriteria = Await clsCriteria.CreateAsync(Project, proj.FullTableName(0), proj.CriteriaRegGroup, Nothing)
+            Dim Crit As clsCriteria = Await clsCriteria.CreateAsync(Project, proj.FullTableName(clsProject.enumTableTypes.Selected), proj.CriteriaRegGroup, Nothing)
 
             Dim nHits As Integer = 0
 

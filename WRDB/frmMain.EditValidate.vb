@@ -18,7 +18,7 @@ Partial Public Class frmMain
             If Not Await CheckTableSchema("Tracking", prog) Then Return False
             If Not Await ConfirmSelectionAsync() Then Return False
 
-            cancel.CancelAfter(Project.DB.CommandTimeout * progMinUpdateTimeMS)
+            cancel.CancelAfter(Project.DB.CommandTimeout * 1000)
             ' Apostrophes in the user name are doubled so the name stays a single SQL string
             ' literal.
             Dim ct As Object = Await proj.DB.ExecuteScalarAsync(String.Format("SELECT COUNT(*) FROM {0} WHERE Owner<>'{1}'", proj.DB.FullTableName(ActiveTableName), Replace(ApplicationSettings.UserName, "'", "''")), cancel.Token)
@@ -40,7 +40,7 @@ Partial Public Class frmMain
             End If
 
             prog.Report(New clsProgress("Checking for unvalidated records"))
-            cancel.CancelAfter(Project.DB.CommandTimeout * progMinUpdateTimeMS)
+            cancel.CancelAfter(Project.DB.CommandTimeout * 1000)
             ct = Await proj.DB.ExecuteScalarAsync(String.Format("SELECT COUNT(*) FROM {0} Dta WHERE Dta.Validated<>{1} OR Dta.Validated IS NULL", Project.FullTableName(clsProject.SelectedData), proj.DB.SQLLogical(True)), cancel.Token)
             prog.Report(Nothing)
             ' Finding nothing to validate is not treated as a failure, so True is returned
@@ -60,7 +60,7 @@ Partial Public Class frmMain
             If Not Await CheckDataIntegrity(False, prog) Then Return False
             If Not Await CheckDuplicatesAsync(ActiveTableName, prog) Then Return False
 
-            cancel.CancelAfter(Project.DB.CommandTimeout * progMinUpdateTimeMS)
+            cancel.CancelAfter(Project.DB.CommandTimeout * 1000)
             prog.Report(New clsProgress("Validating records"))
             Dim Owners As String = ""
             ' Each range starts at the opposite extreme so the first grouped row replaces it.

@@ -128,9 +128,9 @@ Partial Public Class frmMain
 
             End If
 
-            ' The SQL is cut to progMinUpdateTimeMS characters plus an ellipsis so the prompt
+            ' The SQL is cut to 1000 characters plus an ellipsis so the prompt
             ' stays readable.
-            If sql.Length > progMinUpdateTimeMS Then sql = sql.Substring(0, progMinUpdateTimeMS) & "..."
+            If sql.Length > 1000 Then sql = sql.Substring(0, 1000) & "..."
 
             Dim msg As String
             If expected = -1 Or sql.ToUpper.Contains(" UNION ") Then

@@ -133,8 +133,8 @@ WHERE EXISTS (
         T1.Depth_M    = T2.Depth_M
     )"
             ' The time limit in milliseconds is the command timeout multiplied by
-            ' progMinUpdateTimeMS.
-            Cancel2.CancelAfter(Project.DB.CommandTimeout * progMinUpdateTimeMS)
+            ' 1000.
+            Cancel2.CancelAfter(Project.DB.CommandTimeout * 1000)
             Dim result = Await proj.DB.ExecuteScalarAsync(SQLDuplicates)
 
             If result > 0 Then

@@ -285,7 +285,7 @@ Partial Public Class frmMain
     End Sub
 
     Friend Async Function ReselectDataAsync() As Task(Of Boolean)
-        Using CancellellationToken As New CancellationTokenSourceEx(Cancellation)
+        Using cts As New CancellationTokenSourceEx(Cancellation)
             Dim sql As String = FormatSQL(ApplicationSettings.GetKey(PriorSelectSQL, ""), True)
 
             'IMPORTANT: Get the prior sql string and run it.
@@ -304,7 +304,7 @@ Partial Public Class frmMain
                     sql = sql.Replace($"<Data_Fields_{i}>", Project.DataFields(CStr(i))).ToFmt
 
                 Next
-                Return Await SelectDataAsync(sql, clsApplicationSettings.enumSelectOption.SelectActiveCreate, True, prog, CancellellationToken.Token)
+                Return Await SelectDataAsync(sql, clsApplicationSettings.enumSelectOption.SelectActiveCreate, True, prog, cts.Token)
 
             End If
 

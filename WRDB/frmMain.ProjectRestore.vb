@@ -10,7 +10,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private Async Function MgmtProjectRestore(prog As IProgress(Of clsProgress), progAll As IProgress(Of clsProgress), SelectedOnly As Boolean) As Task(Of Boolean)
-        Using tcs As New CancellationTokenSourceEx(Cancellation)
+        Using cts As New CancellationTokenSourceEx(Cancellation)
             Dim ExtendedFieldSize As Integer = modWRDB.Project.ExtendedFieldSize
             Dim FileName As String = ""
             Dim Stopper As New Stopwatch()
@@ -43,7 +43,7 @@ Partial Public Class frmMain
                     'Restore the archive to a temporary folder.
                     Stopper.Start()
                     Dim CurrentProject As clsProject = modWRDB.Project
-                    Await RestoreToFolder(FileName, TempPath.Path, prog, tcs.Token)
+                    Await RestoreToFolder(FileName, TempPath.Path, prog, cts.Token)
 
 
                     'Remember the archive name for next time.
@@ -204,7 +204,7 @@ Partial Public Class frmMain
 
                             Dim ImportedCount As Integer = 0
                             For Each File As String In DataFiles
-                                If tcs.IsCancellationRequested Then Return False
+                                If cts.IsCancellationRequested Then Return False
 
                                 progAll.Report(New clsProgress(String.Format("Importing table {0:N0} of {1:N0}", DataFiles.IndexOf(File) + 1, DataFiles.Count), DataFiles.IndexOf(File) + 1, DataFiles.Count, True))
 
@@ -240,7 +240,7 @@ Partial Public Class frmMain
                                         Select Case .RestoreAction
                                             Case frmArchiveRestore.enumResult.Overwrite
                                                 If Not modWRDB.Project.HasTablePermissions Then
-                                                    Await modWRDB.Project.DB.ExecuteNonQueryAsync($"DELETE FROM {modWRDB.Project.FullTableName(TableName)}", tcs.Token)
+                                                    Await modWRDB.Project.DB.ExecuteNonQueryAsync($"DELETE FROM {modWRDB.Project.FullTableName(TableName)}", cts.Token)
                                                 Else
                                                     Await modWRDB.Project.DeleteTableAsync(TableName, True)
                                                 End If
@@ -273,7 +273,7 @@ Partial Public Class frmMain
 
                                 'Import the Table
                                 If CurrentProject.IsDataTable(TableName) OrElse CurrentProject.IsSupportTable(TableName) OrElse CurrentProject.IsSettingsTable(TableName) Then
-                                    If Await CurrentProject.ImportTableAsync(TableName, File, mergeCode, True, prog, tcs.Token) Then
+                                    If Await CurrentProject.ImportTableAsync(TableName, File, mergeCode, True, prog, cts.Token) Then
                                         frmJournal.AddJournalEntry(modWRDB.Project, TableName, frmJournal.enumJournalEntry.Restore, 0, "")
                                         ImportedCount += 1
                                     Else
@@ -303,7 +303,7 @@ Partial Public Class frmMain
                                         End If
 
                                         ' Import content
-                                        If Not Await CurrentProject.ImportTableAsync(TableName, File, False, True, prog, tcs.Token) Then
+                                        If Not Await CurrentProject.ImportTableAsync(TableName, File, False, True, prog, cts.Token) Then
                                             Exit For
                                         End If
                                         ImportedCount += 1

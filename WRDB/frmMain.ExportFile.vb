@@ -28,7 +28,7 @@ Partial Public Class frmMain
                 If Not Await CheckDataTableSchemaAsync(TableName, prog) Then Return False
             End If
 
-            Using Cache As New CancellationTokenSourceEx(Cancellation)
+            Using cts As New CancellationTokenSourceEx(Cancellation)
                 Using Cnx As DbConnection = Project.DB.CreateConnection
                     Await Cnx.OpenAsync
 
@@ -136,13 +136,13 @@ Partial Public Class frmMain
                             prog.Report(New clsProgress("Initiating export", False))
                             EnableMenus(False)
                             'Export the table to a delimited text file:
-                            Await Project.ExportTableAsync(TableName, NewFileName, sql, prog, Cache.Token, False)
+                            Await Project.ExportTableAsync(TableName, NewFileName, sql, prog, cts.Token, False)
                         Case 3
                             prog.Report(New clsProgress("Initiating export", False))
                             EnableMenus(False)
                             ' If the delimited export to the temp file fails, the workbook is not
                             ' built.
-                            If Not Await Project.ExportTableAsync(ExportTable, TempFileRaw, sql, prog, Cache.Token, False) Then Exit Select
+                            If Not Await Project.ExportTableAsync(ExportTable, TempFileRaw, sql, prog, cts.Token, False) Then Exit Select
                             'Export the CSV file to XLSX format:
                             prog.Report(New clsProgress("Creating spreadsheet", False))
                             Dim excel As New clsExcel
@@ -150,7 +150,7 @@ Partial Public Class frmMain
 
                             ' The workbook is filled from the delimited temp file rather than
                             ' straight from the database.
-                            Await excel.ImportCSVAsync(TempFileRaw, prog, Cache.Token)
+                            Await excel.ImportCSVAsync(TempFileRaw, prog, cts.Token)
                             excel.SaveAs(NewFileName)
                             excel.Close()
                             prog.Report(Nothing)
@@ -220,7 +220,7 @@ ORDER BY
                                     Do While dbDR IsNot Nothing AndAlso Await dbDR.ReadAsync()
                                         ' Checking on each record lets a long read stop as soon as
                                         ' cancellation is requested.
-                                        Cache.Token.ThrowIfCancellationRequested()
+                                        cts.Token.ThrowIfCancellationRequested()
                                         If dbDR.IsDBNull(3) Then Continue Do
                                         SegName = dbDR.GetString(0)
                                         VarName = dbDR.GetString(1)
@@ -243,7 +243,7 @@ ORDER BY
                             End If
                             prog.Report(New clsProgress("Initiating export", False))
 
-                            Dim dteStartTime As DateTime = CDate(Await Project.DB.ExecuteScalarAsync($"SELECT MIN(Date_Time) FROM {Project.FullTableName(ExportTable)}", Cache.Token))
+                            Dim dteStartTime As DateTime = CDate(Await Project.DB.ExecuteScalarAsync($"SELECT MIN(Date_Time) FROM {Project.FullTableName(ExportTable)}", cts.Token))
 
                             'Export the table to a BMD2 file:
                             Dim lstStations As List(Of String) = Project.DB.GetRecordList(ExportTable, "Station_ID", "")
@@ -307,8 +307,8 @@ ORDER BY
                                     Dim sngResult As Single
                                     Dim NewRow As DataRow = Nothing
 
-                                    Do While dbDR IsNot Nothing AndAlso Await dbDR.ReadAsync(Cache.Token)
-                                        Cache.Token.ThrowIfCancellationRequested()
+                                    Do While dbDR IsNot Nothing AndAlso Await dbDR.ReadAsync(cts.Token)
+                                        cts.Token.ThrowIfCancellationRequested()
                                         dteSampDate = dbDR.GetDateTime(0)
                                         strStationID = dbDR.GetString(1)
                                         strVarName = dbDR.GetString(2)
@@ -410,8 +410,8 @@ ORDER BY
                                         Dim dblResult As Double
                                         Dim NewRow As DataRow = Nothing
                                         prog.Report(New clsProgress("Compiling data", False))
-                                        Do While dbDR IsNot Nothing AndAlso Await dbDR.ReadAsync(Cache.Token)
-                                            Cache.Token.ThrowIfCancellationRequested()
+                                        Do While dbDR IsNot Nothing AndAlso Await dbDR.ReadAsync(cts.Token)
+                                            cts.Token.ThrowIfCancellationRequested()
                                             dteSampDate = dbDR.GetDateTime(0)
                                             strStationID = dbDR.GetString(1)
                                             strVarName = dbDR.GetString(2)

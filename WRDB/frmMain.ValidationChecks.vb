@@ -76,13 +76,13 @@ WHERE
                 Dim rslt As Double = TestNull(row(4), Double.NaN)
                 ' These defaults mean a NULL result, or one with no matching criteria, is never
                 ' counted. NaN also compares false both ways.
-                Dim Min_Result As Double = Double.MinValue
-                Dim Recomm_Min As Double = Double.MaxValue
+                Dim MinCrit As Double = Double.MinValue
+                Dim MaxCrit As Double = Double.MaxValue
                 If Not Double.IsNaN(rslt) Then
-                    Crit.TryGetCriteria(sta, pc, dt, rc, rslt, Min_Result, Recomm_Min, "", False, True, Double.MinValue)
+                    Crit.TryGetCriteria(sta, pc, dt, rc, rslt, MinCrit, MaxCrit, "", False, True, Double.MinValue)
                 End If
 
-                If rslt < Min_Result Or rslt > Recomm_Min Then nHits += 1
+                If rslt < MinCrit Or rslt > MaxCrit Then nHits += 1
             Next
 
             prog.Report(Nothing)

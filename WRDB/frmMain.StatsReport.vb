@@ -116,9 +116,9 @@ Partial Public Class frmMain
             PCodes.Sort()
 
             'create criteria for each PCode
-            Dim Min As Double
-            Dim Max As Double
-            Dim EBMax As Double
+            Dim Result As Double
+            Dim MinCrit As Double
+            Dim MaxCrit As Double
 
             For Each PCode In PCodes
 
@@ -173,9 +173,9 @@ ORDER BY
                             CStr(.Item("PCode")),
                             CDate(.Item("Date_Time")),
                             TestNull(.Item("RCode"), ""),
-                            Min,
-                            Max,
-                            EBMax,
+                            Result,
+                            MinCrit,
+                            MaxCrit,
                             "",
                             False,
                             True,
@@ -183,8 +183,8 @@ ORDER BY
 
                             ' Double.MinValue marks a limit that is not set and is stored as
                             ' DBNull.
-                            dtPCode.Rows(i).SetField("Min_Criteria", IIf(Max = Double.MinValue, DBNull.Value, Max))
-                            dtPCode.Rows(i).SetField("Max_Criteria", IIf(EBMax = Double.MinValue, DBNull.Value, EBMax))
+                            dtPCode.Rows(i).SetField("Min_Criteria", IIf(MinCrit = Double.MinValue, DBNull.Value, MinCrit))
+                            dtPCode.Rows(i).SetField("Max_Criteria", IIf(MaxCrit = Double.MinValue, DBNull.Value, MaxCrit))
                         End If
                     End With
                 Next

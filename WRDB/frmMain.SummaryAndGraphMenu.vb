@@ -12,15 +12,15 @@ Partial Public Class frmMain
             dtSummary As DataTable,
             dtRaw As DataTable,
             Criteria As clsCriteria,
-            Text As String
+            FilterString As String
     ) As Task(Of DataTable)
 
         Dim drSelected() As DataRow
 
         Try
-            drSelected = dtRaw.Select(Text)
+            drSelected = dtRaw.Select(FilterString)
         Catch ex As Exception
-            frmError.ErrorMsg("Error occurred in DataTable Select statement; FilterString = " & Text & "; please report this message to developer.", ex, Project)
+            frmError.ErrorMsg("Error occurred in DataTable Select statement; FilterString = " & FilterString & "; please report this message to developer.", ex, Project)
             ' On a bad filter the table comes back unchanged, with no row added.
             Return dtSummary
         End Try
@@ -48,10 +48,10 @@ Partial Public Class frmMain
         Dim Sum2 As Double = 0
         Dim SumLog As Double = 0
         Dim AllResults As New List(Of Double)
-        Dim CurMinCriteria As Double = Double.MaxValue
-        Dim CurMaxCriteria As Double = Double.MinValue
-        Dim MinRes As Double = Double.MaxValue
-        Dim MaxRes As Double = Double.MinValue
+        Dim LowMinCriteria As Double = Double.MaxValue
+        Dim HighMinCriteria As Double = Double.MinValue
+        Dim LowMaxCriteria As Double = Double.MaxValue
+        Dim HighMaxCriteria As Double = Double.MinValue
 
         For Each dr As DataRow In drSelected
             Dim StationID As String = TestNull(dr.Item("Station_ID"), "")
@@ -62,9 +62,9 @@ Partial Public Class frmMain
 
             NumSamples += 1
 
-            Dim LabName As String = ""
+            Dim CritGroup As String = ""
             Dim MinDetect As Double = Double.MinValue
-            Dim HasCriteria As Boolean = Criteria.TryGetCriteria(StationID, PCode, SamDateTime, RCode, Value, MinCriteria, MaxCriteria, LabName, IsNonDetect, IsCalculated, MinDetect)
+            Dim HasCriteria As Boolean = Criteria.TryGetCriteria(StationID, PCode, SamDateTime, RCode, Value, MinCriteria, MaxCriteria, CritGroup, IsNonDetect, IsCalculated, MinDetect)
             ' Rows whose IsCalculated comes back False are counted in NumNonCalc and kept out of
             ' every statistic.
             If IsCalculated Then
@@ -86,12 +86,12 @@ Partial Public Class frmMain
                 AllResults.Add(Value)
                 If HasCriteria Then
                     If MinCriteria <> Double.MinValue Then
-                        CurMinCriteria = Min(CurMinCriteria, MinCriteria)
-                        CurMaxCriteria = Max(CurMaxCriteria, MinCriteria)
+                        LowMinCriteria = Min(LowMinCriteria, MinCriteria)
+                        HighMinCriteria = Max(HighMinCriteria, MinCriteria)
                     End If
                     If MaxCriteria <> Double.MaxValue Then
-                        MinRes = Min(MinRes, MaxCriteria)
-                        MaxRes = Max(MaxRes, MaxCriteria)
+                        LowMaxCriteria = Min(LowMaxCriteria, MaxCriteria)
+                        HighMaxCriteria = Max(HighMaxCriteria, MaxCriteria)
                     End If
                     If Value < MinCriteria Or Value > MaxCriteria Then
                         NumExceedances += 1
@@ -115,7 +115,7 @@ Partial Public Class frmMain
                 End If
             Next
 
-            If (Text = "") Then
+            If (FilterString = "") Then
                 'This is the general summary row
                 .Item("Summary_ID") = "Overall Summary for " & .Item("PCode")
             End If
@@ -153,14 +153,14 @@ Partial Public Class frmMain
 
                 ' The copied limit is kept only when every row with a lower limit had the same
                 ' one. It is blanked when limits differ or when no row had one.
-                If CurMinCriteria = CurMaxCriteria Then
+                If LowMinCriteria = HighMinCriteria Then
                     If .Item("Min_Criteria") <> "" Then
                         .Item("Min_Criteria") = Val(.Item("Min_Criteria")).ToString("N3")
                     End If
                 Else
                     .Item("Min_Criteria") = ""
                 End If
-                If MinRes = MaxRes Then
+                If LowMaxCriteria = HighMaxCriteria Then
                     If .Item("Max_Criteria") <> "" Then
                         .Item("Max_Criteria") = Val(.Item("Max_Criteria")).ToString("N3")
                     End If
@@ -194,9 +194,9 @@ Partial Public Class frmMain
         For i = 1 To 2
             ' Choose is 1-based, so the private folder is searched before the shared one. The
             ' extension is always replaced with .rpt.
-            Dim RptDir As String = Path.Combine(Choose(i, Project.PrivateDir(clsAIAssistant.enumAIType.SQLReport), Project.SharedDir(clsAIAssistant.enumAIType.SQLReport)), Path.ChangeExtension(ReportName, ".rpt"))
-            If My.Computer.FileSystem.FileExists(RptDir) Then
-                Dim rpt As String = My.Computer.FileSystem.ReadAllText(RptDir)
+            Dim RptFile As String = Path.Combine(Choose(i, Project.PrivateDir(clsAIAssistant.enumAIType.SQLReport), Project.SharedDir(clsAIAssistant.enumAIType.SQLReport)), Path.ChangeExtension(ReportName, ".rpt"))
+            If My.Computer.FileSystem.FileExists(RptFile) Then
+                Dim rpt As String = My.Computer.FileSystem.ReadAllText(RptFile)
                 If Not Await ShowReportAsync(enumReportType.SavedReport, False, ReportName, rpt, prog) Then Return False
                 Exit For
             End If

@@ -115,7 +115,7 @@ Partial Public Class frmMain
         ' Bypassed or already-checked projects skip the support table checks entirely.
         If prj.BypassSchemaChecks OrElse prj.SupportTableSchemasChecked Then Return True
 
-        Dim allFinished As Boolean = False
+        Dim anyFailed As Boolean = False
         For Each SupportTable As Data.clsProject.enumTableTypes In [Enum].GetValues(GetType(Data.clsProject.enumTableTypes))
             ' Support tables are the enum values from Stations through Tracking inclusive,
             ' so this relies on the enum's declared order.
@@ -123,13 +123,13 @@ Partial Public Class frmMain
                 ' Progress is the offset from Stations out of 16; Stations itself reports
                 ' 0.
                 prog.Report(New Data.clsProgress($"Checking Support table structures...", SupportTable - Data.clsProject.enumTableTypes.Stations, 16, True))
-                allFinished = allFinished Or Not Await Project.TableExistsAsync(SupportTable, "") OrElse Not Await CheckTableSchema(SupportTable.ToString(), prog)
+                anyFailed = anyFailed Or Not Await Project.TableExistsAsync(SupportTable, "") OrElse Not Await CheckTableSchema(SupportTable.ToString(), prog)
             End If
         Next
 
         prog.Report(Nothing)
 
-        If (Not allFinished) Then
+        If (Not anyFailed) Then
             Dim Tasks As List(Of Task(Of Boolean)) = (From SupportTable As Data.clsProject.enumTableTypes In [Enum].GetValues(GetType(Data.clsProject.enumTableTypes))
                                                       Where SupportTable >= Data.clsProject.enumTableTypes.Stations AndAlso SupportTable <= Data.clsProject.enumTableTypes.Tracking
                                                       Select CheckTableSchema(SupportTable.ToString(), prog)).ToList()

@@ -73,18 +73,18 @@ Partial Public Class frmMain
                     ' True means the journal is missing and must be created. This must be tested
                     ' before CreateAllSupportTablesAsync runs, which would create an empty journal
                     ' and skip the fill from Tracking.
-                    Dim JournalCreated = (Not Await p.TableExistsAsync(clsProject.enumTableTypes.Journal, ""))
+                    Dim JournalMissing = (Not Await p.TableExistsAsync(clsProject.enumTableTypes.Journal, ""))
 
-                    Dim InstrCreated As Boolean
-                    If JournalCreated Then
+                    Dim TrackingExists As Boolean
+                    If JournalMissing Then
                         ' The journal is filled from Tracking, so it is created here only when
                         ' Tracking exists. Otherwise CreateAllSupportTablesAsync creates it empty.
-                        InstrCreated = Await p.TableExistsAsync(clsProject.enumTableTypes.Tracking, "")
+                        TrackingExists = Await p.TableExistsAsync(clsProject.enumTableTypes.Tracking, "")
                     Else
-                        InstrCreated = False
+                        TrackingExists = False
                     End If
 
-                    If JournalCreated AndAlso InstrCreated Then
+                    If JournalMissing AndAlso TrackingExists Then
                         Dim CreateStr As String = Await p.CreateTableAsync(clsProject.enumTableTypes.Journal, "", clsProject.enumSchemaVersion.Unknown, "")
                         ' An empty string from CreateTableAsync means the table was not created.
                         If CreateStr = "" Then

@@ -146,8 +146,8 @@ Partial Public Class frmMain
                                                     "When run from WRDB, reports created from any Working or Master table will be automatically revised to instead operate on your most recent set of selected data records.")
                 ' SavedItemName is used as the file path, and CreateText replaces any file already
                 ' there.
-                Using CSVReportStream As StreamWriter = File.CreateText(SavedItemName)
-                  CSVReportStream.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf &
+                Using RdlReportStream As StreamWriter = File.CreateText(SavedItemName)
+                  RdlReportStream.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf &
                     "<Report xmlns:rd=""http: //schemas.microsoft.com/SQLServer/reporting/reportdesigner"" xmlns=""http://schemas.microsoft.com/sqlserver/reporting/2008/01/reportdefinition"">" & vbCrLf &
                     "  <Body>" & vbCrLf &
                     "    <ReportItems>" & vbCrLf &

@@ -3,15 +3,15 @@ Imports WRDB.Data
 Partial Public Class frmMain
     Inherits Form
 
-    Partial Friend NotInheritable Class ml
+    Partial Friend NotInheritable Class RowIntegerReader
         ''' <summary>
         ''' Which member of the row is read is not fixed here; Convert.ToInt32 throws
         ''' InvalidCastException when the value is DBNull.
         ''' </summary>
-        Public ecj As DataRow
+        Public Row As DataRow
 
         Friend Function GetInteger(k As String) As Integer
-            Return Convert.ToInt32(ecj(k))
+            Return Convert.ToInt32(Row(k))
         End Function
     End Class
 

@@ -368,7 +368,7 @@ Partial Public Class frmSupport
 
 #Region "Database"
 
-    'Enhanced 2/2/2010 to address Mantis bug 1164, for WQX compatibility
+    'Enhanced 2/2/2010 for WQX compatibility
     Private Function CheckRecords() As Boolean
         Using cts1 = New CancellationTokenSourceEx(Cancellation)
 

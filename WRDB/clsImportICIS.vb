@@ -329,7 +329,7 @@ Public Class clsImportICIS
                         'Write data records to new file
                         Do While .ReadNextRecord
                             Dim PCode As String = .Item(0)
-                            If CStr(PCode) <> "" Then
+                            If PCode <> "" Then
                                 Dim Desc As String = .Item(1)
                                 Dim GroupDesc As String = .Item(3)
 

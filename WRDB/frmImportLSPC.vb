@@ -148,11 +148,11 @@ Public Class frmImportLSPC
     Private Sub frmImportLSPC_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         'Save selected import data to registry
         For i = 1 To 2
-            Dim dg As DataGridView = Choose(CInt(i), dgStations, dgParameters)
+            Dim dg As DataGridView = Choose(i, dgStations, dgParameters)
             For Each row As DataRow In dg.DataSource.Rows
                 ' Settings are keyed by item name, not row position, so they follow an item when
                 ' the list order changes.
-                Dim strGroup As String = Choose(CInt(i), "Stations\", "Parameters\") & row(1)
+                Dim strGroup As String = Choose(i, "Stations\", "Parameters\") & row(1)
                 SaveSetting("WRDB6", Me.Name, strGroup & "\Checked", row(0))
                 SaveSetting("WRDB6", Me.Name, strGroup & "\Mult", row(2))
                 SaveSetting("WRDB6", Me.Name, strGroup & "\Convert", row(3))
@@ -174,9 +174,9 @@ Public Class frmImportLSPC
     Private Sub frmImportLSPC_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         'restore settings from previous import ops from registry
         For i = 1 To 2
-            Dim dg As DataGridView = Choose(CInt(i), dgStations, dgParameters)
+            Dim dg As DataGridView = Choose(i, dgStations, dgParameters)
             For Each row As DataRow In dg.DataSource.Rows
-                Dim strGroup As String = Choose(CInt(i), "Stations\", "Parameters\") & row(1)
+                Dim strGroup As String = Choose(i, "Stations\", "Parameters\") & row(1)
                 Dim strConvert As String = GetSetting("WRDB6", Me.Name, strGroup & "\Convert", "")
                 Dim strMult As String = GetSetting("WRDB6", Me.Name, strGroup & "\Mult", "1.0")
                 ' Only items with a saved Convert To value are restored; items never saved keep
@@ -230,7 +230,7 @@ Public Class frmImportLSPC
 
         'populate datatables
         For i = 1 To 2
-            Dim dt As DataTable = Choose(CInt(i), dtStations, dtParameters)
+            Dim dt As DataTable = Choose(i, dtStations, dtParameters)
 
             'get collections we will bind to the datagrids
             Dim lstNames As List(Of String) = Nothing
@@ -242,14 +242,14 @@ Public Class frmImportLSPC
                     lstNames.Add(key)
                 Next
             End If
-            Dim dg As DataGridView = Choose(CInt(i), dgStations, dgParameters)
+            Dim dg As DataGridView = Choose(i, dgStations, dgParameters)
 
             'define datatables
             With dt
                 .Columns.Add("Import", GetType(Boolean))
                 ' Column order is fixed: 0 Import, 1 Name, 2 Multiplier, 3 Convert To. Every
                 ' handler here indexes by these positions.
-                .Columns.Add(Choose(CInt(i), "Station", "Parameter") & " Name", GetType(String))
+                .Columns.Add(Choose(i, "Station", "Parameter") & " Name", GetType(String))
                 .Columns.Add("Multiplier", GetType(String))
                 .Columns.Add("Convert To", GetType(String))
 
@@ -301,7 +301,7 @@ Public Class frmImportLSPC
             dgStations.Columns(2).Visible = False
 
             'update labels
-            UpdateLabels(Choose(CInt(i), dgStations, dgParameters))
+            UpdateLabels(Choose(i, dgStations, dgParameters))
         Next
 
         'enable cell editing fixes

@@ -45,7 +45,7 @@ Partial Public Class frmSupport
                         ' The filter lists each distinct group name from that group's table, after
                         ' the "(All Groups)" entry that index 0 selects.
                         Dim sql As String = String.Format("SELECT DISTINCT {0} FROM {1} ORDER BY {0}", Choose(ThisTab, "StationGroup", "PCodeGroup", "ConvGroup"), Project.FullTableName(Choose(ThisTab, "StaGrp", "PCodeGrp", "ConvGrp")))
-                        For Each row As Object() In CType(Project.DB.GetRecordList(sql), List(Of Object()))
+                        For Each row As Object() In Project.DB.GetRecordList(sql)
                             .Items.Add(row(0))
                         Next
                         .SelectedIndex = 0

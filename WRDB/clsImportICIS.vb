@@ -94,8 +94,7 @@ Public Class clsImportICIS
         ' The first reader has already consumed lines, so the file is reopened for CsvReader to
         ' start at the header.
         sr = New IO.StreamReader(strCCodesFile)
-        Dim cr As New CsvReader.CsvReader(sr, True, ","c, """"c, "|"c, "#"c, ValueTrimmingOptions.All, 50000, Nothing, ControlChars.Cr, Nothing)
-        Return cr
+        Return New CsvReader.CsvReader(sr, True, ","c, """"c, "|"c, "#"c, ValueTrimmingOptions.All, 50000, Nothing, ControlChars.Cr, Nothing)
     End Function
 
     'Separates the reach name from the basin name based on known conventions

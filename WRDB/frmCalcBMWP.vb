@@ -36,7 +36,7 @@ Public Class frmCalcBMWP
     End Sub
 
 
-    Private Sub frmCalcLSI_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmCalcBMWP_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
 
         ' Control values and window position are saved under the same key that is read back on
         ' load.
@@ -47,7 +47,7 @@ Public Class frmCalcBMWP
     End Sub
 
 
-    Private Sub frmCalcLSI_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmCalcBMWP_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' Closing is refused while Cancellation reports that it is not OK to cancel.
         e.Cancel = Not Cancellation.IsOKtoCancel
@@ -257,7 +257,7 @@ Public Class frmCalcBMWP
 
     End Sub
 
-    Private Overloads Async Sub frmCalcLoad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Overloads Async Sub frmCalcBMWP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Await Project.FillPickListAsync(cboPCodeGroup, "", "PCodeGrp", "PCodeGroup", "", "", Nothing, "", False)
 

@@ -85,7 +85,7 @@ Public Class frmCalcFlow
         e.Cancel = Not Cancellation.IsOKtoCancel()
     End Sub
 
-    Private Sub frmLowFlow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmCalcFlow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         ' Rolls back results that were calculated but not confirmed with Finish.
         WRDBTable?.Dispose()
@@ -522,7 +522,7 @@ Public Class frmCalcFlow
         Await frmCalcNew.TableSelectionCommittedAsync(cboTableName)
     End Sub
 
-    Private Async Sub frmLowFlow_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Async Sub frmCalcFlow_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)
             AdjustControlImagesDpiScale(Me)

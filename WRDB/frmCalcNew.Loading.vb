@@ -8,7 +8,7 @@ Partial Public Class frmCalcNew
     ''' <summary>
     ''' Initialization
     ''' </summary>
-    Private Async Sub frmCalc_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Async Sub frmCalcNew_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Call WRDB.modHighDpiHelper.AdjustControlImagesDpiScale(Me)
             Me.Enabled = False

@@ -77,7 +77,7 @@ Partial Public Class frmCalcNew
 
     End Sub
 
-    Private Sub frmCalc_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmCalcNew_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         ' Stores the form's control values under WRDB6 before the configuration file is written.
         SetControlValues("WRDB6", Me)

@@ -44,8 +44,8 @@ Public Class frmCalcSynth
         e.Cancel = Not Cancellation.IsOKtoCancel
     End Sub
 
-    Private Sub frmCalc_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' Saves the control values so GetControlValues in frmCalc_Load can restore them next
+    Private Sub frmCalcSynth_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Saves the control values so GetControlValues in frmCalcSynth_Load can restore them next
         ' session.
         SetControlValues("WRDB6", Me)
         If iniSaved IsNot Nothing Then iniSaved.Save()
@@ -307,7 +307,7 @@ Public Class frmCalcSynth
         Return True
     End Function
 
-    Private Async Sub frmCalc_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Async Sub frmCalcSynth_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Using CancellationToken = New CancellationTokenSourceEx(Cancellation)
 

@@ -393,7 +393,7 @@ ErrorExit:
     Private Async Sub cboTSI_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboTSI.SelectionChangeCommitted
         Await frmCalcNew.PCodeSelectionCommittedAsync(cboTSI)
     End Sub
-    Private Async Sub frmCalcLoad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Async Sub frmCalcTSI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         'set form position and focus
         GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)

@@ -31,13 +31,13 @@ Public Class frmCheckTables
     End Sub
 
 
-    Private Sub frmSearchTables_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmCheckTables_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         IsCancelled = True
 
         SaveWindowPos("WRDB6", Me)
     End Sub
 
-    Private Sub frmSearchTables_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmCheckTables_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)
             cboTables.SelectedIndex = 0

@@ -107,7 +107,7 @@ Public Class frmExportJoin
         e.Cancel = Not Cancellation.IsOKtoCancel
     End Sub
 
-    Private Sub frmExportMult_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmExportJoin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             With Me.tvFields
                 .Nodes.Clear()

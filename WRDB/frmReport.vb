@@ -438,15 +438,15 @@ Public Class frmReport
         Return True
     End Function
 
-    Private Sub frmBrowser_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub frmReport_Activated(sender As Object, e As EventArgs) Handles Me.Activated
 
     End Sub
 
-    Private Sub frmBrowser_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmReport_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         modCommon.SaveWindowPos("WRDB6", Me)
     End Sub
 
-    Private Sub frmBrowser_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmReport_Load(sender As Object, e As EventArgs) Handles Me.Load
         modCommon.GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)
         FillGrid()
         ' The caption is set after loading; Save uses it as the default file name and PDF output

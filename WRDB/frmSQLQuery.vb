@@ -218,7 +218,7 @@ Public Class frmSQLQuery
     End Function
 
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-    Private Sub frmQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSQLQuery_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Handles[MyBase.Load] Initialize variables when loading form
 
         Call GetWindowPos("WRDB6", Me, ApplicationSettings.SingleScreen)

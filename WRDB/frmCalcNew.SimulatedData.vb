@@ -3,7 +3,7 @@ Imports WRDB.Data
 Partial Public Class frmCalcNew
     Inherits Form
 
-    Partial Friend NotInheritable Class dq
+    Partial Friend NotInheritable Class SimulatedData
         ' computes a simulated data table
         Friend Async Function Generate(frm As frmCalcNew, offset As Double, amp1 As Double, frq1 As Double, phs1 As Double, trend As Double, noise As Double, tbl As clsWRDBTable, prog As IProgress(Of clsProgress), ct As Threading.CancellationToken, start As Date, endd As Date, loc As String, param As String, tzCode As String, intvl As Integer, stepHours As Integer) As Task(Of Boolean)
             ' The end date is inclusive. If start is after endd, nothing is added and True is

@@ -1,4 +1,0 @@
-Partial Class frmCalibration
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,5 +1,0 @@
-Imports WRDB.Controls
-Partial Class frmCalibration
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -219,7 +219,6 @@ WHERE
                 ' and its Count is the station count.
                 For Each Row In dtStation
                     cts.Token.ThrowIfCancellationRequested()
-                    cts.Token.ThrowIfCancellationRequested()
 
                     Dim Summary As String = TestNull(Row(0), "")
                     Dim StationID As String = TestNull(Row(1), "")

@@ -211,7 +211,6 @@ Public Class clsRaster
         Next
         fsOut.InvalidateEnvelope()
         fsOut.InitializeVertices()
-        fsOut.InitializeVertices()
         fsOut.UpdateExtent()
         fsOut.Projection = raster.Projection
         modCommon.WriteProgress(GISForm)

@@ -130,7 +130,6 @@ Partial Public Class frmGIS
                         cboVariable.SuspendLayout()
                         For Each row As Object() In WRDBProject.DB.GetRecordList(sql)
                             ct.ThrowIfCancellationRequested()
-                            ct.ThrowIfCancellationRequested()
                             If Not IsDBNull(row(0)) Then
                                 Dim sVariable As String = CStr(row(0))
                                 ' The display text is the PCode alone, or the PCode and

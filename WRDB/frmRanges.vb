@@ -221,7 +221,6 @@ Public Class frmRanges
         ' Everything is reset before the saved values are restored below.
         Me.btnSelectAll.PerformClick()
         Me.cboOption.SelectedIndex = 0
-        Me.cboOption.SelectedIndex = 0
         RemoveHandler chkAvail.CheckedChanged, AddressOf chkAvail_CheckedChanged
         If ActiveProject.SelectAvailable Then Me.chkAvail.Checked = True
         AddHandler chkAvail.CheckedChanged, AddressOf chkAvail_CheckedChanged

@@ -58,7 +58,7 @@ Partial Public MustInherit Class clsDB
 			Dim Cmd As String = String.Format(strSQL, FullTableName(TableName), KeyName)
 			Dim lngRes As Integer = Await ExecuteNonQueryAsync(Cmd, ct)
 			' A result of -2 marks a failed command.
-			If lngRes = -2 Then Throw New DbSqlException("An error occurred while trying to upgrade the table.", Cmd)
+			If lngRes = enumExecuteErrors.CantAlterTable Then Throw New DbSqlException("An error occurred while trying to upgrade the table.", Cmd)
 			ct.ThrowIfCancellationRequested
 		Next
 
@@ -97,7 +97,7 @@ Partial Public MustInherit Class clsDB
 				End Select
 				Dim Cmd As String = String.Format(strSQL, FullTableName(TableName), strCol.Replace("~", ""))
 				Dim lngRes As Integer = Await ExecuteNonQueryAsync(Cmd, ct)
-				If lngRes = -2 Then Throw New DbSqlException("An error occurred while trying to change the column length.", Cmd, LastException)
+				If lngRes = enumExecuteErrors.CantAlterTable Then Throw New DbSqlException("An error occurred while trying to change the column length.", Cmd, LastException)
 			ElseIf strCol = "" Then
 				'Do Nothing
 			Else
@@ -111,7 +111,7 @@ Partial Public MustInherit Class clsDB
 				End Select
 				Dim Cmd As String = String.Format(strSQL, FullTableName(TableName), strCol)
 				Dim lngRes As Integer = Await ExecuteNonQueryAsync(Cmd, ct)
-				If lngRes = -2 Then Throw New DbSqlException("An error occurred while trying to add the column.", Cmd, LastException)
+				If lngRes = enumExecuteErrors.CantAlterTable Then Throw New DbSqlException("An error occurred while trying to add the column.", Cmd, LastException)
 			End If
 			ct.ThrowIfCancellationRequested
 		Next

@@ -166,7 +166,7 @@ Partial Public MustInherit Class clsDB
 
 		' Now create the table
 
-		If Await ExecuteNonQueryAsync(SqlString) = -2 Then Throw New DbSqlException("An error occurred while trying to create the table.", SqlString)
+		If Await ExecuteNonQueryAsync(SqlString) = enumExecuteErrors.CantCreateTable Then Throw New DbSqlException("An error occurred while trying to create the table.", SqlString)
 
 		Return True
 	End Function

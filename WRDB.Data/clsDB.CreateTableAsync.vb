@@ -103,7 +103,7 @@ Partial Public MustInherit Class clsDB
 
         ' ExecuteNonQueryAsync returns -2 on failure. ResetSchema has already run by this point,
         ' even when the create failed.
-        If Result = -2 Then Throw New DbSqlException("An error occurred while trying to create the table.", sql)
+        If Result = enumExecuteErrors.CantCreateTable Then Throw New DbSqlException("An error occurred while trying to create the table.", sql)
         Return True
     End Function
 
@@ -125,7 +125,7 @@ Partial Public MustInherit Class clsDB
             Await DropViewAsync(FullTableName(TableName))
             Dim Result As Integer = Await ExecuteNonQueryAsync(sql, CancellationToken.None)
             ResetSchema()
-            If Result = -2 Then Throw New DbSqlException("An error occurred while trying to create the table.", sql)
+            If Result = enumExecuteErrors.CantCreateTable Then Throw New DbSqlException("An error occurred while trying to create the table.", sql)
         End If
 
         Return True
@@ -148,7 +148,7 @@ Partial Public MustInherit Class clsDB
             DropView(FullTableName(TableName))
             Dim Result As Integer = Await ExecuteNonQueryAsync(sql, ct)
             ResetSchema()
-            If Result = -2 Then Throw New DbSqlException("An error occurred while trying to create the table.", sql)
+            If Result = enumExecuteErrors.CantCreateTable Then Throw New DbSqlException("An error occurred while trying to create the table.", sql)
         End If
 
         Return True
@@ -172,9 +172,9 @@ Partial Public MustInherit Class clsDB
                 Case enumDBType.SQLite, enumDBType.Oracle
                     ' SQLite and Oracle take no ON clause in DROP INDEX. The index name must
                     ' follow the TableName_ColumnName form, using the bare table name.
-                    Success = Await ExecuteNonQueryAsync($"DROP INDEX {TableName}_{ColumnName}", ct) <> -2
+                    Success = Await ExecuteNonQueryAsync($"DROP INDEX {TableName}_{ColumnName}", ct) <> enumExecuteErrors.CantDropTable
                 Case Else
-                    Success = Await ExecuteNonQueryAsync($"DROP INDEX {TableName}_{ColumnName} ON {FullTableName(TableName)}", ct) <> -2
+                    Success = Await ExecuteNonQueryAsync($"DROP INDEX {TableName}_{ColumnName} ON {FullTableName(TableName)}", ct) <> enumExecuteErrors.CantDropTable
             End Select
 
             ' These are set to Nothing after every drop attempt, whether it succeeded or failed.

@@ -366,7 +366,7 @@ Partial Public MustInherit Class clsDB
         Else
             DropView(FullTableName(TableName))
             ResetSchema()
-            If ExecuteNonQuery(ssql) = -2 Then Throw New DbSqlException("An error occurred while trying to create the table.", ssql)
+            If ExecuteNonQuery(ssql) = enumExecuteErrors.CantCreateTable Then Throw New DbSqlException("An error occurred while trying to create the table.", ssql)
             Return True 'new table created
         End If
     End Function
@@ -409,7 +409,7 @@ Partial Public MustInherit Class clsDB
             DropView(FullTableName(TableName))
             ResetSchema()
             ' The thrown exception carries LastException.
-            If ExecuteNonQuery(sSQL) = -2 Then Throw New DbSqlException("An error occurred while trying to create the table.", sSQL, LastException)
+            If ExecuteNonQuery(sSQL) = enumExecuteErrors.CantCreateTable Then Throw New DbSqlException("An error occurred while trying to create the table.", sSQL, LastException)
             Return True 'new table created
         End If
     End Function
@@ -460,9 +460,9 @@ Partial Public MustInherit Class clsDB
         Select Case DatabaseType
             ' SQLite and Oracle drop an index by name alone; other types need the ON clause.
             Case enumDBType.SQLite, enumDBType.Oracle
-                blnRet = ExecuteNonQuery($"DROP INDEX {TableName}_{ColumnName}") <> -2
+                blnRet = ExecuteNonQuery($"DROP INDEX {TableName}_{ColumnName}") <> enumExecuteErrors.CantDropTable
             Case Else
-                blnRet = ExecuteNonQuery($"DROP INDEX {TableName}_{ColumnName} ON {FullTableName(TableName)}") <> -2
+                blnRet = ExecuteNonQuery($"DROP INDEX {TableName}_{ColumnName} ON {FullTableName(TableName)}") <> enumExecuteErrors.CantDropTable
         End Select
         Schema_Indexes = Nothing
         Schema_IndexColumns = Nothing

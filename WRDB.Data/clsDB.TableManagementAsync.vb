@@ -34,13 +34,13 @@ Partial Public MustInherit Class clsDB
 
                     'SQL-Server -----------------------
                     'sp_rename works fine here.
-                    Return (Await ExecuteNonQueryAsync($"sp_RENAME '{OldName.Replace("'", "''")}','{NewName.Replace("'", "''")}'") <> -2)
+                    Return (Await ExecuteNonQueryAsync($"sp_RENAME '{OldName.Replace("'", "''")}','{NewName.Replace("'", "''")}'") <> enumExecuteErrors.CantAlterTable)
 
                 Case enumDBType.Access
 
                     'Access --------------------------
                     'Sadly, Access doesn't support RENAME TABLE, so take some work around measures.
-                    If Await ExecuteNonQueryAsync($"SELECT * INTO {AddBrackets(NewName)} FROM {AddBrackets(OldName)}") = -2 Then Return False
+                    If Await ExecuteNonQueryAsync($"SELECT * INTO {AddBrackets(NewName)} FROM {AddBrackets(OldName)}") = enumExecuteErrors.CantCreateTable Then Return False
                     ' The copy is filled before the original is dropped, so the data always exists
                     ' under one of the two names.
                     Await DropTableAsync(OldName)
@@ -50,7 +50,7 @@ Partial Public MustInherit Class clsDB
                 Case Else
 
                     'MYSQL, MariaDB, OleDB, ODBC ----------------------
-                    Return (Await ExecuteNonQueryAsync($"ALTER TABLE {OldName} RENAME TO {NewName}") <> -2)
+                    Return (Await ExecuteNonQueryAsync($"ALTER TABLE {OldName} RENAME TO {NewName}") <> enumExecuteErrors.CantAlterTable)
 
             End Select
 
@@ -81,12 +81,12 @@ Partial Public MustInherit Class clsDB
             Case enumDBType.SQL_Server
 
                 'Tested on MS SQL Server
-                Return (Await ExecuteNonQueryAsync($"sp_RENAME '{OldName.Replace("'", "''")}','{NewName.Replace("'", "''")}'") <> -2)
+                Return (Await ExecuteNonQueryAsync($"sp_RENAME '{OldName.Replace("'", "''")}','{NewName.Replace("'", "''")}'") <> enumExecuteErrors.CantAlterTable)
 
             Case Else
 
                 'Tested on MariaDB and MySQL
-                Return (Await ExecuteNonQueryAsync($"ALTER TABLE {OldName} RENAME TO {NewName}") <> -2)
+                Return (Await ExecuteNonQueryAsync($"ALTER TABLE {OldName} RENAME TO {NewName}") <> enumExecuteErrors.CantAlterTable)
 
         End Select
 

@@ -63,13 +63,13 @@ Partial Public MustInherit Class clsDB
                 ' Single quotes are doubled so names containing apostrophes stay inside the
                 ' literals. A result of -2 counts as failure.
                 rv = ExecuteNonQuery(String.Format("sp_RENAME '{0}','{1}'", OldName.Replace("'", "''"), NewName.Replace("'", "''")))
-                Return Not rv = -2
+                Return Not rv = enumExecuteErrors.CantAlterTable
 
             Case Else
 
                 Dim rv As Integer
                 rv = ExecuteNonQuery(String.Format("ALTER TABLE {0} RENAME TO {1}", OldName, NewName))
-                Return Not rv = -2
+                Return Not rv = enumExecuteErrors.CantAlterTable
 
         End Select
 

@@ -309,7 +309,7 @@ Public Class clsWRDBTable
         UpdateNeeded = True
 
         ' A return of -2 is treated as failure, and NextRecID is then left unchanged.
-        If db.ExecuteNonQuery(strSQL, ActiveTran) = -2 Then
+        If db.ExecuteNonQuery(strSQL, ActiveTran) = clsProject.enumNonQueryExceptions.SQLCommandException Then
 
             Return False
 
@@ -828,7 +828,7 @@ Public Class clsWRDBTable
         UpdateNeeded = True
 
         Dim rowsAffected = Await db.ExecuteNonQueryAsync(strSQL, ActiveTran, ct)
-        If rowsAffected = -2 Then
+        If rowsAffected = clsProject.enumNonQueryExceptions.SQLCommandException Then
 
             Return False
 

@@ -610,7 +610,7 @@ Public Class frmChangeRecords
                             Return False
                         End If
                         RecordCount = Await Project.DB.ExecuteNonQueryAsync(SqlUpdate, ct.Token)
-                        If RecordCount <> -2 Then
+                        If RecordCount <> clsProject.enumNonQueryExceptions.SQLCommandException Then
                             Await Project.ImportTableAsync(Project.FullTableName(TableName), BackupFile, True, False, progress, ct.Token)
                         End If
                     End Using
@@ -625,7 +625,7 @@ Public Class frmChangeRecords
             progress.Report(Nothing)
             ApplicationSettings.ResetEditTime()
 
-            If RecordCount = -2 Then
+            If RecordCount = clsProject.enumNonQueryExceptions.SQLCommandException Then
                 WarningMsg($"Unable to change selected records. The SQL statement and resulting error message were:\n\n{SqlUpdate}\n\n{Project.DB.LastException.Message}", "", Nothing, False, "WRDB Warning")
             End If
             If RecordCount > 0 And Not ApplicationSettings.ExpertMode Then MessageBox.Show($"A total of {RecordCount:N0} records were {IIf(ChangeDelete = enumChangeDelete.Change, "changed", "deleted")}.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)

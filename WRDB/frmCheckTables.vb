@@ -187,7 +187,7 @@ Public Class frmCheckTables
                 Dim ret As Integer = Await Project.DB.ExecuteNonQueryAsync(sql)
                 ' A return of -2 is treated as a failed insert. Cancel stops the whole update; any
                 ' other reply goes on, and the value is still recorded as handled.
-                If ret = -2 Then
+                If ret = clsProject.enumNonQueryExceptions.SQLCommandException Then
                     If WarningMsg("Unable to add new records to table. Do you want to continue trying to update Support tables?", sql, Nothing, False, "WRDB Warning") = System.Windows.Forms.DialogResult.Cancel Then
                         Return
                     End If

@@ -60,7 +60,7 @@ Partial Public Class frmDBExplorer
                 RC = Await Project.DB.ExecuteNonQueryAsync(WorkText)
                 ' -2 is treated as the failure result; any other value is shown as the affected
                 ' record count.
-                If RC = -2 Then
+                If RC = clsProject.enumNonQueryExceptions.SQLCommandException Then
                     MessageBox.Show(String.Format("Query could Not be executed; error message was:\n\n{0}", Project.DB.LastException).ToFmt, "Database Explorer", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show($"Query was successfully executed; {RC:N0} records were affected.", "Database Explorer", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -150,7 +150,7 @@ Partial Public Class frmMain
             ' Unless all-owner records are shown and the user is logged in or at least an Editor,
             ' only rows whose Owner is the current user are deleted. Single quotes in the user
             ' name are doubled so it stays one SQL literal. A result of -2 counts as failure.
-            If Await Project.DB.ExecuteNonQueryAsync(String.Format("DELETE FROM {0} {1}", Project.FullTableName(ActiveTableName()), IIf(ActiveBrowser.ShowAllOwnerRecords And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard)), "", String.Format("WHERE Owner='{0}'", Replace(modSettings.ApplicationSettings.UserName, "'", "''")))), cts.Token) = -2 Then Return False
+            If Await Project.DB.ExecuteNonQueryAsync(String.Format("DELETE FROM {0} {1}", Project.FullTableName(ActiveTableName()), IIf(ActiveBrowser.ShowAllOwnerRecords And (Project.IsLoggedIn OrElse Project.IsMinUserRole(clsProject.enumRoles.Standard)), "", String.Format("WHERE Owner='{0}'", Replace(modSettings.ApplicationSettings.UserName, "'", "''")))), cts.Token) = clsProject.enumNonQueryExceptions.SQLCommandException Then Return False
 
             modSettings.ApplicationSettings.ResetEditTime()
 

@@ -95,7 +95,7 @@ GROUP BY
             ' Only RecIDs in the current selection are updated in the active table. A return
             ' of -2 is treated as failure, and the cause is read from LastException.
             Dim ret As Integer = Await proj.DB.ExecuteNonQueryAsync($"UPDATE {proj.FullTableName(ActiveTableName)} SET Validated={proj.DB.SQLLogical(True)} WHERE RecID IN (SELECT RecID FROM {Project.FullTableName(clsProject.SelectedData)})", cancel.Token)
-            If ret = -2 Then
+            If ret = clsProject.enumNonQueryExceptions.SQLCommandException Then
                 WarningMsg($"Unable to validate records. The error message was: {proj.DB.LastException.Message}", "", Nothing, False, "WRDB Warning")
             Else
                 Await RefreshAllFormsAsync(prog)

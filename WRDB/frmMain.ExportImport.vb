@@ -231,7 +231,7 @@ ORDER BY
                 End If
             Next
             ' A count of -2 marks a failed command, not a row count.
-            If RecCount = -2 Then
+            If RecCount = clsProject.enumNonQueryExceptions.SQLCommandException Then
                 WarningMsg($"An error occurred while trying to execute the command:{vbCrLf}{vbCrLf}{delSQL}")
             Else
                 WarningMsg($"A total of {RecCount:N0} records have been moved from {frm.TableName} to {tn}.", , , , "Move to Table")

@@ -296,7 +296,7 @@ Partial Public Class frmMain
                                         Dim sqlResult As Integer = modWRDB.Project.DB.ExecuteNonQuery(sqlContent)
                                         CurrentProject.DB.ResetSchema()
 
-                                        If sqlResult = -2 Then
+                                        If sqlResult = clsProject.enumNonQueryExceptions.SQLCommandException Then
                                             'The archive was not compatible
                                             WarningMsg($"Unable to create table defined in {System.IO.Path.GetFileName(sqlFile)}. This is likely caused by trying to restore from and archive that was created from a Project which used a different data provider (e.g., the source was Oracle and the current is SQL Server).\n\nYou can recreate the tables manually or edit the .sql file in the archive (zip) file to make it compatible with your current database type and execute using the Database Explorer.")
                                             Continue For

@@ -448,7 +448,7 @@ Partial Public Class frmSupport
                                 End If
                                 ' Only a result of -2 stops the run; records already added in
                                 ' earlier passes stay in place.
-                                If Project.DB.ExecuteNonQuery(ct) = -2 Then
+                                If Project.DB.ExecuteNonQuery(ct) = clsProject.enumNonQueryExceptions.SQLCommandException Then
                                     WarningMsg("Unable to delete record before adding to table.", ct)
                                     Return False
                                 End If
@@ -461,7 +461,7 @@ Partial Public Class frmSupport
                                 Else
                                     ct = $"INSERT INTO {Project.FullTableName(tableFromValidation)} ({fromColumn}) VALUES ('{mp.Replace("'", "")}')"
                                 End If
-                                If Project.DB.ExecuteNonQuery(ct) = -2 Then
+                                If Project.DB.ExecuteNonQuery(ct) = clsProject.enumNonQueryExceptions.SQLCommandException Then
                                     WarningMsg("Unable to add new record to table.", ct)
                                     Return False
                                 End If

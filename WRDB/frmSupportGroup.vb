@@ -195,10 +195,10 @@ Public Class frmSupportGroup
                         Else
                             ' Membership is replaced as a whole: delete, then insert. Leaving here
                             ' on -2 keeps HasChanged set, so the edits are offered again later.
-                            If Project.DB.ExecuteNonQuery($"DELETE FROM {Project.FullTableName(GroupTable)} WHERE {GroupField}='{LastGroupName.Replace("'", "''")}'") = -2 Then Exit Sub
+                            If Project.DB.ExecuteNonQuery($"DELETE FROM {Project.FullTableName(GroupTable)} WHERE {GroupField}='{LastGroupName.Replace("'", "''")}'") = clsProject.enumNonQueryExceptions.SQLCommandException Then Exit Sub
                             For Each Item As String In .Items
                                 If Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(GroupTable)} ({GroupField},{SupportField}) " &
-                                    $"VALUES ('{LastGroupName.Replace("'", "''")}','{Item.Replace("'", "''")}')") = -2 Then Exit Sub
+                                    $"VALUES ('{LastGroupName.Replace("'", "''")}','{Item.Replace("'", "''")}')") = clsProject.enumNonQueryExceptions.SQLCommandException Then Exit Sub
                             Next
                         End If
                     End With

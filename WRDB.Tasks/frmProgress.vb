@@ -7,6 +7,7 @@ Public Class frmProgress
 
 	Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
 		IsCancelled = True
+		cts?.Cancel()
 	End Sub
 
 	Private Sub frmProgress_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -79,6 +79,25 @@ Namespace Tasks
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ProgressForm_CancelDuringAMarqueeStepCancelsTheRunningJob()
+            RunOnUiThread(Async Function()
+                              cts = New Threading.CancellationTokenSource
+                              Using frm As New WRDB.Tasks.frmProgress
+                                  Try
+                                      frm.Show()
+                                      frm.Progress("Connecting to Aquarius...", -1, 100, True)
+                                      frm.btnCancel.PerformClick()
+                                      Assert.True(cts.IsCancellationRequested)
+                                  Finally
+                                      ' the form's Load turns Mono's cross-thread check on for every thread
+                                      Control.CheckForIllegalCrossThreadCalls = False
+                                  End Try
+                              End Using
+                              Await Task.Yield()
+                          End Function)
+        End Sub
+
     End Class
 
 End Namespace

@@ -406,6 +406,7 @@ Public Class clsApplicationSettings
         clsApplicationSettings.SetKey(modSettings.enumKey.Gis_PointColor, Me.GisPointColor.ToString)
         clsApplicationSettings.SetKey(modSettings.enumKey.Gis_PointSize, Me.GisPointSize.ToString)
         clsApplicationSettings.SetKey(modSettings.enumKey.Gis_PointOpacity, CStr(Me.GisPointOpacity))
+        clsApplicationSettings.SetKey(modSettings.enumKey.Gis_OutputOption, Me.GisOutputOption.ToString)
         clsApplicationSettings.SetKey(modSettings.enumKey.Gis_GridSize, CStr(Me.GisOutputGridSize))
         clsApplicationSettings.SetKey(modSettings.enumKey.Gis_GridOpacity, CStr(Me.GisGridOpacity))
         clsApplicationSettings.SetKey(modSettings.enumKey.Gis_NumPoints, CStr(Me.GisNumPoints))

@@ -232,4 +232,20 @@ Public Class DataTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ApplicationSettings_GisOutputOptionSavedIsLoadedBack()
+        Dim Prior As String = clsApplicationSettings.GetKey(modSettings.enumKey.Gis_OutputOption, "")
+        Try
+            Dim s As New clsApplicationSettings
+            s.LoadSettings()
+            s.GisOutputOption = clsApplicationSettings.enumGisOutputOption.Grid
+            s.SaveSettings()
+            Dim s2 As New clsApplicationSettings
+            s2.LoadSettings()
+            Assert.Equal(clsApplicationSettings.enumGisOutputOption.Grid, s2.GisOutputOption)
+        Finally
+            clsApplicationSettings.SetKey(modSettings.enumKey.Gis_OutputOption, If(Prior = "", clsApplicationSettings.enumGisOutputOption.Pnts.ToString, Prior))
+        End Try
+    End Sub
+
 End Class

@@ -136,11 +136,11 @@ ORDER BY
     END AS is_primary_key
 FROM
     all_tab_cols atc
-JOIN
+LEFT JOIN
     all_constraints ac ON atc.owner = ac.owner
     AND atc.table_name = ac.table_name
     AND ac.constraint_type = 'P'
-JOIN
+LEFT JOIN
     all_cons_columns acc ON ac.owner = acc.owner
     AND ac.constraint_name = acc.constraint_name
     AND atc.column_name = acc.column_name
@@ -150,9 +150,7 @@ ORDER BY
     atc.table_name, atc.column_id", dbConn)
 
                             While Await dbrdr?.ReadAsync = True
-                                ' Only four values are given, so Primary_Key stays DBNull for
-                                ' these rows.
-                                Schema_Columns.Rows.Add(dbrdr("table_name"), dbrdr("column_name"), dbrdr("column_id"), dbrdr("data_length") / 2)
+                                Schema_Columns.Rows.Add(dbrdr("table_name"), dbrdr("column_name"), dbrdr("column_id"), dbrdr("data_length") / 2, dbrdr("is_primary_key") = "YES")
                             End While
                         End Using
                     End Using

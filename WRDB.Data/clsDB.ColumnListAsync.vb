@@ -44,15 +44,15 @@ Partial Public MustInherit Class clsDB
 		' table.
 		TableName = RemoveBrackets(TableName)
 		If dbType = enumDBType.Text OrElse dbType = enumDBType.CSV OrElse dbType = enumDBType.DBase OrElse dbType = enumDBType.ODBC Then
-			' The schema is fetched once per instance and reused afterwards. Here it is limited to
-			' the first table asked for, so later calls only see that table's columns.
+			' The schema is fetched once per instance and reused afterwards. It holds the columns
+			' of every table, so later calls for other tables find theirs.
 			If Me.Schema_Columns Is Nothing Then
 				Using CN = CreateConnection()
 					Await CN.OpenAsync
 
 
-					Schema_Columns = CN.GetSchema("Columns", {Nothing, Nothing, TableName})
-					' Later lookups on this table ignore case.
+					Schema_Columns = CN.GetSchema("Columns")
+					' Later lookups on the table name ignore case.
 					Schema_Columns.CaseSensitive = False
 
 				End Using ' CN

@@ -17,7 +17,7 @@ Partial Public MustInherit Class clsDB
                     Dim dbConn As DbConnection = CreateConnection()
                     Using dbConn
                         Await dbConn.OpenAsync()
-                        Schema_Columns = dbConn.GetSchema("Columns", {Nothing, Nothing, TableName})
+                        Schema_Columns = dbConn.GetSchema("Columns")
                     End Using
                     ' Lets the Table_Name filter below match without regard to case.
                     Schema_Columns.CaseSensitive = False

@@ -38,7 +38,7 @@ Partial Public MustInherit Class clsDB
                 If Me.Schema_Columns Is Nothing Then
                     Using conn As DbConnection = CreateConnection()
                         conn.Open()
-                        Me.Schema_Columns = conn.GetSchema("Columns", New String() {Nothing, Nothing, TableName})
+                        Me.Schema_Columns = conn.GetSchema("Columns")
                         Me.Schema_Columns.CaseSensitive = False
                     End Using
                 End If

@@ -464,8 +464,9 @@ Public Class clsDataBMD
       Dim EndTimeNum As Integer = Math.Max(StartTimeNum, .TimeIndex(MaxDate) - 1)
 
       ' This path uses the precomputed per-segment extremes of X and Y. Each is taken on its
-      ' own, so the X and Y paired here need not come from the same time step.
-      If MinDate <= mMinDate And MaxDate >= mMaxDate And AggregateFunction <> enumAggregateFunction.Mean Then
+      ' own, so the X and Y paired here need not come from the same time step; Max and Min
+      ' therefore go through the time steps, as a date range does.
+      If MinDate <= mMinDate And MaxDate >= mMaxDate And AggregateFunction <> enumAggregateFunction.Mean And AggregateFunction <> enumAggregateFunction.Max And AggregateFunction <> enumAggregateFunction.Min Then
 
         For Each StationID As String In StationIDList
           Dim SegNum As Integer

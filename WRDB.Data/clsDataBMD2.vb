@@ -565,10 +565,10 @@ Public Class clsDataBMD2
             Dim index4 As Integer = .MomentIndex(MinDate)
             Dim index5 As Integer = Math.Max(index4, .MomentIndex(MaxDate) - 1)           'Subtract 1 to represent the value for the last full timestep instead of the value at the end of the last timestep
 
-            ' Only Mean is kept off this whole-file path. For Max and Min, the two component
-            ' extremes may come from different time steps, so the vector built from them need not
-            ' occur at any single step.
-            If (MinDate <= mMinDate) And (MaxDate >= mMaxDate) And (AggregateFunction <> enumAggregateFunction.Mean) Then
+            ' Mean, Max and Min are kept off this whole-file path. For Max and Min, the two
+            ' component extremes may come from different time steps, so the vector built from them
+            ' need not occur at any single step; they go through the steps as a date range does.
+            If (MinDate <= mMinDate) And (MaxDate >= mMaxDate) And (AggregateFunction <> enumAggregateFunction.Mean) And (AggregateFunction <> enumAggregateFunction.Max) And (AggregateFunction <> enumAggregateFunction.Min) Then
                 'This is a simple situation, we can just return the data at time step 0
                 For Each id As String In StationIDList
                     Dim index3 As Integer

@@ -248,4 +248,34 @@ Public Class DataTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BMDAndBMD2_VectorMaxAndMinOverTheWholeFileAreTheLargestAndSmallestStepMagnitudes()
+        Dim fn2 As String = TempFile(".bmd2"), fn1 As String = TempFile(".bmd")
+        Try
+            ' one segment, steps (3,0), (0,4), (0,0): the last is the end of the period
+            Dim w2 As New BMD2Net.clsBMD2(fn2, 1, 2, 3, New Date(2020, 1, 1), BMD2Net.clsBMD2.enumOptimization.nParamFrame)
+            w2.SegmentName(0) = "S1" : w2.VariableName(0) = "VX" : w2.VariableName(1) = "VY"
+            w2.BeginFrames()
+            Dim w1 As New clsBMD(fn1, True, 2020, True, 0, 0, 0) With {.NumSegments = 1, .NumVars = 2, .NumTimes = 3}
+            w1.SegmentName(0) = "S1" : w1.VarName(0) = "VX" : w1.VarName(1) = "VY"
+            For t = 0 To 2
+                Dim x As Single = If(t = 0, 3, 0), y As Single = If(t = 1, 4, 0)
+                w2.SetNextFrame(New Date(2020, 1, 1 + t), New Single(,) {{x}, {y}})
+                w1.Time(t) = New Date(2020, 1, 1 + t) : w1.Value(0, 0, t) = x : w1.Value(1, 0, t) = y
+            Next
+            w2.EndFrames() : w1.Close()
+            For Each fn In {fn2, fn1}
+                Using ds As clsData = clsData.Instantiate(fn)
+                    Dim Whole = Function(f As clsData.enumAggregateFunction) ds.GetResults(New List(Of String) From {"S1"}, "VX", "VY", Date.MinValue, Date.MaxValue, f)("S1").Item1
+                    Dim Range = Function(f As clsData.enumAggregateFunction) ds.GetResults(New List(Of String) From {"S1"}, "VX", "VY", New Date(2020, 1, 1), New Date(2020, 1, 2, 12, 0, 0), f)("S1").Item1
+                    Assert.Equal(4.0F, Whole(clsData.enumAggregateFunction.Max))     ' not 5, from the two components' separate maxima
+                    Assert.Equal(3.0F, Whole(clsData.enumAggregateFunction.Min))     ' not 0
+                    Assert.Equal(Range(clsData.enumAggregateFunction.Max), Whole(clsData.enumAggregateFunction.Max))
+                End Using
+            Next
+        Finally
+            File.Delete(fn2) : File.Delete(fn1)
+        End Try
+    End Sub
+
 End Class

@@ -111,21 +111,27 @@ Public Class clsDataYSI
                     fieldValues.Add(fieldValue)
                 Next
 
-                'add temporary list of field values to items list in desired order
-                Dim temp As Single = fieldValues(RawDataFields.IndexOf(enumFieldType.Temp_C))
-                Dim rawDOatStation As Single = fieldValues(RawDataFields.IndexOf(enumFieldType.DOSat_pct))
-                Dim rawCondAtStation As Single = fieldValues(RawDataFields.IndexOf(enumFieldType.Cond_ms_cm))
+                'add temporary list of field values to items list in desired order; a quantity the
+                'sonde did not log is NaN, and so is every value computed from it
+                Dim LoggedValue = Function(t As enumFieldType) If(RawDataFields.Contains(t), fieldValues(RawDataFields.IndexOf(t)), Single.NaN)
+                Dim temp As Single = LoggedValue(enumFieldType.Temp_C)
+                Dim rawDOatStation As Single = LoggedValue(enumFieldType.DOSat_pct)
+                Dim rawCondAtStation As Single = LoggedValue(enumFieldType.Cond_ms_cm)
                 mItems.Add(temp)
                 mItems.Add(rawCondAtStation)
                 mItems.Add(SpCond(rawCondAtStation, temp))
                 mItems.Add(DoConc(rawDOatStation, temp, Salinity(rawCondAtStation, temp)))
-                mItems.Add(fieldValues(RawDataFields.IndexOf(enumFieldType.pH_su)))
-                mItems.Add(fieldValues(RawDataFields.IndexOf(enumFieldType.Site)))
+                mItems.Add(LoggedValue(enumFieldType.pH_su))
+                mItems.Add(LoggedValue(enumFieldType.Site))
                 mItems.Add(Salinity(rawCondAtStation, temp))
                 ' TDS receives the SpCond result, e.g. 1.0 mS/cm at 25 °C gives 1000, so TDS
                 ' returns 650.
                 mItems.Add(TDS(SpCond(rawCondAtStation, temp)))
                 mItems.Add(rawDOatStation)
+                ' A NaN value is left blank, as a field the file lacks reads.
+                For i = 1 To mItems.Count - 1
+                    If mItems(i) = Single.NaN.ToString Then mItems(i) = ""
+                Next
                 Return True
 
             End If

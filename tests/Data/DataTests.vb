@@ -278,4 +278,27 @@ Public Class DataTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub YSI_AFileWithoutSiteReadsItsRecordsWithTheSiteBlank()
+        Dim fn As String = TempFile(".dat")
+        Try
+            Using bw As New BinaryWriter(File.Create(fn))
+                bw.Write(CByte(&H41)) : bw.Write(New Byte(109) {})
+                For Each code As Byte In {1, 4, 14, 18}                ' Temp_C, Cond_ms_cm, DOSat_pct, pH_su: no Site
+                    bw.Write(CByte(&H42)) : bw.Write(New Byte(1) {}) : bw.Write(code) : bw.Write(New Byte(10) {})
+                Next
+                bw.Write(CByte(&H44)) : bw.Write(CUInt(3600))
+                For Each v As Single In {20.0F, 0.5F, 90.0F, 7.0F} : bw.Write(v) : Next
+            End Using
+            Using ds As clsData = clsData.Instantiate(fn)
+                Assert.True(ds.Read())
+                Assert.Equal("20", ds.Item("Temp"))
+                Assert.Equal("7", ds.Item("pH"))
+                Assert.Equal("", ds.Item("Site"))
+            End Using
+        Finally
+            File.Delete(fn)
+        End Try
+    End Sub
+
 End Class

@@ -409,7 +409,8 @@ Partial Public Class clsTable
                     Select Case File
                         Case ".MDB" : DBType = WRDB.Data.clsDB.enumDBType.Access
                         Case ".XLSX", ".XLSM" : DBType = WRDB.Data.clsDB.enumDBType.Excel
-                        Case ".SDB" : DBType = WRDB.Data.clsDB.enumDBType.Excel
+                        Case ".SDB" : DBType = WRDB.Data.clsDB.enumDBType.SQLite
+                        Case ".FDB" : DBType = WRDB.Data.clsDB.enumDBType.Firebird_Embedded
                     End Select
             End Select
             _ProjectName = String.Format("OTHER_{0}", _DataSource)

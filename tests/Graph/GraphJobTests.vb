@@ -14,8 +14,8 @@ Public Class GraphJobTests
     Private Shared ReadOnly Days As Date() = {#1/2/2020 10:00#, #1/5/2020 8:30#, #1/9/2020 14:00#, #1/20/2020#}
     Private Shared ReadOnly DOValues As Double() = {8.5, 7.25, 6.0, 9.0}
 
-    ''' <summary>Runs Job on an STA thread, pumping messages until its task ends.</summary>
-    Friend Shared Sub RunSta(Job As Func(Of Task))
+    ''' <summary>Runs Job on an STA thread, pumping messages until its task ends (the dialogs it shows go into Shown, if given, instead of failing it).</summary>
+    Friend Shared Sub RunSta(Job As Func(Of Task), Optional Shown As List(Of String) = Nothing)
         Dim err As Exception = Nothing
         Dim AutoInstall As Boolean = True
         Dim t As New Thread(Sub()
@@ -27,7 +27,7 @@ Public Class GraphJobTests
                                     Dim ctx As New QueueContext
                                     SynchronizationContext.SetSynchronizationContext(ctx)
                                     ' A message box or error dialog would wait for a user: it is noted and closed.
-                                    Dim dialogs As New List(Of String)
+                                    Dim dialogs As List(Of String) = If(Shown, New List(Of String))
                                     Dim watch As New System.Windows.Forms.Timer With {.Interval = 300}
                                     AddHandler watch.Tick, Sub()
                                                                For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
@@ -46,7 +46,7 @@ Public Class GraphJobTests
                                     If Not tsk.IsCompleted Then Throw New TimeoutException("The graph job did not end. Dialogs shown: " & String.Join(vbCrLf, dialogs))
                                     watch.Stop()
                                     tsk.GetAwaiter.GetResult()
-                                    Assert.True(dialogs.Count = 0, "Dialogs shown: " & String.Join(vbCrLf, dialogs))
+                                    Assert.True(Shown IsNot Nothing OrElse dialogs.Count = 0, "Dialogs shown: " & String.Join(vbCrLf, dialogs))
                                 Catch ex As Exception
                                     err = ex
                                 Finally
@@ -87,11 +87,11 @@ Public Class GraphJobTests
     End Function
 
     ''' <summary>Runs Job on an STA thread with the test project open, then deletes the project.</summary>
-    Friend Shared Sub RunWithProject(Job As Func(Of clsProject, Task))
+    Friend Shared Sub RunWithProject(Job As Func(Of clsProject, Task), Optional Shown As List(Of String) = Nothing)
         Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
         Try
             Using Project As clsProject = CreateProject(fn)
-                RunSta(Function() Job(Project))
+                RunSta(Function() Job(Project), Shown)
             End Using
         Finally
             DeleteProject(fn)
@@ -144,6 +144,32 @@ Public Class GraphJobTests
         tbl.TableName = "Data1"
         Return tbl
     End Function
+
+    <Fact>
+    Public Sub DatabaseFile_OpensWithTheDriverOfItsExtension()
+        Dim fn As String = Path.Combine(Path.GetTempPath, $"wrdbgraph_{Guid.NewGuid:N}.sdb")
+        Dim fdb As String = Path.ChangeExtension(fn, ".fdb")
+        Dim Shown As New List(Of String)
+        Try
+            CreateProject(fn).Dispose()
+            File.WriteAllText(fdb, "")
+            RunSta(Function()
+                       ' A WRDB project file (.sdb) opens through SQLite and its table has the import fields.
+                       Dim tbl As New clsTable("", False)
+                       Assert.True(tbl.CreateDatabaseFileTable(fn, "Data1"))
+                       Assert.IsType(Of clsDBSQLite)(tbl.WRDBProject.DB)
+                       ' A Firebird file asks for the Firebird provider (none here: the program says so), never Access.
+                       Dim fb As New clsTable("", False)
+                       Assert.False(fb.CreateDatabaseFileTable(fdb, ""))
+                       Assert.False(TypeOf fb.WRDBProject.DB Is clsDBAccess)
+                       Return Task.CompletedTask
+                   End Function, Shown)
+            Assert.Single(Shown)
+        Finally
+            DeleteProject(fn)
+            File.Delete(fdb)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub TimeSeries_OfAProjectTable_DrawsItsPoints()

@@ -512,8 +512,7 @@ Partial Public Class frmCalibration
                             ' idx indexes the items of chkStationsSim. A parameter is added only
                             ' when the cell resolves to a simulated station, and a station is kept
                             ' only if it got at least one parameter.
-                            If (IsLongitudinal AndAlso TryGetEfdcStationIndex(j, I, idx)) OrElse
-                               TryGetEfdcStationIndex(I, j, idx) Then
+                            If If(IsLongitudinal, TryGetEfdcStationIndex(j, I, idx), TryGetEfdcStationIndex(I, j, idx)) Then
                                 newParm.lstStationsSim.Add(chkStationsSim.Items.Item(idx))
                                 newStation.dictParameters.Add(newParm.Name, newParm)
                             End If

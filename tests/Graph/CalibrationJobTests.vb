@@ -39,4 +39,30 @@ Public Class CalibrationJobTests
                                      End Function)
     End Sub
 
+    ''' <summary>EFDC longitudinal profiles: each cell I of profile J takes the simulated station at (I, J) only.</summary>
+    <Fact>
+    Public Sub EfdcProfile_MapsEachCellToItsOwnStation()
+        Dim Shown As New List(Of String)
+        GraphJobTests.RunWithProject(Function(Project)
+                                         Dim frm As New frmCalibration(New clsCalibration("Cal"))
+                                         frm.Show()
+                                         For n As Integer = 1 To 3
+                                             frm.cboEFDCMinI.Items.Add(n)
+                                             frm.cboEFDCMinJ.Items.Add(n)
+                                         Next
+                                         ' (1, 2) sits where (2, 1) would be with I and J swapped; (3, 1) is on the profile.
+                                         frm.chkStationsSim.Items.AddRange({"I=  1 J=  2", "I=  3 J=  1"})
+                                         frm.txtEfdcIndices.Text = "1"
+                                         frm.txtEfdcParmList.Text = "DO"
+                                         GetType(frmCalibration).GetMethod("btnEfdcBuildBranches_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+                                         Dim br As clsBranch = frm.Calibration.dictBranches("Longitudinal Profile (J=1)")
+                                         Assert.Equal({"I=3, J=1"}, br.dictStations.Keys.ToArray)
+                                         Assert.Equal({"I=  3 J=  1"}, br.dictStations("I=3, J=1").dictParameters("DO").lstStationsSim.ToArray)
+                                         frm.Close()
+                                         Return Task.CompletedTask
+                                     End Function, Shown)
+        ' (the note that the branches were made)
+        Assert.Single(Shown)
+    End Sub
+
 End Class

@@ -118,7 +118,7 @@ Partial Public Class frmGraph
     ''' Each call prints one page. CurrentPageNum is 1-based and persists between calls, and
     ''' HasMorePages requests the next call.
     ''' </summary>
-    Private Async Sub PrintDoc_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintDoc.PrintPage
+    Private Sub PrintDoc_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintDoc.PrintPage
         Using cts As New WRDB.Data.CancellationTokenSourceEx(Me.Cancellation)
 
             With PrintDoc.DefaultPageSettings
@@ -159,7 +159,7 @@ Partial Public Class frmGraph
                                 ' "None" leaves the cell blank.
                                 If Layout.PageContents(CurrentPageNum - 1)(col, row) = "None" Then
                                 ElseIf clsCalibration.TryParseCalibrationString(Layout.PageContents(CurrentPageNum - 1)(col, row), strFile, strFileFolder, strGraph, strSeries) Then
-                                    Dim strHTML As String = Await CalibrationTable(strFile).Calibration.CreateReport(New List(Of String) From {strGraph}, New List(Of String) From {strSeries}, clsCalibration.enumReportStyle.Detailed, clsHTMLBuilder.enumFontSize.Value7, cts.Token)
+                                    Dim strHTML As String = Task.Run(Function() CalibrationTable(strFile).Calibration.CreateReport(New List(Of String) From {strGraph}, New List(Of String) From {strSeries}, clsCalibration.enumReportStyle.Detailed, clsHTMLBuilder.enumFontSize.Value7, cts.Token)).Result
                                     PrintGraphPane(strHTML, Left, Width, Height, Top, Bottom, e.Graphics)
                                 Else
                                     ' Otherwise the cell text is matched against tab captions. The

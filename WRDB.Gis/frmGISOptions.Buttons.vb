@@ -65,7 +65,7 @@ Partial Public Class frmGISOptions
         Me.udPointLabelAngle.Value = 0
         Me.cboPointLabelOrientation.Text = WRDB.Controls.ComboBoxExtensions.ItemForString(Me.cboPointLabelOrientation, ContentAlignment.TopCenter)
         Me.udXOffset.Value = 10
-        Me.udYOffset.Visible = False
+        Me.udYOffset.Value = 8
         Me.cboPointLabelStyle.Text = FontStyle.Regular.ToString
         Me.trkPointLabelOpacity.Value = 100
         Me.chkPointLabelHalo.Checked = True

@@ -149,6 +149,25 @@ Public Class MapTests
                End Sub)
     End Sub
 
+    ''' <summary>Reset puts the options' defaults back, the label's vertical offset among them, and leaves it to edit.</summary>
+    <Fact>
+    Public Sub Options_ResetRestoresTheLabelOffset()
+        RunSta(Sub()
+                   Dim gis = OpenMap()
+                   Try
+                       Using opt As New frmGISOptions
+                           opt.Show(gis)
+                           opt.udYOffset.Value = 20
+                           opt.btnReset.PerformClick()
+                           Assert.Equal(8D, opt.udYOffset.Value)
+                           Assert.True(opt.udYOffset.Visible)
+                       End Using
+                   Finally
+                       gis.Close()
+                   End Try
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub GisFile_SavedAndLoadedRoundTrip()
         Dim dir = TempDir()

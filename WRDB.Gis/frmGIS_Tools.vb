@@ -384,6 +384,7 @@ Partial Public Class frmGIS
             End If
             inEvent = False
         Catch ex As Exception
+            inEvent = False
             frmError.ErrorMsg("", ex)
         End Try
     End Sub

@@ -31,10 +31,10 @@ Public Class MapTests
         Return Sub() f.SetValue(Nothing, former)
     End Function
 
-    ''' <summary>Runs action on an STA thread; a message box or dialog (other than the map) that opens meanwhile is closed and fails the test.</summary>
-    Private Shared Sub RunSta(action As Action)
+    ''' <summary>Runs action on an STA thread; a message box or dialog (other than the map) that opens meanwhile is closed and fails the test (or goes into Shown, if given).</summary>
+    Private Shared Sub RunSta(action As Action, Optional Shown As List(Of String) = Nothing)
         Dim err As Exception = Nothing
-        Dim dialogs As New List(Of String)
+        Dim dialogs As List(Of String) = If(Shown, New List(Of String))
         Dim t As New Thread(Sub()
                                 Dim restore = PostContinuationsHere()
                                 ' the window's progress reports (a Progress made with the window) come back to this thread
@@ -63,7 +63,7 @@ Public Class MapTests
         t.Start()
         t.Join()
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
-        Assert.Empty(dialogs)
+        If Shown Is Nothing Then Assert.Empty(dialogs)
     End Sub
 
     ''' <summary>Pumps messages until cond holds (or the time runs out); returns cond.</summary>
@@ -147,6 +147,40 @@ Public Class MapTests
                        gis.Close()
                    End Try
                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Moving the mouse over a square shows its fields; a square without its linkage value to the animated data gives an
+    ''' error, and the next move still shows the square under it.
+    ''' </summary>
+    <Fact>
+    Public Sub MouseMove_ShowsTheShapeUnderIt_AfterAnError()
+        Dim dir = TempDir()
+        Dim Shown As New List(Of String)
+        RunSta(Sub()
+                   Dim gis = OpenMap()
+                   Try
+                       Assert.True(gis.AddLayer(WriteSquares(dir), , True))
+                       Dim lyr = CType(gis.GetLayer("squares"), FeatureLayer)
+                       gis.GISMap.Layers.SelectedLayer = CType(lyr, IMapLayer)
+                       gis.GISMap.ZoomToMaxExtent()
+                       lyr.DataSet.DataTable.Rows(1)("ID") = DBNull.Value
+                       gis.AnimationInfo.DataLayerName = lyr.LegendText
+                       gis.AnimationInfo.DataAttribute = "ID"
+                       gis.AnimationInfo.CurrentResults = New Dictionary(Of String, Single)
+                       Dim move = Sub(x As Double)
+                                      Dim p = gis.GISMap.ProjToPixel(New Coordinate(x, 0.5))
+                                      GetType(frmGIS).GetMethod("GISMap_MouseMove", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gis, {gis.GISMap, New MouseEventArgs(MouseButtons.None, 0, p.X, p.Y, 0)})
+                                  End Sub
+                       move(2.5)
+                       Assert.Single(Shown)
+                       move(0.5)
+                       Assert.Contains("ID: A", gis.txtInfo.Text)
+                       lyr.DataSet.DataTable.Rows(1)("ID") = "B"
+                   Finally
+                       gis.Close()
+                   End Try
+               End Sub, Shown)
     End Sub
 
     ''' <summary>Reset puts the options' defaults back, the label's vertical offset among them, and leaves it to edit.</summary>

@@ -21,6 +21,7 @@ Partial Public Class frmCalcNew
             ' An equation is only required when its box is shown for the chosen calculation type.
             If txtEquation.Visible And txtEquation.Text.Trim = "" Then
                 WarningMsg("You must enter an equation!")
+                MainForm.MessageTimerEnabled = True
                 btnCalc.Enabled = True
                 Exit Sub
             Else
@@ -31,6 +32,7 @@ Partial Public Class frmCalcNew
                 ' Entries starting with "(Create" are pick-list prompts, not real codes.
                 If strPCodeOut.StartsWith("(Create") Or strCCodeOut.StartsWith("(Create") Then
                     WarningMsg("You must select a valid PCode and CCode before continuing.")
+                    MainForm.MessageTimerEnabled = True
                     btnCalc.Enabled = True
                     Exit Sub
                 End If

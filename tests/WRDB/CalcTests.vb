@@ -312,7 +312,7 @@ Public Class CalcTests
                                                                            Pick(d.cboTableName, "(Current Table)")
                                                                            d.txtEquation.Text = ""
                                                                            d.btnCalc.PerformClick()
-                                                                           Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("You must enter an equation!")) AndAlso d.btnCalc.Enabled)
+                                                                           Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("You must enter an equation!")) AndAlso d.btnCalc.Enabled AndAlso f.MessageTimerEnabled)
                                                                            d.txtEquation.Text = "# * 1.8 + 32"
                                                                            d.btnCalc.PerformClick()
                                                                            Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso f.MessageTimerEnabled)

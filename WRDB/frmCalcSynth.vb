@@ -261,8 +261,12 @@ Public Class frmCalcSynth
         Await CCodeSelectionCommitted(cboCCodeOut)
     End Sub
 
-    Private Async Sub cboPCodeOut_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPCodeOut.SelectionChangeCommitted, cboStationID.SelectionChangeCommitted
+    Private Async Sub cboPCodeOut_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPCodeOut.SelectionChangeCommitted
         Await PCodeSelectionCommitted(sender)
+    End Sub
+
+    Private Async Sub cboStationID_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboStationID.SelectionChangeCommitted
+        Await frmCalcAgg.StationIDSelectionCommittedAsync(cboStationID)
     End Sub
 
     Private Async Sub cboTableName_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboTableName.SelectionChangeCommitted

@@ -325,7 +325,7 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
-    ''' <summary>Calculate > Synthetic Time Series from the menu with a standard deviation of 0 and the CCode "&lt;Null&gt;": every 6-hour value from 1 to 2 January 2020 (through the end day) is the mean, 5, with a null CCode.</summary>
+    ''' <summary>Calculate > Synthetic Time Series from the menu with a standard deviation of 0 and the CCode "&lt;Null&gt;", for a Station ID created from the list's "(Create New)": every 6-hour value from 1 to 2 January 2020 (through the end day) is the mean, 5, with a null CCode.</summary>
     <Fact>
     Public Sub Synth_FromTheCalcMenu_AppendsTheSeriesAtEachTimeStep_WithANullCCode()
         MainWindow.Run("CalcSynth", Async Function(f As frmMain)
@@ -333,7 +333,10 @@ Public Class CalcTests
                                         MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
                                         MainWindow.Answer(Of frmCalcSynth)(Async Sub(d)
                                                                                Await MainWindow.Until(Function() d.cboCCodeOut.Items.Count > 1 AndAlso d.cboTableName.Items.Count > 0)
-                                                                               Pick(d.cboStationID, "ST1")
+                                                                               MainWindow.AnswerInputBox("Create New Station ID", "ST9")
+                                                                               Pick(d.cboStationID, "(Create New)")
+                                                                               GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(d.cboStationID, {EventArgs.Empty})
+                                                                               Await MainWindow.Until(Function() d.cboStationID.Text.StartsWith("ST9"))
                                                                                Pick(d.cboPCodeOut, "Q7")
                                                                                Pick(d.cboCCodeOut, "<Null>")
                                                                                Pick(d.cboTableName, "(Current Table)")
@@ -344,7 +347,7 @@ Public Class CalcTests
                                                                            End Sub)
                                         MainWindow.Click(f.mnuCalcSynth)
                                         Await MainWindow.Until(Function() Results("PCode='Q7'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcSynth)() Is Nothing)
-                                        Assert.Equal(Enumerable.Range(0, 8).Select(Function(i) (#2020-01-01#.AddHours(6 * i), 5.0)).ToArray, Results("PCode='Q7' AND CCode IS NULL AND Station_ID='ST1'").ToArray)
+                                        Assert.Equal(Enumerable.Range(0, 8).Select(Function(i) (#2020-01-01#.AddHours(6 * i), 5.0)).ToArray, Results("PCode='Q7' AND CCode IS NULL AND Station_ID='ST9'").ToArray)
                                     End Function)
     End Sub
 

@@ -306,8 +306,11 @@ Public Class frmCalcTimeSeries
             End If
         End With
     End Sub
-    Private Sub cboPCodeOut_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPCodeOut.SelectionChangeCommitted, cboStationID.SelectionChangeCommitted
+    Private Sub cboPCodeOut_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPCodeOut.SelectionChangeCommitted
         PCodeSelectionCommitted(cboPCodeOut)
+    End Sub
+    Private Async Sub cboStationID_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboStationID.SelectionChangeCommitted
+        Await frmCalcAgg.StationIDSelectionCommittedAsync(cboStationID)
     End Sub
     Public Shared Sub CCodeSelectionCommitted(ByRef cbo As ComboBox)
         With cbo

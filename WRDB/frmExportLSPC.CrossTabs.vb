@@ -527,18 +527,16 @@ Partial Public Class frmExportLSPC
                                             Loop
                                         End If
 
-                                        If dgCrosstabRaw.RowCount = 0 Then
-                                            Dim DateTime As Date = dt
-                                            Dim idx As Integer = dgCrosstabRaw.RowCount
-                                            ' Each row is inserted at the top, so the months end
-                                            ' up ascending. First data in April with a January
-                                            ' start inserts March, February and January, giving
-                                            ' January through March above April.
-                                            Do While DateTime >= dtStartDate.Value.AddMonths(1)
-                                                DateTime = DateTime.AddMonths(-1)
-                                                dgCrosstabRaw.Rows.Insert(idx, Subbasin, station, Permit, Outfall, DateTime.ToString(Data.modCommon.MyDateTimeFormat))
-                                            Loop
-                                        End If
+                                        Dim DateTime As Date = dt
+                                        Dim idx As Integer = dgCrosstabRaw.RowCount
+                                        ' Each row is inserted at the top of this station's rows,
+                                        ' so the months end up ascending. First data in April with
+                                        ' a January start inserts March, February and January,
+                                        ' giving January through March above April.
+                                        Do While DateTime >= dtStartDate.Value.AddMonths(1)
+                                            DateTime = DateTime.AddMonths(-1)
+                                            dgCrosstabRaw.Rows.Insert(idx, Subbasin, station, Permit, Outfall, DateTime.ToString(Data.modCommon.MyDateTimeFormat))
+                                        Loop
 
                                     End If
 

@@ -305,6 +305,37 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' LSPC's raw crosstab of Data1's selection, stair-stepped with missing months added from March to June 2020: each
+    ''' station, the second as the first, has a row for every month from the start date to the end date.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportLSPC_StairStepAddMissing_GivesEachStationEveryMonth()
+        MainWindow.Run("ExpLSPCRaw", Async Function(f As frmMain)
+                                         Await SelectData1(f)
+                                         Using d As New frmExportLSPC("LSPC.mdb", f.prog)
+                                             Dim ds = CType(GetType(frmExportLSPC).GetField("dsLSPC", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d), DataSet)
+                                             With ds.Tables.Add("WRDB_Stations")
+                                                 .Columns.Add("Station_ID") : .Columns.Add("Subbasin", GetType(Integer))
+                                                 .Rows.Add("ST1", 1) : .Rows.Add("ST2", 2)
+                                             End With
+                                             With ds.Tables.Add("WRDB_PCodes")
+                                                 .Columns.Add("Parm") : .Columns.Add("PCode_Conc") : .Columns.Add("PCode_Load")
+                                                 .Rows.Add("DO", "DO", DBNull.Value)
+                                             End With
+                                             With ds.Tables.Add("WRDB_Defaults")
+                                                 .PrimaryKey = {.Columns.Add("Parm")}
+                                             End With
+                                             d.chkStairstep.Checked = True : d.chkAddMissing.Checked = True
+                                             d.dtStartDate.Value = #2020-03-01# : d.dtEndDate.Value = #2020-06-30#
+                                             Assert.True(CBool(GetType(frmExportLSPC).GetMethod("CreateCrossTabRaw", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(d, Nothing)))
+                                             Dim Months = Function(Station As String) d.dgCrosstabRaw.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells("Station_ID").Value) = Station).Select(Function(r) CDate(r.Cells("Date_Time").Value).Month).ToArray
+                                             Assert.Equal({3, 4, 5, 6}, Months("ST1"))
+                                             Assert.Equal({3, 4, 5, 6}, Months("ST2"))
+                                         End Using
+                                     End Function)
+    End Sub
+
     ''' <summary>Save > Save to Table into a new Working table, then Save > Move to Table of station ST1's records: they leave the source, the others stay.</summary>
     <Fact>
     Public Sub SaveToTable_CopiesTheSelection_MoveToTable_AlsoDeletesItFromTheSource()

@@ -433,7 +433,8 @@ Partial Public Class frmExportLSPC
                     Dim query As String
                     If chkStairstep.Checked Then
                         ' Stair-step mode groups by month, so each result row holds the average
-                        ' Result for one station, month and code.
+                        ' Result for one station, month and code, in the order of the month's
+                        ' earliest date.
                         query = String.Format("Select Station_ID, " & vbNewLine &
                                               "{0}, " & vbNewLine &
                                               "PCode, " & vbNewLine &
@@ -449,7 +450,7 @@ Partial Public Class frmExportLSPC
                                               Project.DB.SQLDateTime(dtStartDate.Value),
                                               Project.DB.SQLDateTime(dtEndDate.Value),
                                               Stations,
-                                              Project.DB.SQLDateFormat("Date_Time", Data.clsDB.enumDateFormat.MM01YYYY), 4)
+                                              Project.DB.SQLDateFormat("Date_Time", Data.clsDB.enumDateFormat.MM01YYYY), "MIN(Date_Time)")
                     Else
                         ' Otherwise each distinct timestamp is kept, and only duplicates at the
                         ' same station, time and code are averaged.

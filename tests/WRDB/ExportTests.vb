@@ -306,13 +306,16 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' LSPC's raw crosstab of Data1's selection, stair-stepped with missing months added from March to June 2020: each
-    ''' station, the second as the first, has a row for every month from the start date to the end date.
+    ''' LSPC's raw crosstab of Data1's selection and a DO of 9 at ST1 in April, stair-stepped with missing months added from
+    ''' March to June 2020: each station, the second as the first, has one row a month, in date order, from the start date
+    ''' to the end date.
     ''' </summary>
     <Fact>
     Public Sub ExportLSPC_StairStepAddMissing_GivesEachStationEveryMonth()
         MainWindow.Run("ExpLSPCRaw", Async Function(f As frmMain)
-                                         Await SelectData1(f)
+                                         Dim p = Await OpenData1(f)
+                                         p.DB.ExecuteNonQuery("INSERT INTO Data1 (Station_ID, Date_Time, PCode, Result) VALUES ('ST1', '2020-04-01 08:00:00', 'DO', 9)")
+                                         Await SelectAll(f)
                                          Using d As New frmExportLSPC("LSPC.mdb", f.prog)
                                              Dim ds = CType(GetType(frmExportLSPC).GetField("dsLSPC", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d), DataSet)
                                              With ds.Tables.Add("WRDB_Stations")

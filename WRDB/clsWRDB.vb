@@ -42,10 +42,10 @@ Public Class clsWRDB
 			End With
 		End If
 		ApplicationSettings.SaveSettings()
-		If True Or Process.GetProcessesByName(Process.GetCurrentProcess().ProcessName).Length = 1 And Not _SkipTempDelete Then
+		If Process.GetProcessesByName(Process.GetCurrentProcess().ProcessName).Length = 1 And Not _SkipTempDelete Then
 			Try
-				' Removes the whole temporary root. Failures are ignored, so closing still returns
-				' True.
+				' Removes the whole temporary root, which every running copy shares, so only the last
+				' copy to close does it. Failures are ignored, so closing still returns True.
 				DeleteDirectoryIfExists(Path.Combine({clsProject.TempPathRoot}))
 			Catch ex As Exception
 				'Ignore errors

@@ -131,4 +131,24 @@ Public Class StartTests
         Assert.True(Usable)
     End Sub
 
+    <Fact>
+    Public Sub Exit_WhileAnotherCopyRuns_KeepsTheSharedTempFolder()
+        ' the other copy: a process of the program's name (a copy of sleep so named)
+        Dim Other = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"), Process.GetCurrentProcess().ProcessName)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Other))
+        IO.File.Copy("/bin/sleep", Other)
+        Dim Kept = IO.Path.Combine(clsProject.TempPathRoot, "OtherCopy.txt")
+        IO.File.WriteAllText(Kept, "in use")
+        Using p = Process.Start(New ProcessStartInfo(Other, "60") With {.UseShellExecute = False})
+            Try
+                MainWindow.Run("TwoCopies", Function(f As frmMain) Task.CompletedTask)
+                Assert.True(IO.File.Exists(Kept))
+            Finally
+                p.Kill()
+                p.WaitForExit()
+                IO.Directory.Delete(IO.Path.GetDirectoryName(Other), True)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -304,6 +304,8 @@ Public Class frmAIAssistant
             Extensions_Form.EnableFormInteraction(Me)
             ' Dictation stays off where Load found no speech recognizer
             Me.chkDictate.Enabled = speechRecognizer IsNot Nothing
+            ' and Test stays off for a chat, which leaves no file to test
+            Me.btnTest.Enabled = Me.AIType <> clsAIAssistant.enumAIType.Chat
             Application.UseWaitCursor = False
             Me.txtInstructions.Clear()
             Me.txtInstructions.Focus()

@@ -69,6 +69,8 @@ Public Class AIMenuTests
                 Dim output = chat.htmlOutput.Text
                 ' no speech recognizer here: dictation stays off after the answer re-enables the form
                 Assert.False(chat.chkDictate.Enabled)
+                ' a chat has no generated file to test
+                Assert.False(chat.btnTest.Enabled)
                 chat.Close()
                 Assert.Contains("SELECT COUNT(*) AS Record_Count FROM Data1", output)
                 Assert.Contains("The answer is 3", output)

@@ -126,14 +126,15 @@ Partial Public Class frmDBExplorer
                         If Await Project.DB.RenameViewAsync(mytable, mynewname) = False Then Exit Sub
                     ElseIf Await Project.CleanDatabaseAsync() Then
                         Dim myopen As Boolean = False
-                        For Each f As KeyValuePair(Of String, Form) In WRDBForms
+                        For Each f As KeyValuePair(Of String, Form) In WRDBForms.ToList
                             If TypeOf f.Value Is frmBrowser Then
                                 Dim myform As frmBrowser = CType(f.Value, frmBrowser)
-                                ' Name matching ignores case. Only the first matching browser is
-                                ' closed, and the renamed table is reopened afterwards.
-                                If String.Compare(myform.TableName, mytable, True) = 0 Or
-                                   myform.TableType = clsProject.enumTableTypes.Selected Then
-                                    f.Value.Close() : myopen = True : Exit For
+                                ' Name matching ignores case. The table's browsers and the selected
+                                ' data's are closed; the table is reopened afterwards if it was open.
+                                If String.Compare(myform.TableName, mytable, True) = 0 Then
+                                    f.Value.Close() : myopen = True
+                                ElseIf myform.TableType = clsProject.enumTableTypes.Selected Then
+                                    f.Value.Close()
                                 End If
                                 myform = Nothing
                             End If

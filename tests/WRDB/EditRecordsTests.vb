@@ -516,6 +516,25 @@ Public Class EditRecordsTests
                                   End Function)
     End Sub
 
+    ''' <summary>DB Explorer: Rename of a table that no browser shows, with the selected data's browser open, opens no browser (job 20).</summary>
+    <Fact>
+    Public Sub DBExplorer_RenameOfATableNotOpen_OpensNoBrowser()
+        MainWindow.Run("ExploreRen", Async Function(f As frmMain)
+                                         BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                         Project.CreateTable(clsProject.enumTableTypes.Working, "W2")
+                                         Await BrowserTests.OpenW1(f)
+                                         Assert.True(Await f.SelectDataAsync("SELECT * FROM W1", clsApplicationSettings.enumSelectOption.SelectActiveCreate, True, Nothing, Threading.CancellationToken.None))
+                                         Await MainWindow.Until(Function() Application.OpenForms.OfType(Of frmBrowser).Any(Function(x) x.TableType = clsProject.enumTableTypes.Selected), 20)
+                                         InExplorer(f, Async Function(d)
+                                                           PickTables(d, "W2")
+                                                           MainWindow.AnswerInputBox("Rename Table", "W8")
+                                                           d.btnRename.PerformClick()
+                                                           Await MainWindow.Until(Function() Project.DB.TableExists("W8") AndAlso d.lstTables.Items.Contains("W8"), 20)
+                                                       End Function)
+                                         Assert.DoesNotContain(Application.OpenForms.OfType(Of frmBrowser), Function(x) x.TableName = "W8")
+                                     End Function)
+    End Sub
+
     ''' <summary>DB Explorer: Compare Tables, Manage Indices and Compact/Repair (job 20).</summary>
     <Fact>
     Public Sub DBExplorer_CompareIndicesCompact()

@@ -189,7 +189,7 @@ Public Class frmMacro
 
     Private Sub frmMacro_Activated(sender As Object, e As EventArgs) Handles Me.Activated
 
-        Me.Height = LastHeight
+        If LastHeight > 0 Then Me.Height = LastHeight
 
     End Sub
 

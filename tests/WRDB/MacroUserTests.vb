@@ -13,6 +13,9 @@ Public Class MacroUserTests
                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmMacro)() IsNot Nothing)
                                     Dim m = MainWindow.OpenForm(Of frmMacro)()
                                     Assert.Equal(frmMacro.enumMode.Recording, m.Mode)
+                                    ' its first activation (as the window manager gives it) keeps its height
+                                    GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m, {EventArgs.Empty})
+                                    Assert.True(m.Height > 100, $"{m.Height}")
                                     MainWindow.Answer(Of frmOpen)(Sub(d) d.btnOK.PerformClick())
                                     MainWindow.Click(f.mnuFileOpenWorking)
                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmBrowser)() IsNot Nothing)

@@ -38,8 +38,8 @@ Partial Public Class frmMain
             ' AlreadyChecked is set only after both support-table checks pass. Once set, the
             ' schema check above is skipped on later calls as well.
             If Not AlreadyChecked Then
-                If Not Await CheckSupportTablesExistAsync(prog) Then Return False
-                If Not Await CheckSupportTableSchemasAsync(prog) Then Return False
+                If Not Await CheckSupportTablesExistAsync(prog) Then EnableMenus(True) : Return False
+                If Not Await CheckSupportTableSchemasAsync(prog) Then EnableMenus(True) : Return False
                 AlreadyChecked = True
             End If
 

@@ -250,6 +250,20 @@ Public Class EditRecordsTests
                                     End Function)
     End Sub
 
+    ''' <summary>Data Entry Form: declining to create a missing Support table leaves the main menu usable (job 36).</summary>
+    <Fact>
+    Public Sub DataEntry_MissingSupportTableDeclined_LeavesTheMenusEnabled()
+        MainWindow.Run("EntryNo", Async Function(f As frmMain)
+                                      BrowserTests.MakeWorking(("S1", "P1", #2020-01-01#, 1.5))
+                                      Await BrowserTests.OpenW1(f)
+                                      Project.DB.ExecuteNonQuery($"DROP TABLE {Project.FullTableName(clsProject.enumTableTypes.Stations)}")
+                                      MainWindow.AnswerMessage(DialogResult.Cancel)
+                                      MainWindow.Click(f.mnuEditDataEntry)
+                                      Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("Support tables were not found")), 20)
+                                      Await MainWindow.Until(Function() f.mnuMain.Enabled AndAlso f.tbMain.Enabled, 10)
+                                  End Function)
+    End Sub
+
     ''' <summary>Check Tables' Update adds the missing codes to the Support tables and opens them; an edit there is saved by Apply (jobs 44, 17).</summary>
     <Fact>
     Public Sub CheckTablesUpdate_AddsTheMissingStations_AndTheSupportTablesSaveAnEdit()

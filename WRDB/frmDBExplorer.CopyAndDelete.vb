@@ -84,7 +84,7 @@ Partial Public Class frmDBExplorer
                         Project.DB.DropView(item)
                     Else
                         Await Project.DeleteTableAsync(item, boolDeleteWorkingRecords)
-                        For Each frm In WRDBForms
+                        For Each frm In WRDBForms.ToList
                             If TypeOf frm.Value Is frmBrowser Then
                                 Dim f As frmBrowser = CType(frm.Value, frmBrowser)
                                 ' Close any browser showing the deleted table, and also every

@@ -514,6 +514,8 @@ Public Class frmCalcMissing
 
                                     ' Compute linear regression if there is more than one record found in basis period
 
+                                    ' The fallback to average below holds for this series only.
+                                    Dim SeriesMethod As enumExtrapolationMethod = ExtrapMethod
                                     Select Case ExtrapMethod
                                         Case enumExtrapolationMethod.Average
 
@@ -534,7 +536,7 @@ Public Class frmCalcMissing
 
                                                 ' If only one value is found for basis period, revert to average
 
-                                                ExtrapMethod = enumExtrapolationMethod.Average
+                                                SeriesMethod = enumExtrapolationMethod.Average
                                                 Mean = LastRecFound(0).Result
 
                                             Else
@@ -578,7 +580,7 @@ Public Class frmCalcMissing
                                         NewRec.DateTime = Day
                                         NewRec.QCode = QCode
 
-                                        Select Case ExtrapMethod
+                                        Select Case SeriesMethod
 
                                             Case enumExtrapolationMethod.Average
 

@@ -60,6 +60,27 @@ Namespace Tasks
             End Using
         End Sub
 
+        ''' <summary>Missing data (run after a Hydrolynx import), linear: ST1 has one record in the 48 h basis, so it carries that value; ST2 (1, 2) still follows its line.</summary>
+        <Fact>
+        Public Sub MissingData_LinearFallsBackToTheValueForOneSeriesOnly()
+            Using ws As New TasksWorkspace, p As New clsProject(TasksWorkspace.ProjectName)
+                Using tbl As New clsWRDBTable(p, "Data1")
+                    tbl.InsertRecord(New clsDataRecord("ST1", #2024-05-01#, "DO", 5))
+                    tbl.InsertRecord(New clsDataRecord("ST2", #2024-05-01#, "DO", 1))
+                    tbl.InsertRecord(New clsDataRecord("ST2", #2024-05-02#, "DO", 2))
+                    tbl.Close(clsWRDBTable.enumEndTransaction.Commit)
+                End Using
+                RunOnUiThread(Async Function()
+                                  Using frm As New frmCalcMissing(p, "Data1", New Progress(Of clsProgress))
+                                      Await frm.Calc_Missing(#2024-05-01#, #2024-05-04#, 1000, 24, 48, frmCalcMissing.enumExtrapolationMethod.Linear, "E", False, False, False, Threading.CancellationToken.None, New Progress(Of clsProgress))
+                                  End Using
+                              End Function)
+                Dim Added = Function(Sta As String) ws.Records($"QCode='E' AND Station_ID='{Sta}'").OrderBy(Function(r) CDate(r.DateTime)).Select(Function(r) CDbl(r.Result)).ToArray
+                Assert.Equal({5.0, 5.0, 5.0}, Added("ST1"))
+                Assert.Equal({3.0, 4.0}, Added("ST2"))
+            End Using
+        End Sub
+
         <Fact>
         Public Sub ScheduledArchive_WritesAZipOfTheProjectTables()
             Using ws As New TasksWorkspace

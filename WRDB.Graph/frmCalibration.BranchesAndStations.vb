@@ -470,8 +470,8 @@ Partial Public Class frmCalibration
                 Dim startI As Integer = 0
                 Dim endI As Integer = 0
                 If branchid.Trim.ToUpper = "ALL" Then
-                    startI = IIf(IsLongitudinal, iMin, jMin)
-                    endI = IIf(IsLongitudinal, iMax, jMax)
+                    startI = IIf(IsLongitudinal, jMin, iMin)
+                    endI = IIf(IsLongitudinal, jMax, iMax)
                 ElseIf branchid.Contains("-") Then
                     startI = Val(branchid.Split("-")(0))
                     endI = Val(branchid.Split("-")(1))

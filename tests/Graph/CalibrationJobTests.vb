@@ -39,7 +39,7 @@ Public Class CalibrationJobTests
                                      End Function)
     End Sub
 
-    ''' <summary>EFDC longitudinal profiles: each cell I of profile J takes the simulated station at (I, J) only.</summary>
+    ''' <summary>EFDC longitudinal profiles: each cell I of profile J takes the simulated station at (I, J) only; ALL takes every J.</summary>
     <Fact>
     Public Sub EfdcProfile_MapsEachCellToItsOwnStation()
         Dim Shown As New List(Of String)
@@ -50,14 +50,16 @@ Public Class CalibrationJobTests
                                              frm.cboEFDCMinI.Items.Add(n)
                                              frm.cboEFDCMinJ.Items.Add(n)
                                          Next
-                                         ' (1, 2) sits where (2, 1) would be with I and J swapped; (3, 1) is on the profile.
-                                         frm.chkStationsSim.Items.AddRange({"I=  1 J=  2", "I=  3 J=  1"})
-                                         frm.txtEfdcIndices.Text = "1"
+                                         frm.cboEFDCMinJ.Items.Add(4)
+                                         ' (1, 2) sits where (2, 1) would be with I and J swapped; (3, 1) is on the profile; J=4 is past the last I.
+                                         frm.chkStationsSim.Items.AddRange({"I=  1 J=  2", "I=  3 J=  1", "I=  2 J=  4"})
+                                         frm.txtEfdcIndices.Text = "ALL"
                                          frm.txtEfdcParmList.Text = "DO"
                                          GetType(frmCalibration).GetMethod("btnEfdcBuildBranches_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
                                          Dim br As clsBranch = frm.Calibration.dictBranches("Longitudinal Profile (J=1)")
                                          Assert.Equal({"I=3, J=1"}, br.dictStations.Keys.ToArray)
                                          Assert.Equal({"I=  3 J=  1"}, br.dictStations("I=3, J=1").dictParameters("DO").lstStationsSim.ToArray)
+                                         Assert.Equal({"I=2, J=4"}, frm.Calibration.dictBranches("Longitudinal Profile (J=4)").dictStations.Keys.ToArray)
                                          frm.Close()
                                          Return Task.CompletedTask
                                      End Function, Shown)

@@ -349,7 +349,7 @@ Partial Public Class frmGIS
     ''' </summary>
     Friend Function GetLayer(FeatureSet As FeatureSet) As FeatureLayer
 
-        For Each L As FeatureLayer In GISMap.GetAllLayers()
+        For Each L As FeatureLayer In GISMap.GetAllLayers().OfType(Of FeatureLayer)()
             If L.DataSet.Equals(FeatureSet) Then Return L
         Next
 

@@ -288,6 +288,7 @@ Public Class MapTests
                                gis.SetBasemap("Local Tiles")
                                Assert.True(PumpUntil(Function() gis.GetLayer("Online Basemap") IsNot Nothing))
                                Assert.Equal(East, gis.GetLayer(file).Extent.MaxX, 0)
+                               Assert.Same(gis.GetLayer(file), gis.GetLayer(CType(CType(gis.GetLayer(file), FeatureLayer).DataSet, FeatureSet)))     ' found by its data set past the basemap's image layer
                                Assert.True(CBool(Invoke(gis, "SettingsSave", gisFile, False)))
                            Finally
                                gis.Close()

@@ -131,12 +131,17 @@ Partial Public MustInherit Class clsDB
 			Dim FilePath As String = IO.Path.Combine(tmp.Path, TableName & ".txt")
 			' The export must succeed before the table is dropped.
 			If Not Await ExportTableAsync(TableName, FilePath, "", prog:=prog, ct:=ct) Then Return False
+			' Once the table is dropped the export is its only copy, and the temporary folder goes when
+			' this block ends, so a copy is kept in the WRDB folder until the import has succeeded.
+			Dim KeptFile As String = IO.Path.Combine(WRDBPath(), $"{TableName} {Now:yyyyMMdd-HHmmss}.txt")
+			IO.File.Copy(FilePath, KeptFile)
 			Await DropTableAsync(TableName)
 			If Not Await CreateTableAsync(TableName, dtTemplate) Then Return False
 			' The schema cache is cleared so the import sees the new columns.
 			ResetSchema()
 			Dim blnRes As Boolean = Await ImportTableAsync(TableName, FilePath, dtTemplate, prog:=prog, ct:=ct)
 			If Not blnRes Then Return blnRes
+			IO.File.Delete(KeptFile)
 			Return Await UpdateRecordTimeStampAsync(TableName)
 		End Using
 	End Function

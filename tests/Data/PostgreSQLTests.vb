@@ -44,6 +44,15 @@ Public Class PostgreSQLTests
             Assert.Equal("ST\2", CStr(rows(1)(0)))
             Assert.True(IsDBNull(rows(1)(2)))
             Assert.True(IsDBNull(rows(1)(3)))
+
+            ' a rebuild whose import fails (text in a column made numeric) keeps the dropped table's rows in the WRDB folder
+            db.ExecuteNonQuery("CREATE TABLE Keep1 (Station_ID VARCHAR(10), Result VARCHAR(10))")
+            db.ExecuteNonQuery("INSERT INTO Keep1 VALUES ('ST1', 'n/a')")
+            dtTemplate.Columns.Remove("Date_Time") : dtTemplate.Columns.Remove("Note")
+            Assert.ThrowsAny(Of Exception)(Sub() db.ChangeTableSchemaBruteForceAsync("Keep1", dtTemplate).GetAwaiter.GetResult())
+            Dim Kept = Directory.GetFiles(modCommon.WRDBPath, "Keep1 *.txt")
+            Assert.Contains("ST1" & vbTab & "n/a", String.Concat(Kept.Select(AddressOf File.ReadAllText)))
+            Array.ForEach(Kept, AddressOf File.Delete)
         Finally
             File.Delete(fn)
             server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")

@@ -305,16 +305,14 @@ Public Class clsDataText
         Get
             Dim MaxDateCurrent As Date
             ' Takes the Date_Time of the last record, so rows must be in date order. The whole
-            ' file is scanned. With one record the loop never runs, and Date's default value is
-            ' returned.
+            ' file is scanned, through Read so that both the CSV and the TextFieldParser routes
+            ' work, and the first record counts too.
             Rewind()
             If Read() Then
-                With csv
-                    Do While .ReadNextRecord
-                        MaxDateCurrent = .Item("Date_Time")
-                    Loop
-                    Return MaxDateCurrent
-                End With
+                Do
+                    MaxDateCurrent = Me.Item("Date_Time")
+                Loop While Read()
+                Return MaxDateCurrent
             Else : Return MyBase.MaxDate
             End If
         End Get

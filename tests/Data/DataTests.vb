@@ -195,8 +195,15 @@ Public Class DataTests
                 Assert.Equal(7.0F, res("ST2"))
                 Assert.Equal(-1.0F, res("ST9"))
             End Using
+            ' MaxDate is the last record's date, also with one record, and in a file read without the CSV reader (EFDC output)
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Date_Time", "ST1" & vbTab & "2020-01-05 10:00"})
+            File.WriteAllLines(fn & ".out", {"I J K Day Hour DO", "1 2 3 20.5 7.2", "1 2 3 21.5 7.4"})
+            Using ds As clsData = clsData.Instantiate(fn), ds2 As clsData = clsData.Instantiate(fn & ".out")
+                Assert.Equal(New Date(2020, 1, 5, 10, 0, 0), ds.MaxDate)
+                Assert.Equal(New Date(2000, 1, 22, 12, 0, 0), ds2.MaxDate)
+            End Using
         Finally
-            File.Delete(fn)
+            File.Delete(fn) : File.Delete(fn & ".out")
         End Try
     End Sub
 

@@ -152,7 +152,7 @@ Partial Public Class clsProject
         PickList_ComboBox = Nothing
         If TypeOf List_ComboBox Is List(Of String) Then
 
-            List_ComboBox = DropDownMenu
+            CType(List_ComboBox, List(Of String)).AddRange(DropDownMenu)
         Else
             With CType(List_ComboBox, ComboBox)
                 .Items.Clear()

@@ -36,6 +36,11 @@ Public Class DataTests
                 Assert.Equal("TEMP", CStr(fast(0).PCode))
                 Assert.Equal(7.5, CDbl(fast(0).Result), 3)
                 Assert.Equal(New Date(2020, 1, 3, 11, 0, 0), CDate(fast(0).DateTime))
+                'the validation picklist fills a list passed in
+                Assert.True(Project.CreateTable(clsProject.enumTableTypes.Validation))
+                Dim Items As New List(Of String)
+                Assert.True(Project.FillPickListValidationAsync(Items, "SCODE", "All").Result)
+                Assert.Equal({"All"}, Items)
             End Using
         Finally
             GraphJobTests.DeleteProject(fn)

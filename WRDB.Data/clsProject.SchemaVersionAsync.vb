@@ -17,7 +17,7 @@ Partial Public Class clsProject
             BlobTypeList = String.Format("WHERE Dta.Blob_Type IN ('{0}','{1}','{2}')",
                                          clsBlob.BlobName(clsBlob.enumBlobType.TimeSeriesDates),
                                          clsBlob.BlobName(clsBlob.enumBlobType.ValueSeries),
-                                         clsBlob.BlobName(clsBlob.enumBlobType.TimeSeriesDates))
+                                         clsBlob.BlobName(clsBlob.enumBlobType.TimeSeriesOffset))
             If OwnerName <> "" Then
                 ' Single quotes are doubled so the owner name stays inside the SQL string literal.
                 ' Rows with no owner are counted too.

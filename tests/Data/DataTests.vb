@@ -36,6 +36,9 @@ Public Class DataTests
                 Assert.Equal("TEMP", CStr(fast(0).PCode))
                 Assert.Equal(7.5, CDbl(fast(0).Result), 3)
                 Assert.Equal(New Date(2020, 1, 3, 11, 0, 0), CDate(fast(0).DateTime))
+                'stored series values count for each blob type: 2 time-offset values (8 bytes each) and 1 dated one (12 bytes)
+                Project.DB.ExecuteNonQuery("INSERT INTO Data1 (Station_ID, Date_Time, PCode, Blob_Type, Blob) VALUES ('ST3', '2020-01-04', 'DO', 'TMSER', zeroblob(16)), ('ST3', '2020-01-05', 'DO', 'DTSER', zeroblob(12))")
+                Assert.Equal(3, Project.GetRecordCountTSAsync("Data1").Result)
                 'the validation picklist fills a list passed in
                 Assert.True(Project.CreateTable(clsProject.enumTableTypes.Validation))
                 Dim Items As New List(Of String)

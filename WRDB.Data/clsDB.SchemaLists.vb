@@ -308,6 +308,7 @@ ORDER BY
                     Using rdr As DbDataReader = Me.ExecuteReader(sCommand, conn)
                         Do While rdr IsNot Nothing AndAlso rdr.Read
                             Schema_IndexColumns.Rows.Add(rdr("TABLE_NAME"), rdr("COLUMN_NAME"))
+                            lstColumns.Add(CStr(rdr("COLUMN_NAME")).ToUpper)
                         Loop
                     End Using
                 End Using

@@ -318,6 +318,10 @@ Partial Public MustInherit Class clsDB
 
             If Not Me.ExportTable(TableName, ExportFile, "", prog, ct, False) Then Return False
 
+            ' Once the table is dropped the export is its only copy, and the temporary folder goes when
+            ' this block ends, so a copy is kept in the WRDB folder until the import has succeeded.
+            Dim KeptFile As String = IO.Path.Combine(WRDBPath(), $"{TableName} {Now:yyyyMMdd-HHmmss}.txt")
+            IO.File.Copy(ExportFile, KeptFile)
             Me.DropTable(TableName)
 
             If Not CreateTable(TableName, dtTemplate) Then Return False
@@ -325,6 +329,7 @@ Partial Public MustInherit Class clsDB
             Me.ResetSchema()
 
             If Not Me.ImportTable(TableName, ExportFile, dtTemplate, False, False, Nothing, Nothing) Then Return False
+            IO.File.Delete(KeptFile)
 
             If Not UpdateRecordTimeStamp(TableName) Then Return False
 

@@ -65,9 +65,9 @@ Partial Public Class frmMain
 
             ' The selected records of the active table are written to the temporary file, then
             ' read back into the target table.
-            If Not Await Project.ExportTableAsync(clsProject.SelectedData, tmpFile, $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)}", prog, CTS.Token, False) Then Return ""
+            If Not Await Project.ExportTableAsync(clsProject.SelectedData, tmpFile, $"SELECT * FROM {Project.FullTableName(clsProject.enumTableTypes.Selected)}", prog, CTS.Token, False) Then prog.Report(Nothing) : EnableMenus(True) : Return ""
 
-            If Not Await Project.ImportTableAsync(NewTableName, tmpFile, True, True, prog, CTS.Token) Then Return ""
+            If Not Await Project.ImportTableAsync(NewTableName, tmpFile, True, True, prog, CTS.Token) Then prog.Report(Nothing) : EnableMenus(True) : Return ""
 
             ' The target's tracking record gets its new total row count, which includes any rows
             ' it held before the append.

@@ -339,7 +339,7 @@ Public Class ExportTests
                                      End Function)
     End Sub
 
-    ''' <summary>Save > Save to Table into a new Working table, then Save > Move to Table of station ST1's records: they leave the source, the others stay.</summary>
+    ''' <summary>Save > Save to Table into a new Working table, then Save > Move to Table of station ST1's records: they leave the source, the others stay; a Save to Table cancelled leaves the menus usable.</summary>
     <Fact>
     Public Sub SaveToTable_CopiesTheSelection_MoveToTable_AlsoDeletesItFromTheSource()
         MainWindow.Run("SaveTbl", Async Function(f As frmMain)
@@ -366,6 +366,19 @@ Public Class ExportTests
                                       Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("A total of 2 records have been moved from Data1 to Data3")))
                                       Assert.Equal(2, p.GetRecordCount("Data3"))
                                       Assert.Equal({"ST2"}, p.DB.GetRecordList(p.FullTableName("Data1"), "Station_ID"))
+
+                                      ' Save to Table cancelled (the status bar's Cancel) once the table is picked: the menus come back, the progress goes
+                                      Application.OpenForms.OfType(Of frmBrowser).First(Function(b) b.TableName = "Data1").Activate()
+                                      Assert.True(Await f.SelectDataAsync($"SELECT Dta.* FROM {p.FullTableName("Data1")} Dta", clsApplicationSettings.enumSelectOption.SelectActiveCreate, True, Nothing, CancellationToken.None))
+                                      ReportTests.ContinueWithSelection()
+                                      MainWindow.Answer(Of frmOpen)(Sub(d)
+                                                                        d.txtTableName.Text = "Data4"
+                                                                        f.Cancellation.CancelAll()
+                                                                        d.btnOK.PerformClick()
+                                                                    End Sub)
+                                      MainWindow.Click(f.mnuSaveTable)
+                                      Await JobDone(f, Function() p.DB.TableExists("Data4"))
+                                      Await MainWindow.Until(Function() f.mnuMain.Enabled AndAlso Not f.StatusProgress.Visible, 10)
                                   End Function)
     End Sub
 

@@ -127,6 +127,8 @@ Partial Public Class frmMain
                                                     DBType = Data.clsDB.enumDBType.Access
                                                 Case ".SDB"
                                                     DBType = Data.clsDB.enumDBType.SQLite
+                                                Case ".FDB"
+                                                    DBType = Data.clsDB.enumDBType.Firebird_Embedded
                                             End Select
                                             p.DB = Data.clsDB.GetDataProvider(DBType, DbNewPath)
 

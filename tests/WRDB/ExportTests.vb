@@ -161,7 +161,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Backup_TheActiveTableToAZip_ThenRestore_BringsItBack()
-        Dim zip As String = TempFile(".zip")
+        Dim zip As String = TempFile(".zip"), fdb As String = TempFile(".fdb")
         Dim Entries As List(Of String) = Nothing
         Try
             MainWindow.Run("Backup", Async Function(f As frmMain)
@@ -191,11 +191,25 @@ Public Class ExportTests
                                          Assert.Equal(3, p.GetRecordCount("Data1"))
                                          Assert.Equal(7.5, CDbl(p.DB.GetRecordList("SELECT Result FROM Data1 WHERE Station_ID='ST1' AND PCode='DO'")(0)(0)), 4)
                                          Assert.Equal(2, p.GetRecordCount("Stations"))
+
+                                         ' an archive of a Firebird database file asks for the Firebird provider (none here: the program says so), never Access
+                                         File.WriteAllText(fdb, "")
+                                         Using z = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(zip)
+                                             z.BeginUpdate() : z.Add(fdb, "Legacy.fdb") : z.CommitUpdate()
+                                         End Using
+                                         File.Delete(fdb)
+                                         MainWindow.AnswerFile(zip)
+                                         MainWindow.AnswerMessage(DialogResult.OK)      ' a project is made for the database file
+                                         MainWindow.AnswerFile(fdb)                     ' stored here
+                                         MainWindow.Answer(Of frmCreateProject)(Sub(d) d.OK_Button.PerformClick())
+                                         MainWindow.Click(f.mnuMgmtProjectRestore)
+                                         Await JobDone(f, Function() MainWindow.Messages.Any(Function(m) m.Contains("(Firebird_Embedded) could not be found")))
                                      End Function)
             Assert.Contains("Data1.txt", Entries)
             Assert.Contains("Stations.txt", Entries)
         Finally
             File.Delete(zip)
+            File.Delete(fdb)
         End Try
     End Sub
 

@@ -109,8 +109,8 @@ Partial Public Class frmMain
             'copy the main columns
             For Each dc As DataColumn In dtRaw.Columns
                 ' Only columns found in both tables are copied, and the values come from the first
-                ' selected row.
-                If .Table.Columns.Contains(dc.ColumnName) Then
+                ' selected row; with no row selected the group's row keeps only its counts.
+                If .Table.Columns.Contains(dc.ColumnName) AndAlso drSelected.Length > 0 Then
                     .Item(dc.ColumnName) = TestNull(drSelected(0).Item(dc.ColumnName), "")
                 End If
             Next

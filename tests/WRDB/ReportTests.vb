@@ -135,7 +135,7 @@ Public Class ReportTests
                                   End Function)
     End Sub
 
-    ''' <summary>Summarize by > Parameter Statistics: with station details, each PCode's stations and its overall summary, with their counts, excursions and means.</summary>
+    ''' <summary>Summarize by > Parameter Statistics: with station details, each PCode's stations and its overall summary, with their counts, excursions and means; a group without records, a line counting none.</summary>
     <Fact>
     Public Sub ParameterStatistics_SummarizesEachParameterByStation()
         MainWindow.Run("RptStats", Async Function(f As frmMain)
@@ -162,6 +162,11 @@ Public Class ReportTests
                                        MainWindow.Click(f.mnuRptStats)
                                        Assert.Equal({"(2 stations) 00010 3", "(2 stations) 00300 3"}, Await ReportRows("Station_ID", "PCode", "Num"))
                                        Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
+                                       ' a group whose filter matches no record gets a line counting none
+                                       Dim Sums As New DataTable, Raw As New DataTable
+                                       For Each c In {"Station_ID", "Num", "NumNonCalc", "NumNonDetect", "NumExceedances"} : Sums.Columns.Add(c) : Raw.Columns.Add(c) : Next
+                                       Dim Summarize = GetType(frmMain).GetMethod("ShowReportSummarizeAsync", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                       Assert.Equal("0", (Await CType(Summarize.Invoke(f, {Sums, Raw, Nothing, "Station_ID = 'S9'"}), Task(Of DataTable))).Rows(0)("Num"))
                                    End Function)
     End Sub
 

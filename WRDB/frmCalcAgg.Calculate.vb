@@ -559,11 +559,11 @@ ORDER BY
                                 ' Records after the period end and before next year's start date
                                 ' are passed over and never aggregated.
                                 Dim GrowingSeasonStart As New Date(Curr.Year + 1, cboMonth1.SelectedIndex + 1, cboDay1.SelectedIndex + 1)
-                                Do
-                                    RecIdx += 1
-                                    If RecIdx > Kvp.Value.Count - 1 Then Exit Do
+                                Do While RecIdx <= Kvp.Value.Count - 1
                                     DateTimeVal = Kvp.Value(RecIdx).DateTime
-                                Loop While DateTimeVal < GrowingSeasonStart
+                                    If DateTimeVal >= GrowingSeasonStart Then Exit Do
+                                    RecIdx += 1
+                                Loop
                                 Curr = GrowingSeasonStart
                             End If
 

@@ -71,6 +71,30 @@ Public Class CalcTests
                                   End Function)
     End Sub
 
+    ''' <summary>Aggregate by growing season (March 15 to November 15 unless set): a season's first record, the next one after the last season's end, counts in its season.</summary>
+    <Fact>
+    Public Sub Aggregate_GrowingSeason_CountsTheFirstRecordOfEachSeason()
+        MainWindow.Run("CalcAggGrow", Async Function(f As frmMain)
+                                          Await OpenDataAsync(f, ("ST1", "2020-06-01 12:00", "DO", 5), ("ST1", "2020-07-01 12:00", "DO", 7), ("ST1", "2021-06-01 12:00", "DO", 10), ("ST1", "2021-07-01 12:00", "DO", 12))
+                                          MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+                                          MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+                                          MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
+                                                                               Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
+                                                                               Pick(d.cboAggregation, "Growing")
+                                                                               Pick(d.cboOperation, "Mean")
+                                                                               Pick(d.cboAssignedDateTime, "Beginning")
+                                                                               Pick(d.cboCCodeOut, "CALC")
+                                                                               d.cboSummaryField.SelectedIndex = 0
+                                                                               Pick(d.cboTableName, "(Current Table)")
+                                                                               MainWindow.AnswerMessage(DialogResult.OK)
+                                                                               d.btnCalc.PerformClick()
+                                                                           End Sub)
+                                          MainWindow.Click(f.mnuCalcAgg)
+                                          Await MainWindow.Until(Function() Results("CCode='CALC'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcAgg)() Is Nothing)
+                                          Assert.Equal({(#2020-03-15#, 6.0), (#2021-03-15#, 11.0)}, Results("CCode='CALC'").ToArray)
+                                      End Function)
+    End Sub
+
     ''' <summary>The value form.Calculate gives for Values (frmCalcCoincident's per-record formula).</summary>
     Private Shared Function Calculate(form As frmCalcCoincident, ParamArray Values As Double()) As Double
         Return CDbl(GetType(frmCalcCoincident).GetMethod("Calculate", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {Values}))

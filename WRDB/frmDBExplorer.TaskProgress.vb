@@ -102,11 +102,13 @@ Partial Public Class frmDBExplorer
         Dim PathFilename As String
         PathFilename = IO.Path.Combine(WRDBPath(), "AIQuery.sqldb")
         Dim Response As New frmAIAssistant(PathFilename, clsAIAssistant.enumAIType.Explorer)
+        ' (a missing file's time is the earliest there is)
+        Dim LastWritten As Date = IO.File.GetLastWriteTimeUtc(PathFilename)
         Response.ShowDialog(Me)
 
-        ' The prompt appears however the assistant dialog was closed, and ReadAllText throws if
-        ' AIQuery.sqldb does not exist.
-        If WarningMsg("Do you want to replace the SQL string with the results from the AI Assistant?") = DialogResult.OK Then
+        ' The prompt appears only when the assistant wrote AIQuery.sqldb while it was open, so
+        ' neither an earlier session's SQL nor a missing file is offered.
+        If IO.File.GetLastWriteTimeUtc(PathFilename) > LastWritten AndAlso WarningMsg("Do you want to replace the SQL string with the results from the AI Assistant?") = DialogResult.OK Then
             'Replace the SQL with the AI response
             txtSQL.Text = IO.File.ReadAllText(PathFilename)
         End If

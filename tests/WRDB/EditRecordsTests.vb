@@ -549,7 +549,7 @@ Public Class EditRecordsTests
                                      End Function)
     End Sub
 
-    ''' <summary>DB Explorer: Compare Tables, Manage Indices and Compact/Repair (job 20).</summary>
+    ''' <summary>DB Explorer: Compare Tables, Manage Indices, Compact/Repair and Create with AI (job 20).</summary>
     <Fact>
     Public Sub DBExplorer_CompareIndicesCompact()
         MainWindow.Run("Explore2", Async Function(f As frmMain)
@@ -580,7 +580,12 @@ Public Class EditRecordsTests
                                                                                                     d.btnCompact.PerformClick()
                                                                                                     Await MainWindow.Until(Function() d.btnCompact.Enabled AndAlso Count("1=1", Project.FullTableName(clsProject.RptData)) = 0, 20)
                                                                                                     Assert.Equal(3, Count("1=1"))
+                                                                                                    ' SQL Queries > Create with AI: the assistant closes without writing (no AI key set), so an earlier session's result is not offered
+                                                                                                    IO.File.WriteAllText(IO.Path.Combine(WRDBPath(), "AIQuery.sqldb"), "SELECT 1")
+                                                                                                    d.TabControl1.SelectedTab = d.TabPage3
+                                                                                                    d.btnCreateAI.PerformClick()
                                                                                                     End Function)
+                                       Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("replace the SQL string"))
                                    End Function)
     End Sub
 

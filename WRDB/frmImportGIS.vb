@@ -137,7 +137,7 @@ Public Class frmImportGIS
 		Try
 			Dim File As String = GetFile(_GISProjectPath & "\met", "met*.wdm")
 
-			If File = Nothing Then Return False
+			If File Is Nothing Then Return False
 			If File = "" Then Return True
 
 			Dim Filename As String = _GISProjectPath & "\met\" & File & ".dbf"
@@ -232,7 +232,7 @@ Public Class frmImportGIS
 			' NWIS_Stations_discharge*.dbf.
 			File = GetFile(_GISProjectPath & "\nwis", $"NWIS_Stations_{Choose(UsgsType + 1, "measurements", "discharge", "qw")}*.dbf")
 
-			If File = Nothing Then Return False
+			If File Is Nothing Then Return False
 			If File = "" Then Return True
 
 			Dim Filename As String = _GISProjectPath & "\nwis\" & File & ".dbf"
@@ -493,7 +493,7 @@ Public Class frmImportGIS
 				Return False
 			End If
 
-			If File = Nothing Then Return False
+			If File Is Nothing Then Return False
 			If File = "" Then Return True
 
 			Dim StationIDs As New List(Of String)
@@ -571,7 +571,7 @@ Public Class frmImportGIS
 		Try
 			Dim File As String = GetFile(_GISProjectPath, "wqobs*.dbf")
 
-			If File = Nothing Then Return False
+			If File Is Nothing Then Return False
 			If File = "" Then Return True
 
 			Dim dt As DataTable = Nothing
@@ -686,7 +686,7 @@ Public Class frmImportGIS
 	Private Async Function ImportPCS() As Task(Of Boolean)
 		Try
 			Dim File As String = GetFile(_GISProjectPath, "pcs*.dbf")
-			If File = Nothing Then Return False
+			If File Is Nothing Then Return False
 			If File = "" Then Return True
 
 			Dim ConnectionStringBuilder As New System.Data.OleDb.OleDbConnectionStringBuilder

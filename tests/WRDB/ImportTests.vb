@@ -490,8 +490,9 @@ Public Class ImportTests
     End Sub
 
     ''' <summary>
-    ''' Import Data from BASINS (frmImportGIS, which no menu opens): a missing download folder is told once; with the met
-    ''' files there, the station layer (.dbf, read through OleDb, which Windows alone has) gives the program's own message.
+    ''' Import Data from BASINS (frmImportGIS, which no menu opens): a missing download folder is told once for each import
+    ''' checked (met, then USGS: each goes on to the next); with the met files there, the station layer (.dbf, read through
+    ''' OleDb, which Windows alone has) gives the program's own message.
     ''' </summary>
     <Fact>
     Public Sub ImportBASINS_MetData_TellsOfAMissingFolder_AndReadsUpToTheStationLayer()
@@ -506,14 +507,17 @@ Public Class ImportTests
                                              Using import As New clsWRDBImport(Nothing, p), frm As New frmImportGIS(BasinsFolder, import)
                                                  frm.chkAll.Checked = False
                                                  frm.chkMetObs.Checked = True
+                                                 frm.chkUSGSDaily.Checked = True
                                                  MainWindow.Answer(Of frmImportGIS)(Sub(d) d.btnOK.PerformClick())
                                                  frm.ShowDialog(f)
                                              End Using
                                          Next
-                                         Await MainWindow.Until(Function() MainWindow.Messages.Count = 2)
+                                         Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("OleDb")))
+                                         Assert.Equal(3, MainWindow.Messages.Count)
                                          Assert.Contains("BASINS download directory", MainWindow.Messages(0))      ' told once (no "Unable to find" after it)
-                                         Assert.Contains("OleDb is not implemented", MainWindow.Messages(1))
-                                         MainWindow.Messages.RemoveAt(1)
+                                         Assert.Contains("nwis", MainWindow.Messages(1))
+                                         Assert.Contains("OleDb is not implemented", MainWindow.Messages(2))
+                                         MainWindow.Messages.RemoveAt(2)
                                          Assert.Equal(0, p.GetRecordCount("Data1"))
                                      End Function)
         Finally

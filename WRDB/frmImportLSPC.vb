@@ -155,7 +155,7 @@ Public Class frmImportLSPC
                 Dim strGroup As String = Choose(i, "Stations\", "Parameters\") & row(1)
                 SaveSetting("WRDB6", Me.Name, strGroup & "\Checked", row(0))
                 SaveSetting("WRDB6", Me.Name, strGroup & "\Mult", row(2))
-                SaveSetting("WRDB6", Me.Name, strGroup & "\Convert", row(3))
+                SaveSetting("WRDB6", Me.Name, strGroup & "\Convert", row(3).ToString)
             Next
             UpdateLabels(dg)
         Next

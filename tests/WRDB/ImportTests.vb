@@ -382,7 +382,7 @@ Public Class ImportTests
     ''' <summary>
     ''' Edit > Import > LSPC/EFDC Files, multipliers typed in and their cells left: an emptied one shows "1.0" and imports the
     ''' values unchanged, a code typed in lower case shows upper-cased and converts; one picked from Constants (Sq. Feet to Sq.
-    ''' Meters) converts by its factor.
+    ''' Meters) converts by its factor. One not taken whose Convert To was emptied (.NET's grid stores DBNull) closes the form.
     ''' </summary>
     <Fact>
     Public Sub ImportLSPC_AnEmptiedMultiplierIsOne_AndATypedCodeIsUpperCased()
@@ -390,8 +390,8 @@ Public Class ImportTests
         Directory.CreateDirectory(Folder)
         Dim air As String = Path.Combine(Folder, "MET2.air"), Shown As String() = Nothing
         File.WriteAllLines(air, {"* LSPC weather input", "  Label       Description", "  FLOW                    Flow (cfs)",
-                                 "  WTMP                    Water temperature (C)", "  AREA                    Area (sq ft)", "", "  DATE/TIME       VALUES", "  ----------------------",
-                                 "  1 2020 5 1 1 0 10.5 20 100", "  1 2020 5 1 2 0 12 25 200"})
+                                 "  WTMP                    Water temperature (C)", "  AREA                    Area (sq ft)", "  WIND                    Wind speed (m/s)", "",
+                                 "  DATE/TIME       VALUES", "  ----------------------", "  1 2020 5 1 1 0 10.5 20 100 3", "  1 2020 5 1 2 0 12 25 200 4"})
         Try
             MainWindow.Run("LSPCMult", Async Function(f As frmMain)
                                            Dim p = Await OpenData1(f)
@@ -407,6 +407,8 @@ Public Class ImportTests
                                                                                    d.dgParameters.CurrentCell = Row("AREA").Cells(2)
                                                                                    d.SqFeetToSqMetersToolStripMenuItem.PerformClick()
                                                                                    Shown = {CStr(Row("FLOW").Cells(2).Value), CStr(Row("WTMP").Cells(2).Value)}
+                                                                                   Row("WIND").Cells(0).Value = False
+                                                                                   Row("WIND").Cells(3).Value = DBNull.Value
                                                                                    d.OK_Button.PerformClick()
                                                                                End Sub)
                                            MainWindow.Click(f.mnuImportLSPC)

@@ -44,7 +44,7 @@ Partial Class frmParameters
         Dim lbl As New Label()
         Dim value As Control = Nothing
         Select Case ReportParameter.DataType
-          Case "String", "Integer"
+          Case "String", "Integer", "Float", "Boolean"
             If ReportParameter.ValidDatasets.Count + ReportParameter.Parameters.Count = 0 Then
               value = New TextBox()
               If ReportParameter.MultiValue Then

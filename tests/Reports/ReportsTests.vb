@@ -92,6 +92,8 @@ Public Class ReportsTests
                 Dim info As New RdlViewer.clsReportInfo(RdlFile)
                 info.Initialize()
                 info.ReportParameters(3).Value = "Station results"
+                ' A Float parameter gets a text box like a String one.
+                info.ReportParameters.Add(New RdlViewer.ReportParmInfo With {.Name = "MinResult", .Prompt = "Minimum result", .DataType = "Float", .Value = "2.5"})
                 Using frm As New frmParameters(Project, info)
                     frm.Show()
                     Dim station = CType(frm.tblParms.GetControlFromPosition(1, 0), ComboBox)
@@ -101,6 +103,7 @@ Public Class ReportsTests
                     Assert.Equal({"Dissolved oxygen", "Temperature"}, pcode.Items.Cast(Of Object).Select(Function(x) CStr(x)))
                     Assert.IsType(Of DateTimePicker)(frm.tblParms.GetControlFromPosition(1, 1))
                     Assert.Equal("Station results", frm.tblParms.GetControlFromPosition(1, 3).Text)
+                    Assert.Equal("2.5", frm.tblParms.GetControlFromPosition(1, 4).Text)
                     station.SelectedIndex = 1
                     pcode.SelectedIndex = 1
                     frm.btnOK.PerformClick()
@@ -108,6 +111,7 @@ Public Class ReportsTests
                 Assert.Equal("ST2", info.ReportParameters(0).Value)
                 Assert.Equal("TEMP", info.ReportParameters(2).Value)
                 Assert.Equal("Station results", info.ReportParameters(3).Value)
+                Assert.Equal("2.5", info.ReportParameters(4).Value)
             End Using
         Finally
             GraphJobTests.DeleteProject(fn)

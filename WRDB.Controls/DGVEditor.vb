@@ -1212,6 +1212,7 @@ Public Class DGVEditor
                         System.Windows.Forms.Application.UseWaitCursor = True
                         System.Windows.Forms.Application.DoEvents()
 
+                        AddUndo(Col, MaxRow, enumUndoAction.ChangeCell, tc)
                         .Item(Col, MaxRow).Value = DBNull.Value
                         ' Each date is computed from the first cell as an offset of (Row - MinRow)
                         ' x step, converted to minutes. Rounding therefore does not build up over
@@ -1253,6 +1254,7 @@ Public Class DGVEditor
                         System.Windows.Forms.Application.UseWaitCursor = True
                         System.Windows.Forms.Application.DoEvents()
 
+                        AddUndo(Col, MaxRow, enumUndoAction.ChangeCell, tc)
                         .Item(Col, MaxRow).Value = DBNull.Value
                         For Row As Integer = MinRow + 1 To MaxRow
                             AddUndo(Col, Row, enumUndoAction.ChangeCell, tc)

@@ -94,6 +94,44 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub DGVEditor_SeriesFillsTheColumn_AndUndoRestoresIt()
+        RunSta(Sub()
+                   Using f As New Form With {.Width = 400, .Height = 300}
+                       Dim dgv As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False}
+                       f.Controls.Add(dgv)
+                       dgv.Columns.Add("Value", "Value")
+                       For Each v In {"2020-01-01 00:00", "a", "b", "c"}
+                           dgv.Rows.Add(v)
+                       Next
+                       f.Show()
+                       Dim ed As New DGVEditor(dgv)
+                       ' The Create Series prompts are answered in turn; any other dialog (an error) is closed.
+                       Dim answers As New Queue(Of String)({"24"})
+                       Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200, .Enabled = True}
+                       AddHandler tmr.Tick, Sub()
+                                                For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot f AndAlso x.Visible AndAlso x.DialogResult = DialogResult.None).ToList
+                                                    If d.Text = "Create Series" AndAlso answers.Count > 0 Then d.Controls.OfType(Of TextBox).Single.Text = answers.Dequeue
+                                                    d.DialogResult = DialogResult.OK
+                                                Next
+                                            End Sub
+                       Dim values = Function() dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(If(TypeOf r.Cells(0).Value Is DBNull, "", r.Cells(0).Value))).ToArray
+                       ' The menu's ItemClicked is raised as a click on Series does (PerformClick does not raise it under Mono).
+                       Dim series = Sub() GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv.ContextMenuStrip, {New ToolStripItemClickedEventArgs(dgv.ContextMenuStrip.Items("Series"))})
+                       dgv.ClearSelection()
+                       For r = 0 To 3
+                           dgv(0, r).Selected = True
+                       Next
+                       series()
+                       Assert.Equal(New Date(2020, 1, 4), CDate(values()(3)))
+                       ed.Undo()
+                       Assert.Equal({"2020-01-01 00:00", "a", "b", "c"}, values())
+                       tmr.Dispose()
+                       f.Close()
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DGVEditor_ColoursValuesOutsideTheLimitsAndRanges()
         RunSta(Sub()
                    Using f As New Form With {.Width = 400, .Height = 300}

@@ -1247,7 +1247,7 @@ Public Class DGVEditor
                             ' 10. CInt rounds a fractional row count to the nearest integer, with
                             ' ties going to the even value.
                             MaxRow = CInt(MinRow + (Val(Period) - Num) / PeriodNumber)
-                            If MaxRow > dgv.RowCount - 1 AndAlso dgv.DataSource IsNot Nothing Then
+                            If MaxRow > dgv.RowCount - 1 AndAlso dgv.DataSource Is Nothing Then
                                 dgv.RowCount = MaxRow + 1
                             End If
                         End If

@@ -106,7 +106,7 @@ Public Class FormTests
                        f.Show()
                        Dim ed As New DGVEditor(dgv)
                        ' The Create Series prompts are answered in turn; any other dialog (an error) is closed.
-                       Dim answers As New Queue(Of String)({"24"})
+                       Dim answers As New Queue(Of String)({"24", "1", "7"})
                        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200, .Enabled = True}
                        AddHandler tmr.Tick, Sub()
                                                 For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot f AndAlso x.Visible AndAlso x.DialogResult = DialogResult.None).ToList
@@ -125,6 +125,12 @@ Public Class FormTests
                        Assert.Equal(New Date(2020, 1, 4), CDate(values()(3)))
                        ed.Undo()
                        Assert.Equal({"2020-01-01 00:00", "a", "b", "c"}, values())
+                       ' A single number, up to 7 in steps of 1: the grid grows by two rows.
+                       dgv.Rows.Clear()
+                       dgv.Rows.Add("5")
+                       dgv(0, 0).Selected = True
+                       series()
+                       Assert.Equal({"5", "6", "7"}, values())
                        tmr.Dispose()
                        f.Close()
                    End Using

@@ -17,6 +17,7 @@ Partial Public Class frmQuery
         Dim X As Integer
         Dim Splitter As Integer
         Dim StrArray() As String
+        Dim Criterion As String = ""
 
         txt.Text = fixLikeWildcards(txt.Text)
 
@@ -47,24 +48,27 @@ Partial Public Class frmQuery
                 End If
             Else
                 Splitter = 1000
-                If StrArray.Length > Splitter Then txt.Text = "("
-                txt.Text = "IN ("
+                If StrArray.Length > Splitter Then Criterion = "("
+                Criterion = "IN ("
 
                 For X = 0 To StrArray.Length - 1
                     ' X - 1 > 0 keeps a break from ever landing on the first value. With Splitter
                     ' at 1000, a new IN group starts at items 1000, 2000 and so on, so 2500 values
                     ' give groups of 1000, 1000 and 500.
                     If (X - 1 > 0 AndAlso X Mod Splitter = 0) Then
-                        txt.Text &= ") OR IN ("
+                        Criterion &= ") OR IN ("
                     End If
                     ' The separator depends on what the text ends with, so the first value after
                     ' "IN (" or after ") OR IN (" gets no leading comma. For example "a, b"
                     ' becomes IN ('A', 'B').
-                    txt.Text &= IIf(txt.Text.EndsWith("("), "'", ", '") & StrArray(X).Trim.Replace("'", "''") & "'"
+                    Criterion &= IIf(Criterion.EndsWith("("), "'", ", '") & StrArray(X).Trim.Replace("'", "''") & "'"
                 Next X
 
-                txt.Text &= ")"
-                If StrArray.Length > Splitter Then txt.Text &= ")"
+                Criterion &= ")"
+                If StrArray.Length > Splitter Then Criterion &= ")"
+                ' The box gets the list once: under Mono a text box lays its whole text out again on
+                ' each change, which took minutes for a few hundred values.
+                txt.Text = Criterion
             End If
 
         End If

@@ -70,6 +70,9 @@ Public Class SelectTests
                                      q.cboOption.SelectedIndex = 0
                                      q.btnExecute.PerformClick()
                                      Assert.Equal(5, Await SelectedRows())
+                                     ' more than 1000 values (a list put in the box at once): IN groups of 1000 joined by OR
+                                     Type(q.txtStationID, String.Join(",", Enumerable.Repeat("x", 1000)) & ",s1")
+                                     Assert.EndsWith("'X') OR IN ('S1'))", q.txtStationID.Text)
                                  End Function)
     End Sub
 

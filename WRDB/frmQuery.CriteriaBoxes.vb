@@ -22,11 +22,12 @@ Partial Public Class frmQuery
         txt.Text = fixLikeWildcards(txt.Text)
 
         ' Blank input and any casing of ALL become the literal ALL. Text that already starts with
-        ' =, IN ( or LIKE, or contains IS NULL, is left exactly as typed.
+        ' =, IN (, (IN ( or LIKE, or contains IS NULL, is left exactly as typed.
         If (txt.Text.Trim() = "" Or txt.Text.ToUpper.Trim = "ALL") Then
             txt.Text = "ALL"
         ElseIf txt.Text.StartsWith("=") _
         Or txt.Text.StartsWith("IN (") _
+        Or txt.Text.StartsWith("(IN (") _
         Or txt.Text.StartsWith("LIKE ") _
         Or txt.Text.ToUpper.Contains("IS NULL") Then
 
@@ -49,7 +50,7 @@ Partial Public Class frmQuery
             Else
                 Splitter = 1000
                 If StrArray.Length > Splitter Then Criterion = "("
-                Criterion = "IN ("
+                Criterion &= "IN ("
 
                 For X = 0 To StrArray.Length - 1
                     ' X - 1 > 0 keeps a break from ever landing on the first value. With Splitter

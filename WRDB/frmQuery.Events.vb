@@ -50,6 +50,9 @@ Partial Public Class frmQuery
                 s = "= " & ActiveProject.DB.SQLDateTime(CDate(s))
             ElseIf c.Assist = frmQueryAssist.enumAssist.RealValue AndAlso IsNumeric(s) Then
                 s = "= " & Val(s).ToString(Globalization.CultureInfo.InvariantCulture)
+            ElseIf s.StartsWith("(IN (") Then
+                ' more than 1000 listed values, in IN groups joined by OR (ParseString): each group names the field
+                s = s.Substring(1, s.Length - 2).Replace(") OR IN (", $") OR Dta.{c.Field} IN (")
             End If
             Where.Add(If(s.ToUpper.Contains(" OR "), $"(Dta.{c.Field} {s})", $"Dta.{c.Field} {s}"))
         Next

@@ -70,9 +70,14 @@ Public Class SelectTests
                                      q.cboOption.SelectedIndex = 0
                                      q.btnExecute.PerformClick()
                                      Assert.Equal(5, Await SelectedRows())
-                                     ' more than 1000 values (a list put in the box at once): IN groups of 1000 joined by OR
+                                     ' more than 1000 values (a list put in the box at once): IN groups of 1000 joined by OR, each naming the field; kept when the box is left again
                                      Type(q.txtStationID, String.Join(",", Enumerable.Repeat("x", 1000)) & ",s1")
                                      Assert.EndsWith("'X') OR IN ('S1'))", q.txtStationID.Text)
+                                     Type(q.txtStationID, q.txtStationID.Text)
+                                     Assert.Contains("WHERE (Dta.Station_ID IN ('X', 'X', ", q.BuildSQL())
+                                     Assert.Contains("'X') OR Dta.Station_ID IN ('S1')) AND Dta.Result > 7", q.BuildSQL())
+                                     q.btnExecute.PerformClick()
+                                     Await MainWindow.Until(Function() SelectedCount() = 3)
                                  End Function)
     End Sub
 

@@ -7,7 +7,7 @@ Imports WRDB.Reports
 Partial Public Class frmSupport
    Inherits Form
 
-   Private Async Sub dgStations_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgStations.CellFormatting
+   Private Sub dgStations_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgStations.CellFormatting
       With dgStations
          ' Lookups run once per formatted cell, so only cells in the visible rows and columns,
          ' partly shown ones included, are resolved against the database.
@@ -38,7 +38,7 @@ Partial Public Class frmSupport
                If County = "" Or State = "" Then
                   Using Conn As DbConnection = Project.DB.CreateConnection()
                      Conn.Open()
-                     Using RS As DbDataReader = Await Project.DB.ExecuteReaderAsync(String.Format("SELECT Fips_Code,County_Name,{0} FROM {1} {2}", Project.DB.GetValidObjectName("State"), Project.FullTableName(clsProject.enumTableTypes.FIPSCodes), Where), Conn)
+                     Using RS As DbDataReader = Project.DB.ExecuteReader(String.Format("SELECT Fips_Code,County_Name,{0} FROM {1} {2}", Project.DB.GetValidObjectName("State"), Project.FullTableName(clsProject.enumTableTypes.FIPSCodes), Where), Conn)
                         If RS IsNot Nothing And RS.Read() Then
                            fips = TestNull(RS.GetValue(0), -1)
                            County = TestNull(RS.GetValue(1), "")

@@ -104,16 +104,20 @@ Public Class PostgreSQLTests
                                        End Function)
     End Sub
 
-    ''' <summary>File > Open Support Tables on a PostgreSQL project (lower-case field names) shows the stations, and Apply saves an edit.</summary>
+    ''' <summary>File > Open Support Tables on a PostgreSQL project (lower-case field names) shows the stations, the FIPS column a station's code with the county and state of the FIPS table, and Apply saves an edit.</summary>
     <Fact>
     Public Sub SupportTables_OnTheServer_OpenAndSaveAnEdit()
         RunOnNewServerProject("PgSupport", Async Function(f As frmMain)
                                                Dim db = modWRDB.Project.DB
                                                db.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('S1', 'First'), ('S2', 'Second')")
+                                               db.ExecuteNonQuery("UPDATE Stations SET FIPS_Code = 13121 WHERE Station_ID = 'S1'")
+                                               db.ExecuteNonQuery("INSERT INTO FIPSCodes (FIPS_Code, County_Name, State) VALUES (13121, 'Fulton', 'GA')")
                                                MainWindow.Click(f.mnuFileOpenSupport)
                                                Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
                                                With MainWindow.OpenForm(Of frmSupport)()
                                                    Assert.Equal("First", .dgStations.Rows(0).Cells("Station_Name").Value)
+                                                   .dgStations.FirstDisplayedScrollingColumnIndex = .dgStations.Columns("Fips_Code_String").Index    ' (scrolled to)
+                                                   Assert.Equal($"13121{modWRDB.DashSeparator}Fulton, GA", .dgStations.Rows(0).Cells("Fips_Code_String").FormattedValue)
                                                    ' as the user types in the cell, then clicks the next row and Apply
                                                    .dgStations.CurrentCell = .dgStations.Rows(0).Cells("Station_Name")
                                                    .dgStations.BeginEdit(True)

@@ -124,10 +124,10 @@ Partial Public Class frmSupport
                                             Dim sl As New List(Of String)
                                             If sTableName = Project.DB.GetValidObjectName("WQX_AnalyticalMethodIDContext") Then
                                                 .ReadOnlyColumn(Col) = False
-                                                ' Builds the concatenation for "ID ~ Name" from the
-                                                ' database's own concatenation syntax.
+                                                ' Builds the concatenation for "Context ~ ID ~ Name"
+                                                ' from the database's own concatenation syntax.
                                                 Dim Concat = String.Format("{0} ' ~ ' {1}", Project.DB.SQLConcat, Project.DB.SQLConcat)
-                                                sl = Project.DB.GetRecordList(enumTableTypes.WQXMethods.ToString, String.Format("{0} {1} WQX_AnalyticalMethodID {2} WQX_AnalyticalMethodName)", Project.DB.GetValidObjectName("WQX_AnalyticalMethodIDContext"), Concat, Concat), "")
+                                                sl = Project.DB.GetRecordList(enumTableTypes.WQXMethods.ToString, String.Format("({0} {1} WQX_AnalyticalMethodID {2} WQX_AnalyticalMethodName)", Project.DB.GetValidObjectName("WQX_AnalyticalMethodIDContext"), Concat, Concat), "")
                                             Else
                                                 Dim Where As String = ""
                                                 If en = enumTableTypes.Validation Then

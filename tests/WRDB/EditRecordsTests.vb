@@ -415,13 +415,15 @@ Public Class EditRecordsTests
                                    End Function)
     End Sub
 
-    ''' <summary>Support Tables, Stations: the station group filter set to a group that no station of the Stations table names shows no station (job 17).</summary>
+    ''' <summary>Support Tables, Stations: the station group filter set to a group that no station of the Stations table names shows no station (job 17). PCodes, with WQX shown: the analytical methods are listed as "Context ~ ID ~ Name".</summary>
     <Fact>
     Public Sub SupportStations_AGroupThatNoStationNamesShowsNone()
         MainWindow.Run("GrpNone", Async Function(f As frmMain)
                                       Await MainWindow.Until(Function() Project IsNot Nothing)
                                       Assert.True(Project.CreateAllSupportTables())
                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.Stations)} (Station_ID) VALUES ('S1'), ('S2')")
+                                      Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.WQXMethods)} (WQX_AnalyticalMethodIDContext, WQX_AnalyticalMethodID, WQX_AnalyticalMethodName) VALUES ('USEPA', '150.1', 'pH electrode')")
+                                      Project.WQXVisible = True
                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.StaGrp)} (StationGroup, Station_ID) VALUES ('G1', 'S1')")
                                       MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
                                       MainWindow.Click(f.mnuFileOpenSupport)
@@ -433,6 +435,8 @@ Public Class EditRecordsTests
                                       sup.cboStationGrpFilter.SelectedItem = "G1"
                                       GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(sup.cboStationGrpFilter, {EventArgs.Empty})
                                       Assert.Equal(0, Shown())
+                                      sup.tabMain.SelectedIndex = 1
+                                      Assert.Contains("USEPA ~ 150.1 ~ pH electrode", CType(sup.dgPCodes.Columns("WQX_AnalyticalMethod_String"), DataGridViewComboBoxColumn).Items.Cast(Of String))
                                       sup.Close()
                                   End Function)
     End Sub

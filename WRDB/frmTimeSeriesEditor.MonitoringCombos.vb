@@ -45,7 +45,7 @@ Partial Public Class frmTimeSeriesEditor
             cboMonQCode.Enabled = True
 
             ' Extra filters stay hidden only while all three code lists start with "(Any".
-            ShowMoreFldFilters(
+            ShowMoreMonFilters(
               IIf(cboMonCCode.Text.StartsWith("(Any") AndAlso
                   cboMonLCode.Text.StartsWith("(Any") AndAlso
                   cboMonQCode.Text.StartsWith("(Any"),

@@ -30,6 +30,12 @@ Public Class TimeSeriesEditorTests
                                      Await MainWindow.Until(Function() ts.Zed.GraphPane.CurveList.FirstOrDefault?.Points.Count = 14, 20)
                                      Assert.Equal(ts.Zed.Parent.PointToScreen(ts.Zed.Location), ts.Zed.PointToScreen(Point.Empty))
                                      Await MainWindow.Until(Function() MainWindow.OpenForm(Of WRDB.Controls.frmInfoMsg)() Is Nothing, 20)    ' the form's note, closed with OK
+                                     ' More Filters shown, then the station chosen again (its codes all "(Any..."): the monitoring filters are hidden again
+                                     GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ts.lnkMonShow, {New LinkLabelLinkClickedEventArgs(ts.lnkMonShow.Links(0))})
+                                     Assert.True(ts.cboMonCCode.Visible)
+                                     GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ts.cboMonStationID, {EventArgs.Empty})
+                                     Await MainWindow.Until(Function() Not ts.lblRefreshing.Visible, 20)
+                                     Assert.False(ts.cboMonCCode.Visible)
                                      ' Delete Outliers between 0 and 50, permanently
                                      ts.txtOutlierMin.Text = "0" : ts.txtOutlierMax.Text = "50"
                                      ts.cboAction.SelectedIndex = 1

@@ -52,21 +52,8 @@ Public Class CalcTests
         MainWindow.Run("CalcAgg", Async Function(f As frmMain)
                                       Await OpenDataAsync(f, ("ST1", "2020-05-01 06:00", "DO", 6), ("ST1", "2020-05-01 12:00", "DO", 8), ("ST1", "2020-05-01 18:00", "DO", 10),
                                                           ("ST1", "2020-05-02 06:00", "DO", 5), ("ST1", "2020-05-02 12:00", "DO", 7))
-                                      MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
-                                      MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
-                                      MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
-                                                                           Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
-                                                                           Pick(d.cboAggregation, "Daily")
-                                                                           Pick(d.cboOperation, "Mean")
-                                                                           Pick(d.cboAssignedDateTime, "Beginning")
-                                                                           Pick(d.cboCCodeOut, "CALC")
-                                                                           d.cboSummaryField.SelectedIndex = 0
-                                                                           Pick(d.cboTableName, "(Current Table)")
-                                                                           MainWindow.AnswerMessage(DialogResult.OK)
-                                                                           d.btnCalc.PerformClick()
-                                                                       End Sub)
-                                      MainWindow.Click(f.mnuCalcAgg)
-                                      Await MainWindow.Until(Function() Results("PCode='DO'").Count = 7 AndAlso MainWindow.OpenForm(Of frmCalcAgg)() Is Nothing)
+                                      Await AggregateMeansAsync(f, "Daily")
+                                      Await MainWindow.Until(Function() Results("PCode='DO'").Count = 7)
                                       Assert.Equal({(#2020-05-01#, 8.0), (#2020-05-02#, 6.0)}, Results("CCode='CALC'").ToArray)
                                   End Function)
     End Sub
@@ -76,24 +63,29 @@ Public Class CalcTests
     Public Sub Aggregate_GrowingSeason_CountsTheFirstRecordOfEachSeason()
         MainWindow.Run("CalcAggGrow", Async Function(f As frmMain)
                                           Await OpenDataAsync(f, ("ST1", "2020-06-01 12:00", "DO", 5), ("ST1", "2020-07-01 12:00", "DO", 7), ("ST1", "2021-06-01 12:00", "DO", 10), ("ST1", "2021-07-01 12:00", "DO", 12))
-                                          MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
-                                          MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
-                                          MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
-                                                                               Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
-                                                                               Pick(d.cboAggregation, "Growing")
-                                                                               Pick(d.cboOperation, "Mean")
-                                                                               Pick(d.cboAssignedDateTime, "Beginning")
-                                                                               Pick(d.cboCCodeOut, "CALC")
-                                                                               d.cboSummaryField.SelectedIndex = 0
-                                                                               Pick(d.cboTableName, "(Current Table)")
-                                                                               MainWindow.AnswerMessage(DialogResult.OK)
-                                                                               d.btnCalc.PerformClick()
-                                                                           End Sub)
-                                          MainWindow.Click(f.mnuCalcAgg)
-                                          Await MainWindow.Until(Function() Results("CCode='CALC'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcAgg)() Is Nothing)
+                                          Await AggregateMeansAsync(f, "Growing")
                                           Assert.Equal({(#2020-03-15#, 6.0), (#2021-03-15#, 11.0)}, Results("CCode='CALC'").ToArray)
                                       End Function)
     End Sub
+
+    ''' <summary>Edit > Calculate > Aggregate of the open data: means by the Aggregation picked, dated at the period's beginning, CCode CALC, appended to the current table.</summary>
+    Private Shared Async Function AggregateMeansAsync(f As frmMain, Aggregation As String) As Task
+        MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
+        MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
+        MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
+                                             Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
+                                             Pick(d.cboAggregation, Aggregation)
+                                             Pick(d.cboOperation, "Mean")
+                                             Pick(d.cboAssignedDateTime, "Beginning")
+                                             Pick(d.cboCCodeOut, "CALC")
+                                             d.cboSummaryField.SelectedIndex = 0
+                                             Pick(d.cboTableName, "(Current Table)")
+                                             MainWindow.AnswerMessage(DialogResult.OK)
+                                             d.btnCalc.PerformClick()
+                                         End Sub)
+        MainWindow.Click(f.mnuCalcAgg)
+        Await MainWindow.Until(Function() Results("CCode='CALC'").Count > 0 AndAlso MainWindow.OpenForm(Of frmCalcAgg)() Is Nothing)
+    End Function
 
     ''' <summary>The value form.Calculate gives for Values (frmCalcCoincident's per-record formula).</summary>
     Private Shared Function Calculate(form As frmCalcCoincident, ParamArray Values As Double()) As Double

@@ -810,8 +810,9 @@ Public Class clsAIAssistant
             Return aiResponse
         End If
 
-        ' Collects fenced blocks keyed by the language tag on the opening fence. Only one block is
-        ' returned, and the tag is passed back through codeName.
+        ' Collects fenced blocks keyed by the language tag on the opening fence ("unknown" for a fence
+        ' without one; blocks with the same tag are joined). Only one block is returned, and the tag
+        ' is passed back through codeName.
         Using sr As New IO.StringReader(aiResponse)
             Dim line As String = ""
             Dim inCodeBlock = False
@@ -826,7 +827,8 @@ Public Class clsAIAssistant
                     Else
                         ' The tag is normalised, so "```Python" becomes "python".
                         codeName = line.Replace("```", "").Trim.ToLower
-                        If codeName <> "" Then dic.Add(codeName, New StringBuilder)
+                        If codeName = "" Then codeName = "unknown"
+                        If Not dic.ContainsKey(codeName) Then dic.Add(codeName, New StringBuilder)
                         inCodeBlock = True
                     End If
                 ElseIf line.Trim.StartsWith("```") AndAlso inCodeBlock Then

@@ -77,6 +77,9 @@ Public Class AIAssistantTests
             Dim codeName As String = ""
             Assert.Contains("print(1)", ai.ExtractCodeFromResponse(reply, codeName))
             Assert.Equal("python", codeName)
+            ' fences without a language tag come back as "unknown", two of them joined
+            Assert.Equal("SELECT 1" & Environment.NewLine & "SELECT 2", ai.ExtractCodeFromResponse("```" & vbLf & "SELECT 1" & vbLf & "```" & vbLf & "```" & vbLf & "SELECT 2" & vbLf & "```", codeName).Trim)
+            Assert.Equal("unknown", codeName)
             File.Delete(Path.ChangeExtension(outFile, "inp"))
         End Using
     End Sub

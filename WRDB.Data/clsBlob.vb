@@ -257,10 +257,10 @@ Public Class clsBlob
                                                                                      BaseOffset = dteTemp.Subtract(BaseValueSeriesDate).TotalSeconds
                                                                                      Array.Copy(System.BitConverter.GetBytes(intDiff), 0, arData, 0, 4)
                                                                                  ElseIf dteTemp.Subtract(BaseValueSeriesDate).TotalSeconds <> BaseOffset Then
-                                                                                     ' Invalid
-                                                                                     ReDim allLines(0 To 0)
-                                                                                     ReDim s(0 To 0)
+                                                                                     ' Invalid: an irregular step cannot be a value series,
+                                                                                     ' so the whole file is read again as offsets instead
                                                                                      ObjectType = enumBlobType.TimeSeriesOffset
+                                                                                     Return LoadBlob(ObjectType, FileName, BaseDate, NumRec, FirstResult)
                                                                                  End If
 
                                                                                  If Double.IsNaN(FirstValue) Then FirstValue = fltValue

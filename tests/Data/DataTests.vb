@@ -158,6 +158,22 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub LoadBlob_AValueSeriesWithAnIrregularStepIsReadAsOffsets()
+        Dim fn As String = TempFile(".tsf"), t0 As New Date(2020, 1, 1)
+        Try
+            File.WriteAllText(fn, String.Join(vbCrLf, "Date_Time" & vbTab & "Result", "2020-01-01 00:00:00" & vbTab & "1", "2020-01-01 01:00:00" & vbTab & "2",
+                                              "2020-01-01 03:00:00" & vbTab & "3", "2020-01-01 04:00:00" & vbTab & "4", ""))
+            Dim n As Integer
+            Dim ts = clsBlob.GetBlobTimeSeries(clsBlob.enumBlobType.TimeSeriesOffset, clsBlob.LoadBlob(clsBlob.enumBlobType.ValueSeries, fn, t0, n), t0)
+            Assert.Equal(4, n)
+            Assert.Equal({t0, t0.AddHours(1), t0.AddHours(3), t0.AddHours(4)}, ts.Select(Function(r) r.Item1))
+            Assert.Equal({1.0F, 2.0F, 3.0F, 4.0F}, ts.Select(Function(r) r.Item2))
+        Finally
+            File.Delete(fn)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Paradox_ImportedRecordsReadBack()
         Dim fn As String = TempFile(".db"), txt As String = TempFile(".txt"), outFile As String = ""
         Try

@@ -59,16 +59,20 @@ Public Class clsDBParadox
                 Dim pfld As clsParadoxField = Nothing
                 With Fld
                     If .DataType Is GetType(String) Then
-                        ' MaxLength is -1 unless it was set on the column.
-                        pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfAlpha, .MaxLength)
+                        ' MaxLength is -1 unless it was set on the column; unset or past 255 (the
+                        ' longest alpha field) it gives 255.
+                        pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfAlpha, If(.MaxLength > 0 AndAlso .MaxLength < 255, .MaxLength, 255))
                     ElseIf .DataType Is GetType(Double) Or .DataType Is GetType(Single) Or .DataType Is GetType(Decimal) Then
                         pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfNumber, 0)
-                    ElseIf .DataType Is GetType(Integer) Or .DataType Is GetType(Long) Or .DataType Is GetType(Int32) Or .DataType Is GetType(Int32) Then
+                    ElseIf .DataType Is GetType(Integer) Or .DataType Is GetType(Long) Or .DataType Is GetType(Short) Or .DataType Is GetType(Byte) Then
                         pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfLong, 0)
                     ElseIf .DataType Is GetType(Boolean) Then
                         pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfLogical, 0)
                     ElseIf .DataType Is GetType(Date) Then
                         pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfTimestamp, 0)
+                    Else
+                        ' Any other type (a GUID, for example) is kept as its text.
+                        pfld = New clsParadoxField(.ColumnName, enumFieldType.pxfAlpha, 255)
                     End If
                     tfld.Add(pfld)
                 End With

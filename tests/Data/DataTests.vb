@@ -180,17 +180,20 @@ Public Class DataTests
             Dim dt As New DataTable
             dt.Columns.Add(New DataColumn("Station_ID", GetType(String)) With {.MaxLength = 10})
             dt.Columns.Add("Result", GetType(Double))
+            ' a short integer, a GUID and a text column of unset length get fields too
+            dt.Columns.Add("N", GetType(Short)) : dt.Columns.Add("ID", GetType(Guid)) : dt.Columns.Add("Note", GetType(String))
             Assert.True(clsDBParadox.CreateParadoxFile(fn, dt))
             Dim hdr As Byte() = File.ReadAllBytes(fn)
-            Assert.Equal(2, CInt(hdr(&H21)))                                ' the field count sits at 0x21
+            Assert.Equal(5, CInt(hdr(&H21)))                                ' the field count sits at 0x21
             Assert.Equal(CInt(modParadox.enumFieldType.pxfAlpha), CInt(hdr(120)))  ' the field list starts at fldInfoPtr (120)
-            File.WriteAllLines(txt, {"Station_ID" & vbTab & "Result", "ST1" & vbTab & "5.5", "ST2" & vbTab & "-2.25"})
+            Dim g As String = Guid.NewGuid.ToString
+            File.WriteAllLines(txt, {"Station_ID" & vbTab & "Result" & vbTab & "N" & vbTab & "ID" & vbTab & "Note", "ST1" & vbTab & "5.5" & vbTab & "3" & vbTab & g & vbTab & "a", "ST2" & vbTab & "-2.25" & vbTab & "-4" & vbTab & g & vbTab & "b"})
             Dim n As Integer
             Assert.True(clsDBParadox.ImportFromText(fn, txt, n))
             Assert.Equal(2, n)
             Assert.Equal(2, modParadox.NumRecords(fn))
             Assert.True(clsDBParadox.ExportToText(fn, outFile))
-            Assert.Equal({"STATION_ID" & vbTab & "RESULT", "ST1" & vbTab & "5.5", "ST2" & vbTab & "-2.25"}, File.ReadAllLines(outFile))
+            Assert.Equal({"STATION_ID" & vbTab & "RESULT" & vbTab & "N" & vbTab & "ID" & vbTab & "NOTE", "ST1" & vbTab & "5.5" & vbTab & "3" & vbTab & g & vbTab & "a", "ST2" & vbTab & "-2.25" & vbTab & "-4" & vbTab & g & vbTab & "b"}, File.ReadAllLines(outFile))
         Finally
             File.Delete(fn) : File.Delete(txt)
             If outFile <> "" Then File.Delete(outFile)

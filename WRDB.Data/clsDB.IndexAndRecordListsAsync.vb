@@ -38,8 +38,9 @@ Partial Public MustInherit Class clsDB
                 If Schema_Indexes Is Nothing Then Schema_Indexes = cmdConnection.GetSchema("Indexes", restrictions)
             Else
                 If dbType = enumDBType.ODBC Then
+                    ' ODBC gives the indexes of the one table named, so they are read for each table
                     Dim restrictions() As String = {Nothing, Nothing, TableName}
-                    If Schema_Indexes Is Nothing Then Schema_Indexes = cmdConnection.GetSchema("Indexes", restrictions)
+                    Schema_Indexes = cmdConnection.GetSchema("Indexes", restrictions)
                 Else
                     If Schema_Indexes Is Nothing Then Schema_Indexes = cmdConnection.GetSchema("Indexes")
                 End If

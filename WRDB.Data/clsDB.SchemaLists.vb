@@ -313,8 +313,9 @@ ORDER BY
                     End Using
                 End Using
 
-            Case enumDBType.SQL_Server, enumDBType.PostgreSQL, enumDBType.ODBC, enumDBType.SQLite
-                ' Use the Schema Table approach for the other databases
+            Case enumDBType.SQL_Server, enumDBType.PostgreSQL, enumDBType.SQLite
+                ' Use the Schema Table approach for the other databases (ODBC has no IndexColumns
+                ' collection, so it reads the Indexes below)
                 If Me.Schema_IndexColumns Is Nothing Then
                     Using conn As DbConnection = CreateConnection()
                         conn.Open()
@@ -349,10 +350,9 @@ ORDER BY
                     Me.Schema_Indexes = conn.GetSchema("Indexes", restrictions)
                 End If
             ElseIf Me.dbType = enumDBType.ODBC Then
+                ' ODBC gives the indexes of the one table named, so they are read for each table
                 Dim restrictions As String() = {Nothing, Nothing, TableName}
-                If Me.Schema_Indexes Is Nothing Then
-                    Me.Schema_Indexes = conn.GetSchema("Indexes", restrictions)
-                End If
+                Me.Schema_Indexes = conn.GetSchema("Indexes", restrictions)
             Else
                 If Me.Schema_Indexes Is Nothing Then
                     Me.Schema_Indexes = conn.GetSchema("Indexes")

@@ -773,8 +773,9 @@ Public MustInherit Class clsWebProvider
     End Function
 
     ''' <summary>
-    ''' Writes the whole reply to FileName as text, overwriting it. Returns False only for a
-    ''' WebException; any other exception goes to the caller.
+    ''' Writes the whole reply to FileName as text, overwriting it. Returns False, with LastException
+    ''' set, when the request fails; a failed status goes to the caller as WebClient gave it, such as
+    ''' "(404) Not Found" (no data), and any other exception goes to the caller too.
     ''' </summary>
     Protected Async Function DownloadWebPage(ByVal URL As String, ByVal FileName As String) As Task(Of Boolean)
         Dim FullURL As String = URL
@@ -793,10 +794,12 @@ Public MustInherit Class clsWebProvider
             Dim client As New HttpClient() With {
                 .Timeout = New TimeSpan(0, 0, Me.Timeout)
             }
-            Dim Response As String = Await client.GetStringAsync(FullURL)
+            Dim Reply As HttpResponseMessage = Await client.GetAsync(FullURL)
+            If Not Reply.IsSuccessStatusCode Then Throw New Net.WebException($"The remote server returned an error: ({CInt(Reply.StatusCode)}) {Reply.ReasonPhrase}.")
+            Dim Response As String = Await Reply.Content.ReadAsStringAsync
             My.Computer.FileSystem.WriteAllText(FileName, Response, False)
             Return True
-        Catch ex As Net.WebException
+        Catch ex As HttpRequestException
             LastException = ex
             Return False
         End Try

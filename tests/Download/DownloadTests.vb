@@ -73,6 +73,8 @@ Public Class DownloadTests
     Public Sub NwisDaily_ListsStationsParametersAndDownloadsDailyValues()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.NwisDV)
         Run(wp.SetAreaOfInterest(Atlanta))
+        ' The site service answers 404 for dates without sites: no stations, not a failure.
+        Assert.Empty(StationIDs(wp, #1/1/1990#, #1/31/1990#))
         ' The site service is asked for sites with daily values (02336300 has no instantaneous data).
         Assert.Equal({"02336000", "02336300"}, StationIDs(wp, #1/1/2020#, #1/31/2020#))
         Assert.True(Run(wp.GetParametersAsync()), wp.LastException?.ToString)
@@ -81,6 +83,16 @@ Public Class DownloadTests
 
         Assert.Equal({"02336000|2020-01-01 00:00|00060|2450|", "02336000|2020-01-02 00:00|00060|2380|e", "02336300|2020-01-01 00:00|00060|310|"}, Download(wp, #1/1/2020#, #1/31/2020#, {"02336000", "02336300"}, {"00060"}))
         Assert.All(wp.lstData, Sub(r) Assert.Equal("00003", r.SCode))
+
+        ' An unreachable service is a failure, kept for the window to show.
+        Dim Base = Environment.GetEnvironmentVariable("WRDB_WEBSERVICES_URL")
+        Environment.SetEnvironmentVariable("WRDB_WEBSERVICES_URL", "http://127.0.0.1:1/")
+        Try
+            Assert.False(Run(wp.GetStationsAsync()))
+            Assert.NotNull(wp.LastException)
+        Finally
+            Environment.SetEnvironmentVariable("WRDB_WEBSERVICES_URL", Base)
+        End Try
     End Sub
 
     <Fact>

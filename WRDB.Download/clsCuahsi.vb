@@ -276,8 +276,8 @@ Public Class clsCuahsi
 
                 ' Both bounds are midnight of their dates. The "T" is not a format specifier and
                 ' is copied literally.
-                sURL = String.Format("hydroportal.cuahsi.org/ghcn/cuahsi_1_1.asmx/GetValues?location={0}&variable={1}&startDate={2}&endDate={3}&authToken=",
-                                        SR.Location, SR.VarCode, StartDate.ToString("yyyy-MM-ddT00:00:00"), EndDate.ToString("yyyy-MM-ddT00:00:00"))
+                sURL = String.Format("{0}/GetValues?location={1}&variable={2}&startDate={3}&endDate={4}&authToken=",
+                                        SR.ServURL.Split("?"c)(0), SR.Location, SR.VarCode, StartDate.ToString("yyyy-MM-ddT00:00:00"), EndDate.ToString("yyyy-MM-ddT00:00:00"))
 
                 Dim ds As DataSet = Await DownloadDataset(sURL)
 

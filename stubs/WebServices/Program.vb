@@ -387,7 +387,8 @@ Public Class Server
                 Dim loc = q("location").Split(":"c)
                 Dim st = StationOf("CUAHSI", loc.Last)
                 Dim prm = ParamOf("CUAHSI", q("variable"))
-                If st Is Nothing OrElse prm Is Nothing Then Return Nothing
+                ' Each network answers at its own service (/ghcn/cuahsi_1_1.asmx), and only for its own sites.
+                If st Is Nothing OrElse prm Is Nothing OrElse Not p.StartsWith($"/{st("Network")}/", StringComparison.OrdinalIgnoreCase) Then Return Nothing
                 Dim rows = Filter("CUAHSI", {st("StationID")}, {prm("Code")}, ParseDate(q("startDate")), ParseDate(q("endDate")))
                 Dim vc = prm("Code").Split(":"c)
                 Return Xml(El("timeSeriesResponse", El("queryInfo", El("creationTime", Now.ToString("s"))),

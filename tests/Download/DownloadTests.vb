@@ -126,7 +126,7 @@ Public Class DownloadTests
     Public Sub Cuahsi_ListsNetworksSeriesAndDownloadsValues()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.Cuahsi)
         Assert.True(Run(wp.SetAreaOfInterest(Atlanta)))
-        Assert.Equal({"GHCN"}, wp.dictNetworks.Keys.ToArray)
+        Assert.Equal({"GHCN", "NWISDV"}, wp.dictNetworks.Keys.ToArray)
         Assert.Equal({"GHCN:USC00090451", "GHCN:USC00092485"}, StationIDs(wp, #1/1/2020#, #12/31/2020#, {CStr(wp.dictNetworks("GHCN").ServiceID)}))
         Assert.Equal(3, wp.dictSeries.Count)
 
@@ -136,6 +136,12 @@ Public Class DownloadTests
         Assert.Equal(2, wp.DataCount)
         Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
         Assert.Equal({"GHCN:USC00090451|2020-01-01 00:00|GHCN:PRCP|12.7|", "GHCN:USC00090451|2020-01-02 00:00|GHCN:PRCP|0|"}, Records(wp).ToArray)
+
+        ' Another network's series is asked of that network's own service.
+        StationIDs(wp, #1/1/2020#, #12/31/2020#, {CStr(wp.dictNetworks("NWISDV").ServiceID)})
+        wp.Initialize(#1/1/2020#, #12/31/2020#, New List(Of String), {"NWISDV:02336000"}.ToList, {"NWISDV:00060"}.ToList, wp.dictSeries.Values.ToList)
+        Assert.True(Run(wp.GetResults()), wp.LastException?.ToString)
+        Assert.Equal({"NWISDV:02336000|2020-01-01 00:00|NWISDV:00060|2450|"}, Records(wp).ToArray)
     End Sub
 
     <Theory>

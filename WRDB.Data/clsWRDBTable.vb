@@ -28,7 +28,7 @@ Public Class clsWRDBTable
 
     ''' <summary>
     ''' Next client-assigned RecID. It is set to MAX(RecID) plus one at construction only for
-    ''' schemas before WRDB_6.
+    ''' schemas before WRDB_8.
     ''' </summary>
     Private NextRecID As Integer = 0
 
@@ -53,7 +53,7 @@ Public Class clsWRDBTable
         ' The comparison relies on the declaration order of enumSchemaVersion. Older schemas get
         ' RecID values from a client-side counter: if the highest stored RecID is 41, the next
         ' assigned one is 42.
-        If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_6 Then
+        If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_8 Then
             NextRecID = TestNull(Project.DB.ExecuteScalar($"SELECT MAX(RecID) FROM {TableName}"), 0) + 1
         End If
 
@@ -263,7 +263,7 @@ Public Class clsWRDBTable
             Case clsProject.enumSchemaVersion.WRDB_6, clsProject.enumSchemaVersion.WRDB_6_Extended
                 ' RecID is the first column here, so its value carries its own trailing comma. A
                 ' record RecID of 17 gives "17," ahead of the station ID.
-                RecID = TestNull(DataRecord.RecID, NextRecID) & ","
+                RecID = If(TestNull(DataRecord.RecID, -1) < 0, NextRecID, DataRecord.RecID) & ","
                 ExtraFields = ""
             Case clsProject.enumSchemaVersion.WRDB_8
                 ' Removing "RecID, " leaves RecID to the database. This relies on FieldList()
@@ -315,7 +315,7 @@ Public Class clsWRDBTable
 
         Else
 
-            If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_6 Then
+            If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_8 Then
                 If DataRecord.RecID Is Nothing OrElse DataRecord.RecID = Integer.MinValue OrElse DataRecord.RecID < 0 Then
                     NextRecID += 1
                 End If
@@ -609,7 +609,7 @@ Public Class clsWRDBTable
             Await Project.DB.CreateDataTableAsync(TableName, Project.GetTableTemplate(TableName))
         End If
 
-        If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_6 Then
+        If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_8 Then
             Dim NextRecID = Await Project.DB.ExecuteScalarAsync(
                 $"SELECT MAX(RecID) FROM {TableName}", ct)
             Me.NextRecID = TestNull(NextRecID, 0) + 1
@@ -792,7 +792,7 @@ Public Class clsWRDBTable
                 RecID = ""
                 ExtraFields = ""
             Case clsProject.enumSchemaVersion.WRDB_6, clsProject.enumSchemaVersion.WRDB_6_Extended
-                RecID = TestNull(DataRecord.RecID, NextRecID) & ","
+                RecID = If(TestNull(DataRecord.RecID, -1) < 0, NextRecID, DataRecord.RecID) & ","
                 ExtraFields = ""
             Case clsProject.enumSchemaVersion.WRDB_8
                 FieldList = Me.FieldList.Replace("RecID, ", "")
@@ -834,7 +834,7 @@ Public Class clsWRDBTable
 
         Else
 
-            If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_6 Then
+            If Project.SchemaVersion < clsProject.enumSchemaVersion.WRDB_8 Then
                 If DataRecord.RecID Is Nothing OrElse DataRecord.RecID = Integer.MinValue OrElse DataRecord.RecID < 0 Then
                     NextRecID += 1
                 End If

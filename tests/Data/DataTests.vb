@@ -44,6 +44,14 @@ Public Class DataTests
                 Dim Items As New List(Of String)
                 Assert.True(Project.FillPickListValidationAsync(Items, "SCODE", "All").Result)
                 Assert.Equal({"All"}, Items)
+                'on a WRDB 6 table records without a RecID get the ones after the highest stored
+                Project.SchemaVersion = clsProject.enumSchemaVersion.WRDB_6
+                tbl = New clsWRDBTable(Project, "Data1")
+                Assert.True(tbl.InsertRecord(New clsDataRecord("ST4", New Date(2020, 1, 6), "DO", 1)))
+                Assert.True(tbl.InsertRecord(New clsDataRecord("ST4", New Date(2020, 1, 7), "DO", 2)))
+                tbl.EndTransaction(clsWRDBTable.enumEndTransaction.Commit)
+                Assert.Equal({5, 6}, Project.DB.GetRecordList("SELECT RecID FROM Data1 WHERE Station_ID='ST4' ORDER BY RecID").Select(Function(r) CInt(r(0))))
+                tbl.Close()
             End Using
         Finally
             GraphJobTests.DeleteProject(fn)

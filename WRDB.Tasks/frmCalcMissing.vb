@@ -127,8 +127,8 @@ Public Class frmCalcMissing
                                                                                txtScanDays.Validating
 
         ' A zero or negative time step would keep the interpolation and extrapolation loops from
-        ' ever advancing. The threshold and basis must also be positive.
-        If Double.Parse(DirectCast(sender, TextBox).Text) <= 0R Then e.Cancel = True
+        ' ever advancing. The threshold and basis must also be positive, and none may be blank or non-numeric.
+        If Not IsNumeric(DirectCast(sender, TextBox).Text) OrElse Val(DirectCast(sender, TextBox).Text) <= 0R Then e.Cancel = True
 
     End Sub
 

@@ -73,6 +73,8 @@ Namespace Tasks
                 RunOnUiThread(Async Function()
                                   Using frm As New frmCalcMissing(p, "Data1", New Progress(Of clsProgress))
                                       Await frm.Calc_Missing(#2024-05-01#, #2024-05-04#, 1000, 24, 48, frmCalcMissing.enumExtrapolationMethod.Linear, "E", False, False, False, Threading.CancellationToken.None, New Progress(Of clsProgress))
+                                      frm.txtTimestep.Text = "x"   'a non-numeric entry keeps focus in the box
+                                      Assert.False(frm.ValidateChildren(ValidationConstraints.None))
                                   End Using
                               End Function)
                 Dim Added = Function(Sta As String) ws.Records($"QCode='E' AND Station_ID='{Sta}'").OrderBy(Function(r) CDate(r.DateTime)).Select(Function(r) CDbl(r.Result)).ToArray

@@ -95,6 +95,8 @@ Partial Public Class clsProject
                 LastKeyFieldName = KeyFieldName
                 LastDataTableName = DataTablename
                 LastWhereClause = WhereClause
+            ElseIf DefaultKey IsNot Nothing Then
+                result = LastPickList.FindLast(Function(item) item.StartsWith(DefaultKey & NBSP & "-" & NBSP, StringComparison.OrdinalIgnoreCase))
             End If
             PickList_ComboBox.AddRange(LastPickList)
         End If

@@ -44,6 +44,14 @@ Public Class DataTests
                 Dim Items As New List(Of String)
                 Assert.True(Project.FillPickListValidationAsync(Items, "SCODE", "All").Result)
                 Assert.Equal({"All"}, Items)
+                'a second fill from the same data table (its kept list) selects the default key's item
+                Assert.True(Project.CreateTable(clsProject.enumTableTypes.PCodes))
+                Using cbo As New Windows.Forms.ComboBox
+                    Assert.True(Project.FillPickListAsync(cbo, "Data1", "PCodes", "PCode", "Anal_Name", "", "TEMP").Result)
+                    Assert.True(Project.FillPickListAsync(cbo, "Data1", "PCodes", "PCode", "Anal_Name", "", "TEMP").Result)
+                    Assert.Equal(2, cbo.Items.Count)
+                    Assert.Equal("TEMP" & NBSP & "-" & NBSP & "(Not Found)", cbo.Text)
+                End Using
                 'on a WRDB 6 table records without a RecID get the ones after the highest stored
                 Project.SchemaVersion = clsProject.enumSchemaVersion.WRDB_6
                 tbl = New clsWRDBTable(Project, "Data1")

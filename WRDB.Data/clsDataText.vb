@@ -81,6 +81,7 @@ Public Class clsDataText
 
             'assume files with single character delimiters are CSV
             'single character delimiters are required by the CsvReader library
+            mIsCSV = False
             If _IsTabular AndAlso mDelimiters IsNot Nothing AndAlso
                 mDelimiters.Length = 1 Then
                 mIsCSV = True

@@ -245,6 +245,13 @@ Public Class DataTests
                 Assert.Equal(New Date(2020, 1, 5, 10, 0, 0), ds.MaxDate)
                 Assert.Equal(New Date(2000, 1, 22, 12, 0, 0), ds2.MaxDate)
             End Using
+            ' Reopened with a two-character delimiter after it was read as CSV, the file is read by that delimiter
+            File.WriteAllLines(fn, {"A||B", "1||2"})
+            Using ds As clsDataText = clsData.Instantiate(fn)
+                ds.Reopen("||", True)
+                Assert.True(ds.Read())
+                Assert.Equal("2", ds.Items("B"))
+            End Using
         Finally
             File.Delete(fn) : File.Delete(fn & ".out")
         End Try

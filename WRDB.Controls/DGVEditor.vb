@@ -1085,7 +1085,7 @@ Public Class DGVEditor
                     End If
                     System.Windows.Forms.Application.UseWaitCursor = True
                     For i As Integer = CurrCol To dgv.ColumnCount - 1
-                        For j As Integer = CurrRow To dgv.RowCount - 1
+                        For j As Integer = IIf(i = CurrCol, CurrRow, 0) To dgv.RowCount - 1
                             ' Both sides are upper-cased, so case is ignored, and Like wildcards
                             ' apply. For example, "*test*" matches "MyTEST".
                             If .Item(i, j).Value IsNot Nothing AndAlso .Item(i, j).Value.ToString.ToUpper Like sFind.ToUpper AndAlso .Item(i, j).Visible Then

@@ -94,7 +94,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub DGVEditor_SeriesFillsTheColumn_AndUndoRestoresIt()
+    Public Sub DGVEditor_SeriesFillsTheColumn_AndUndoRestoresIt_AndFindNextGoesOnInTheNextColumn()
         RunSta(Sub()
                    Using f As New Form With {.Width = 400, .Height = 300}
                        Dim dgv As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False}
@@ -105,18 +105,19 @@ Public Class FormTests
                        Next
                        f.Show()
                        Dim ed As New DGVEditor(dgv)
-                       ' The Create Series prompts are answered in turn; any other dialog (an error) is closed.
-                       Dim answers As New Queue(Of String)({"24", "1", "7"})
+                       ' The Create Series and Find prompts are answered in turn; any other dialog (an error, a message) is closed.
+                       Dim answers As New Queue(Of String)({"24", "1", "7", "6"})
                        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200, .Enabled = True}
                        AddHandler tmr.Tick, Sub()
                                                 For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot f AndAlso x.Visible AndAlso x.DialogResult = DialogResult.None).ToList
-                                                    If d.Text = "Create Series" AndAlso answers.Count > 0 Then d.Controls.OfType(Of TextBox).Single.Text = answers.Dequeue
+                                                    If d.GetType Is GetType(Form) AndAlso answers.Count > 0 Then d.Controls.OfType(Of TextBox).Single.Text = answers.Dequeue
                                                     d.DialogResult = DialogResult.OK
                                                 Next
                                             End Sub
                        Dim values = Function() dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(If(TypeOf r.Cells(0).Value Is DBNull, "", r.Cells(0).Value))).ToArray
-                       ' The menu's ItemClicked is raised as a click on Series does (PerformClick does not raise it under Mono).
-                       Dim series = Sub() GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv.ContextMenuStrip, {New ToolStripItemClickedEventArgs(dgv.ContextMenuStrip.Items("Series"))})
+                       ' The menu's ItemClicked is raised as a click on an item does (PerformClick does not raise it under Mono).
+                       Dim menu = Sub(item As String) GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv.ContextMenuStrip, {New ToolStripItemClickedEventArgs(dgv.ContextMenuStrip.Items(item))})
+                       Dim series = Sub() menu("Series")
                        dgv.ClearSelection()
                        For r = 0 To 3
                            dgv(0, r).Selected = True
@@ -131,6 +132,12 @@ Public Class FormTests
                        dgv(0, 0).Selected = True
                        series()
                        Assert.Equal({"5", "6", "7"}, values())
+                       ' Find 6 stops at the second row; Find Next goes on to the second column, from its top.
+                       dgv.Columns.Add("Note", "Note")
+                       dgv(1, 0).Value = "6"
+                       menu("Find")
+                       menu("FindNext")
+                       Assert.Equal(New Point(1, 0), dgv.CurrentCellAddress)
                        tmr.Dispose()
                        f.Close()
                    End Using

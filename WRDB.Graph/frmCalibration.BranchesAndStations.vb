@@ -147,9 +147,10 @@ Partial Public Class frmCalibration
         FillStationList()
         With Calibration
             Me.cboEFDCWeightingParm.Text = .WeightingParameter
-            ' A date equal to today's date is treated as unset and leaves the picker unchanged.
-            If Not .MinDate = Now.Date Then Me.dtMinDate.Value = .MinDate
-            If Not .MaxDate = Now.Date Then Me.dtMaxDate.Value = .MaxDate
+            ' A date equal to today's date, or a new dataset's unset Date.MinValue and Date.MaxValue
+            ' (outside the picker's range), is treated as unset and leaves the picker unchanged.
+            If Not .MinDate = Now.Date AndAlso Not .MinDate = Date.MinValue Then Me.dtMinDate.Value = .MinDate
+            If Not .MaxDate = Now.Date AndAlso Not .MaxDate = Date.MaxValue Then Me.dtMaxDate.Value = .MaxDate
 
         End With
     End Sub
@@ -416,6 +417,10 @@ Partial Public Class frmCalibration
         With lstStationsAgg
             Dim newName As String = InputBox("Enter new name for this aggregate station:", "Rename Station", .Text)
             If newName = "" Then Exit Sub
+            If newName <> .Text AndAlso ActiveBranch.dictStations.ContainsKey(newName) Then
+                WarningMsg("Station name already exists; please specify unique name.")
+                Exit Sub
+            End If
             Dim s As clsStation = ActiveBranch.dictStations(.Text)
             s.Name = newName.Replace(";", ":").Replace("'", "").Replace("""", "")
             ActiveBranch.dictStations.Remove(.Text)

@@ -67,4 +67,42 @@ Public Class CalibrationJobTests
         Assert.Single(Shown)
     End Sub
 
+    ''' <summary>A new dataset with a branch opens; renaming an aggregate station to a name in use warns (a WRDB Warning message box) and keeps both.</summary>
+    <Fact>
+    Public Sub RenameToANameInUse_WarnsAndKeepsBoth()
+        Dim Shown As New List(Of String)
+        Dim br As New clsBranch("B")
+        GraphJobTests.RunWithProject(Function(Project)
+                                         For Each sta In {"S1", "S2"}
+                                             br.dictStations.Add(sta, New clsStation(sta))
+                                             br.dictStations(sta).dictParameters.Add("DO", New clsParameter("DO"))
+                                             br.dictStations(sta).dictParameters.Add("TEMP", New clsParameter("TEMP"))
+                                         Next
+                                         Dim cal As New clsCalibration("Cal")
+                                         cal.dictBranches.Add("B", br)
+                                         Dim frm As New frmCalibration(cal)
+                                         frm.Show()
+                                         ' The Rename prompt (an input box) is answered S2.
+                                         Dim answers As New Queue(Of String)({"S2"})
+                                         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 10, .Enabled = True}
+                                         AddHandler tmr.Tick, Sub()
+                                                                  For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType Is GetType(Form) AndAlso x.Modal AndAlso x.DialogResult = DialogResult.None).ToList
+                                                                      d.Controls.OfType(Of TextBox).Single.Text = answers.Dequeue
+                                                                      d.DialogResult = DialogResult.OK
+                                                                  Next
+                                                              End Sub
+                                         For Each m In {"RenameStation"}
+                                             Application.DoEvents()    ' the dialog watch's overdue tick runs first, so it leaves the input box to tmr
+                                             GetType(frmCalibration).GetMethod(m, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+                                         Next
+                                         tmr.Dispose()
+                                         frm.Close()
+                                         Return Task.CompletedTask
+                                     End Function, Shown)
+        Assert.Equal({"S1", "S2"}, br.dictStations.Keys.ToArray)
+        ' Only the warning: the new dataset's branch opens with no error from its unset dates.
+        Assert.Equal(1, Shown.Where(Function(m) m.Contains("WRDB Warning")).Count)
+        Assert.Equal(1, Shown.Count)
+    End Sub
+
 End Class

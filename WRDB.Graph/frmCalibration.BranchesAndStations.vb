@@ -395,6 +395,10 @@ Partial Public Class frmCalibration
         With lstParmsAgg
             Dim newName As String = InputBox("Enter new name for this aggregate parameter:", "Rename Parameter", .Text)
             If newName = "" Then Exit Sub
+            If newName <> .Text AndAlso ActiveBranch.dictStations.Values.Any(Function(s) s.dictParameters.ContainsKey(.Text) AndAlso s.dictParameters.ContainsKey(newName)) Then
+                WarningMsg("Parameter name already exists; please specify unique name.")
+                Exit Sub
+            End If
             For Each s As clsStation In ActiveBranch.dictStations.Values
                 If s.dictParameters.ContainsKey(.Text) Then
                     Dim p As clsParameter = s.dictParameters(.Text)

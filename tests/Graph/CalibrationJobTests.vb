@@ -67,7 +67,7 @@ Public Class CalibrationJobTests
         Assert.Single(Shown)
     End Sub
 
-    ''' <summary>A new dataset with a branch opens; renaming an aggregate station to a name in use warns (a WRDB Warning message box) and keeps both.</summary>
+    ''' <summary>A new dataset with a branch opens; renaming an aggregate station, or a parameter, to a name in use warns (a WRDB Warning message box) and keeps both.</summary>
     <Fact>
     Public Sub RenameToANameInUse_WarnsAndKeepsBoth()
         Dim Shown As New List(Of String)
@@ -82,8 +82,9 @@ Public Class CalibrationJobTests
                                          cal.dictBranches.Add("B", br)
                                          Dim frm As New frmCalibration(cal)
                                          frm.Show()
-                                         ' The Rename prompt (an input box) is answered S2.
-                                         Dim answers As New Queue(Of String)({"S2"})
+                                         frm.lstParmsAgg.Text = "DO"
+                                         ' The Rename prompts (input boxes) are answered S2, then TEMP.
+                                         Dim answers As New Queue(Of String)({"S2", "TEMP"})
                                          Dim tmr As New System.Windows.Forms.Timer With {.Interval = 10, .Enabled = True}
                                          AddHandler tmr.Tick, Sub()
                                                                   For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType Is GetType(Form) AndAlso x.Modal AndAlso x.DialogResult = DialogResult.None).ToList
@@ -91,7 +92,7 @@ Public Class CalibrationJobTests
                                                                       d.DialogResult = DialogResult.OK
                                                                   Next
                                                               End Sub
-                                         For Each m In {"RenameStation"}
+                                         For Each m In {"RenameStation", "RenameParm"}
                                              Application.DoEvents()    ' the dialog watch's overdue tick runs first, so it leaves the input box to tmr
                                              GetType(frmCalibration).GetMethod(m, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
                                          Next
@@ -100,9 +101,10 @@ Public Class CalibrationJobTests
                                          Return Task.CompletedTask
                                      End Function, Shown)
         Assert.Equal({"S1", "S2"}, br.dictStations.Keys.ToArray)
-        ' Only the warning: the new dataset's branch opens with no error from its unset dates.
-        Assert.Equal(1, Shown.Where(Function(m) m.Contains("WRDB Warning")).Count)
-        Assert.Equal(1, Shown.Count)
+        Assert.Equal({"DO", "TEMP"}, br.dictStations("S1").dictParameters.Keys.ToArray)
+        ' Only the two warnings: the new dataset's branch opens with no error from its unset dates.
+        Assert.Equal(2, Shown.Where(Function(m) m.Contains("WRDB Warning")).Count)
+        Assert.Equal(2, Shown.Count)
     End Sub
 
 End Class

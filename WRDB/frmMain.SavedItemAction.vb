@@ -492,9 +492,10 @@ Partial Public Class frmMain
                 Project.DB.DropView($"{clsProject.DataPrefix}{SelectedItem}")
                 Dim ViewScript As String = My.Computer.FileSystem.ReadAllText(TempFile)
                 Try
-                  Await Project.DB.ExecuteNonQueryAsync(ViewScript)
+                  If Await Project.DB.ExecuteNonQueryAsync(ViewScript) = -2 Then Throw Project.DB.LastException
                   EditComplete = False
                 Catch ex As Exception
+                  Project.DB.ExecuteNonQuery(sdef) 'the original view is made again, so it is kept if the edit is abandoned
                   ' OK reopens the same temp file, which still holds the text that failed, so the
                   ' user can correct it rather than start over.
                   EditComplete = WarningMsg($"An error occurred when trying to create the edited view; click OK to edit it again or Cancel to abort:\n\n{ex.Message}", "", Nothing, False, "WRDB Warning") = DialogResult.OK

@@ -517,7 +517,8 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' Save > Saved Views: Edit (the view's definition, changed in Notepad, makes the view again), Delete (drops it); AI
+    ''' Save > Saved Views: Edit (the view's definition, changed in Notepad, makes the view again; one with an error is
+    ''' warned of and the view kept), Delete (drops it); AI
     ''' writes a view's SELECT from the instructions and saves it as a view.
     ''' </summary>
     <Fact>
@@ -539,6 +540,12 @@ Public Class ExportTests
                     AnswerSavedItem("Demoview")
                     MainWindow.Click(f.mnuViewEdit)
                     Await MainWindow.Until(Function() Definition("DemoView").Contains("Edited view"))
+                    Environment.SetEnvironmentVariable("WRDBTEST_EDIT", "s/$/ garbage/")    ' a syntax error, the warning answered Cancel: the view is kept
+                    AnswerSavedItem("Demoview")
+                    MainWindow.AnswerMessage(DialogResult.Cancel)
+                    MainWindow.Click(f.mnuViewEdit)
+                    Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("create the edited view")))
+                    Assert.Contains("Edited view", Definition("DemoView"))
                     AnswerSavedItem("Demoview")
                     MainWindow.Click(f.mnuViewDelete)
                     Await MainWindow.Until(Function() Definition("DemoView") = "")

@@ -78,8 +78,8 @@ Partial Friend Class frmPreviewData
                     w.Depths(I) = Double.NaN
                 Next
                 Await WRDBProject.FillPickListAsync(cboStationID, "", "Stations", "Station_ID", "Station_Name", "(Create New)", w.StationID, "", False)
-                Await WRDBProject.FillPickListAsync(cboStationID, "", "PCodes", "PCode", "Anal_Name", "(Create New)", w.PCode, "", False)
-                Await WRDBProject.FillPickListAsync(cboStationID, "", "CCodes", "CCode", "CCode_Name", "(Create New)", w.CCode, "", True)
+                Await WRDBProject.FillPickListAsync(cboPCode, "", "PCodes", "PCode", "Anal_Name", "(Create New)", w.PCode, "", False)
+                Await WRDBProject.FillPickListAsync(cboCCode, "", "CCodes", "CCode", "CCode_Name", "(Create New)", w.CCode, "", True)
 
             Case clsWRDBImport.enumFormat.DateHour        ' yyyy-mm-dd followed by 24 hours
                 w.WRDBDataSource.Rewind()
@@ -103,8 +103,8 @@ Partial Friend Class frmPreviewData
                     w.Depths(I) = Double.NaN
                 Next I
                 Await WRDBProject.FillPickListAsync(cboStationID, "", "Stations", "Station_ID", "Station_Name", "(Create New)", w.StationID, "", False)
-                Await WRDBProject.FillPickListAsync(cboStationID, "", "PCodes", "PCode", "Anal_Name", "(Create New)", w.PCode, "", False)
-                Await WRDBProject.FillPickListAsync(cboStationID, "", "CCodes", "CCode", "CCode_Name", "(Create New)", w.CCode, "", True)
+                Await WRDBProject.FillPickListAsync(cboPCode, "", "PCodes", "PCode", "Anal_Name", "(Create New)", w.PCode, "", False)
+                Await WRDBProject.FillPickListAsync(cboCCode, "", "CCodes", "CCode", "CCode_Name", "(Create New)", w.CCode, "", True)
 
             Case clsWRDBImport.enumFormat.DayMonth
                 w.WRDBDataSource.Rewind()
@@ -137,8 +137,8 @@ Partial Friend Class frmPreviewData
                     End If
                 Next
                 Await WRDBProject.FillPickListAsync(cboStationID, "", "Stations", "Station_ID", "Station_Name", "(Create New)", w.StationID, "", False)
-                Await WRDBProject.FillPickListAsync(cboStationID, "", "PCodes", "PCode", "Anal_Name", "(Create New)", w.PCode, "", False)
-                Await WRDBProject.FillPickListAsync(cboStationID, "", "CCodes", "CCode", "CCode_Name", "(Create New)", w.CCode, "", True)
+                Await WRDBProject.FillPickListAsync(cboPCode, "", "PCodes", "PCode", "Anal_Name", "(Create New)", w.PCode, "", False)
+                Await WRDBProject.FillPickListAsync(cboCCode, "", "CCodes", "CCode", "CCode_Name", "(Create New)", w.CCode, "", True)
 
             Case clsWRDBImport.enumFormat.Tabular
                 w.WRDBDataSource.Rewind()

@@ -164,6 +164,31 @@ Public Class ImportTests
         End Try
     End Sub
 
+    ''' <summary>Import Data File with an hour-day layout file: the preview's station picker lists the stations (not the PCodes or CCodes).</summary>
+    <Fact>
+    Public Sub ImportFile_AnHourDayFile_PreviewListsTheStationsInTheStationPicker()
+        Dim txt As String = TempFile(".txt")
+        File.WriteAllLines(txt, {"HourDay" & vbTab & "Hourly DO", String.Join(vbTab, "ST1", "5", "2020", "0", "DO", "C1", "1"), "Time" & vbTab & "1", "8:00" & vbTab & "7.5"})
+        Dim Stations As String() = Nothing
+        Try
+            MainWindow.Run("ImportHourDay", Async Function(f As frmMain)
+                                                Dim p = Await OpenData1(f)
+                                                p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Station_Name) VALUES ('ST1', 'Station 1')")
+                                                MainWindow.AnswerFile(txt)
+                                                MainWindow.Answer(Of frmPreviewData)(Async Sub(d)
+                                                                                         Await MainWindow.Until(Function() d.txtDescription.Text = "Hourly DO")
+                                                                                         Stations = d.cboStationID.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray
+                                                                                         d.btnCancel.PerformClick()
+                                                                                     End Sub)
+                                                MainWindow.Click(f.mnuImportFile)
+                                                Await ExportTests.JobDone(f, Function() Stations IsNot Nothing AndAlso f.mnuImportFile.Enabled)
+                                            End Function)
+            Assert.Contains(Stations, Function(s) s.StartsWith("ST1"))
+        Finally
+            File.Delete(txt)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SupportImport_FromProjectManagement_AddsTheFilesStations()
         Dim txt As String = TempFile(".txt")

@@ -456,9 +456,10 @@ Partial Public Class frmSupport
                                     ct = $"INSERT INTO {Project.FullTableName(tableFromValidation)} (Field_Name,Valid_Value) VALUES ('{fromColumn}','{mp.Replace("'", "")}')"
                                 ElseIf tableFromValidation = "WQXMethods" Then
                                     ' New WQXMethods rows get 'UNKNOWN' in the context column
-                                    ' (in the ID column when the context is the missing value)
-                                    ' along with the missing value.
-                                    ct = $"INSERT INTO {Project.FullTableName(tableFromValidation)} ({If(j = 5, "WQX_AnalyticalMethodID", "WQX_AnalyticalMethodIDContext")},{fromColumn}) VALUES ('UNKNOWN','{mp.Replace("'", "")}')"
+                                    ' (in the ID column when the context is the missing value,
+                                    ' in both for a name, qualifier type or description, as
+                                    ' neither may be empty) along with the missing value.
+                                    ct = $"INSERT INTO {Project.FullTableName(tableFromValidation)} ({If(j = 5, "WQX_AnalyticalMethodID", If(j = 6, "WQX_AnalyticalMethodIDContext", "WQX_AnalyticalMethodIDContext,WQX_AnalyticalMethodID"))},{fromColumn}) VALUES ({If(j > 6, "'UNKNOWN',", "")}'UNKNOWN','{mp.Replace("'", "")}')"
                                 Else
                                     ct = $"INSERT INTO {Project.FullTableName(tableFromValidation)} ({fromColumn}) VALUES ('{mp.Replace("'", "")}')"
                                 End If

@@ -419,17 +419,19 @@ Public Class ProjectTests
                                     Dim p = modWRDB.Project
                                     Assert.True(p.CreateAllSupportTables())
                                     p.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Agency) VALUES ('S1', 'AG9')")
-                                    p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, WQX_AnalyticalMethodIDContext) VALUES ('P1', 'CTX9')")
+                                    p.DB.ExecuteNonQuery("INSERT INTO PCodes (PCode, WQX_AnalyticalMethodIDContext, WQX_AnalyticalMethodName) VALUES ('P1', 'CTX9', 'NAME9')")
                                     MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
                                     MainWindow.Click(f.mnuFileOpenSupport)
                                     Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)
                                     MainWindow.AnswerMessage(DialogResult.OK)      ' continue?
                                     MainWindow.AnswerMessage(DialogResult.OK)      ' add AG9 to Agencies?
                                     MainWindow.AnswerMessage(DialogResult.OK)      ' add CTX9 to WQXMethods?
+                                    MainWindow.AnswerMessage(DialogResult.OK)      ' add NAME9 to WQXMethods?
                                     MainWindow.OpenForm(Of frmSupport)().btnCheck.PerformClick()
                                     Await MainWindow.Until(Function() MainWindow.Messages.Any(Function(m) m.Contains("All validation records updated")))
                                     Assert.Equal({"AG9"}, p.DB.GetRecordList("Agencies", "Agency").ToArray)
-                                    Assert.Equal({"CTX9"}, p.DB.GetRecordList("WQXMethods", "WQX_AnalyticalMethodIDContext").ToArray)
+                                    Assert.Equal({"CTX9", "UNKNOWN"}, p.DB.GetRecordList("WQXMethods", "WQX_AnalyticalMethodIDContext").ToArray)
+                                    Assert.Equal({"NAME9"}, p.DB.GetRecordList("WQXMethods", "WQX_AnalyticalMethodName").ToArray)
                                 End Function)
     End Sub
 

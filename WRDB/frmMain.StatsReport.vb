@@ -337,9 +337,9 @@ WHERE
                                         End If
                                     Case 3  'geometric mean
                                         For Each Num In Numbers
-                                            Summation += Num
+                                            Summation += Math.Log(Num)
                                         Next
-                                        Mean = Summation / Numbers.Count
+                                        Mean = Math.Exp(Summation / Numbers.Count)
                                 End Select
 
                             End If

@@ -162,6 +162,19 @@ Public Class ReportTests
                                        MainWindow.Click(f.mnuRptStats)
                                        Assert.Equal({"(2 stations) 00010 3", "(2 stations) 00300 3"}, Await ReportRows("Station_ID", "PCode", "Num"))
                                        Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
+                                       MainWindow.OpenForm(Of frmReport)().Close()
+                                       ' averages of the stations' statistics, one HUC a station: the geometric mean of their geometric means
+                                       modWRDB.Project.DB.ExecuteNonQuery($"UPDATE {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Stations)} SET HUC = Station_ID")
+                                       ContinueWithSelection()
+                                       MainWindow.Answer(Of frmParamStats)(Sub(d)
+                                                                               d.cboField.SelectedItem = "HUC"
+                                                                               d.cboAverages.SelectedIndex = 2
+                                                                               d.chkShowDetails.Checked = True
+                                                                               d.chkSuppressSummary.Checked = False
+                                                                               d.btnOK.PerformClick()
+                                                                           End Sub)
+                                       MainWindow.Click(f.mnuRptStats)
+                                       Assert.Contains("SUMMARY FOR ALL HUC 14.158", Await ReportRows("Summary_ID", "GeoMean"))
                                        ' a group whose filter matches no record gets a line counting none
                                        Dim Sums As New DataTable, Raw As New DataTable
                                        For Each c In {"Station_ID", "Num", "NumNonCalc", "NumNonDetect", "NumExceedances"} : Sums.Columns.Add(c) : Raw.Columns.Add(c) : Next

@@ -373,19 +373,19 @@ WHERE
                         'populate percentile values
                         For i = 1 To 19
                             Dim PctField = "Pct" & (i * 5)
-                            ' Position is p*(n+1)/100. Example: n = 20 and p = 25 give 5.25, so
-                            ' Numbers(5) plus 0.25 of the gap to Numbers(6).
+                            ' Position is the rank p*(n+1)/100, counted from 1. Example: n = 20 and p = 25
+                            ' give 5.25, so Numbers(4) plus 0.25 of the gap to Numbers(5).
                             Dim ElemPos = i * 5 * (Numbers.Count + 1) / 100
                             Dim Element = CInt(Int(ElemPos))
 
-                            ' Only positions 1 to n-2 are used, so Element+1 stays in range. An
+                            ' Only ranks 1 to n-1 are used, so Element stays in range. An
                             ' empty list gives position 0 and "N/A" for every field.
-                            If Element < 1 Or Element >= Numbers.Count - 1 Then
+                            If Element < 1 Or Element >= Numbers.Count Then
                                 'do not interpolate the 100% ile value (Element must be < .Count)
                                 .Item(PctField) = "N/A"
                             Else
-                                Dim BasePct As Double = Numbers(Element)
-                                Dim AddPct As Double = (ElemPos - Element) * (Numbers(Element + 1) - BasePct)
+                                Dim BasePct As Double = Numbers(Element - 1)
+                                Dim AddPct As Double = (ElemPos - Element) * (Numbers(Element) - BasePct)
                                 .Item(PctField) = $"{BasePct + AddPct:N3}"
                             End If
                         Next

@@ -163,7 +163,7 @@ Public Class ReportTests
                                        Assert.Equal({"(2 stations) 00010 3", "(2 stations) 00300 3"}, Await ReportRows("Station_ID", "PCode", "Num"))
                                        Assert.DoesNotContain(MainWindow.Messages, Function(m) m.Contains("WRDB Warning"))
                                        MainWindow.OpenForm(Of frmReport)().Close()
-                                       ' averages of the stations' statistics, one HUC a station: the geometric mean of their geometric means
+                                       ' averages of the stations' statistics, one HUC a station: the geometric mean of their geometric means; percentiles of the HUCs' means
                                        modWRDB.Project.DB.ExecuteNonQuery($"UPDATE {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Stations)} SET HUC = Station_ID")
                                        ContinueWithSelection()
                                        MainWindow.Answer(Of frmParamStats)(Sub(d)
@@ -171,10 +171,11 @@ Public Class ReportTests
                                                                                d.cboAverages.SelectedIndex = 2
                                                                                d.chkShowDetails.Checked = True
                                                                                d.chkSuppressSummary.Checked = False
+                                                                               d.cboPercentiles.SelectedIndex = 1
                                                                                d.btnOK.PerformClick()
                                                                            End Sub)
                                        MainWindow.Click(f.mnuRptStats)
-                                       Assert.Contains("SUMMARY FOR ALL HUC 14.158", Await ReportRows("Summary_ID", "GeoMean"))
+                                       Assert.Contains("SUMMARY FOR ALL HUC 14.158 14.375", Await ReportRows("Summary_ID", "GeoMean", "Pct50"))
                                        ' a group whose filter matches no record gets a line counting none
                                        Dim Sums As New DataTable, Raw As New DataTable
                                        For Each c In {"Station_ID", "Num", "NumNonCalc", "NumNonDetect", "NumExceedances"} : Sums.Columns.Add(c) : Raw.Columns.Add(c) : Next

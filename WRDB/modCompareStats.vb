@@ -795,7 +795,7 @@ Module modCompareStats
 
   ''' <summary>
   ''' Ascending exchange sort on Value, costing O(n²) comparisons. The sort is done in place on the
-  ''' caller's array.
+  ''' caller's array, from index 1 (index 0 is not used for samples).
   ''' </summary>
   Private Sub RippleSort(ByRef DataArray() As DataType)
     'Ripple sorts the data array based on the value.
@@ -807,8 +807,8 @@ Module modCompareStats
       Dim Temp As DataType
       Dim Max As Integer = UBound(DataArray)
 
-      For i = Max To (LBound(DataArray) + 1) Step -1
-        For j = (LBound(DataArray) + 1) To i
+      For i = Max To (LBound(DataArray) + 2) Step -1
+        For j = (LBound(DataArray) + 2) To i
           If DataArray(j - 1).Value > DataArray(j).Value Then
             Temp = DataArray(j - 1)
             DataArray(j - 1) = DataArray(j)

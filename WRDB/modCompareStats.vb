@@ -691,8 +691,8 @@ Module modCompareStats
       For i As Integer = 1 To UBound(Data1)
         With Data1(i)
           If Not .Outlier Then
-            LogX1 = LogX1 + Math.Log(.Value)
-            LogXSq1 = LogXSq1 + Math.Log(.Value) ^ 2
+            LogX1 = LogX1 + Math.Log(modCommon.Max(.Value, 0.00001))
+            LogXSq1 = LogXSq1 + Math.Log(modCommon.Max(.Value, 0.00001)) ^ 2
           End If
         End With
       Next i

@@ -132,7 +132,7 @@ Public Class ReportTests
                                       Assert.Contains("Location ID=S1; PCode=00010", Html)
                                       Assert.Contains("Location ID=S1; PCode=00300", Html)
                                       Assert.Contains("PASS: MEANS ARE DIFFERENT", Html)
-                                      ' a temperature below zero keeps its place among the sorted data
+                                      ' a temperature below zero keeps its place among the sorted data, and the ANOVA's logarithms stay numbers
                                       modWRDB.Project.DB.ExecuteNonQuery($"INSERT INTO {modWRDB.Project.FullTableName("Data1")} (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-03-15 09:00:00', '00010', -0.5)")
                                       ContinueWithSelection()
                                       MainWindow.Click(f.mnuRptCompStats)
@@ -140,6 +140,7 @@ Public Class ReportTests
                                       Html = IO.File.ReadAllText(MainWindow.Opened().Last)
                                       Assert.Contains(">-0.500<", Html)
                                       Assert.DoesNotContain("01/01/0001", Html)
+                                      Assert.DoesNotContain("NaN", Html)
                                   End Function)
     End Sub
 

@@ -317,8 +317,8 @@ ORDER BY
                                 'AGGREGATE BY THE YEARLY CALENDAR DATE SELECTED BY THE USER; FOR EXAMPLE MAY 15...
                             Case enumAggregate.SeasonAnnual
                                 ' The first period begins at the chosen month and day in the first
-                                ' record's year.
-                                FirstDateTime = StartDate
+                                ' record's year, or in the year before when the record comes earlier.
+                                FirstDateTime = IIf(FirstDateTime < StartDate, StartDate.AddYears(-1), StartDate)
 
                         End Select
 

@@ -68,6 +68,17 @@ Public Class CalcTests
                                       End Function)
     End Sub
 
+    ''' <summary>Aggregate by four seasons, annual summary, from April 1: a record before April 1 of the first record's year belongs to the season year before (which lacks its other seasons), not to the first whole one.</summary>
+    <Fact>
+    Public Sub Aggregate_FourSeasonsAnnual_LeavesTheYearBeforeOut()
+        MainWindow.Run("CalcAggSeas", Async Function(f As frmMain)
+                                          SaveSetting("WRDB6", "frmCalcAgg", "WinterMonth", "April")
+                                          Await OpenDataAsync(f, ("ST1", "2020-02-15 12:00", "DO", 100), ("ST1", "2020-05-01 12:00", "DO", 1), ("ST1", "2020-08-01 12:00", "DO", 2), ("ST1", "2020-11-01 12:00", "DO", 3), ("ST1", "2021-02-01 12:00", "DO", 4))
+                                          Await AggregateMeansAsync(f, "Four Seasons (Annual")
+                                          Assert.Equal({(#2020-04-01#, 2.5)}, Results("CCode='CALC'").ToArray)
+                                      End Function)
+    End Sub
+
     ''' <summary>Edit > Calculate > Aggregate of the open data: means by the Aggregation picked, dated at the period's beginning, CCode CALC, appended to the current table.</summary>
     Private Shared Async Function AggregateMeansAsync(f As frmMain, Aggregation As String) As Task
         MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
@@ -76,6 +87,7 @@ Public Class CalcTests
                                              Await MainWindow.Until(Function() d.btnCalc.Enabled AndAlso d.cboCCodeOut.Items.Count > 1)
                                              Pick(d.cboAggregation, Aggregation)
                                              Pick(d.cboOperation, "Mean")
+                                             Pick(d.cboOperationSeason, "Mean")
                                              Pick(d.cboAssignedDateTime, "Beginning")
                                              Pick(d.cboCCodeOut, "CALC")
                                              d.cboSummaryField.SelectedIndex = 0

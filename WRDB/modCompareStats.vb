@@ -285,10 +285,10 @@ Module modCompareStats
         If DataCount > 0 Then
           If DataCount Mod 2 = 0 Then
             Stats.Median = (Data1(DataCount / 2).Value + Data1(DataCount / 2 + 1).Value) / 2
-            LogStats.Median = (Math.Log(Data1(DataCount / 2).Value) + Math.Log(Data1(DataCount / 2 + 1).Value)) / 2
+            LogStats.Median = (Math.Log(modCommon.Max(Data1(DataCount / 2).Value, 0.00001)) + Math.Log(modCommon.Max(Data1(DataCount / 2 + 1).Value, 0.00001))) / 2
           Else
             Stats.Median = Data1(Int(DataCount / 2) + 1).Value
-            LogStats.Median = Math.Log(Data1(Int(DataCount / 2) + 1).Value)
+            LogStats.Median = Math.Log(modCommon.Max(Data1(Int(DataCount / 2) + 1).Value, 0.00001))
           End If
         End If
 

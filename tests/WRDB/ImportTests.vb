@@ -4,6 +4,8 @@ Imports WRDB.Data
 Imports Xunit
 
 ' The import job (Edit > Import File) through the import engine clsWRDBImport on a SQLite project.
+' (Import > Download Data asks the web services: those of the stand-in.)
+<Collection("WebServices")>
 Public Class ImportTests
 
     Private Shared Function TempFile(Extension As String) As String

@@ -425,6 +425,7 @@ Public Class EditRecordsTests
                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.WQXMethods)} (WQX_AnalyticalMethodIDContext, WQX_AnalyticalMethodID, WQX_AnalyticalMethodName) VALUES ('USEPA', '150.1', 'pH electrode')")
                                       Project.WQXVisible = True
                                       Project.DB.ExecuteNonQuery($"INSERT INTO {Project.FullTableName(clsProject.enumTableTypes.StaGrp)} (StationGroup, Station_ID) VALUES ('G1', 'S1')")
+                                      SaveSetting("WRDB6", "frmSupport", "chkPCodeDropDown", "True")    ' the PCodes drop-down lists left shown (an earlier window may have saved them off)
                                       MainWindow.AnswerMessage(DialogResult.OK)      ' create the missing support tables
                                       MainWindow.Click(f.mnuFileOpenSupport)
                                       Await MainWindow.Until(Function() MainWindow.OpenForm(Of frmSupport)() IsNot Nothing)

@@ -706,7 +706,7 @@ Public MustInherit Class clsWebProvider
                 dt.Columns.Add("RCode", GetType(String))
                 Do Until ln Is Nothing
                     ln = sr.ReadLine
-                    If ln.StartsWith("#") Then
+                    If ln Is Nothing OrElse ln.StartsWith("#") Then
                         Continue Do
                     End If
                     Dim Names As String() = ln.Split(vbTab)

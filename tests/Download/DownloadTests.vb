@@ -95,6 +95,43 @@ Public Class DownloadTests
         End Try
     End Sub
 
+    ''' <summary>An NWIS reply of comment lines only is no data, not a failure; a comment line after the last block ends it.</summary>
+    <Fact>
+    Public Sub NwisDaily_ReadsRepliesOfOrEndingInCommentLines()
+        Dim Reply As String = "# US Geological Survey" & vbLf & "# No data" & vbLf
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim srv As New Net.HttpListener
+        srv.Prefixes.Add($"http://127.0.0.1:{port}/")
+        srv.Start()
+        Task.Run(Sub()
+                     Try
+                         Do
+                             Dim ctx = srv.GetContext
+                             Dim b = Text.Encoding.UTF8.GetBytes(Reply)
+                             ctx.Response.OutputStream.Write(b, 0, b.Length)
+                             ctx.Response.Close()
+                         Loop
+                     Catch ex As Exception
+                     End Try
+                 End Sub)
+        Dim Base = Environment.GetEnvironmentVariable("WRDB_WEBSERVICES_URL")
+        Environment.SetEnvironmentVariable("WRDB_WEBSERVICES_URL", $"http://127.0.0.1:{port}/")
+        Try
+            Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.NwisDV)
+            Run(wp.SetAreaOfInterest(Atlanta))
+            Assert.Empty(Download(wp, #1/1/2020#, #1/31/2020#, {"02336000"}, {"00060"}))
+            Reply &= $"agency_cd{vbTab}site_no{vbTab}datetime{vbTab}69000_00060_00003{vbTab}69000_00060_00003_cd{vbLf}5s{vbTab}15s{vbTab}20d{vbTab}14n{vbTab}10s{vbLf}" &
+                     $"USGS{vbTab}02336000{vbTab}2020-01-01{vbTab}2450{vbTab}{vbLf}#{vbLf}"
+            Assert.Equal({"02336000|2020-01-01 00:00|00060|2450|"}, Download(wp, #1/1/2020#, #1/31/2020#, {"02336000"}, {"00060"}))
+        Finally
+            Environment.SetEnvironmentVariable("WRDB_WEBSERVICES_URL", Base)
+            srv.Stop()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub NwisInstantaneous_DownloadsRecentValuesAndRefusesOldOnes()
         Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.NwisIV)

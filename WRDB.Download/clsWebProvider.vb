@@ -642,7 +642,8 @@ Public MustInherit Class clsWebProvider
                 ' and the line after it holds the formats.
                 Do
                     ln = Await sr.ReadLineAsync
-                Loop While ln.StartsWith("#")
+                Loop While ln IsNot Nothing AndAlso ln.StartsWith("#")
+                If ln Is Nothing Then Return dt
 
                 Dim Names As String() = ln.Split(vbTab)
                 ln = Await sr.ReadLineAsync

@@ -122,6 +122,7 @@ Public Class DownloadTests
         Try
             Dim wp = clsWebProvider.GetWebProvider(clsWebProvider.enumProviderType.NwisDV)
             Run(wp.SetAreaOfInterest(Atlanta))
+            Assert.Empty(StationIDs(wp, #1/1/2020#, #1/31/2020#))
             Assert.Empty(Download(wp, #1/1/2020#, #1/31/2020#, {"02336000"}, {"00060"}))
             Reply &= $"agency_cd{vbTab}site_no{vbTab}datetime{vbTab}69000_00060_00003{vbTab}69000_00060_00003_cd{vbLf}5s{vbTab}15s{vbTab}20d{vbTab}14n{vbTab}10s{vbLf}" &
                      $"USGS{vbTab}02336000{vbTab}2020-01-01{vbTab}2450{vbTab}{vbLf}#{vbLf}"

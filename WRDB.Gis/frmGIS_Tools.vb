@@ -180,10 +180,11 @@ Partial Public Class frmGIS
                 'Get cell location from mouse position
                 Dim coords = GISMap.PixelToProj(New Point(e.X, e.Y))
                 Dim raster = ActiveRasterLayer.DataSet
-                ' CInt rounds to the nearest integer (ties to even) rather than truncating, so the
-                ' half-cell offsets decide where one column or row changes to the next.
-                Dim column As Integer = CInt((coords.X - raster.Xllcenter + (raster.CellWidth / 2)) / raster.CellWidth)
-                Dim row As Integer = CInt(raster.NumRows - 1 - ((coords.Y - raster.Yllcenter - (raster.CellHeight / 2)) / raster.CellHeight))
+                ' CInt rounds to the nearest integer (ties to even) rather than truncating, so
+                ' measured from the lower-left cell's centre it gives the cell whose centre is
+                ' nearest, and one column or row changes to the next at the cell edges.
+                Dim column As Integer = CInt((coords.X - raster.Xllcenter) / raster.CellWidth)
+                Dim row As Integer = CInt(raster.NumRows - 1 - ((coords.Y - raster.Yllcenter) / raster.CellHeight))
                 ' A cursor outside the grid leaves updated False, so the selection list is shown
                 ' instead.
                 If column >= 0 AndAlso column <= raster.NumColumns - 1 AndAlso

@@ -183,6 +183,36 @@ Public Class MapTests
                End Sub, Shown)
     End Sub
 
+    ''' <summary>Moving the mouse over a raster shows the value of the cell under it, on each side of the cell's centre.</summary>
+    <Fact>
+    Public Sub MouseMove_ShowsTheRasterCellUnderIt()
+        Dim dir = TempDir()
+        RunSta(Sub()
+                   Dim gis = OpenMap()
+                   Try
+                       ' 2 x 2 cells of 1 x 1 over 0..2: the top row holds 1 and 2, the bottom row 3 and 4
+                       Dim r As New Raster(2, 2) With {.Projection = DotSpatial.Projections.KnownCoordinateSystems.Geographic.World.WGS1984}
+                       r.Value(0, 0) = 1 : r.Value(0, 1) = 2 : r.Value(1, 0) = 3 : r.Value(1, 1) = 4
+                       r.SaveAs(Path.Combine(dir, "grid.bgd"))
+                       Assert.True(gis.AddLayer(Path.Combine(dir, "grid.bgd"), , True))
+                       gis.GISMap.Layers.SelectedLayer = CType(gis.GetLayer("grid"), IMapLayer)
+                       gis.GISMap.ZoomToMaxExtent()
+                       Dim valueAt = Function(x As Double, y As Double) As String
+                                         Dim p = gis.GISMap.ProjToPixel(New Coordinate(x, y))
+                                         GetType(frmGIS).GetMethod("GISMap_MouseMove", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gis, {gis.GISMap, New MouseEventArgs(MouseButtons.None, 0, p.X, p.Y, 0)})
+                                         Return gis.txtInfo.Text
+                                     End Function
+                       For Each d In {0.3, 0.7}
+                           Assert.Contains("Raster value: 3.000", valueAt(d, d))
+                           Assert.Contains("Raster value: 2.000", valueAt(1 + d, 1 + d))
+                           Assert.Contains("Raster value: 1.000", valueAt(d, 1 + d))
+                       Next
+                   Finally
+                       gis.Close()
+                   End Try
+               End Sub)
+    End Sub
+
     ''' <summary>Reset puts the options' defaults back, the label's vertical offset among them, and leaves it to edit.</summary>
     <Fact>
     Public Sub Options_ResetRestoresTheLabelOffset()

@@ -2120,11 +2120,14 @@ Public Class DGVEditor
                     If v IsNot Nothing Then
                         CellStyle.BackColor = dgv.DefaultCellStyle.BackColor
                         .ToolTipText = ""
-                        ' Only Nothing counts as empty here. A DBNull value goes on to the type
-                        ' checks.
+                        ' Only Nothing counts as empty for a required value; a DBNull value goes on
+                        ' to the type checks. Where nulls are allowed, an empty cell (Nothing,
+                        ' DBNull or empty text, as Delete or a cleared edit leaves it) passes.
                         If Not v.AllowNull AndAlso Value Is Nothing Then
                             CellStyle.BackColor = Color.Red
                             .ToolTipText = "You must enter a value."
+                            Exit Sub
+                        ElseIf v.AllowNull AndAlso TestNull(Value) Is Nothing Then
                             Exit Sub
                         ElseIf v.ValidationType Is GetType(Double) OrElse v.ValidationType Is GetType(Single) Then
                             If Not IsNumeric(Value) Then

@@ -152,11 +152,13 @@ Public Class FormTests
                        f.Controls.Add(dgv)
                        dgv.Columns.Add("Value", "Value")
                        dgv.Columns.Add("Count", "Count")
+                       dgv.Columns.Add("Depth", "Depth")
                        dgv.Rows.Add(5)
                        f.Show()
                        Dim ed As New DGVEditor(dgv)
                        ed.SetColumnValidation(0, GetType(Double), False, 0.0, 100.0, 10.0, 50.0)
                        ed.SetColumnValidation(1, GetType(Integer), True)
+                       ed.SetColumnValidation(2, GetType(Double), True)
                        Dim check = Function(c As Integer, r As Integer, v As Object) As String
                                        dgv(c, r).Value = v
                                        Dim fv As Object = dgv(c, r).FormattedValue
@@ -168,6 +170,10 @@ Public Class FormTests
                        Assert.StartsWith("This is outside the recommended range of values: 10 to 50", check(0, 3, 60.0))
                        Assert.Equal("You must enter a valid integer.", check(1, 0, "2.5"))
                        Assert.Equal("", check(1, 1, "7"))
+                       ' Where nulls are allowed, an empty cell and one cleared by Delete pass.
+                       Assert.Equal("", check(2, 0, Nothing))
+                       Assert.Equal("", check(2, 1, DBNull.Value))
+                       Assert.Equal("", check(1, 2, DBNull.Value))
                        f.Close()
                    End Using
                End Sub)

@@ -1483,13 +1483,13 @@ Public Class clsAIAssistant
                         End If
                     End If
 
-                    ' Track the finish reason from the last update that has one
-                    If update.FinishReason.HasValue Then
-                        ' The last finish reason seen in the stream wins.
-                        finishReason = update.FinishReason.Value
-                    End If
-
                 Next
+
+                ' Track the finish reason from the last update that has one
+                If update.FinishReason.HasValue Then
+                    ' The last finish reason seen in the stream wins.
+                    finishReason = update.FinishReason.Value
+                End If
             End While
 
             ' Check if response was truncated due to token limit

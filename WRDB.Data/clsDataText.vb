@@ -433,7 +433,7 @@ Public Class clsDataText
     Private Sub csv_ParseError(sender As Object, e As Events.ParseErrorEventArgs) Handles csv.ParseError
         Dim ex As Exceptions.MalformedCsvException = e.Error
         Dim leadStartPos As Integer
-        Dim leadEndPos As Integer
+        Dim leadEndPos As Integer = ex.RawData.Length - 1
 
         ' Walk back to the previous line break to find where the failing line starts. If none is
         ' found, the start stays 0.
@@ -444,7 +444,7 @@ Public Class clsDataText
             End If
         Next
 
-        ' leadEndPos is the last character before the next line break.
+        ' leadEndPos is the last character before the next line break, or the buffer's last one if none follows.
         For i As Integer = leadStartPos To ex.RawData.Length - 1
             If ex.RawData.Substring(i, 1) = vbCr Or ex.RawData.Substring(i, 1) = vbLf Then
                 leadEndPos = i - 1

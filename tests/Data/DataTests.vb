@@ -252,8 +252,15 @@ Public Class DataTests
                 Assert.True(ds.Read())
                 Assert.Equal("2", ds.Items("B"))
             End Using
+            ' A CSV record with a cell too many, after a line break inside a quoted cell, stops reading with its details kept
+            File.WriteAllText(fn & ".csv", "A,B" & vbLf & "1,2" & vbLf & "3,""x" & vbLf & "y"",5")
+            Using ds As clsData = clsData.Instantiate(fn & ".csv")
+                Assert.True(ds.Read())
+                Assert.False(ds.Read())
+                Assert.Contains("error occurred on line 2", ds.LastException?.Message)
+            End Using
         Finally
-            File.Delete(fn) : File.Delete(fn & ".out")
+            File.Delete(fn) : File.Delete(fn & ".out") : File.Delete(fn & ".csv")
         End Try
     End Sub
 

@@ -361,6 +361,7 @@ Public Class clsDataText
         ' A column named after the pcode wins over the long PCODE/RESULT layout.
         If ContainsFieldName(PCode) Then
             PCodeIndex = FieldIndex(PCode)
+            StationFieldIndex = FieldIndex("STATION_ID")
         ElseIf ContainsFieldName("RESULT") And ContainsFieldName("PCODE") Then
             PCodeIndex = FieldIndex("RESULT")
             PCodeFieldIndex = FieldIndex("PCODE")
@@ -381,11 +382,11 @@ Public Class clsDataText
         Rewind()
 
         Do While Read()
-            ' Wide layout adds every row whatever its station. Long layout keeps rows whose PCODE
-            ' and STATION_ID both match exactly.
+            ' Wide layout keeps rows whose STATION_ID matches exactly. Long layout keeps rows whose
+            ' PCODE and STATION_ID both match exactly.
             If PCodeFieldIndex = -1 Then
-                'columns do not contain station or pcode information, so assume they are only single values
-                dt.Rows.Add(mItems(DateIndex), mItems(PCodeIndex))
+                'columns do not contain pcode information, so assume they are only single values
+                If mItems(StationFieldIndex) = StationID Then dt.Rows.Add(mItems(DateIndex), mItems(PCodeIndex))
             ElseIf mItems(PCodeFieldIndex) = PCode And mItems(StationFieldIndex) = StationID Then
                 dt.Rows.Add(mItems(DateIndex), mItems(PCodeIndex))
             End If

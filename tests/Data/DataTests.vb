@@ -252,6 +252,11 @@ Public Class DataTests
                 Assert.True(ds.Read())
                 Assert.Equal("2", ds.Items("B"))
             End Using
+            ' A wide-layout file gives the values of the station asked for only
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Date_Time" & vbTab & "DO", "ST1" & vbTab & "2020-01-01" & vbTab & "5", "ST2" & vbTab & "2020-01-02" & vbTab & "7"})
+            Using ds As clsDataText = clsData.Instantiate(fn)
+                Assert.Equal({"5"}, ds.GetDataTable("ST1", "DO").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(1))))
+            End Using
             ' A CSV record with a cell too many, after a line break inside a quoted cell, stops reading with its details kept
             File.WriteAllText(fn & ".csv", "A,B" & vbLf & "1,2" & vbLf & "3,""x" & vbLf & "y"",5")
             Using ds As clsData = clsData.Instantiate(fn & ".csv")

@@ -147,6 +147,7 @@ Partial Public Class clsProject
                 While dbReader IsNot Nothing AndAlso dbReader.Read()
                     If Not dbReader.IsDBNull(0) Then
                         PickList_ComboBox.Add(dbReader.GetString(0) & NBSP & "-" & NBSP & TestNull(dbReader.GetValue(1), ""))
+                        If DefaultKey IsNot Nothing AndAlso dbReader.GetString(0).Equals(DefaultKey, StringComparison.OrdinalIgnoreCase) Then PickListString = PickList_ComboBox.Last
                     End If
                 End While
             End Using

@@ -44,6 +44,13 @@ Public Class DataTests
                 Dim Items As New List(Of String)
                 Assert.True(Project.FillPickListValidationAsync(Items, "SCODE", "All").Result)
                 Assert.Equal({"All"}, Items)
+                'a default key that is in the list selects its item
+                Project.DB.ExecuteNonQuery("INSERT INTO Validation (Field_Name, Valid_Value, Description) VALUES ('SCODE', 'S1', 'Surface')")
+                Using cbo As New Windows.Forms.ComboBox
+                    Assert.True(Project.FillPickListValidationAsync(cbo, "SCODE", "", "S1").Result)
+                    Assert.Equal(1, cbo.Items.Count)
+                    Assert.Equal("S1" & NBSP & "-" & NBSP & "Surface", cbo.Text)
+                End Using
                 'a second fill from the same data table (its kept list) selects the default key's item
                 Assert.True(Project.CreateTable(clsProject.enumTableTypes.PCodes))
                 Using cbo As New Windows.Forms.ComboBox

@@ -606,7 +606,7 @@ Partial Public MustInherit Class clsDB
 
                             Try
                                 Dim fileRMS As String() = Nothing
-                                fileRMS = csv.GetRecord(Of String())
+                                fileRMS = csv.Parser.Record
 
                                 cmdImport2Parameters.Clear()
                                 cmdImport3Parameters.Clear()

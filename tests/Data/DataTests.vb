@@ -108,6 +108,11 @@ Public Class DataTests
             Dim rows = db.GetRecordList("SELECT Station_ID, PCode, Result FROM Keys1")
             Assert.Single(rows)
             Assert.Equal(7.0, CDbl(rows(0)(2)))
+            'so does the import without Async (a table rebuild's), and a new key is added
+            MainWindow.DesktopOpener()      ' (a line in error opens the errors file)
+            File.WriteAllLines(txt, {"PCode" & vbTab & "Station_ID" & vbTab & "Result", "DO" & vbTab & "ST1" & vbTab & "8", "DO" & vbTab & "ST2" & vbTab & "9"})
+            Assert.True(db.ImportTable("Keys1", txt, dtTemplate, True))
+            Assert.Equal({8.0, 9.0}, db.GetRecordList("SELECT Result FROM Keys1 ORDER BY Station_ID").Select(Function(r) CDbl(r(0))))
         Finally
             File.Delete(txt)
             GraphJobTests.DeleteProject(fn)

@@ -605,6 +605,9 @@ Partial Public MustInherit Class clsDB
                             Next columnNum
 
                             Try
+                                ' On PostgreSQL a failed statement aborts the whole transaction, so
+                                ' each line runs under a savepoint that an error rolls back to.
+                                If DatabaseType = enumDBType.PostgreSQL Then DirectCast(Trn, Npgsql.NpgsqlTransaction).Save("ImportLine")
                                 Dim fileRMS As String() = Nothing
                                 fileRMS = csv.Parser.Record
 
@@ -756,6 +759,7 @@ Partial Public MustInherit Class clsDB
                                     ' Just insert the record
                                     cmdImport1.ExecuteNonQuery()
                                 End If
+                                If DatabaseType = enumDBType.PostgreSQL Then DirectCast(Trn, Npgsql.NpgsqlTransaction).Release("ImportLine")
 
                                 ' Oracle exceeds its cursor file
                                 If DatabaseType = enumDBType.Oracle AndAlso iProcessCount Mod 5000 = 0 Then
@@ -774,13 +778,14 @@ Partial Public MustInherit Class clsDB
                             Catch ex As Exception
                                 ' Any other failure (a Parse or Base64 FormatException, a provider
                                 ' error such as a duplicate key on plain insert) is logged. The
-                                ' current transaction is then committed and a new one begun, so
-                                ' earlier good rows are kept and the loop goes on with the next
-                                ' line.
+                                ' line's own statements are undone on PostgreSQL, the current
+                                ' transaction is then committed and a new one begun, so earlier
+                                ' good rows are kept and the loop goes on with the next line.
                                 LastException = ex
                                 bHasErrors = True
                                 swError.WriteLine((String.Format("{0}\tUnexpected error\t{1}", iProcessCount, ex.Message.Replace("\t", vbTab))).ToFmt())
                                 ' For now, just move on...
+                                If DatabaseType = enumDBType.PostgreSQL Then DirectCast(Trn, Npgsql.NpgsqlTransaction).Rollback("ImportLine")
                                 Trn.Commit()
                                 Trn = cn.BeginTransaction()
                             Finally

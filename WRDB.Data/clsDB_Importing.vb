@@ -339,6 +339,9 @@ Partial Public MustInherit Class clsDB
                      errorMessage = ""
 
                      Try
+                        ' On PostgreSQL a failed statement aborts the whole transaction, so each
+                        ' line runs under a savepoint that an error rolls back to.
+                        If Me.DatabaseType = enumDBType.PostgreSQL Then DirectCast(trans, Npgsql.NpgsqlTransaction).Save("ImportLine")
 
                         Dim lstValues As New List(Of String)
                         For i = 0 To fields.Count - 1
@@ -476,6 +479,7 @@ Partial Public MustInherit Class clsDB
                            'If import, then execute the insert command object
                            Await cmi.ExecuteNonQueryAsync()
                         End If
+                        If Me.DatabaseType = enumDBType.PostgreSQL Then DirectCast(trans, Npgsql.NpgsqlTransaction).Release("ImportLine")
 
                         'if oracle, then commit every 5,000 records
                         If Me.DatabaseType = enumDBType.Oracle AndAlso intRecordsImported Mod 5000 = 0 Then
@@ -501,9 +505,11 @@ Partial Public MustInherit Class clsDB
                         ReturnErrors = True
                         errorMessage = $"{intRecordsImported}\tUnexpected error\t{ex.Message.Replace("\t", vbTab)}"
 
-                        ' After any row error the rows so far are committed and a new transaction
-                        ' is given to all three commands. A later rollback can therefore only undo
-                        ' rows after the last error.
+                        ' After any row error the line's own statements are undone on PostgreSQL,
+                        ' the rows so far are committed and a new transaction is given to all three
+                        ' commands. A later rollback can therefore only undo rows after the last
+                        ' error.
+                        If Me.DatabaseType = enumDBType.PostgreSQL Then DirectCast(trans, Npgsql.NpgsqlTransaction).Rollback("ImportLine")
                         trans.Commit()
                         trans = cn.BeginTransaction
                         cmi.Transaction = trans

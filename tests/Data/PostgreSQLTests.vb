@@ -59,6 +59,34 @@ Public Class PostgreSQLTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ImportTable_KeepsTheRowsAroundOneTheServerRefuses()
+        Dim dbName As String = $"wrdbtest_{Guid.NewGuid:N}"
+        Dim fn As String = Path.Combine(Path.GetTempPath, dbName & ".txt")
+        Dim server As clsDB = Provider("postgres")
+        Assert.True(server.CreateDatabase(dbName))
+        Try
+            MainWindow.DesktopOpener()      ' (the errors file is opened)
+            Dim dtTemplate As New DataTable("Keys2")
+            dtTemplate.Columns.Add("Station_ID", GetType(String)).MaxLength = 5
+            dtTemplate.Columns.Add("Result", GetType(Double))
+            dtTemplate.PrimaryKey = {dtTemplate.Columns("Station_ID")}
+            Dim db As clsDB = Provider(dbName)
+            ' the third line repeats the first one's key
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Result", "ST1" & vbTab & "1", "ST2" & vbTab & "2", "ST1" & vbTab & "3", "ST3" & vbTab & "4"})
+            Assert.True(db.ImportTable("Keys2", fn, dtTemplate))
+            Assert.Equal({"ST1", "ST2", "ST3"}, db.GetRecordList("SELECT Station_ID FROM Keys2 ORDER BY Station_ID").Select(Function(r) CStr(r(0))))
+            ' appended by a template of wider stations, the second line is too long for the table's column
+            dtTemplate.Columns("Station_ID").MaxLength = 20
+            File.WriteAllLines(fn, {"Station_ID" & vbTab & "Result", "ST4" & vbTab & "5", "STATION6" & vbTab & "6", "ST7" & vbTab & "7"})
+            Assert.True(db.ImportTableAsync("Keys2", fn, dtTemplate, True).Result)
+            Assert.Equal({"ST1", "ST2", "ST3", "ST4", "ST7"}, db.GetRecordList("SELECT Station_ID FROM Keys2 ORDER BY Station_ID").Select(Function(r) CStr(r(0))))
+        Finally
+            File.Delete(fn)
+            server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' In the main window, File > New Project makes project Name in a new database of the server (dropped after body) as a
     ''' user fills its screens: Database Type PostgreSQL, then the server, user and database fields; body runs once it is open.

@@ -788,6 +788,8 @@ Partial Public MustInherit Class clsDB
                                 If DatabaseType = enumDBType.PostgreSQL Then DirectCast(Trn, Npgsql.NpgsqlTransaction).Rollback("ImportLine")
                                 Trn.Commit()
                                 Trn = cn.BeginTransaction()
+                                ' The commands move to the new transaction; SQL Server runs none on a finished one.
+                                cmdImport1.Transaction = Trn : cmdImport2.Transaction = Trn : cmdImport3.Transaction = Trn
                             Finally
                                 ' Progress is reported every 100 lines. The position comes from
                                 ' the base stream, which runs ahead of the parser by its buffer,

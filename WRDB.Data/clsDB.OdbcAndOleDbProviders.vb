@@ -114,7 +114,7 @@ Public Class clsDBOdbc
         If DataType Is GetType(String) Then
             dt = OdbcType.VarChar
         ElseIf DataType Is GetType(Date) Then
-            dt = OdbcType.Date
+            dt = OdbcType.DateTime
         ElseIf DataType Is GetType(Double) Then
             dt = OdbcType.Double
         ElseIf DataType Is GetType(Int32) Then

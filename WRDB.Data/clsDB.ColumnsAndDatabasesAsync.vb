@@ -166,8 +166,9 @@ ORDER BY
             End If
             Dim ColumnWidths As New Dictionary(Of String, Integer)
             For Each Row As DataRow In Schema_Columns.Select($"Table_Name='{TableName}'")
-                ' Dictionary.Add throws if two rows give the same upper-cased column name.
-                ColumnWidths.Add(Row("Column_Name").ToString.ToUpper, Row("Character_Maximum_Length"))
+                ' Dictionary.Add throws if two rows give the same upper-cased column name. A column
+                ' without a text width (a number or a date) gets -1, as a DataColumn's MaxLength.
+                ColumnWidths.Add(Row("Column_Name").ToString.ToUpper, TestNull(Row("Character_Maximum_Length"), -1))
             Next
             Return ColumnWidths
         Catch ex As Exception

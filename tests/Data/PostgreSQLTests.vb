@@ -87,6 +87,26 @@ Public Class PostgreSQLTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ChangeTableSchema_AddsTheTemplatesColumnAndKey()
+        Dim dbName As String = $"wrdbtest_{Guid.NewGuid:N}"
+        Dim server As clsDB = Provider("postgres")
+        Assert.True(server.CreateDatabase(dbName))
+        Try
+            Dim db As clsDB = Provider(dbName)
+            Dim dtTemplate As New DataTable
+            dtTemplate.Columns.Add("RecID", GetType(Integer))
+            dtTemplate.Columns.Add("Result", GetType(Double))
+            dtTemplate.Columns.Add("Note", GetType(String)).MaxLength = 20
+            db.ExecuteNonQuery("CREATE TABLE Upgrade1 (RecID INTEGER, Result FLOAT)")
+            Assert.True(db.ChangeTableSchemaAsync("Upgrade1", dtTemplate).Result)
+            Assert.Contains("NOTE", db.GetColumnList("Upgrade1"))
+            Assert.True(db.IsColumnPrimaryKey("Upgrade1", "RecID"))
+        Finally
+            server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' In the main window, File > New Project makes project Name in a new database of the server (dropped after body) as a
     ''' user fills its screens: Database Type PostgreSQL, then the server, user and database fields; body runs once it is open.

@@ -17,23 +17,22 @@ Partial Public MustInherit Class clsDB
 
 		Select Case Me.DatabaseType
 			Case enumDBType.Oracle
-				' The constraint name depends only on the column name, so two tables keyed on the
-				' same column name get the same constraint name.
-				sql = $"ALTER TABLE {TableName} ADD CONSTRAINT PK_{ColumnName} PRIMARY KEY ({ColumnName})"
+				' Here, as on SQL Server and PostgreSQL, a constraint name is unique in the whole
+				' schema, so the engine names the key, as it does for CREATE TABLE's keys. A name
+				' made from the column alone clashed with another table's key on that column.
+				sql = $"ALTER TABLE {TableName} ADD PRIMARY KEY ({ColumnName})"
 			Case enumDBType.SQLite
 				' SQLite's ALTER TABLE cannot add a primary key, so the table is rebuilt from
 				' dtTemplate and that result is returned instead of running any ALTER statement.
 				Return Await ChangeTableSchemaBruteForceAsync(TableName, dtTemplate, prog, ct)
 			Case enumDBType.SQL_Server, enumDBType.PostgreSQL
-				sql = $"ALTER TABLE {TableName} ADD CONSTRAINT PK_{ColumnName} PRIMARY KEY ({ColumnName})"
+				sql = $"ALTER TABLE {TableName} ADD PRIMARY KEY ({ColumnName})"
 			Case Else
 
 				sql = $"ALTER TABLE {TableName} ADD CONSTRAINT PK_{ColumnName} PRIMARY KEY ({ColumnName})"
 		End Select
-		Await ExecuteNonQueryAsync(sql, ct)
-		' Any failure surfaces as an exception from the execute call. False is never returned
-		' here.
-		Return True
+		' A failed statement gives -2 (LastException holds the cause) and returns False.
+		Return Await ExecuteNonQueryAsync(sql, ct) <> enumExecuteErrors.CantAlterTable
 	End Function
 
 	Public Overridable Async Function GetColumnListAsync(TableName As String) As Task(Of List(Of String))

@@ -102,6 +102,10 @@ Public Class PostgreSQLTests
             Assert.True(db.ChangeTableSchemaAsync("Upgrade1", dtTemplate).Result)
             Assert.Contains("NOTE", db.GetColumnList("Upgrade1"))
             Assert.True(db.IsColumnPrimaryKey("Upgrade1", "RecID"))
+            ' a second table keyed on a column of the same name
+            db.ExecuteNonQuery("CREATE TABLE Upgrade2 (RecID INTEGER, Result FLOAT)")
+            Assert.True(db.AddPrimaryKeyAsync("Upgrade2", "RecID", dtTemplate, Nothing, Nothing).Result)
+            Assert.True(db.IsColumnPrimaryKey("Upgrade2", "RecID"))
         Finally
             server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")
         End Try

@@ -107,6 +107,10 @@ ORDER BY
                         Schema_Columns.Columns("Column_Size").ColumnName = "Character_Maximum_Length"
                     End If
                 End If
+            ElseIf dbType = enumDBType.PostgreSQL Then
+                ' The cache is filled as the column lists fill it here, with the Primary_Key column
+                ' that IsColumnPrimaryKey reads after this call.
+                If Schema_Columns Is Nothing Then Await GetColumnListAsync(TableName)
             ElseIf dbType = enumDBType.Oracle Then
                 If Schema_Columns Is Nothing Then
                     Schema_Columns = New DataTable

@@ -106,6 +106,10 @@ Public Class PostgreSQLTests
             db.ExecuteNonQuery("CREATE TABLE Upgrade2 (RecID INTEGER, Result FLOAT)")
             Assert.True(db.AddPrimaryKeyAsync("Upgrade2", "RecID", dtTemplate, Nothing, Nothing).Result)
             Assert.True(db.IsColumnPrimaryKey("Upgrade2", "RecID"))
+            ' a table that has the template's columns already and needs only the key
+            db.ExecuteNonQuery("CREATE TABLE Upgrade3 (RecID INTEGER, Result FLOAT, Note VARCHAR(20))")
+            Assert.True(db.ChangeTableSchemaAsync("Upgrade3", dtTemplate).Result)
+            Assert.True(db.IsColumnPrimaryKey("Upgrade3", "RecID"))
         Finally
             server.ExecuteNonQuery($"DROP DATABASE IF EXISTS {dbName}")
         End Try

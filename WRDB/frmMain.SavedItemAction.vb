@@ -530,11 +530,12 @@ Partial Public Class frmMain
               Project.DB.DropView(Project.DB.AddBrackets($"{clsProject.DataPrefix}{SelectedViewName}"))
             Else
               Dim ItemPath As String = If(SelectedViewName.StartsWith("* "), ItemDir2, ItemDir)
-              ' The pattern matches every file with this base name, whatever its extension.
-              ' Deleting "Nitrate" removes Nitrate.py and also a Nitrate.txt written beside it.
+              ' A Python item's pattern matches every file with its base name: deleting "Nitrate"
+              ' removes Nitrate.py and also the Nitrate.txt, .out and .err written beside it. Other
+              ' items (macros among the WRDB folder's own files) delete only their own file.
               For Each f In My.Computer.FileSystem.GetFiles(ItemPath,
                 FileIO.SearchOption.SearchTopLevelOnly,
-                {$"{SelectedViewName.Replace("* ", "")}.*"})
+                {$"{SelectedViewName.Replace("* ", "")}.{IIf(Suffix1 = "py", "*", Suffix1)}"})
                 DeleteFileIfExists(f)
               Next
             End If

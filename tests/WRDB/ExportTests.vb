@@ -470,9 +470,11 @@ Public Class ExportTests
                     AnswerSavedItem("Station results")
                     MainWindow.Click(f.mnuExportEdit)
                     Await MainWindow.Until(Function() MainWindow.Opened.Contains(Saved))
+                    File.WriteAllText(Path.ChangeExtension(Saved, "csv"), "B1")    ' a file of the same name beside it stays
                     AnswerSavedItem("Station results")
                     MainWindow.Click(f.mnuExportDelete)
                     Await MainWindow.Until(Function() Not File.Exists(Saved))
+                    Assert.True(File.Exists(Path.ChangeExtension(Saved, "csv")))
 
                     MainWindow.AnswerInputBox("Create Saved Export", "B2 export")
                     Dim Status = AIMenuTests.AnswerAssistant("Select the Station_ID, PCode and Result of records with a Station_ID of B2")

@@ -44,8 +44,10 @@ Public Class MacroUserTests
                                                                                       d.lstItems.SelectedItem = "Open W1"
                                                                                       d.DialogResult = DialogResult.OK
                                                                                   End Sub)
+                                    IO.File.WriteAllText(IO.Path.ChangeExtension(MacroFile, "txt"), "W1")    ' another file of the name in the WRDB folder stays
                                     MainWindow.Click(f.mnuMacroDelete)
                                     Await MainWindow.Until(Function() Not IO.File.Exists(MacroFile))
+                                    Assert.True(IO.File.Exists(IO.Path.ChangeExtension(MacroFile, "txt")))
                                 End Function)
     End Sub
 

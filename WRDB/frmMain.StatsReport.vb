@@ -296,17 +296,18 @@ WHERE
                             Dim MeanFieldName = CStr(Choose(i, "Mean", "Median", "GeoMean"))
                             Dim Numbers As New List(Of Double)
 
-                            For r = 0 To dtRpt.Rows.Count - 1
+                            ' Stops one row short so the all-values row being filled is left out.
+                            For r = 0 To dtRpt.Rows.Count - 2
 
                                 ' Group rows carry the "SUMMARY FOR" prefix only when ShowDetails
-                                ' is True. The all-values row always carries it.
+                                ' is True; without details every row is a group row.
                                 Dim IsSummaryRow = dtRpt.Rows(r).Item("Summary_ID").ToString.StartsWith("SUMMARY FOR")
 
                                 If dtRpt.Rows(r).Item("PCode") = PCode Then
                                     ' Stations averages use station rows; Summary averages use
-                                    ' rows with the prefix.
+                                    ' the group rows.
                                     If SummaryType = enumAverages.Stations AndAlso IsSummaryRow = False OrElse
-                                    SummaryType = enumAverages.Summary AndAlso IsSummaryRow Then
+                                    SummaryType = enumAverages.Summary AndAlso (IsSummaryRow OrElse ShowDetails = False) Then
                                         Numbers.Add(CDbl(TestNull(dtRpt.Rows(r).Item(MeanFieldName), -1)))
                                     End If
                                 End If

@@ -185,6 +185,20 @@ Public Class ReportTests
                                                                            End Sub)
                                        MainWindow.Click(f.mnuRptStats)
                                        Assert.Contains("SUMMARY FOR ALL HUC 14.158 14.375", Await ReportRows("Summary_ID", "GeoMean", "Pct50"))
+                                       ' averages of the HUCs' summary statistics, with station details and without: the mean of the HUCs' means alone
+                                       For Each Details In {True, False}
+                                           MainWindow.OpenForm(Of frmReport)().Close()
+                                           ContinueWithSelection()
+                                           MainWindow.Answer(Of frmParamStats)(Sub(d)
+                                                                                   d.cboField.SelectedItem = "HUC"
+                                                                                   d.cboAverages.SelectedIndex = 3
+                                                                                   d.chkShowDetails.Checked = Details
+                                                                                   d.chkSuppressSummary.Checked = False
+                                                                                   d.btnOK.PerformClick()
+                                                                               End Sub)
+                                           MainWindow.Click(f.mnuRptStats)
+                                           Assert.Contains("SUMMARY FOR ALL HUC 14.375", Await ReportRows("Summary_ID", "Mean"))
+                                       Next
                                        ' a group whose filter matches no record gets a line counting none
                                        Dim Sums As New DataTable, Raw As New DataTable
                                        For Each c In {"Station_ID", "Num", "NumNonCalc", "NumNonDetect", "NumExceedances"} : Sums.Columns.Add(c) : Raw.Columns.Add(c) : Next

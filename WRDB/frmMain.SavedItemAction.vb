@@ -391,7 +391,7 @@ Partial Public Class frmMain
               Dim Comment As String = SQLGetComment(Await Project.DB.GetViewDefinitionAsync(ItemName))
               ' The data prefix is removed for display and added back before the view is read or
               ' dropped.
-              uSelect.lstItems.Items.Add($"{Proper(ItemName.Replace(Proper(clsProject.DataPrefix), ""))}{IIf(Comment <> "", $": {Comment}", "")}")  'Comment can be null
+              uSelect.lstItems.Items.Add($"{Proper(ItemName.Substring(clsProject.DataPrefix.Length))}{IIf(Comment <> "", $": {Comment}", "")}")  'Comment can be null
             End If
           Next
         Case Else 'List the saved reports

@@ -551,6 +551,13 @@ Public Class ExportTests
                     AnswerSavedItem("Demoview")
                     MainWindow.Click(f.mnuViewDelete)
                     Await MainWindow.Until(Function() Definition("DemoView") = "")
+                    MainWindow.AnswerInputBox("Create Saved View", "Lab_Data_View")    ' a name with "Data_" after the prefix is listed, and dropped, by its whole name
+                    MainWindow.AnswerInputBox("Save View", "")
+                    MainWindow.Click(f.mnuViewCreate)
+                    Await MainWindow.Until(Function() Definition("Lab_Data_View") <> "")
+                    AnswerSavedItem("Lab_Data_View")
+                    MainWindow.Click(f.mnuViewDelete)
+                    Await MainWindow.Until(Function() Definition("Lab_Data_View") = "", 10)
 
                     MainWindow.AnswerInputBox("Create Saved View", "B1View")
                     Dim Status = AIMenuTests.AnswerAssistant("Select all records with a Station_ID of B1")

@@ -491,9 +491,9 @@ Module modCompareStats
         Stats.LFence = Stats.Q25 - 1.5 * Stats.IQR
         Stats.UFence = Stats.Q75 + 1.5 * Stats.IQR
         Stats.StdError = Stats.StDev / Math.Sqrt(Stats.Num)
-        ' t95 is set only when Num > 2, with Num − 2 degrees of freedom. TInv is two-tailed, so
-        ' 0.05 gives the 95% value, about 2.306 for 8 degrees of freedom.
-        If Stats.Num > 2 Then Stats.t95 = TInv(0.05, Stats.Num - 2)
+        ' t95 has Num − 1 degrees of freedom, those of the sample's standard deviation. TInv is
+        ' two-tailed, so 0.05 gives the 95% value, about 2.306 for 8 degrees of freedom.
+        If Stats.Num > 1 Then Stats.t95 = TInv(0.05, Stats.Num - 1)
         Stats.CI = Stats.StdError * Stats.t95
         Stats.LCL = Stats.Mean - Stats.CI
         Stats.UCL = Stats.Mean + Stats.CI

@@ -132,6 +132,8 @@ Public Class ReportTests
                                       Assert.Contains("Location ID=S1; PCode=00010", Html)
                                       Assert.Contains("Location ID=S1; PCode=00300", Html)
                                       Assert.Contains("PASS: MEANS ARE DIFFERENT", Html)
+                                      ' four values a set: the t of each mean's 95% limits has 3 degrees of freedom
+                                      Assert.Matches("95% t</td>\s*<td[^>]*>3\.182</td>\s*<td[^>]*>3\.182</td>", Html)
                                       ' a temperature below zero keeps its place among the sorted data, and the ANOVA's logarithms stay numbers
                                       modWRDB.Project.DB.ExecuteNonQuery($"INSERT INTO {modWRDB.Project.FullTableName("Data1")} (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-03-15 09:00:00', '00010', -0.5)")
                                       ContinueWithSelection()

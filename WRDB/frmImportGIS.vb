@@ -749,8 +749,8 @@ Public Class frmImportGIS
 					Do Until .EndOfStream
 						Dim rec = .ReadLine.Split(",")
 						' A row needs at least 12 fields, a valid date in field 9 and a numeric
-						' value in field 2.
-						If rec.Length >= 12 AndAlso IsDate(rec(9)) AndAlso IsNumeric(rec(2)) Then
+						' value in field 2, which may follow a < or > qualifier.
+						If rec.Length >= 12 AndAlso IsDate(rec(9)) AndAlso IsNumeric(rec(2).TrimStart("<"c, ">"c)) Then
 							Dim RCode As String = ""
 							If rec(2).StartsWith("<") Or rec(2).StartsWith(">") Then
 								RCode = rec(2).Substring(0, 1)

@@ -121,7 +121,7 @@ Module modCompareStats
         For i As Integer = 1 To Row
           dr.Read()
           Value.DateTime = dr.GetDateTime(0)
-          Value.DBValue = CDbl(dr.GetValue(1))
+          Value.DBValue = CDbl(modCommon.TestNull(dr.GetValue(1), 0))
           Value.Value = Value.DBValue
           ' A missing minimum limit becomes 0.
           Value.DL = CDbl(modCommon.TestNull(dr.GetValue(2), 0))
@@ -149,7 +149,8 @@ Module modCompareStats
           ' relies on after Data1 has been re-sorted.
           Value.SampleNum = Sample
 
-          If IncludeBDLs OrElse Not Value.IsNonDetect Then
+          ' A record without a result has no value for the statistics and is passed over.
+          If (IncludeBDLs OrElse Not Value.IsNonDetect) AndAlso Not IsDBNull(dr.GetValue(1)) Then
             Data(Sample) = Value
             Sample += 1
           End If

@@ -134,8 +134,9 @@ Public Class ReportTests
                                       Assert.Contains("PASS: MEANS ARE DIFFERENT", Html)
                                       ' four values a set: the t of each mean's 95% limits has 3 degrees of freedom
                                       Assert.Matches("95% t</td>\s*<td[^>]*>3\.182</td>\s*<td[^>]*>3\.182</td>", Html)
-                                      ' a temperature below zero keeps its place among the sorted data, and the ANOVA's logarithms stay numbers
+                                      ' a temperature below zero keeps its place among the sorted data, and the ANOVA's logarithms stay numbers; a record without a result is passed over
                                       modWRDB.Project.DB.ExecuteNonQuery($"INSERT INTO {modWRDB.Project.FullTableName("Data1")} (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-03-15 09:00:00', '00010', -0.5)")
+                                      modWRDB.Project.DB.ExecuteNonQuery($"INSERT INTO {modWRDB.Project.FullTableName("Data1")} (Station_ID, Date_Time, PCode, Result) VALUES ('S1', '2020-03-16 09:00:00', '00010', NULL)")
                                       ContinueWithSelection()
                                       MainWindow.Click(f.mnuRptCompStats)
                                       Await MainWindow.Until(Function() MainWindow.Opened().Length > 1)
@@ -143,6 +144,7 @@ Public Class ReportTests
                                       Assert.Contains(">-0.500<", Html)
                                       Assert.DoesNotContain("01/01/0001", Html)
                                       Assert.DoesNotContain("NaN", Html)
+                                      Assert.Matches("Total Count:</td>\s*<td[^>]*>5</td>", Html)
                                   End Function)
     End Sub
 

@@ -716,7 +716,7 @@ ORDER BY
                                 End Select
 
                                 'Search the Stations table for the average latitude & longitude...
-                                SQL = If(cboSummaryField.Text = "(All Selected Stations)",
+                                SQL = If(cboSummaryField.Text = "(Selected Station ID)",
                                                          String.Format("SELECT 
     SUM(Latitude) as Lat, 
     SUM(Longitude) as Lon, 
@@ -726,7 +726,7 @@ FROM
 WHERE 
     Station_ID IN (SELECT DISTINCT Dta.Station_ID FROM {1} Dta) 
     AND Latitude IS NOT NULL 
-    AND Longitude IS NOT NULL", Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.Working)),
+    AND Longitude IS NOT NULL", Project.FullTableName(clsProject.enumTableTypes.Stations), Project.FullTableName(clsProject.enumTableTypes.Selected)),
                                                          String.Format("SELECT 
     SUM(Latitude) as Lat, 
     SUM(Longitude) as Lon, 
@@ -748,8 +748,8 @@ GROUP BY
                                     DBase.Open()
                                     Using DR As DbDataReader = Await Project.DB.ExecuteReaderAsync(SQL, DBase)
                                         Do While DR IsNot Nothing AndAlso DR.HasRows AndAlso Await DR.ReadAsync
-                                            Latitude = DR.GetValue(0)
-                                            Longitude = DR.GetValue(1)
+                                            Latitude = TestNull(DR.GetValue(0), 0)
+                                            Longitude = TestNull(DR.GetValue(1), 0)
                                             Cnt = DR.GetValue(2)
                                             ' A Cnt of 0 writes blank coordinates.
                                             Writer.WriteLine("{0}\t{1}\t{2}\t{3}\t{4}\t{5}\t{6}\t{0}".Replace("\t", vbTab), StationID.ToUpper, StationName, StationType, IIf(Cnt = 0, "", Math.Round(Latitude / Cnt, 4)), IIf(Cnt = 0, "", Math.Round(Longitude / Cnt, 4)), RiverMile, OtherInfo)

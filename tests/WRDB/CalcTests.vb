@@ -79,8 +79,25 @@ Public Class CalcTests
                                       End Function)
     End Sub
 
-    ''' <summary>Edit > Calculate > Aggregate of the open data: means by the Aggregation picked, dated at the period's beginning, CCode CALC, appended to the current table.</summary>
-    Private Shared Async Function AggregateMeansAsync(f As frmMain, Aggregation As String) As Task
+    ''' <summary>
+    ''' Aggregate of all the stations under one station ID ((Selected Station ID), station ALL), with Append to Stations:
+    ''' where no station has coordinates, ALL is updated as a spatial aggregate with none.
+    ''' </summary>
+    <Fact>
+    Public Sub Aggregate_AllStationsUnderOneID_AppendsTheStationWithoutCoordinates()
+        MainWindow.Run("CalcAggAll", Async Function(f As frmMain)
+                                         Await OpenDataAsync(f, ("ST1", "2020-05-01 06:00", "DO", 6), ("ST2", "2020-05-01 12:00", "DO", 8))
+                                         Project.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID) VALUES ('ALL')")
+                                         Await AggregateMeansAsync(f, "Daily", "ALL")
+                                         Assert.Equal({(#2020-05-01#, 7.0)}, Results("CCode='CALC'").ToArray)
+                                         Dim Sta = Project.DB.GetRecordList("SELECT Station_Type, Latitude FROM Stations WHERE Station_ID='ALL'").Single
+                                         Assert.Equal("Spatial Aggregate on (Selected Station ID)", CStr(Sta(0)))
+                                         Assert.True(IsDBNull(Sta(1)))
+                                     End Function)
+    End Sub
+
+    ''' <summary>Edit > Calculate > Aggregate of the open data: means by the Aggregation picked, dated at the period's beginning, CCode CALC, appended to the current table (or, given a Station, to that station's ID with Append to Stations).</summary>
+    Private Shared Async Function AggregateMeansAsync(f As frmMain, Aggregation As String, Optional Station As String = "") As Task
         MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
         MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
@@ -90,7 +107,8 @@ Public Class CalcTests
                                              Pick(d.cboOperationSeason, "Mean")
                                              Pick(d.cboAssignedDateTime, "Beginning")
                                              Pick(d.cboCCodeOut, "CALC")
-                                             d.cboSummaryField.SelectedIndex = 0
+                                             d.cboSummaryField.SelectedIndex = If(Station = "", 0, 1)
+                                             If Station <> "" Then Pick(d.cboStationID, Station) : d.chkAppendStations.Checked = True : MainWindow.AnswerMessage(DialogResult.OK)
                                              Pick(d.cboTableName, "(Current Table)")
                                              MainWindow.AnswerMessage(DialogResult.OK)
                                              d.btnCalc.PerformClick()

@@ -20,7 +20,7 @@ Partial Public Class frmCalcAgg
                 MainForm.MessageTimerEnabled = False
 
                 'Let a pending station ID selection be committed first...
-                If cboStationID.Text.StartsWith("(") AndAlso Not cboSummaryField.Text.StartsWith("(No") Then
+                If cboStationID.Text.StartsWith("(") AndAlso cboSummaryField.SelectedIndex = 1 Then
                     Await StationIDSelectionCommittedAsync(cboStationID)
                     Exit Sub
                 End If
@@ -93,7 +93,9 @@ Partial Public Class frmCalcAgg
     Dta.Depth_M, 
     Dta.Agency, 
     Dta.Validated, 
-    Dta.Track_ID 
+    Dta.Owner, 
+    Dta.Track_ID, 
+    Dta.Create_Update 
 FROM 
     {1} Dta, 
     {2} Stations 
@@ -101,7 +103,7 @@ WHERE
     Dta.Station_ID=Stations.Station_ID 
     AND Result IS NOT NULL 
 ORDER BY 
-    Dta.Date_Time", cboSummaryField.Text, Project.FullTableName(clsProject.enumTableTypes.Working), Project.FullTableName(clsProject.enumTableTypes.Stations))
+    Dta.Date_Time", cboSummaryField.Text, Project.FullTableName(clsProject.enumTableTypes.Selected), Project.FullTableName(clsProject.enumTableTypes.Stations))
 
                     For Each record As Object() In Await Project.DB.GetRecordListAsync(SQL)
                         Recs.Add(New clsDataRecord(record))

@@ -88,7 +88,7 @@ Public Class CalcTests
         MainWindow.Run("CalcAggAll", Async Function(f As frmMain)
                                          Await OpenDataAsync(f, ("ST1", "2020-05-01 06:00", "DO", 6), ("ST2", "2020-05-01 12:00", "DO", 8))
                                          Project.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID) VALUES ('ALL')")
-                                         Await AggregateMeansAsync(f, "Daily", "ALL")
+                                         Await AggregateMeansAsync(f, "Daily", "(Selected", "ALL")
                                          Assert.Equal({(#2020-05-01#, 7.0)}, Results("CCode='CALC'").ToArray)
                                          Dim Sta = Project.DB.GetRecordList("SELECT Station_Type, Latitude FROM Stations WHERE Station_ID='ALL'").Single
                                          Assert.Equal("Spatial Aggregate on (Selected Station ID)", CStr(Sta(0)))
@@ -96,8 +96,20 @@ Public Class CalcTests
                                      End Function)
     End Sub
 
-    ''' <summary>Edit > Calculate > Aggregate of the open data: means by the Aggregation picked, dated at the period's beginning, CCode CALC, appended to the current table (or, given a Station, to that station's ID with Append to Stations).</summary>
-    Private Shared Async Function AggregateMeansAsync(f As frmMain, Aggregation As String, Optional Station As String = "") As Task
+    ''' <summary>Aggregate over the stations sharing a Stations field (Branch_ID): the means of each branch's stations, under the branch's ID.</summary>
+    <Fact>
+    Public Sub Aggregate_ByBranch_AveragesTheBranchsStations()
+        MainWindow.Run("CalcAggBranch", Async Function(f As frmMain)
+                                            Await OpenDataAsync(f, ("ST1", "2020-05-01 06:00", "DO", 6), ("ST2", "2020-05-01 12:00", "DO", 8))
+                                            Project.DB.ExecuteNonQuery("INSERT INTO Stations (Station_ID, Branch_ID) VALUES ('ST2', 'B1')")
+                                            Project.DB.ExecuteNonQuery("UPDATE Stations SET Branch_ID='B1' WHERE Station_ID='ST1'")
+                                            Await AggregateMeansAsync(f, "Daily", "Branch_ID")
+                                            Assert.Equal({(#2020-05-01#, 7.0)}, Results("CCode='CALC' AND Station_ID='B1'").ToArray)
+                                        End Function)
+    End Sub
+
+    ''' <summary>Edit > Calculate > Aggregate of the open data: means by the Aggregation picked, dated at the period's beginning, CCode CALC, appended to the current table, over the stations by the Summary field picked (given a Station, under that station's ID, with Append to Stations).</summary>
+    Private Shared Async Function AggregateMeansAsync(f As frmMain, Aggregation As String, Optional Summary As String = "(None)", Optional Station As String = "") As Task
         MainWindow.Answer(Of frmConfirmSelection)(Sub(d) d.DialogResult = DialogResult.OK)
         MainWindow.Answer(Of WRDB.Controls.frmInfoMsg)(Sub(d) d.Close())
         MainWindow.Answer(Of frmCalcAgg)(Async Sub(d)
@@ -107,7 +119,7 @@ Public Class CalcTests
                                              Pick(d.cboOperationSeason, "Mean")
                                              Pick(d.cboAssignedDateTime, "Beginning")
                                              Pick(d.cboCCodeOut, "CALC")
-                                             d.cboSummaryField.SelectedIndex = If(Station = "", 0, 1)
+                                             Pick(d.cboSummaryField, Summary)
                                              If Station <> "" Then Pick(d.cboStationID, Station) : d.chkAppendStations.Checked = True : MainWindow.AnswerMessage(DialogResult.OK)
                                              Pick(d.cboTableName, "(Current Table)")
                                              MainWindow.AnswerMessage(DialogResult.OK)

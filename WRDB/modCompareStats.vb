@@ -89,6 +89,7 @@ Module modCompareStats
             While rds IsNot Nothing AndAlso rds.Read
               sStations &= IIf(sStations = "", "", ",") & $"'{modCommon.TestNull(rds.GetValue(0), "")}'"
             End While
+            rds?.Close()
           Case Else
             Dim rds As DbDataReader = modWRDB.Project.DB.ExecuteReader($"SELECT DISTINCT Station_ID,HUC FROM {modWRDB.Project.FullTableName(clsProject.enumTableTypes.Stations)} Stations", con)
             While rds IsNot Nothing AndAlso rds.Read
@@ -99,6 +100,7 @@ Module modCompareStats
                 sStations &= IIf(sStations = "", "", ",") & $"'{modCommon.TestNull(rds.GetValue(0), "")}'"
               End If
             End While
+            rds?.Close()
         End Select
 
         'BMP Data Table
